@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports ZENLETECDataLibrary
+Imports FentaNor.ZENLETECDataLibrary
 Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.Data.OleDb

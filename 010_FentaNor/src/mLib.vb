@@ -1,4 +1,4 @@
-Module mLib
+Public Module mLib
     Public Const ZENLETEC_ROOT_TREEVIEW As String = "BNHROOTTREE"
     Public Const ADD_NEW_ITEM As String = "ZENLETEC_ADD_NEW"
 

@@ -1,0 +1,4 @@
+Partial Class frmMain
+    Private Sub AddMenu010()
+    End Sub
+End Class

@@ -1,0 +1,43 @@
+''' <summary>
+''' The main window: an MDI parent whose menu has one item per job of the parts.
+''' Each part adds its items in Menus\MenuNNN.vb.
+''' </summary>
+Partial Class frmMain
+    Inherits Form
+
+    Public DBWork As SqlConnection
+    Public ErpConnectionString As String
+    Public NguoiDung As Object
+    Friend WithEvents MainMenu As New MenuStrip
+
+    Public Sub New()
+        Me.Text = "Hotel"
+        Me.IsMdiContainer = True
+        Me.WindowState = FormWindowState.Maximized
+        Me.MainMenuStrip = MainMenu
+        Me.Controls.Add(MainMenu)
+    End Sub
+
+    Public Sub BuildMenu()
+        AddMenu010()
+    End Sub
+
+    ''' <summary>Adds a top-level menu with one item per job.</summary>
+    Private Function AddMenu(ByVal Text As String, ByVal ParamArray Jobs() As Object) As ToolStripMenuItem
+        Dim mnu As New ToolStripMenuItem(Text)
+        For i As Integer = 0 To Jobs.Length - 1 Step 2
+            Dim job As Action = CType(Jobs(i + 1), Action)
+            mnu.DropDownItems.Add(CStr(Jobs(i)), Nothing, Sub() RunJob(job))
+        Next
+        MainMenu.Items.Add(mnu)
+        Return mnu
+    End Function
+
+    Private Sub RunJob(ByVal Job As Action)
+        Try
+            Job()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+End Class

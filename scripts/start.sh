@@ -1,0 +1,9 @@
+#!/usr/bin/env bash
+# Starts the database stand-in (if it is not running) and the program under Mono.
+set -eo pipefail
+cd "$(dirname "$0")/.."
+export MONO_IOMAP=all
+dotnet build 020_HotelSystem/src/HotelSystem.vbproj -nologo -v q -clp:ErrorsOnly
+bash scripts/db.sh start --keep
+cd 020_HotelSystem/src/bin/Debug/net48
+exec mono HotelSystem.exe "$@"

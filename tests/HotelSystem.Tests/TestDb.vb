@@ -1,0 +1,17 @@
+''' <summary>Connections to the databases through the SQL Server stand-in, as the program's settings name them.</summary>
+Public Module TestDb
+    Public ReadOnly HotelConnectionString As String = If(Environment.GetEnvironmentVariable("HOTEL_DB"), "Server=127.0.0.1,14330;Database=hotel;User ID=sa;Password=x;Encrypt=false")
+    Public ReadOnly ErpConnectionString As String = If(Environment.GetEnvironmentVariable("ERP_DB"), "Server=127.0.0.1,14330;Database=melremex;User ID=sa;Password=x;Encrypt=false")
+
+    Public Function Hotel() As SqlConnection
+        Dim cn As New SqlConnection(HotelConnectionString)
+        cn.Open()
+        Return cn
+    End Function
+
+    Public Function Erp() As SqlConnection
+        Dim cn As New SqlConnection(ErpConnectionString)
+        cn.Open()
+        Return cn
+    End Function
+End Module
