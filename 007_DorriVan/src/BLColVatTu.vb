@@ -496,7 +496,7 @@ Public Class BLColVatTu
     ''' Opens the entry form for adding items to this collection under the given product group.
     ''' Returns True only when the form closes with OK; errors return False.
     ''' </summary>
-    Public Function InputData(ByRef NhomHang As BERPLibrary05.BLNhomHang, Optional ByRef frmCaption As String = "") As Boolean
+    Public Function InputData(ByRef NhomHang As FentaNor.BLMaTenParent, Optional ByRef frmCaption As String = "") As Boolean
         Dim ReturnValue As Boolean
         Dim frm As New frmVatTu
         Try
@@ -736,7 +736,7 @@ Public Class BLColVatTu
     ''' same BLVatTu objects, not copies, re-keyed 0, 1, 2 in the order found. Returns Nothing if an
     ''' error occurs, e.g. when mObjNhom is Nothing.
     ''' </summary>
-    Public Shared Function FindAllObjOfNhomHang(ByRef mObjNhom As BERPLibrary05.BLNhomHang, ByRef mColFind As BLColVatTu) As BLColVatTu
+    Public Shared Function FindAllObjOfNhomHang(ByRef mObjNhom As FentaNor.BLMaTenParent, ByRef mColFind As BLColVatTu) As BLColVatTu
         Dim mCol As New BLColVatTu
         Try
             For Each objFind As BLVatTu In mColFind

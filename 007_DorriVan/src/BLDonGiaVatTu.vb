@@ -3,7 +3,7 @@ Imports System.Drawing
 Imports System.Windows.Forms
 Imports FentaNor
 Public Class BLDonGiaVatTu
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Private Shared mintCount As Integer
     Public Function ResetControls(ByRef mForm As Object) As Boolean
         Try

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Drawing
 Imports System.Windows.Forms
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECBaseDataClass
 Imports BERPLibrary05
 
 ''' <summary>
@@ -9,7 +9,7 @@ Imports BERPLibrary05
 ''' are rows of the same table whose Parent is this record's ID.
 ''' </summary>
 Public Class BLVatTu
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Dim WithEvents txtNhomHang As TextBox
     Dim WithEvents txtMa As TextBox
     Dim WithEvents txtTen As TextBox
@@ -45,7 +45,7 @@ Public Class BLVatTu
 
     Private mvarID As Integer
     Private mvarParent As Integer
-    Private mvarNhomHang As New BERPLibrary05.BLNhomHang
+    Private mvarNhomHang As New FentaNor.BLMaTenParent
     Private mvarMa As String
     Private mvarTen As String
     Private mvarTenNN As String
@@ -78,11 +78,11 @@ Public Class BLVatTu
     End Property
 
 
-    Public Property NhomHang() As BERPLibrary05.BLNhomHang
+    Public Property NhomHang() As FentaNor.BLMaTenParent
         Get
             Return mvarNhomHang
         End Get
-        Set(ByVal Value As BERPLibrary05.BLNhomHang)
+        Set(ByVal Value As FentaNor.BLMaTenParent)
             mvarNhomHang = Value
         End Set
     End Property

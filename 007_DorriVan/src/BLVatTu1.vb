@@ -9,7 +9,7 @@ Imports System.Windows.Forms
 Imports FentaNor
 
 Public Class BLVatTu1
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     'Create Member variables
     Private Shared mintCount As Integer
 

@@ -3,7 +3,7 @@ Imports System.Data
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Public Class DMUC_CHNhomHang_Coll
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements IEnumerable
     ''' <summary>
     ''' Items are kept in a SortedList, so every enumeration here and the positional Item follow key
@@ -461,9 +461,9 @@ Public Class DMUC_CHNhomHang_Coll
             Dim mEnumerator As IDictionaryEnumerator = mCol.GetEnumerator()
             While mEnumerator.MoveNext()
                 mObj = mEnumerator.Value
-                If mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.bnhtByConnectDatabase Then
+                If mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.bnhtByStoredProcedure Then
+                ElseIf mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             End While
@@ -483,9 +483,9 @@ Public Class DMUC_CHNhomHang_Coll
             Dim mEnumerator As IDictionaryEnumerator = mCol.GetEnumerator()
             While mEnumerator.MoveNext()
                 mObj = mEnumerator.Value
-                If mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.bnhtByConnectDatabase Then
+                If mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.bnhtByStoredProcedure Then
+                ElseIf mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             End While

@@ -154,10 +154,10 @@ Friend Class frmListview
                     If (mObjSelected.Show("")) Then
                         ' Each IO method saves with its own Save overload; any other method saves
                         ' nothing after editing.
-                        If mObjSelected.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.BNH_DATABINDING Then
+                        If mObjSelected.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                             mObjSelected.Save()
                         End If
-                        If mObjSelected.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.BNH_DATAREADER Then
+                        If mObjSelected.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                             mObjSelected.Save(True)
 
                         End If

@@ -8,7 +8,7 @@ Partial Friend Class frmVatTu
     Inherits System.Windows.Forms.Form
     Private mvarCol As BLColVatTu
     Private mvarInputData As Boolean
-    Private mvarNhomHang As BLNhomHang
+    Private mvarNhomHang As FentaNor.BLMaTenParent
 
     Public Sub New()
         MyBase.New()
@@ -86,11 +86,11 @@ Partial Friend Class frmVatTu
     End Sub
 
 
-    Public Property NhomHang() As BLNhomHang
+    Public Property NhomHang() As FentaNor.BLMaTenParent
         Get
             NhomHang = mvarNhomHang
         End Get
-        Set(ByVal Value As BLNhomHang)
+        Set(ByVal Value As FentaNor.BLMaTenParent)
             mvarNhomHang = Value
         End Set
     End Property
