@@ -186,6 +186,7 @@ Public Class BLColIndex
                 dlg.Text = frmCaption
             End If
             dlg.TypeShow = frmListview.TypeClassShowInForm.ClassIndex
+            dlg.mColIndex = Me
             Me.ShowToListView(dlg.lvList)
             dlg.ShowDialog()
             Return dlg.mObjSelected

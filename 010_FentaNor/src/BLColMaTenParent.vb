@@ -494,6 +494,7 @@ Public Class BLColMaTenParent
         Try
             If frmCaption.Trim <> "" Then frm.Text = frmCaption
             frm.TypeShow = frmListview.TypeClassShowInForm.ClassMaTenParent
+            frm.mColMaTenParent = Me
             ShowToListView(frm.lvList)
             frm.ShowDialog()
             ChoiseItemInListview = CType(frm.mObjSelected, BLMaTenParent)

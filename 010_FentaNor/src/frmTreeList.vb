@@ -186,7 +186,8 @@ Friend Class frmTreeList
         Dim oLoai As BLMaTenParent
         Try
             dLoai = New BLColMaTenParent
-            dLoai.DBWork = dLoai.DBWork
+            dLoai.DBWork = mvarColMaTenParent.DBWork
+            dLoai.TableName = mvarColMaTenParent.TableName
             dLoai.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
             dLoai.InputData(dLoai.Title, "", "", mObjParent)
             If Not mColAdd Is Nothing Then
