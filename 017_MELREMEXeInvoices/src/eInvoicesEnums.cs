@@ -13,7 +13,8 @@ namespace MELREMEX.eInvoices
         /// <summary>
         /// hoa don dieu chinh
         /// </summary>
-        HoaDonDieuCHinh = 5
+        HoaDonDieuCHinh = 5,
+        HoaDonDieuChinhTang = HoaDonDieuCHinh
     }
     /// <summary>
     /// Lọai điều chỉnh hóa đơn
@@ -27,7 +28,9 @@ namespace MELREMEX.eInvoices
         /// <summary>
         /// điều chỉnh thông tin hóa đơn
         /// </summary>
-        DieuChinhThongTin = 2
+        DieuChinhThongTin = 2,
+        DieuChinhTienHoaDon = DieuChinhTien,
+        DieuChinhThongTinDienGiaiHoaDon = DieuChinhThongTin
     }
     /// <summary>
     /// Lọai file hóa đơn
@@ -43,5 +46,20 @@ namespace MELREMEX.eInvoices
     {
         GET = 0,
         POST = 1
+    }
+}
+
+namespace MELREMEX
+{
+    /// <summary>
+    /// Nhà cung cấp dịch vụ hóa đơn điện tử (common%TVANProvider)
+    /// </summary>
+    public enum enumTVANProvider
+    {
+        VNPT = 0,
+        Viettel = 1,
+        ThaiSon = 2,
+        SoftDreams = 3,
+        NextSoft = 4
     }
 }
