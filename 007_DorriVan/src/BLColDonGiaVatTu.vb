@@ -60,12 +60,14 @@ Public Class BLColDonGiaVatTu
                 mDonGiaVatTu.GhiChu = Values(5).ToString().Trim()
                 mDonGiaVatTu.DBWork = Me.DBWork
                 mDonGiaVatTu.TableName = Me.TableName
+                mDonGiaVatTu.VatTu.DBWork = Me.DBWork
                 mDonGiaVatTu.VatTu.Load()
                 ' Keys follow the current count: on an empty collection three rows get keys 0, 1
                 ' and 2.
                 Me.Add(mDonGiaVatTu)
                 mDonGiaVatTu = Nothing
             Next
+            lRet = True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try

@@ -199,7 +199,7 @@ Public Class BLDonGiaVatTu
         End If
         cmd.Connection = DBWork
         cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarVatTu", mvarVatTu)
+        cmd.Parameters.AddWithValue("@mvarVatTu", mvarVatTu.ID)
         cmd.Parameters.AddWithValue("@mvarNgayThang", mvarNgayThang)
         cmd.Parameters.AddWithValue("@mvarDonGiaNhap", mvarDonGiaNhap)
         cmd.Parameters.AddWithValue("@mvarDonGiaXuat", mvarDonGiaXuat)
@@ -302,8 +302,8 @@ Public Class BLDonGiaVatTu
             cmd.CommandText = TableName & "_Delete_ByParent"
             cmd.Connection = DBWork
             cmd.CommandType = CommandType.StoredProcedure
-            ' This passes the material, not this record's ID.
-            cmd.Parameters.AddWithValue("@mvarVatTu", mvarVatTu)
+            ' This passes the material's ID, not this record's ID.
+            cmd.Parameters.AddWithValue("@mvarVatTu", mvarVatTu.ID)
             Try
                 cmd.ExecuteNonQuery()
                 DeleteByParent = True

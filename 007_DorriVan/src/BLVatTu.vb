@@ -45,7 +45,7 @@ Public Class BLVatTu
 
     Private mvarID As Integer
     Private mvarParent As Integer
-    Private mvarNhomHang As New FentaNor.BLMaTenParent
+    Private mvarNhomHang As New FentaNor.BLMaTenParent("DMUC_CHNhomHang")
     Private mvarMa As String
     Private mvarTen As String
     Private mvarTenNN As String
@@ -805,7 +805,7 @@ Public Class BLVatTu
             With SQLCmd_Load
                 .CommandText = mSQL
                 .Connection = DBWork
-                .Parameters.AddWithValue("@mvarParent", mvarID)
+                .Parameters.AddWithValue("@mvarID", mvarID)
                 .CommandType = CommandType.StoredProcedure
             End With
 

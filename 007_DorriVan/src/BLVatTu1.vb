@@ -793,7 +793,7 @@ Public Class BLVatTu1
             myCMD.CommandText = mySQL
             myCMD.Connection = DBWork
             ' Component rows are looked up by this item's ID as their parent.
-            myCMD.Parameters.AddWithValue("@mvarParent", mvarID)
+            myCMD.Parameters.AddWithValue("@mvarID", mvarID)
             myCMD.CommandType = CommandType.StoredProcedure
 
             ' All rows are copied out and the reader is closed before any child is built, because

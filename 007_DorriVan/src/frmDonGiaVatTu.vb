@@ -69,6 +69,10 @@ Friend Class frmDonGiaVatTu
 			Me.DialogResult = System.Windows.Forms.DialogResult.OK
 		End If
 	End Sub
+	Private Sub txtNgayThang_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNgayThang.TextChanged
+		' OK is enabled once a date is typed, as in the other entry forms.
+		cmdOk.Enabled = txtNgayThang.Text.Trim <> ""
+	End Sub
 	Private Sub cmdNone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNone.Click
 		Me.DialogResult = System.Windows.Forms.DialogResult.OK
 	End Sub

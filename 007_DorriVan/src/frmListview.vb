@@ -131,7 +131,7 @@ Friend Class frmListview
                 Case "cmdOK"
                     ' With no row selected, Item(0) throws; the message box shows the error and
                     ' DialogResult stays unset, so the dialog remains open.
-                    mObjSelected = CType(Me.lvListview.SelectedItems.Item(0).Tag, BLVatTu)
+                    If mColShow1 IsNot Nothing Then mObjSelected1 = Me.lvListview.SelectedItems.Item(0).Tag Else mObjSelected = CType(Me.lvListview.SelectedItems.Item(0).Tag, BLVatTu)
                     Me.DialogResult = DialogResult.OK
 
                 Case "cmdCancel"
@@ -171,7 +171,7 @@ Friend Class frmListview
         Try
             ' As with OK, a double click with no selected row is reported as an error and the
             ' dialog stays open.
-            mObjSelected = CType(Me.lvListview.SelectedItems.Item(0).Tag, BLVatTu)
+            If mColShow1 IsNot Nothing Then mObjSelected1 = Me.lvListview.SelectedItems.Item(0).Tag Else mObjSelected = CType(Me.lvListview.SelectedItems.Item(0).Tag, BLVatTu)
             Me.DialogResult = DialogResult.OK
 
         Catch ex As Exception
@@ -186,8 +186,8 @@ Friend Class frmListview
             ' txtTen keep their earlier values.
             Lv = SearchObjectInListview(sender.Text.trim, Me.lvListview, 0, False)
             If Not (Lv Is Nothing) Then
-                mObjSelected = CType(Lv.Tag, BLVatTu)
-                txtTen.Text = mObjSelected.Ten
+                If mColShow1 IsNot Nothing Then mObjSelected1 = Lv.Tag Else mObjSelected = CType(Lv.Tag, BLVatTu)
+                txtTen.Text = Lv.Tag.Ten
             End If
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
