@@ -9,7 +9,7 @@ Imports BNH_SECURYTY05
 ''' start with TableName, on SQL Server through DBWork or on Access through ACCWork.
 ''' </summary>
 Public Class BSTheoDoiHanhDong
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared by all instances. It counts every object created in the process and is never
     ''' decreased.
@@ -76,6 +76,17 @@ Public Class BSTheoDoiHanhDong
         MyBase.TableName = Table
     End Sub
 
+    ' Action and table codes written by callers (see ActionShow and TableShow).
+    Public Enum EnumActionID
+        Create = 1
+        Update = 4
+    End Enum
+    Public Enum TypePerformAction
+        Grant_SecurityUsers_For_User = 50
+    End Enum
+    Public Enum TypeTableIDReference
+        PhanQuyenNguoiDung = 43
+    End Enum
 #Region "Properties"
     '**************************************************************************
     '** Name: NgayThang
@@ -1041,9 +1052,9 @@ Public Class BSTheoDoiHanhDong
         If Not sender.ReadOnly Then sender.BackColor = Color.White
     End Sub
     Private Sub Check_NumberData(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTableID.KeyPress, txtActionID.KeyPress, txtObjectID.KeyPress
-        ' Keys that BNHDataLibrary.IsNumber refuses are dropped. Pasted text does not raise
+        ' Keys that ZENLETECDataLibrary.IsNumber refuses are dropped. Pasted text does not raise
         ' KeyPress, so it is not filtered here.
-        If Not BNHDataLibrary.IsNumber(e) Then e.Handled = True
+        If Not ZENLETECDataLibrary.IsNumber(e) Then e.Handled = True
     End Sub
 
     Public Overridable Function ShowToListView(ByRef Lv As Object) As Boolean

@@ -5,7 +5,7 @@ Imports FentaNor
 ''' Edits the rights of one user or one group, chosen by IsNhom. Additions stay in memory until Ok
 ''' saves them; removals call Delete straight away.
 ''' </summary>
-Friend Class frmPhanQuyenNguoiDung
+Public Class frmPhanQuyenNguoiDung
 
     Public Sub New()
         MyBase.New()
@@ -253,6 +253,7 @@ Friend Class frmPhanQuyenNguoiDung
     ''' </summary>
     Public Function PrepareControls() As Boolean
         Try
+            CreateHeaderListview()
             mvarColQuyen.ShowToListView(lvRightsAvaible, False)
             If mvarIsNhom Then
                 mvarColNhom.ShowToComboBox(cboNguoiDung)

@@ -5,7 +5,7 @@ Imports FentaNor
 ''' every error box) and either ColNhom or ColNguoiDung according to IsNhom. It then calls
 ''' PrepareControls.
 ''' </summary>
-Friend Class frmPhanQuyenNhom
+Public Class frmPhanQuyenNhom
     Inherits Form
     Private mvarCol As BSColPhanQuyenNguoiDung
     Private mvarInputData As Boolean
@@ -237,6 +237,7 @@ Friend Class frmPhanQuyenNhom
     ''' </summary>
     Public Function PrepareControls() As Boolean
         Try
+            CreateHeaderListview()
             ' Create ColumnHeader
             ' Eg: Name, Defaluse, Description
             mvarColQuyen.ShowToListView(lvRightsAvaible, False)
@@ -377,8 +378,10 @@ Friend Class frmPhanQuyenNhom
     Private Sub cmdRemoveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdRemoveAll.Click
         Try
             If mvarIsNhom = True Then
-                ' Remove All only empties the group's Rights collection; it does not call Delete
-                ' on each right the way single removal does.
+                ' Each right is deleted, as single removal does, then the collection is emptied.
+                For Each o As BSPhanQuyenNguoiDung In mvarGroupCurrent.Rights
+                    o.Delete()
+                Next
                 mvarGroupCurrent.Rights.RemoveAll()
             End If
             lvQuyen.Items.Clear()
