@@ -7,7 +7,7 @@ Namespace BHMFolio
 ''' throwing.
 ''' </summary>
 Public Class BFOColFolio
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements IEnumerable
     'Khai bao bien cuc bo
     Private mCol As New SortedList
@@ -709,9 +709,9 @@ Public Class BFOColFolio
             Dim ItemX As IDictionaryEnumerator = mCol.GetEnumerator
             Do While ItemX.MoveNext
                 Data = CType(ItemX.Value, BFOFolio)
-                If Data.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQL Then
+                If Data.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Data.Delete(True)
-                ElseIf Data.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.ADO_ACCESS Then
+                ElseIf Data.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Data.Delete()
                 End If
             Loop
@@ -732,9 +732,9 @@ Public Class BFOColFolio
             Dim ItemX As IDictionaryEnumerator = mCol.GetEnumerator
             Do While ItemX.MoveNext
                 Data = CType(ItemX.Value, BFOFolio)
-                If Data.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQL Then
+                If Data.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Data.Save(True)
-                ElseIf Data.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.ADO_ACCESS Then
+                ElseIf Data.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Data.Save()
                 End If
             Loop

@@ -8,7 +8,7 @@ Namespace BHMFolio
 ''' through OleDb; the others use DBWork through SqlClient.
 ''' </summary>
 Public Class BFOColGroupFolio
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements IEnumerable
     ''' <summary>
     ''' Items are kept in key order, and every enumeration below follows that order rather than
@@ -120,12 +120,12 @@ Public Class BFOColGroupFolio
             'Get Objects Childrents
             'Get mObj.NguoiDung
             With mObj
-                CType(.NguoiDung, BNHBaseDataClass).DBWork = Me.DBWork
-                CType(.NguoiDung, BNHBaseDataClass).DataIOMethod = Me.DataIOMethod
+                CType(.NguoiDung, ZENLETECBaseDataClass).DBWork = Me.DBWork
+                CType(.NguoiDung, ZENLETECBaseDataClass).DataIOMethod = Me.DataIOMethod
                 ' The child's table name is replaced only when one is configured here. Otherwise
                 ' the child keeps its own default table.
                 If (Me.TableNameNguoiDung IsNot Nothing) Then
-                    CType(.NguoiDung, BNHBaseDataClass).TableName = Me.TableNameNguoiDung
+                    CType(.NguoiDung, ZENLETECBaseDataClass).TableName = Me.TableNameNguoiDung
                 End If
                 .NguoiDung.Load()
 
@@ -210,10 +210,10 @@ Public Class BFOColGroupFolio
             'Get Objects Childrents
             'Get mObj.NguoiDung
             With mObj
-                CType(.NguoiDung, BNHBaseDataClass).DBWork = Me.DBWork
-                CType(.NguoiDung, BNHBaseDataClass).DataIOMethod = Me.DataIOMethod
+                CType(.NguoiDung, ZENLETECBaseDataClass).DBWork = Me.DBWork
+                CType(.NguoiDung, ZENLETECBaseDataClass).DataIOMethod = Me.DataIOMethod
                 If (Me.TableNameNguoiDung IsNot Nothing) Then
-                    CType(.NguoiDung, BNHBaseDataClass).TableName = Me.TableNameNguoiDung
+                    CType(.NguoiDung, ZENLETECBaseDataClass).TableName = Me.TableNameNguoiDung
                 End If
                 .NguoiDung.Load()
 
@@ -286,10 +286,10 @@ Public Class BFOColGroupFolio
             'Get Objects Childrents
             'Get mObj.NguoiDung
             With mObj
-                CType(.NguoiDung, BNHBaseDataClass).DBWork = Me.DBWork
-                CType(.NguoiDung, BNHBaseDataClass).DataIOMethod = Me.DataIOMethod
+                CType(.NguoiDung, ZENLETECBaseDataClass).DBWork = Me.DBWork
+                CType(.NguoiDung, ZENLETECBaseDataClass).DataIOMethod = Me.DataIOMethod
                 If (Me.TableNameNguoiDung IsNot Nothing) Then
-                    CType(.NguoiDung, BNHBaseDataClass).TableName = Me.TableNameNguoiDung
+                    CType(.NguoiDung, ZENLETECBaseDataClass).TableName = Me.TableNameNguoiDung
                 End If
                 .NguoiDung.Load()
 
@@ -824,9 +824,9 @@ Public Class BFOColGroupFolio
                 ' Each object is handled according to its own DataIOMethod. An object with any
                 ' other method is not deleted from the database, yet RemoveAll below still drops
                 ' it from the list.
-                If mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.IS_LOAD Then
+                If mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.STORE_PROCEDURE Then
+                ElseIf mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             Next
@@ -845,9 +845,9 @@ Public Class BFOColGroupFolio
             For Each mObj In Me.mCol.Values
                 ' An object whose DataIOMethod is neither IS_LOAD nor STORE_PROCEDURE is skipped
                 ' and not saved.
-                If mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.IS_LOAD Then
+                If mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.STORE_PROCEDURE Then
+                ElseIf mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             Next

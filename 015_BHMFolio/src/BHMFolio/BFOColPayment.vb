@@ -7,7 +7,7 @@ Namespace BHMFolio
 ''' instance can make key comparison throw.
 ''' </summary>
 Public Class BFOColPayment
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
 
     Private mCol As SortedList
@@ -342,9 +342,9 @@ Public Class BFOColPayment
             Do While mRow.MoveNext()
                 mObject = mRow.Value
 
-                If mObject.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.StoredProcedure Then
+                If mObject.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObject.Delete(True)
-                ElseIf mObject.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Direct Then
+                ElseIf mObject.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObject.Delete()
                 End If
             Loop
@@ -371,9 +371,9 @@ Public Class BFOColPayment
             Do While mRow.MoveNext()
                 mObject = mRow.Value
 
-                If mObject.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.StoredProcedure Then
+                If mObject.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObject.Save(True)
-                ElseIf mObject.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Direct Then
+                ElseIf mObject.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObject.Save()
                 End If
             Loop

@@ -13,7 +13,7 @@ Namespace BHMFolio
 ''' them through a return of False or 0, some with a message box, so callers check return values.
 ''' </summary>
 Public Class BFOFolio
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared by all instances and only ever incremented. Count exposes the value each instance
     ''' took when it was built. Example: the third object constructed reports 3, even if the first
@@ -748,11 +748,6 @@ Public Class BFOFolio
 
                 End Try
 
-                Try
-                    mvarOutletCode = IIf(myReader.IsDBNull(52), Guid.Empty, myReader.GetValue(52))
-                Catch ex As Exception
-
-                End Try
 
 
             End If
@@ -2578,7 +2573,7 @@ Public Class BFOFolio
             Dim mFolio As New BFOFolio
             With mFolio
                 .DBWork = mObj.DBWork
-                .DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.LoadFromDatabase
+                .DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
                 .DienGiai = "CORRECTION: " & mObj.DienGiai
                 .DonGia = mObj.DonGia
                 .DonVi = mObj.DonVi

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 Imports System.Windows.Forms
 
 Imports FentaNor
-Imports FentaNor.BNHDataLibrary
+Imports FentaNor.ZENLETECDataLibrary
 
 Imports BNH_SECURYTY05
 Imports BSHotelSercurity.BSHSubFunctions
@@ -15,7 +15,7 @@ Namespace BHMFolio
 ''' every stored procedure used.
 ''' </summary>
 Public Class BFOGroupFolio
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared across all instances and only incremented, so each new object takes the next number.
     ''' </summary>
@@ -137,7 +137,7 @@ Public Class BFOGroupFolio
             Return mvarConVoucher
         End Get
         Set(ByVal Value As Boolean)
-            mvarConVoucher = False
+            mvarConVoucher = Value
         End Set
     End Property
     Private mvarConVoucher As Boolean
@@ -501,7 +501,7 @@ Public Class BFOGroupFolio
             ' Non-zero amounts use grouping and two decimals, so 1234567.5 shows as 1,234,567.50.
             ' Zero shows as plain 0.
             txtTongSoTien.Text = CStr(IIf(mvarTongSoTien <> 0, mvarTongSoTien.ToString("###,###,###,###.00"), 0))
-            txtStatus.Text = CStr(IIf(mvarStatus <> 0, mvarStatus.ToString("###,###,###,###.00"), 0))
+            txtStatus.Text = CStr(IIf(mvarStatus <> 0, CInt(mvarStatus).ToString("###,###,###,###.00"), 0))
             txtFlagType.Text = CStr(IIf(mvarFlagType <> 0, mvarFlagType.ToString("###,###,###,###.00"), 0))
             txtTongSoDaTT.Text = CStr(IIf(mvarTongSoDaTT <> 0, mvarTongSoDaTT.ToString("###,###,###,###.00"), 0))
             ' FindStringExact returns -1 when the user name is not listed, which leaves the combo

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports System.Windows.Forms
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECBaseDataClass
 Imports BHMDefine05
 Namespace BHMFolio
 ''' <summary>
@@ -9,7 +9,7 @@ Namespace BHMFolio
 ''' through stored procedures named from TableName, using SQL Server (DBWork) or Access (ACCWork).
 ''' </summary>
 Public Class BFOInvoiceVAT
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared by all instances; it only ever grows and feeds mvarCountMe.
     ''' </summary>
@@ -390,7 +390,7 @@ Public Class BFOInvoiceVAT
                 .txtNgayThang.Text = IIf(mvarNgayThang <> #1/1/1900#, mvarNgayThang, Now)
                 .txtSo.Text = mvarSo
                 .txtSoTien.Text = IIf(mvarSoTien <> 0, mvarSoTien.ToString("###,###,###,###.00"), 0)
-                .txtPTThanhToan.Text = IIf(mvarPTThanhToan <> 0, mvarPTThanhToan, "")
+                .txtPTThanhToan.Text = mvarPTThanhToan
                 .txtDVTienTe.Text = IIf(mvarDVTienTe <> 0, mvarDVTienTe.ToString("###,###,###,###.00"), 0)
                 ' FindStringExact returns -1 when the user name is not in the list, which leaves
                 ' the combo with no selection. The list must already be filled before this runs.
@@ -455,9 +455,7 @@ Public Class BFOInvoiceVAT
                 mvarVATCode = IIf(myReader.IsDBNull(19), "", myReader.GetValue(19))
                 mvarInHouse = IIf(myReader.IsDBNull(20), 0, myReader.GetValue(20))
                 mvarSeri = IIf(myReader.IsDBNull(21), "", myReader.GetValue(21))
-                ' Column 22 is read into Status after column 11, so column 22 is the value that
-                ' remains.
-                mvarStatus = IIf(myReader.IsDBNull(22), 0, myReader.GetValue(22))
+                mvarSoTienThue = IIf(myReader.IsDBNull(22), 0, myReader.GetValue(22))
             End If
             ' The reader is closed before the user record is loaded, because an open reader blocks
             ' other commands on the same connection.
@@ -482,7 +480,7 @@ Public Class BFOInvoiceVAT
             ' values and the method still returns True.
             If myReader.Read Then
                 ' Columns 0 to 22 are read by position and must line up with the Load procedures'
-                ' result sets. Column 22 overwrites the Status taken from column 11.
+                ' result sets.
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
                 mvarParentRoot = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
@@ -505,7 +503,7 @@ Public Class BFOInvoiceVAT
                 mvarVATCode = IIf(myReader.IsDBNull(19), "", myReader.GetValue(19))
                 mvarInHouse = IIf(myReader.IsDBNull(20), 0, myReader.GetValue(20))
                 mvarSeri = IIf(myReader.IsDBNull(21), "", myReader.GetValue(21))
-                mvarStatus = IIf(myReader.IsDBNull(22), 0, myReader.GetValue(22))
+                mvarSoTienThue = IIf(myReader.IsDBNull(22), 0, myReader.GetValue(22))
 
             End If
             myReader.Close()

@@ -12,7 +12,7 @@ Imports BSHSecurity = BNH_SECURYTY05.BNHSecurityFunctions
 Imports BSHC = BHMDefine05.BHMConfig
 Namespace BHMFolio
 Public Class BFOPayment
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Private Shared mintCount As Integer
     Private mvarCountMe As Integer
     Public Enum TypeStatus As Integer
@@ -283,8 +283,8 @@ Public Class BFOPayment
                 mObjFolio = New BFOFolio
                 mObjFolio.DBWork = DBWork
                 mObjFolio.ParentRoot = mvarID
-                mObjFolio.FlagParent = BH.TypeFlagParent._1_Group
-                mObjFolio.LoadByParentRootAndFlagParent(True)
+                mObjFolio.FlagParent = BH.TypeFlagParent._9_Payment
+                mObjFolio.LoadByParentRootAndFlagParent()
                 If mObjFolio.ID = 0 Then
                     mObjFolio = New BFOFolio
                     mObjFolio.DBWork = DBWork
@@ -300,7 +300,7 @@ Public Class BFOPayment
                     ' This overload writes ThanhTien1, matching the first Cast overload. The other
                     ' UpadateFolioFB writes ThanhTien through the correction Cast. Keep each
                     ' update procedure paired with its Cast.
-                    BFOFolio.UpdateMaThanhTien1DienGiaiByParentRootAndFlagParentAndLocation(DBWork, "", mvarSoTien, PaymentFullName, mvarID, BH.TypeFlagParent._1_Group, nLocation, mvarNguoiDung.ID)
+                    BFOFolio.UpdateMaThanhTien1DienGiaiByParentRootAndFlagParentAndLocation(DBWork, "", mvarSoTien, PaymentFullName, mvarID, BH.TypeFlagParent._9_Payment, nLocation, mvarNguoiDung.ID)
                 End If
                 ' In the update branch, the returned object was loaded before the procedure ran,
                 ' so it still holds the old amount and description.
@@ -321,8 +321,8 @@ Public Class BFOPayment
                 mObjFolio = New BFOFolio
                 mObjFolio.DBWork = DBWork
                 mObjFolio.ParentRoot = mvarID
-                mObjFolio.FlagParent = BH.TypeFlagParent._1_Group
-                mObjFolio.LoadByParentRootAndFlagParent(True)
+                mObjFolio.FlagParent = BH.TypeFlagParent._9_Payment
+                mObjFolio.LoadByParentRootAndFlagParent()
                 If mObjFolio.ID = 0 Then
                     mObjFolio = New BFOFolio
                     mObjFolio.DBWork = DBWork
@@ -337,7 +337,7 @@ Public Class BFOPayment
                     mObjFolio.Parent = 0
                     mObjFolio.Save()
                 Else
-                    BFOFolio.UpdateMaThanhTienDienGiaiByParentRootAndFlagParentAndLocation(DBWork, "", mvarSoTien, PaymentFullName, mvarID, BH.TypeFlagParent._1_Group, nLocation, mvarNguoiDung.ID)
+                    BFOFolio.UpdateMaThanhTienDienGiaiByParentRootAndFlagParentAndLocation(DBWork, "", mvarSoTien, PaymentFullName, mvarID, BH.TypeFlagParent._9_Payment, nLocation, mvarNguoiDung.ID)
                 End If
                 mObjFolioReturn = mObjFolio
             End If

@@ -1,5 +1,5 @@
 Imports FentaNor
-Imports ZENLETEC_SECURYTY05
+Imports BNH_SECURYTY05
 Namespace QuaveTec
 Friend Class frmPayment
     Inherits Form
@@ -47,7 +47,7 @@ Friend Class frmPayment
     ''' The currency list has a default, while the other two lists come from callers.
     ''' </summary>
     Dim mvarColDonViTienTe As New BLColIndex("DMUC_CHDonViTienTe")
-    Dim sPreferredUICulture As String = SOLVIZADefine05.ZENLETECDefineApps.ReadRegistryKeyLangauge
+    Dim sPreferredUICulture As String = BHMDefine05.BNHDefineApps.ReadRegistryKeyLangauge
     Dim mvarUserLogin As BSNguoiDung
     Dim mvarTienTeNgamDinh As BLIndex
 
@@ -482,7 +482,7 @@ Friend Class frmPayment
                 .SoTien = IIf(txtSoTien.Text.Trim <> "", CDbl(txtSoTien.Text.Trim), 0)
                 .FlagType = IIf(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
                 .Status = IIf(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
-                .ExchangeRate = IIf(txtExchangeRate.Text.Trim <> "", CInt(txtExchangeRate.Text.Trim), 0)
+                .ExchangeRate = IIf(txtExchangeRate.Text.Trim <> "", CDbl(txtExchangeRate.Text.Trim), 0)
 
             End With
             Return True
