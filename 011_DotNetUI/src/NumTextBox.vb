@@ -597,6 +597,8 @@ Public Property Mask() As String
             uTemp = CType(sTem, Long)
 
             sTemp = uTemp.ToString
+            ' A value between -1 and 0 keeps its minus, which the integer part 0 has lost.
+            If num < 0 AndAlso uTemp = 0 Then sTemp = "-0"
 
             If NumOfDec > 0 Then
                 sValue = num.ToString
