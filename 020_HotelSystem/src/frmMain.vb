@@ -20,6 +20,8 @@ Partial Class frmMain
 
     Public Sub BuildMenu()
         AddMenu010()
+        AddMenu007()
+        AddMenu004()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>
