@@ -9,7 +9,11 @@ Module Program
         Dim frm As New frmMain
         frm.DBWork = DBWork
         frm.ErpConnectionString = My.Settings.ErpConnection
-        frm.NguoiDung = My.Settings.CurrentUser
+        frm.NguoiDung = New BNH_SECURYTY05.BSNguoiDung
+        frm.NguoiDung.DBWork = DBWork
+        frm.NguoiDung.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+        frm.NguoiDung.UserName = My.Settings.CurrentUser
+        frm.NguoiDung.LoadByUserName()
         frm.BuildMenu()
         Application.Run(frm)
         DBWork.Close()

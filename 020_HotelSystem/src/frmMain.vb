@@ -7,7 +7,7 @@ Partial Class frmMain
 
     Public DBWork As SqlConnection
     Public ErpConnectionString As String
-    Public NguoiDung As Object
+    Public NguoiDung As BNH_SECURYTY05.BSNguoiDung
     Friend WithEvents MainMenu As New MenuStrip
 
     Public Sub New()
@@ -20,6 +20,8 @@ Partial Class frmMain
 
     Public Sub BuildMenu()
         AddMenu010()
+        AddMenu001()
+        AddMenu009()
         AddMenu007()
         AddMenu004()
     End Sub
