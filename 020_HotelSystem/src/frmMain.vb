@@ -20,7 +20,6 @@ Partial Class frmMain
 
     Public Sub BuildMenu()
         AddMenu010()
-        AddMenu001()
         AddMenu009()
         AddMenu007()
         AddMenu004()
