@@ -19,7 +19,7 @@ Imports MiniBar05
 ''' Nothing.
 ''' </summary>
 Public Class BFOColPhong
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements IEnumerable
 
     ''' <summary>
@@ -230,6 +230,7 @@ Public Class BFOColPhong
             mObj.TinhTrang.DBWork = DBWork
             mObj.TinhTrang.DataIOMethod = Me.DataIOMethod
             If Not TableNameTinhTrang Is Nothing Then mObj.TinhTrang.TableName = TableNameTinhTrang
+            mObj.TinhTrang.Load()
 
             '    Mini Bar
             mObj.MiniBar.DBWork = DBWork
@@ -774,9 +775,9 @@ Public Class BFOColPhong
             While mIE.MoveNext()
                 mObj = CType(mIE.Value, BFOPhong)
                 '-- bat dau phan thuc hien cong viec
-                If mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.ADO_Method Then
+                If mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.Button_Method Then
+                ElseIf mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             End While
@@ -807,9 +808,9 @@ Public Class BFOColPhong
                 mObj = CType(mIE.Value, BFOPhong)
 
                 '-- bat dau phan thuc hien cong viec
-                If mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.ADO_Method Then
+                If mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.Button_Method Then
+                ElseIf mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             End While

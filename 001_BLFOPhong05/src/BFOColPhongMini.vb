@@ -1,4 +1,4 @@
-Imports FentaNor.BNHEnumData
+Imports FentaNor.ZENLETECEnumData
 Imports BNH_SECURYTY05
 Imports System.Data
 Imports System.Data.SqlClient
@@ -11,7 +11,7 @@ Imports System.Windows.Forms
 ''' value (False, 0 or Nothing).
 ''' </summary>
 Public Class BFOColPhongMini
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements Collections.IEnumerable
     'Private Variables
     Private mCol As Collections.SortedList = New Collections.SortedList
@@ -528,9 +528,9 @@ Public Class BFOColPhongMini
                 Obj = CType(mEnumerator.Value, BFOPhongMini)
                 ' Store mode calls Delete(True) and text mode calls Delete(). Any method not
                 ' tested here is skipped.
-                If Obj.DataIOMethod = BNHDatabeseIOMethod.DataIOStore Then
+                If Obj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Obj.Delete(True)
-                ElseIf Obj.DataIOMethod = BNHDatabeseIOMethod.DataIOText Then
+                ElseIf Obj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Obj.Delete()
                 End If
             Loop
@@ -552,9 +552,9 @@ Public Class BFOColPhongMini
 
             Do While mEnumerator.MoveNext()
                 Obj = CType(mEnumerator.Value, BFOPhongMini)
-                If Obj.DataIOMethod = BNHDatabeseIOMethod.DataIOStore Then
+                If Obj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Obj.Save(True)
-                ElseIf Obj.DataIOMethod = BNHDatabeseIOMethod.DataIOText Then
+                ElseIf Obj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Obj.Save()
                 End If
             Loop
@@ -816,8 +816,8 @@ Public Class BFOColPhongMini
     Function LoadByTrangThai(ByRef TrangThai As BFOPhongMini.TypeTrangThaiCoKhongKhach) As Boolean
         Try
             ' The procedure name comes from TableName. With the default constructor it is
-            ' "DMUC_FOPhong_Load_ByTrangThai", and New(Table) changes the prefix.
-            Dim SQLString As String = TableName & "_Load_ByTrangThai"
+            ' "DMUC_FOPhong_Load_ByTrangThai_Mini", and New(Table) changes the prefix.
+            Dim SQLString As String = TableName & "_Load_ByTrangThai_Mini"
 
             Dim cmd As New SqlCommand
             cmd.CommandText = SQLString

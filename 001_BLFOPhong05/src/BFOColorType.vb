@@ -7,7 +7,7 @@ Imports BLKVT60
 Imports System.data.SqlClient.SqlDbType
 
 Public Class BFOColorType
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Private Shared mvarCount As Int32
     Private mvarCountMe As Int32
     Private mvarIsSpyAction As Boolean = True

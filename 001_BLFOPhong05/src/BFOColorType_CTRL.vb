@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 
 #Region "BFOColorType_CTRL"
 Public Class BFOColorType_CTRL
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 
 #Region "Collection Class Define"
     Private Shared mvarCount As Integer

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ''' mini bar, user, currency and in-room items are held as related objects that load with it.
 ''' </summary>
 Public Class BFOPhong
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     '#Region "Constructors and Destructors"
     Public Sub New()
         'Constructor
@@ -643,7 +643,7 @@ Public Class BFOPhong
             Me.txtFloor.Text = "0"
             Me.txtSections.Text = ""
             Me.txtBlock.Text = ""
-            Me.DoDung = New ChiTietSoLuongVatTu1.BLColChiTietSoLuongVatTu1()
+            Me.DoDung = New ChiTietSoLuongVatTu1.BLColChiTietSoLuongVatTu1("DATA_FOChiTietDoDungTrongPhong")
             Me.lvDoDung.Items.Clear()
             Return True
 
@@ -753,7 +753,7 @@ Public Class BFOPhong
             myCmd.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader = myCmd.ExecuteReader()
             ' Columns are read by ordinal, so the procedure must return them in this order: 0 ID
-            ' through 21 Sections. When no row matches, every field keeps its current value, yet
+            ' through 22 ConnectingSuite. When no row matches, every field keeps its current value, yet
             ' the related objects below still reload from the IDs they already hold.
             If myReader.Read Then
                 ' IIf evaluates both branches. That does no harm here, because GetValue on a null
@@ -781,6 +781,7 @@ Public Class BFOPhong
                 mvarFloor = IIf(myReader.IsDBNull(19), 0, myReader.GetValue(19))
                 mvarBlock = IIf(myReader.IsDBNull(20), "", myReader.GetValue(20))
                 mvarSections = IIf(myReader.IsDBNull(21), "", myReader.GetValue(21))
+                mvarConnectingSuite = IIf(myReader.IsDBNull(22), "", myReader.GetValue(22))
             End If
             ' A SqlConnection allows only one open reader unless multiple active result sets are
             ' enabled. The reader is therefore closed before the related objects load on the same

@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ''' number, floor, or for all rooms.
 ''' </summary>
 Public Class BFOPhongMini
-        Inherits FentaNor.BNHBaseDataClass
+        Inherits FentaNor.ZENLETECBaseDataClass
         Enum TypeRoom
             Normal
             Dump

@@ -9,7 +9,7 @@ Imports BNH_SECURYTY05
 ''' "DMUC_FORoomPlan_Insert", "DMUC_FORoomPlan_Update" and "DMUC_FORoomPlan_Delete".
 ''' </summary>
 Public Class BFORoomPlan
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 
     ''' <summary>
     ''' Shared by all instances and raised by one in each constructor, so it counts every object

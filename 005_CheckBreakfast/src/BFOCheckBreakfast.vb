@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports FentaNor
-Imports ZENLETEC_SECURYTY05
+Imports BNH_SECURYTY05
 Imports BSHotelSercurity
 Imports System.Data.OleDb
 Imports System.Data.SqlClient

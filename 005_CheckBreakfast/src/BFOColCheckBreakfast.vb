@@ -2,14 +2,14 @@ Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports System.Windows.Forms
 Imports FentaNor
-Imports FentaNor.BNHEnumData
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECEnumData
+Imports FentaNor.ZENLETECBaseDataClass
 ''' <summary>
 ''' A SortedList-backed collection of BFOCheckBreakfast records. It loads them through stored
 ''' procedures named after TableName, from SQL Server through DBWork or from Access through ACCWork,
 ''' and saves or deletes them item by item. Errors are shown in a message box and never thrown.
 ''' </summary>
-Public Class BFOColCheckBreakfast : Inherits BNHBaseDataClass
+Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
     ''' <summary>
     ''' SortedList compares keys, so all keys added must be of one mutually comparable type; mixing,
@@ -691,9 +691,9 @@ Public Class BFOColCheckBreakfast : Inherits BNHBaseDataClass
             Dim i As IDictionaryEnumerator = mCol.GetEnumerator()
             While i.MoveNext()
                 mObj = i.Value
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.dbioACCESS Then
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Call mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.dbioSQLSERVER Then
+                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Call mObj.Delete()
                 End If
             End While
@@ -713,9 +713,9 @@ Public Class BFOColCheckBreakfast : Inherits BNHBaseDataClass
             Dim i As IDictionaryEnumerator = mCol.GetEnumerator()
             While i.MoveNext()
                 mObj = i.Value
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.dbioACCESS Then
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Call mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.dbioSQLSERVER Then
+                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Call mObj.Save()
                 End If
             End While

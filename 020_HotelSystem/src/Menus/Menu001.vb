@@ -1,0 +1,93 @@
+Imports FentaNor
+Imports BLFOPhong05
+
+Partial Class frmMain
+    ''' <summary>BLFOPhong05's jobs: rooms, room lists and status, housekeeping views, room types, colour types, room plan.</summary>
+    Private Sub AddMenu001()
+        AddMenu("Phòng",
+            "Sửa phòng...", Sub() EditPhong(InputBox("Số phòng", "Sửa phòng")),
+            "Nhập phòng...", Sub() NewColPhong(False).InputData(RoomGoods(), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), RoomGoods(),
+                                                                 NewColIndex("DMUC_CHDonViTienTe", True), "Phòng", True, RoomUser()),
+            "Danh sách phòng", Sub() ShowRoomList("Danh sách phòng", Sub(lv) NewColPhong(True).ShowToListView(lv)),
+            "Phòng trống hôm nay", Sub() ShowRoomList("Phòng trống", Sub(lv)
+                                                                        Dim col As BFOColPhongMini = NewColPhongMini()
+                                                                        col.LoadAllVacant(Date.Today, Date.Today.AddDays(1).AddSeconds(-1))
+                                                                        col.ShowToListView(lv)
+                                                                    End Sub),
+            "Phòng có khách hôm nay", Sub() ShowRoomList("Phòng có khách", Sub(lv)
+                                                                              Dim col As BFOColPhongMini = NewColPhongMini()
+                                                                              col.LoadAllOCC(Date.Today, Date.Today.AddDays(1).AddSeconds(-1))
+                                                                              col.ShowToListView(lv)
+                                                                          End Sub),
+            "Phòng bẩn", Sub() ShowRoomList("Phòng bẩn", Sub(lv)
+                                                             Dim col As BFOColPhongMini = NewColPhongMini()
+                                                             col.LoadBy_VC_VD(BFOPhongMini.TypePhongSachBan.PhongBan)
+                                                             col.ShowToListView(lv)
+                                                         End Sub),
+            "Đổi phòng sạch/bẩn...", Sub()
+                                         Dim so As String = InputBox("Số phòng", "Phòng sạch/bẩn")
+                                         If so = "" Then Exit Sub
+                                         Dim nhom As BFOPhongMini.TypePhongSachBan = BFOPhongMini.GetTrangThaiPhong_SachBan(so, DBWork)
+                                         BFOPhongMini.UpdateTrangThaiPhongSachBan(DBWork, 1 - nhom, so)
+                                     End Sub,
+            "Nhập loại phòng...", Sub() NewColRoomType().InputData(RoomUser(), "Loại phòng"),
+            "Nhập màu...", Sub() BFOColorType_CTRL.InputData(DBWork, NewRoomCol(New BFOColorType_Coll), RoomUser(), "Màu"),
+            "Nhập sơ đồ phòng...", Sub() NewRoomCol(New BFORoomPlanCOLL).InputData(RoomUser(), "Sơ đồ phòng"))
+    End Sub
+
+    Private Function RoomUser() As BNH_SECURYTY05.BSNguoiDung
+        Return TryCast(NguoiDung, BNH_SECURYTY05.BSNguoiDung)
+    End Function
+
+    Private Function NewRoomCol(Of T As ZENLETECBaseDataClass)(ByVal col As T) As T
+        col.DBWork = DBWork
+        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+        col.Title = Me.Text
+        Return col
+    End Function
+
+    Private Function NewColPhong(ByVal Load As Boolean) As BFOColPhong
+        Dim col As BFOColPhong = NewRoomCol(New BFOColPhong)
+        col.NguoiDung = RoomUser()
+        If Load Then col.LoadAll()
+        Return col
+    End Function
+
+    Private Function NewColPhongMini() As BFOColPhongMini
+        Return NewRoomCol(New BFOColPhongMini)
+    End Function
+
+    Private Function NewColRoomType() As BFOColRoomType
+        Dim col As BFOColRoomType = NewRoomCol(New BFOColRoomType)
+        col.LoadAll()
+        Return col
+    End Function
+
+    ''' <summary>Goods for in-room items and the mini bar: the materials catalogue.</summary>
+    Private Function RoomGoods() As DorriVan.BLColVatTu1
+        Dim col As DorriVan.BLColVatTu1 = NewRoomCol(New DorriVan.BLColVatTu1)
+        col.LoadAll()
+        Return col
+    End Function
+
+    Private Sub EditPhong(ByVal So As String)
+        If So.Trim = "" Then Exit Sub
+        Dim room As BFOPhong = NewRoomCol(New BFOPhong)
+        room.So = So.Trim
+        If Not room.LoadBySo() OrElse room.ID = 0 Then Exit Sub
+        If room.Show(RoomGoods(), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), RoomGoods(),
+                     NewColIndex("DMUC_CHDonViTienTe", True), "Phòng " & room.So, RoomUser()) Then room.Save()
+    End Sub
+
+    ''' <summary>An MDI child listing rooms: number, type, condition, occupancy.</summary>
+    Private Sub ShowRoomList(ByVal Caption As String, ByVal Fill As Action(Of ListView))
+        Dim frm As New Form With {.Text = Caption, .MdiParent = Me}
+        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+        For Each col As String In New String() {"Số phòng", "Loại phòng", "Tình trạng", "Trạng thái"}
+            lv.Columns.Add(col, 120)
+        Next
+        frm.Controls.Add(lv)
+        Fill(lv)
+        frm.Show()
+    End Sub
+End Class
