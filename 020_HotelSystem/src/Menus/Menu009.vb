@@ -8,8 +8,8 @@ Partial Class frmMain
         AddMenu("Bảo mật",
             "Phân quyền người dùng...", Sub() ShowPhanQuyen009(False),
             "Phân quyền nhóm...", Sub() ShowPhanQuyen009(True),
-            "Ghi hoạt động...", AddressOf ShowTheoDoiHanhDong009,
-            "Nhật ký hoạt động...", AddressOf ShowColTheoDoiHanhDong009)
+            "Ghi hoạt động...", Sub() ShowTheoDoiHanhDong009(),
+            "Nhật ký hoạt động...", Sub() ShowColTheoDoiHanhDong009())
     End Sub
 
     ''' <summary>Opens frmPhanQuyenNguoiDung (users) or frmPhanQuyenNhom (groups, IsNhom).</summary>
