@@ -136,8 +136,8 @@ Public Class frmTH_Can_doi_ps_cong_no_nhieu_tk
                 frp.AddTable(lst.DataSource)
                 frp.InitParamsControl(TabPage1)
 
-                frp.addParam("ReleaseInt", Release.ValueInt)
-                frp.addParam("ReleaseText", Release.ValueText)
+                frp.set_addParam("ReleaseInt", Release.ValueInt)
+                frp.set_addParam("ReleaseText", Release.ValueText)
                 frp.Show(Name)
 
             ElseIf e.KeyCode = Keys.Return Then

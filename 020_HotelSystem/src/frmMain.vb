@@ -24,6 +24,7 @@ Partial Class frmMain
         AddMenu009()
         AddMenu007()
         AddMenu004()
+        AddMenu012()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>
