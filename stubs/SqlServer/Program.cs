@@ -255,7 +255,7 @@ sealed class Session
                 res.Rows.Add(row);
             }
         while (r.NextResult()) { }
-        res.RecordsAffected = r.RecordsAffected;
+        res.RecordsAffected = (int)r.Statements.Sum(st => (long)st.Rows); // SELECT INTO too, where RecordsAffected is -1
         return res;
     }
 
@@ -308,7 +308,8 @@ sealed class Session
                 var r = Run(st.Sql.ToString(), args.ToList(), Buffer);
                 int status = MORE | (inTx ? INXACT : 0);
                 if (r.Names.Length > 0 && !r.Void) { WriteResult(res, r, names); res.Done(doneToken, status | COUNT, 0xC1, r.Rows.Count); }
-                else if (r.RecordsAffected >= 0 && CurCmd(st.Verb) != 0) res.Done(doneToken, status | COUNT, CurCmd(st.Verb), r.RecordsAffected);
+                else if (r.RecordsAffected >= 0 && CurCmd(st.Verb) != 0) // SELECT INTO counts its rows, as there
+                    res.Done(doneToken, status | COUNT, st.Verb == "SELECT" ? 0 : CurCmd(st.Verb), r.RecordsAffected);
                 else res.Done(doneToken, status, CurCmd(st.Verb), 0);
             }
             catch (Exception e) when (e is not IOException)

@@ -1,8 +1,8 @@
 // Stand-in for Microsoft SQL Server (part of stubs/SqlServer): maps the T-SQL text forms that the program's
 // given SQL uses to PostgreSQL. Functions and operators (getdate, isnull, len, space, isnumeric, object_id,
 // sys.objects, + on strings, the datetime/nvarchar types) live in db/*/000_SqlServer.sql; here only what
-// needs the text: [brackets], dbo., #temp/##temp tables (pg_temp), TOP n (LIMIT), N'..', @parameters ($n),
-// and statements that follow each other without a semicolon.
+// needs the text: [brackets], dbo., #temp/##temp tables (pg_temp), TOP n (LIMIT), N'..', INSERT without INTO,
+// @parameters ($n), and statements that follow each other without a semicolon.
 using System.Text;
 
 namespace SqlServerStandIn;
@@ -109,6 +109,7 @@ static class TSql
                     else { limits[depth] = Param(n); i = j; }
                     continue;
                 }
+                if (u == "INSERT" && !Tok(Next(i)).Equals("INTO", StringComparison.OrdinalIgnoreCase)) t += " INTO";
                 if (t[0] == '#') t = "pg_temp." + t.TrimStart('#');
                 else t = Param(t);
                 if (cur.Verb == "") cur.Verb = u;

@@ -239,7 +239,7 @@ sealed class TypeInfo
             }
             default: // DECIMALN / NUMERICN
             {
-                var dec = Math.Round(Convert.ToDecimal(v, ic), Math.Min((int)Scale, 28));
+                var dec = Math.Round(Convert.ToDecimal(v, ic), Math.Min((int)Scale, 28), MidpointRounding.AwayFromZero);
                 var bits = decimal.GetBits(dec);
                 var mag = new BigInteger(new[] { bits[0], bits[1], bits[2] }.SelectMany(BitConverter.GetBytes).ToArray(), isUnsigned: true)
                           * BigInteger.Pow(10, Scale - dec.Scale);
