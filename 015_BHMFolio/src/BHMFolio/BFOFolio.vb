@@ -1053,7 +1053,7 @@ Public Class BFOFolio
     Public Shared Function UpdatePaymentFromFB(ByRef DBW As SqlConnection, ByVal sMa As String, ByVal SoTien As Double, ByRef sDienGiai As String, ByVal nParentRoot As Integer, ByVal nFlag As BHMDefineTypeObject.TypeFlagParent, Optional ByVal nNguoiDung As Integer = 0) As Boolean
         Dim myProc As String, myComm As New SqlCommand
         Try
-            myProc = "DATA_FOFolio_Update_MaThanhTienDienGiaiByParentRootAndFlagParent"
+            myProc = "DATA_FOFolio_Update_MaThanhTien1DienGiaiByParentRootAndFlagParent"
             myComm.CommandText = myProc
             myComm.Connection = DBW
             myComm.Parameters.AddWithValue("@mvarParentRoot", nParentRoot)
@@ -1177,6 +1177,7 @@ Public Class BFOFolio
             myComm.Parameters.AddWithValue("@mvarFlagParent", nFlag)
             myComm.Parameters.AddWithValue("@mvarThanhTien1", SoTien)
             myComm.Parameters.AddWithValue("@mvarNguoiDung", nNguoiDung)
+            myComm.Parameters.AddWithValue("@mvarLocation", nLocation)
             myComm.CommandType = CommandType.StoredProcedure
             myComm.ExecuteNonQuery()
             myComm = Nothing

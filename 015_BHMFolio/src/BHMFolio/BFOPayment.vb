@@ -966,7 +966,7 @@ Public Class BFOPayment
         Try
             Dim myCommand As New SQLCommand
             myCommand.Connection = DBW
-            myCommand.CommandText = "DATA_FOGroupFolioPayment_Load_ByParentRootAndLocation"
+            myCommand.CommandText = "DATA_FOGroupFolioPayment_Delete_ByParentRootAndLocation"
             myCommand.Parameters.AddWithValue("@mvarParentRoot", nParentRoot)
             myCommand.Parameters.AddWithValue("@mvarLocation", nLocation)
             myCommand.CommandType = CommandType.StoredProcedure
