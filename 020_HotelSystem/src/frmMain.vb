@@ -25,6 +25,7 @@ Partial Class frmMain
         AddMenu007()
         AddMenu004()
         AddMenu012()
+        AddMenu015()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>

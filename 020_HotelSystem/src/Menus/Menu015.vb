@@ -1,0 +1,118 @@
+Imports FentaNor
+Imports BHMFolio
+
+Partial Class frmMain
+    ''' <summary>BHMFolio's jobs: folio lines and corrections, group folios, payments, VAT invoices.</summary>
+    Private Sub AddMenu015()
+        AddMenu("Folio",
+            "Sửa dòng folio...", Sub() EditFolio(False),
+            "Điều chỉnh dòng folio...", Sub() EditFolio(True),
+            "Nhập dòng folio...", Sub() FolioCol(New BFOColFolio).InputData("Dòng folio", True),
+            "Dòng folio của nhóm...", Sub() ShowGroupLines(),
+            "Nhập nhóm folio...", Sub() FolioCol(New BFOColGroupFolio).InputData("Nhóm folio", True),
+            "Sửa nhóm folio...", Sub() EditGroupFolio(),
+            "Tạo nhóm folio cho lượt ở...", Sub() FolioGroup(0).CreateGroupFolio(CInt(Val(InputBox("Mã lượt ở", "Nhóm folio"))), 1),
+            "Thanh toán nhóm folio...", Sub() PayGroupFolio(),
+            "Nhập thanh toán...", Sub() FolioPayments().InputData(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True),
+                                                                   NewColIndex("DMUC_CHDonViTienTe", True), "Thanh toán", True, NguoiDung, DefaultCurrency()),
+            "Hóa đơn VAT mới...", Sub() EditInvoice(""),
+            "Sửa hóa đơn VAT...", Sub() EditInvoice(InputBox("Số hóa đơn", "Hóa đơn VAT")))
+    End Sub
+
+    Private Function FolioCol(Of T As ZENLETECBaseDataClass)(ByVal obj As T) As T
+        obj.DBWork = DBWork
+        obj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+        obj.Title = Me.Text
+        Return obj
+    End Function
+
+    Private Function FolioGroup(ByVal ID As Integer) As BFOGroupFolio
+        Dim g As BFOGroupFolio = FolioCol(New BFOGroupFolio)
+        g.NguoiDung = NguoiDung
+        g.ID = ID
+        Return g
+    End Function
+
+    Private Function FolioPayments() As BFOColPayment
+        Dim col As BFOColPayment = FolioCol(New BFOColPayment)
+        col.NguoiDung = NguoiDung
+        Return col
+    End Function
+
+    Private Function DefaultCurrency() As BLIndex
+        Dim c As BLIndex = FolioCol(New BLIndex("DMUC_CHDonViTienTe"))
+        c.ID = 1
+        c.Load()
+        Return c
+    End Function
+
+    ''' <summary>The group folio whose number the user types, or Nothing.</summary>
+    Private Function AskGroupFolio() As BFOGroupFolio
+        Dim g As BFOGroupFolio = FolioGroup(0)
+        g.So = InputBox("Số nhóm folio", "Nhóm folio").Trim
+        If g.So = "" OrElse Not g.LoadBySo() OrElse g.ID = 0 Then Return Nothing
+        Return g
+    End Function
+
+    ''' <summary>Edits a folio line by its ID, or posts a correction line that reverses it.</summary>
+    Private Sub EditFolio(ByVal Correction As Boolean)
+        Dim f As BFOFolio = FolioCol(New BFOFolio)
+        f.ID = CInt(Val(InputBox("Mã dòng folio", "Folio")))
+        If f.ID = 0 OrElse Not f.Load() OrElse f.ID = 0 Then Exit Sub
+        If Correction Then f = f.Correction(f, NguoiDung)
+        If f IsNot Nothing AndAlso f.Show(Correction, IIf(Correction, "Điều chỉnh", "Dòng folio")) Then f.Save()
+    End Sub
+
+    Private Sub EditGroupFolio()
+        Dim g As BFOGroupFolio = AskGroupFolio()
+        If g IsNot Nothing AndAlso g.Show("Nhóm folio " & g.So) Then g.Save()
+    End Sub
+
+    ''' <summary>An MDI child with the lines of a group folio and its balance.</summary>
+    Private Sub ShowGroupLines()
+        Dim g As BFOGroupFolio = AskGroupFolio()
+        If g Is Nothing Then Exit Sub
+        Dim col As BFOColFolio = FolioCol(New BFOColFolio)
+        col.LoadByParent(g.ID)
+        Dim frm As New Form With {.Text = "Nhóm folio " & g.So & ": số dư " & col.Balance().ToString("#,##0.00"), .MdiParent = Me}
+        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+        For Each s As String In New String() {"Ngày", "Chứng từ", "Diễn giải", "Đơn giá", "Số lượng", "Thành tiền"}
+            lv.Columns.Add(s, 110)
+        Next
+        frm.Controls.Add(lv)
+        col.ShowToListView(lv)
+        frm.Show()
+    End Sub
+
+    ''' <summary>Takes a payment for a group folio and posts it to the folio as a credit line.</summary>
+    Private Sub PayGroupFolio()
+        Dim g As BFOGroupFolio = AskGroupFolio()
+        If g Is Nothing Then Exit Sub
+        Dim p As BFOPayment = FolioCol(New BFOPayment)
+        p.NguoiDung = NguoiDung
+        p.Parent = g.ID
+        p.NgayThang = Now
+        Dim dLocal As Double, sCC As String = ""
+        If Not p.Show(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True), NewColIndex("DMUC_CHDonViTienTe", True),
+                      "Thanh toán " & g.So, NguoiDung, DefaultCurrency(), dLocal, sCC) OrElse Not p.Save() Then Exit Sub
+        Dim f As BFOFolio = FolioCol(New BFOFolio)
+        p.Cast(f, g.ID, dLocal, sCC)
+        f.NguoiDung = NguoiDung
+        f.InHouse = g.InHouse
+        f.DateCreate = f.NgayThang
+        f.Save()
+    End Sub
+
+    ''' <summary>A new VAT invoice (blank number) or the invoice with this number.</summary>
+    Private Sub EditInvoice(ByVal So As String)
+        Dim inv As BFOInvoiceVAT = FolioCol(New BFOInvoiceVAT)
+        inv.NguoiDung = NguoiDung
+        If So.Trim <> "" Then
+            inv.So = So.Trim
+            If Not inv.LoadBySo() OrElse inv.ID = 0 Then Exit Sub
+        Else
+            inv.Seri = BFOInvoiceVAT.Get_LastSeri_FO(DBWork)
+        End If
+        If inv.Show("Hóa đơn VAT", NguoiDung) Then inv.Save()
+    End Sub
+End Class
