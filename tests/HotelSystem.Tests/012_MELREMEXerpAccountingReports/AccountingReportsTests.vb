@@ -1,0 +1,234 @@
+Imports MELREMEX.Coms
+Imports MELREMEX.Controls
+Imports MELREMEX.erp.Accounting.Reports
+
+''' <summary>
+''' The accounting reports (012) on vouchers each test writes for its own unit (madvcs), opened
+''' and run as the menu and the user do: fill the filters, press OK, read the list or report.
+''' </summary>
+Public Class AccountingReportsTests
+    Implements IDisposable
+
+    Private ReadOnly U As String = "T" & Guid.NewGuid.ToString("N").Substring(0, 8)
+    Private ReadOnly cn As SqlConnection = TestDb.Erp()
+    Private Shared ReadOnly Jan1 As New Date(2025, 1, 1), Jan31 As New Date(2025, 1, 31)
+
+    Public Sub New()
+        Assert.True(sqlAdapter.ConnectDatabase(TestDb.ErpConnectionString))
+        GlobalParams.madvcs = U
+        Exec("INSERT INTO tblDM_DVCS (madvcs, tendvcs) VALUES (@a, @a)", U)
+        For Each tk As String() In {({"111", "", "1", "1", "0"}), ({"131", "", "1", "1", "1"}), ({"331", "", "1", "1", "1"}), ({"333", "", "1", "0", "0"}),
+                                    ({"3331", "333", "2", "1", "0"}), ({"411", "", "1", "1", "0"}), ({"511", "", "1", "1", "0"}), ({"156", "", "1", "1", "0"}),
+                                    ({"632", "", "1", "1", "0"}), ({"642", "", "1", "1", "0"}), ({"1288", "", "1", "1", "1"})}
+            Exec("INSERT INTO tblDM_TK (ma_tk, ten_tk, tk_me, bac_tk, hach_toan, tk_cn) VALUES (@a, @a, @b, CAST(@c AS int), CAST(@d AS int), CAST(@e AS int)) ON CONFLICT DO NOTHING", tk)
+        Next
+        Exec("INSERT INTO tblDM_KH (ma_kh, ten_kh) VALUES (@a, @a)", U & "KH")
+        Exec("INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@a, @a, 'c', '156')", U & "VT")
+        Exec("INSERT INTO tblDM_KHO (ma_kho, ten_kho) VALUES (@a, @a)", U & "K")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        cn.Dispose()
+    End Sub
+
+    Private Sub Exec(ByVal sql As String, ByVal ParamArray v() As String)
+        Using cmd As New SqlCommand(sql, cn)
+            For i As Integer = 0 To v.Length - 1
+                cmd.Parameters.AddWithValue("@" & ChrW(AscW("a"c) + i), v(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>A general voucher with one posting line; returns its RecID.</summary>
+    Private Function Voucher(ByVal ma_ct As String, ByVal d As Date, ByVal tk_no As String, ByVal tk_co As String, ByVal tien As Double, Optional ByVal ma_kh As String = "", Optional ByVal loan As String = "0,0,0,0") As Long
+        Dim id As Long = funcs.RndID()
+        Dim l As String() = loan.Split(","c)
+        Exec("INSERT INTO PH1100 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), @c, CAST(@d AS timestamp), @c, 1)", U, CStr(id), ma_ct, d.ToString("yyyy-MM-dd"))
+        Exec("INSERT INTO PH1101 (RecID, tk_no, tk_co, tien, tien_nt, ma_kh, TienLaiMoiTrieu, SoNgayVay, ThuTienGoc, RecIDRelation) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), 0, @e, CAST(@f AS numeric), CAST(@g AS int), CAST(@h AS int), CAST(@i AS bigint))",
+             CStr(id), tk_no, tk_co, CStr(tien), ma_kh, l(0), l(1), l(2), l(3))
+        Return id
+    End Function
+
+    ''' <summary>A stock voucher (PN... receipt, PX... issue) with one line.</summary>
+    Private Sub StockVoucher(ByVal ma_ct As String, ByVal d As Date, ByVal so_luong As Double, ByVal tien As Double, ByVal tk_no As String, ByVal tk_co As String, Optional ByVal tien_ban As Double = 0)
+        Dim id As String = CStr(funcs.RndID())
+        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), @c, CAST(@d AS timestamp), @c, 1)", U, id, ma_ct, d.ToString("yyyy-MM-dd"))
+        Exec("INSERT INTO PH1501 (RecID, ma_vt, ma_kho, so_luong, tien, tk_no, tk_co, tien_ban) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), CAST(@e AS numeric), @f, @g, CAST(@h AS numeric))",
+             id, U & "VT", U & "K", CStr(so_luong), CStr(tien), tk_no, tk_co, CStr(tien_ban))
+    End Sub
+
+    ''' <summary>The January 2025 book: an opening balance, cash and credit sales, an expense, a receipt, goods in and out.</summary>
+    Private Sub JanuaryBook()
+        Voucher("PKT", New Date(2024, 12, 31), "111", "411", 1000000)
+        Voucher("PTT", New Date(2025, 1, 5), "111", "511", 10000000, U & "KH")
+        Voucher("PCT", New Date(2025, 1, 10), "642", "111", 2000000)
+        Voucher("PKT", New Date(2025, 1, 15), "131", "511", 5000000, U & "KH")
+        Voucher("PTT", New Date(2025, 1, 20), "111", "131", 3000000, U & "KH")
+        StockVoucher("PNKTP", New Date(2025, 1, 3), 10, 1000000, "156", "331")
+        StockVoucher("PXKTP", New Date(2025, 1, 12), 4, 400000, "632", "156", 600000)
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
+        Return CType(f.Controls.Find(name, True)(0), T)
+    End Function
+
+    ''' <summary>Opens the form as the menu does, sets the unit, the period and the given lookups, presses OK.</summary>
+    Private Function Run(Of F As {BaseForm, New})(ByVal ParamArray lookups() As String) As F
+        Return Run(Of F)(Nothing, lookups)
+    End Function
+
+    Private Function Run(Of F As {BaseForm, New})(ByVal setup As Action(Of F), ByVal ParamArray lookups() As String) As F
+        Dim frm As New F
+        frm.Show()
+        Ctl(Of ctlLookup)(frm, "madvcs").Text = U
+        For Each d As dtpBase In {"tu_ngay", "den_ngay"}.Where(Function(n) frm.Controls.Find(n, True).Length > 0).Select(Function(n) Ctl(Of dtpBase)(frm, n))
+            d.Value = If(d.Name = "tu_ngay", Jan1, Jan31)
+        Next
+        For i As Integer = 0 To lookups.Length - 2 Step 2
+            Ctl(Of Control)(frm, lookups(i)).Text = lookups(i + 1)
+        Next
+        If setup IsNot Nothing Then setup(frm)
+        Ctl(Of Button)(frm, "btnOK").PerformClick()
+        Return frm
+    End Function
+
+    Private Shared Function Rows(ByVal f As Control, ByVal list As String, ByVal filter As String) As DataRow()
+        Return Ctl(Of lstListView)(f, list).DataSource.Select(filter)
+    End Function
+
+    Private Shared Function Sum(ByVal t As DataTable, ByVal col As String, Optional ByVal filter As String = "") As Double
+        Return funcs.CDouble(t.Compute("sum(" & col & ")", filter), 0)
+    End Function
+
+    ''' <summary>The tables of the report window that a report job opened, by name.</summary>
+    Private Shared Function Report(ByVal name As String) As Dictionary(Of String, DataTable)
+        Dim rpt As Form = Application.OpenForms.Cast(Of Form).Last(Function(x) TypeOf x Is MELREMEX.erp.Reports.frmReport AndAlso x.Name = name)
+        Return Ctl(Of TabControl)(rpt, "tabs").TabPages.Cast(Of TabPage).ToDictionary(Function(p) p.Name, Function(p) CType(CType(p.Controls(0), DataGridView).DataSource, DataTable))
+    End Function
+
+    <Fact>
+    Public Sub CashBook_ListsTheAccountsMovementsAndOpeningBalance()
+        JanuaryBook()
+        Dim f = Run(Of frmTH_So_quy)("ma_tk", "111")
+        Dim t As DataTable = Ctl(Of lstListView)(f, "lst").DataSource
+        Assert.Equal(3, t.Rows.Count)
+        Assert.Equal(13000000, Sum(t, "ps_no"))
+        Assert.Equal(2000000, Sum(t, "ps_co"))
+        Assert.Equal("642", t.Select("ps_co > 0")(0)("tk_du"))
+    End Sub
+    <Fact>
+    Public Sub TrialBalance_RollsOpeningMovementsAndClosingUpToParentAccounts()
+        JanuaryBook()
+        Voucher("PKT", New Date(2025, 1, 15), "131", "3331", 500000, U & "KH")
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_Bang_can_doi_tk)(), "lst").DataSource
+        Dim cash As DataRow = t.Select("ma_tk = '111'")(0)
+        Assert.Equal({1000000.0, 13000000, 2000000, 12000000}, {cash("du_no_dau"), cash("ps_no"), cash("ps_co"), cash("du_no_cuoi")}.Select(Function(o) funcs.CDouble(o, -1)).ToArray())
+        Assert.Equal(15000000, funcs.CDouble(t.Select("ma_tk = '511'")(0)("ps_co"), 0))
+        Assert.Equal(500000, funcs.CDouble(t.Select("ma_tk = '333'")(0)("du_co_cuoi"), 0))
+        Assert.Equal(Sum(t, "ps_no", "bac_tk = 1"), Sum(t, "ps_co", "bac_tk = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub StockInOutBalance_GivesClosingQuantityAndValuePerItemAndWarehouse()
+        JanuaryBook()
+        StockVoucher("PNKTP", New Date(2024, 12, 20), 2, 180000, "156", "331")
+        Dim r As DataRow = Ctl(Of lstListView)(Run(Of frmTH_Nhap_xuat_ton)(), "lst").DataSource.Rows(0)
+        Assert.Equal({2.0, 180000, 10, 4, 8, 780000}, {"ton_dau", "du_dau", "luong_nhap", "luong_xuat", "ton_cuoi", "du_cuoi"}.Select(Function(c) funcs.CDouble(r(c), -1)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub LoanInterest_CompoundsEveryTermAndAddsSimpleInterestForTheRest()
+        ' 100,000,000 lent at 300 per million per day, compounded every 30 days, for 65 days:
+        ' two terms give 101,808,100, and 5 more days give 152,712.15 of interest.
+        Voucher("PCT", New Date(2025, 1, 1), "1288", "111", 100000000, U & "KH", "300,30,0,0")
+        Dim f = Run(Of frmTH_ThongKeThuChiTinhLaiVay)(Sub(x) Ctl(Of dtpBase)(x, "den_ngay").Value = New Date(2025, 3, 7))
+        Dim r As DataRow = Ctl(Of lstListView)(f, "lstBangTinhLaiVay").DataSource.Rows(0)
+        Assert.Equal(101808100, funcs.CDouble(r("Tien_Lai_Cong_Goc"), 0), 2)
+        Assert.Equal(152712.15, funcs.CDouble(r("tien_lai_theo_goc_moi"), 0), 2)
+        Assert.Equal(New Date(2025, 3, 2), CDate(r("ngay_tinh_lai_vay_moi")))
+    End Sub
+
+    <Fact>
+    Public Sub LoanInterest_APrincipalRepaymentLowersTheCompoundedBalance()
+        Dim loan As Long = Voucher("PCT", New Date(2025, 1, 1), "1288", "111", 100000000, U & "KH", "300,30,0,0")
+        Voucher("PTT", New Date(2025, 1, 31), "111", "1288", 50000000, U & "KH", "0,0,1," & loan)
+        Dim f = Run(Of frmTH_ThongKeThuChiTinhLaiVay)()
+        Dim rows As DataRow() = Ctl(Of lstListView)(f, "lstBangTinhLaiVay").DataSource.Select("", "ord")
+        ' After one 30-day term 100,000,000 becomes 100,900,000; the repayment leaves 50,900,000.
+        Assert.Equal(50900000, funcs.CDouble(rows(1)("Tien_Goc_Con_Lai"), 0), 2)
+    End Sub
+
+    <Fact>
+    Public Sub GenTH00_KeepsThePostingsTheFiltersChoose()
+        JanuaryBook()
+        Dim count = Function(sql As String) funcs.CInt64(sqlAdapter.sqlClientExecScalar(sql & " select count(*) from #MELREMEX_VIEW_TH00 drop table #MELREMEX_VIEW_TH00", True))
+        ' Five general postings and two stock postings, one of them before January.
+        Assert.Equal(7, count(mdlAccounting.GenTH00(Jan31, U)))
+        Assert.Equal(6, count(mdlAccounting.GenTH00(Jan31, U, fromDate:=Jan1)))
+        Assert.Equal(2, count(mdlAccounting.GenTH00(Jan31, U, ma_tk:="13")))
+        Assert.Equal(3, count(mdlAccounting.GenTH00(Jan31, U, ma_kh:=U & "KH")))
+        Assert.Equal(2, count(mdlAccounting.GenTH00(Jan31, U, ma_ct:="PTT")))
+        Assert.Equal(0, count(mdlAccounting.GenTH00(Jan31, U, ReleaseFilter:=" and (Release=0)")))
+        Assert.Equal(1, count(mdlAccounting.GenTH00(Jan31, U, OtherFilter:=" and (tien > 5000000)")))
+    End Sub
+
+    <Fact>
+    Public Sub GenTH15_KeepsTheStockLinesTheFiltersChoose()
+        JanuaryBook()
+        Dim count = Function(sql As String) funcs.CInt64(sqlAdapter.sqlClientExecScalar(sql & " select count(*) from #MELREMEX_VIEW_TH15 drop table #MELREMEX_VIEW_TH15", True))
+        Assert.Equal(2, count(mdlAccounting.GenTH15(Jan31, U, "", "", U & "K", "", U & "VT", "", "", "", Nothing, "", "", "", "", "", "")))
+        Assert.Equal(1, count(mdlAccounting.GenTH15(Jan31, U, "", "", "", "", "", "", "", "", New Date(2025, 1, 10), "", "", "", "", "", "")))
+        Assert.Equal(1, count(mdlAccounting.GenTH15(Jan31, U, "", "", "", "", "", "", "63", "", Nothing, "", "", "", "", "", "")))
+        Assert.Equal(0, count(mdlAccounting.GenTH15(Jan31, U, "", "", "other", "", "", "", "", "", Nothing, "", "", "", "", "", "")))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerBalances_GiveOpeningMovementsAndClosingPerCustomer()
+        JanuaryBook()
+        Voucher("PKT", New Date(2024, 12, 1), "131", "511", 700000, U & "KH")
+        Dim r As DataRow = Ctl(Of lstListView)(Run(Of frmTH_Can_doi_ps_cong_no)("ma_tk", "131"), "lst").DataSource.Select("ma_kh = '" & U & "KH'")(0)
+        Assert.Equal({700000.0, 5000000, 3000000, 2700000}, {"du_no_dau", "ps_no", "ps_co", "du_no_cuoi"}.Select(Function(c) funcs.CDouble(r(c), -1)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub AccountLedger_ByVoucher_ListsEachVoucherOnTheAccount()
+        JanuaryBook()
+        Dim f = Run(Of frmTH_So_chi_tiet_tk)(Sub(x) Ctl(Of RadioButton)(x, "chkGroupbyPH").Checked = True, "ma_tk", "111")
+        Dim t As DataTable = Ctl(Of lstListView)(f, "lstPH").DataSource
+        Assert.Equal(3, t.Rows.Count)
+        Assert.Equal(13000000, Sum(t, "ps_no"))
+        Assert.Equal(1000000, funcs.CDouble(frmTH_So_chi_tiet_tk.tblDuDau.Rows(0)("du_no_dau"), 0))
+    End Sub
+
+    <Fact>
+    Public Sub SalesReport_ShowsTheItemsSoldInThePeriod()
+        JanuaryBook()
+        Run(Of frmTH_BaoCaoBanHang)()
+        Dim t As DataTable = Report("BaoCaoBanHangTheoHDBH")("Table1")
+        Assert.Equal(600000, Sum(t, "tien_ban"))
+        Assert.Equal(4, Sum(t, "so_luong"))
+    End Sub
+
+    <Fact>
+    Public Sub StockOnHand_GivesQuantityAndValueAtTheDate()
+        JanuaryBook()
+        Run(Of frmTH_Bao_cao_ton_kho)()
+        Dim r As DataRow = Report("frmTH_Bao_cao_ton_kho")("Table1").Rows(0)
+        Assert.Equal({6.0, 600000}, {"ton_dau", "du_dau"}.Select(Function(c) funcs.CDouble(r(c), -1)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub FailedVouchers_ListsVouchersOnAccountsThatCannotBePosted()
+        Voucher("PKT", Jan1, "333", "111", 1000)
+        Voucher("PKT", Jan1, "111", "411", 1000)
+        Dim f As New frmFailedPH
+        f.Get_Set_Param("index") = "1"
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal(1, Ctl(Of lstListView)(f, "lst2").DataSource.Rows.Count)
+    End Sub
+End Class
