@@ -32,7 +32,8 @@ Partial Class frmMain
     Private Function AddMenu(ByVal Text As String, ByVal ParamArray Jobs() As Object) As ToolStripMenuItem
         Dim mnu As New ToolStripMenuItem(Text)
         For i As Integer = 0 To Jobs.Length - 1 Step 2
-            Dim job As Action = CType(Jobs(i + 1), Action)
+            Dim d As [Delegate] = CType(Jobs(i + 1), [Delegate])
+            Dim job As Action = CType([Delegate].CreateDelegate(GetType(Action), d.Target, d.Method), Action)
             mnu.DropDownItems.Add(CStr(Jobs(i)), Nothing, Sub() RunJob(job))
         Next
         MainMenu.Items.Add(mnu)
