@@ -52,16 +52,23 @@ sealed class Session
             while (ReadMessage() is var (type, status, data))
             {
                 var w = new Buf();
-                if ((status & 0x08) != 0 && pg != null) Reset(w);
-                switch (type)
+                try
                 {
-                    case 0x12: Send(PreloginReply(), 0x04); continue;
-                    case 0x10: if (!Login(data, w)) { Send(w.ToArray(), 0x04); return; } break;
-                    case 0x01: Batch(data, w); break;
-                    case 0x03: Rpc(data, w); break;
-                    case 0x0E: Transaction(data, w); break;
-                    case 0x06: w.Done(DONE, 0x20, 0, 0); break; // attention: acknowledge
-                    default: Error(w, 50000, $"TDS packet type 0x{type:X2} is not supported"); w.Done(DONE, ERROR, 0, 0); break;
+                    if ((status & 0x08) != 0 && pg != null) Reset(w);
+                    switch (type)
+                    {
+                        case 0x12: Send(PreloginReply(), 0x04); continue;
+                        case 0x10: if (!Login(data, w)) { Send(w.ToArray(), 0x04); return; } break;
+                        case 0x01: Batch(data, w); break;
+                        case 0x03: Rpc(data, w); break;
+                        case 0x0E: Transaction(data, w); break;
+                        case 0x06: w.Done(DONE, 0x20, 0, 0); break; // attention: acknowledge
+                        default: throw new NotSupportedException($"TDS packet type 0x{type:X2} is not supported");
+                    }
+                }
+                catch (Exception e) when (e is not IOException)
+                {
+                    w = new Buf(); Error(w, e); w.Done(DONE, ERROR, 0, 0);
                 }
                 Send(w.ToArray(), 0x04);
             }
@@ -198,6 +205,7 @@ sealed class Session
     /// <summary>Runs one PostgreSQL statement (inside a transaction behind a savepoint, so an error keeps the transaction).</summary>
     T Run<T>(string sql, IEnumerable<object> args, Func<NpgsqlDataReader, T> read)
     {
+        if (pg.State != System.Data.ConnectionState.Open) { pg.Close(); pg.Open(); inTx = false; } // e.g. after db.sh reload
         if (inTx) Exec("SAVEPOINT tds_stmt");
         try
         {
