@@ -110,7 +110,7 @@ Namespace Controls
             If IsDBNull(o) Then Return ""
             If TypeOf o Is Date Then Return CDate(o).ToString("dd/MM/yyyy")
             If TypeOf o Is Double OrElse TypeOf o Is Decimal OrElse TypeOf o Is Single Then Return CDouble(o, 0).ToString("#,##0.##")
-            Return CStr(o)
+            Return o.ToString()
         End Function
 
         Private Sub ApplyFormats()
