@@ -143,9 +143,10 @@ Public Class BSNguoiDung
 
     ''' <summary>
     ''' The highest audit-log ID written by this user up to dDate, through sTableName_GetMaxUserID;
-    ''' 0 when there is none.
+    ''' 0 when there is none. sTableName is the users' table; the user's own TableName when none is given.
     ''' </summary>
     Public Function GetMaxUserID(ByVal sTableName As String, ByVal dDate As Date) As Integer
+        If String.IsNullOrEmpty(sTableName) Then sTableName = TableName
         Dim cmd As New SqlCommand(sTableName & "_GetMaxUserID", DBWork)
         cmd.CommandType = CommandType.StoredProcedure
         cmd.Parameters.AddWithValue("@mvarID", mvarID)
