@@ -72,7 +72,7 @@ Public Class frmTH_Bang_ke_thue_dau_vao
             f.InitParamsControl(Me)
             f.addParam("ReleaseInt") = Release.ValueInt
             f.addParam("ReleaseText") = Release.ValueText
-            f.addParam("Mau_GTGT") = Mau_GTGT
+            f.addParam("Mau_GTGT") = Mau_GTGT.Text
             f.Show(RstID, MELREMEX.erp.Reports.CaculateRpt.Report_ProcessStyle.Normal, False)
         End If
     End Sub

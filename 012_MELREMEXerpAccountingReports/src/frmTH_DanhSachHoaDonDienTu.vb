@@ -90,12 +90,12 @@ Public Class frmTH_DanhSachHoaDonDienTu
             Dim rpt As New MELREMEX.erp.Reports.frmReport
             rpt.AddTable(lstVATDauRa.DataSource)
 
-            rpt.addParam("tu_ngay", CTtu_ngay.Value)
-            rpt.addParam("den_ngay", CTden_ngay.Value)
+            rpt.set_addParam("tu_ngay", CTtu_ngay.Value)
+            rpt.set_addParam("den_ngay", CTden_ngay.Value)
             rpt.InitParamsControl(TabPage1)
 
-            rpt.addParam("ReleaseInt", Release.ValueInt)
-            rpt.addParam("ReleaseText", Release.ValueText)
+            rpt.set_addParam("ReleaseInt", Release.ValueInt)
+            rpt.set_addParam("ReleaseText", Release.ValueText)
 
             rpt.Show(Me.Name & "_DauRa")
         End If
@@ -105,12 +105,12 @@ Public Class frmTH_DanhSachHoaDonDienTu
             Dim rpt As New MELREMEX.erp.Reports.frmReport
             rpt.AddTable(lstVATDauVao.DataSource)
 
-            rpt.addParam("tu_ngay", CTtu_ngay.Value)
-            rpt.addParam("den_ngay", CTden_ngay.Value)
+            rpt.set_addParam("tu_ngay", CTtu_ngay.Value)
+            rpt.set_addParam("den_ngay", CTden_ngay.Value)
             rpt.InitParamsControl(TabPage1)
 
-            rpt.addParam("ReleaseInt", Release.ValueInt)
-            rpt.addParam("ReleaseText", Release.ValueText)
+            rpt.set_addParam("ReleaseInt", Release.ValueInt)
+            rpt.set_addParam("ReleaseText", Release.ValueText)
 
             rpt.Show(Me.Name & "_DauVao")
         End If
@@ -306,13 +306,13 @@ Public Class frmTH_DanhSachHoaDonDienTu
         Dim dtchitiet As DataTable = sqlAdapter.sqlClientQueryDttbl($"SELECT * FROM [dbo].[PH1301] where RecID={CInt64(dtrPH1300("RecID"))}", True)
         If Not dtchitiet Is Nothing AndAlso dtchitiet.Rows.Count > 0 Then
             If Not dtchitiet Is Nothing AndAlso dtchitiet.Rows.Count > 0 Then
-                Dim dbl As Double = MELREMEX.erp.Reports.CaculateRpt.GetSum(dtchitiet, "tong_tien_truoc_thue", "")
+                Dim dbl As Double = funcs.GetSum(dtchitiet, "tong_tien_truoc_thue", "")
                 If dbl <> dtrPH1300.ExDouble("tien_dt", 0) Then
                     Dim s1$ = "Tổng tiền trước thuế không bằng với tiền doanh thu trong chi tiết hàng hóa."
                     MsgBox(s1)
                     Throw New Exception(s1)
                 End If
-                dbl = MELREMEX.erp.Reports.CaculateRpt.GetSum(dtchitiet, "tien_thue", "")
+                dbl = funcs.GetSum(dtchitiet, "tien_thue", "")
                 If dbl <> dtrPH1300.ExDouble("tien", 0) Then
                     Dim s2$ = "Tiền thuế không bằng với tổng tiền thuế trong chi tiết hàng hóa."
                     MsgBox(s2)
@@ -460,11 +460,11 @@ Public Class frmTH_DanhSachHoaDonDienTu
                     ThongTinHoaDon.generalInvoiceInfo.invoiceNote = CString(selectedPH1300Row("dien_giai"))
                     ThongTinHoaDon.generalInvoiceInfo.adjustmentInvoiceType = eInvoices.enumLoaiDieuChinhHoaDon.DieuChinhTienHoaDon
                     ThongTinHoaDon.generalInvoiceInfo.originalInvoiceId = CString(selectedPH1300Row("so_hd"))
-                    ThongTinHoaDon.generalInvoiceInfo.originalInvoiceIssueDate = CDate(selectedPH1300Row("ngay_hd")).Millisecond
+                    ThongTinHoaDon.generalInvoiceInfo.originalInvoiceIssueDate = CInt64(CDate(selectedPH1300Row("ngay_hd")).Subtract(New Date(1970, 1, 1)).TotalMilliseconds)
                     'Thực tế các thông tin trên hóa đơn này giống với hóa đơn đã phát hành.
 
                     ThongTinHoaDon.generalInvoiceInfo.additionalReferenceDesc = CString(selectedPH1300Row("dien_giai"))
-                    ThongTinHoaDon.generalInvoiceInfo.additionalReferenceDate = CDate(selectedPH1300Row("ngay_hd")).Millisecond
+                    ThongTinHoaDon.generalInvoiceInfo.additionalReferenceDate = CInt64(CDate(selectedPH1300Row("ngay_hd")).Subtract(New Date(1970, 1, 1)).TotalMilliseconds)
 
                     ThongTinHoaDon.buyerInfo = New eInvoices.Buyerinfo
                     ThongTinHoaDon.buyerInfo.buyerName = If(CString(selectedPH1300Row("ten_kh")) = "", CString(selectedPH1300Row("ten_kh1")), CString(selectedPH1300Row("ten_kh")))
@@ -550,11 +550,11 @@ Public Class frmTH_DanhSachHoaDonDienTu
                     ThongTinHoaDon.generalInvoiceInfo.invoiceNote = CString(selectedPH1300Row("dien_giai"))
                     ThongTinHoaDon.generalInvoiceInfo.adjustmentInvoiceType = eInvoices.enumLoaiDieuChinhHoaDon.DieuChinhThongTinDienGiaiHoaDon
                     ThongTinHoaDon.generalInvoiceInfo.originalInvoiceId = CString(selectedPH1300Row("so_hd"))
-                    ThongTinHoaDon.generalInvoiceInfo.originalInvoiceIssueDate = CDate(selectedPH1300Row("ngay_hd")).Millisecond
+                    ThongTinHoaDon.generalInvoiceInfo.originalInvoiceIssueDate = CInt64(CDate(selectedPH1300Row("ngay_hd")).Subtract(New Date(1970, 1, 1)).TotalMilliseconds)
                     'Thực tế các thông tin trên hóa đơn này giống với hóa đơn đã phát hành.
 
                     ThongTinHoaDon.generalInvoiceInfo.additionalReferenceDesc = CString(selectedPH1300Row("dien_giai"))
-                    ThongTinHoaDon.generalInvoiceInfo.additionalReferenceDate = CDate(selectedPH1300Row("ngay_hd")).Millisecond
+                    ThongTinHoaDon.generalInvoiceInfo.additionalReferenceDate = CInt64(CDate(selectedPH1300Row("ngay_hd")).Subtract(New Date(1970, 1, 1)).TotalMilliseconds)
 
                     ThongTinHoaDon.buyerInfo = New eInvoices.Buyerinfo
                     ThongTinHoaDon.buyerInfo.buyerName = If(CString(selectedPH1300Row("ten_kh")) = "", CString(selectedPH1300Row("ten_kh1")), CString(selectedPH1300Row("ten_kh")))
@@ -822,7 +822,7 @@ Public Class frmTH_DanhSachHoaDonDienTu
                         Dim fs As New System.IO.FileStream(save.FileName, IO.FileMode.Create, IO.FileAccess.Write)
                         SavedToFileName = save.FileName
                         Dim writer As New System.IO.BinaryWriter(fs)
-                        writer.Write(s)
+                        writer.Write(System.Text.Encoding.UTF8.GetBytes(s))
                         writer.Close()
                         fs.Close()
                     End If

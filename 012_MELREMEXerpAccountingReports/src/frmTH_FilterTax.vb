@@ -28,7 +28,7 @@ Public Class frmTH_FilterTax
         mssql = "select c.*,tbldm_kh.ten_kh,tbldm_kh.ms_thue,tbldm_kh.dia_chi from (" & mssql & ") as c left outer join tbldm_kh on c.ma_kh=tbldm_kh.ma_kh"
         mssql = "select b.*,c.ma_ct from (" & mssql & ") b inner join #MELREMEX_VIEW_TH00 c on b.recid = c.recid order by b.ngay_hd"
 
-        lstVAT.refreshLst(sqlAdapter.GenGroup(mssql_filter & " " & mssql, HDma_nhom_kh.NText) & " drop table #MELREMEX_VIEW_TH00", "(idf = 'common%datagridVAT') " & Glob.dtgVATFilter, Nothing)
+        lstVAT.refreshLst(sqlAdapter.GenGroup(mssql_filter & " " & mssql, HDma_nhom_kh.NText, 1) & " drop table #MELREMEX_VIEW_TH00", "(idf = 'common%datagridVAT') " & Glob.dtgVATFilter, Nothing)
         Tbc1.SelectedIndex = 1
 
     End Sub

@@ -48,7 +48,7 @@ Public Class frmTH_So_chi_tiet_vat_tu
                   tu_ngay_.ToShortDateString & "' and '" & _
                   den_ngay_.ToShortDateString & "')"
         strSql = "select a.*, b.ten_vt,b.tk_vt,b.cach_tinh_gia, c.ten_kho from (" & strSql & ") a inner join tblDM_VT b on a.ma_vt = b.ma_vt inner join tblDM_KHO c on a.ma_kho = c.ma_kho  order by a.ma_vt, a.ngay_ct,a.ma_ct,a.so_ct,a.luong_nhap desc"
-        Return GenTH15(den_ngay_, madvcs_, ma_kh_, ma_nhom_kh_, ma_kho_, ma_nhom_kho_, ma_vt_, ma_nhom_vt_, tk_no, tk_co, Nothing, ma_km_, ma_vv_, "", "", "", LoHangCode) & strSql
+        Return GenTH15(den_ngay_, madvcs_, ma_kh_, ma_nhom_kh_, ma_kho_, ma_nhom_kho_, ma_vt_, ma_nhom_vt_, tk_no, tk_co, Nothing, ma_km_, ma_vv_, "", "", ReleaseFilter, LoHangCode) & strSql
     End Function
 
     Private Shared Function initTon(ByVal tu_ngay_ As DateTime, ByVal ReleaseFilter As String) As String

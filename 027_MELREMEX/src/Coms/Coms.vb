@@ -19,15 +19,6 @@ Namespace Coms
         ngay_thang_nam
     End Enum
 
-    ''' <summary>The e-invoice service (parameter common%TVANProvider).</summary>
-    Public Enum enumTVANProvider
-        VNPT = 0
-        Viettel = 1
-        ThaiSon = 2
-        SoftDreams = 3
-        NextSoft = 4
-    End Enum
-
     ''' <summary>Values of the running program: the user and the unit it works for.</summary>
     Public Class GlobalParams
         Public Shared DefaultFixedRowsOnEmptyReport As Integer = 9

@@ -140,6 +140,8 @@ Namespace Coms
 
         ''' <summary>Group membership of one group type: ParentID, ma_nhom, ten_nhom, ma_so.</summary>
         Public Function QueryMa_Nhom(ByVal loai As String) As String
+            ' The group types are stored by the lookups' names; "nhom_vt" is short for nhom_vat_tu.
+            If loai = "nhom_vt" Then loai = "nhom_vat_tu"
             Return "select n.ParentID, n.ma_nhom, n.ten_nhom, c.ma_so from tblDM_NHOM n inner join tblDM_NHOM_CHI_TIET c on n.ma_nhom = c.ma_nhom where n.loai_nhom = N'" & Replace(loai, "'", "''") & "'"
         End Function
     End Module

@@ -26,7 +26,7 @@ Namespace Controls
             {"pt_thue", {"tblDM_THUE", "ma_thue", "dien_giai", "pt_thue", ""}},
             {"LoHang_ID", {"tblDM_LO_HANG", "LoHang_ID", "ten_lo_hang", "LoHang_ID", ""}},
             {"nhom_khach_hang", {"tblDM_NHOM", "ma_nhom", "ten_nhom", "ma_kh", "nhom_khach_hang"}},
-            {"nhom_vat_tu", {"tblDM_NHOM", "ma_nhom", "ten_nhom", "ma_vt", "nhom_vt"}},
+            {"nhom_vat_tu", {"tblDM_NHOM", "ma_nhom", "ten_nhom", "ma_vt", "nhom_vat_tu"}},
             {"nhom_kho", {"tblDM_NHOM", "ma_nhom", "ten_nhom", "ma_kho", "nhom_kho"}},
             {"nhom_vv", {"tblDM_NHOM", "ma_nhom", "ten_nhom", "ma_vv", "nhom_vv"}},
             {"nhom_tk", {"tblDM_NHOM", "ma_nhom", "ten_nhom", "ma_tk", "nhom_tk"}},
