@@ -16,6 +16,7 @@ Partial Class frmMain
             "Bảng kê thuế đầu ra (HTKK)...", Sub() ShowReport012(New frmTH_Bang_ke_thue_dau_ra),
             "Bảng kê thuế đầu vào (HTKK)...", Sub() ShowReport012(New frmTH_Bang_ke_thue_dau_vao),
             "Tìm hóa đơn GTGT...", Sub() ShowReport012(New frmTH_FilterTax),
+            "Hóa đơn điện tử...", Sub() ShowReport012(New frmTH_DanhSachHoaDonDienTu),
             "Xem hóa đơn điện tử đã tải...", Sub() ShowEinvoiceFile012(),
             "Sổ quỹ...", Sub() ShowReport012(New frmTH_So_quy),
             "Sổ nhật ký chung...", Sub() ShowReport012(New frmTH_So_nhat_ky_chung),
