@@ -20,6 +20,7 @@ Partial Class frmMain
 
     Public Sub BuildMenu()
         AddMenu010()
+        AddMenu003()
         AddMenu001()
         AddMenu009()
         AddMenu007()

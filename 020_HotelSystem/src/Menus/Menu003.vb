@@ -1,0 +1,7 @@
+Partial Class frmMain
+    ''' <summary>RalmeTix's LAN messenger.</summary>
+    Private Sub AddMenu003()
+        AddMenu("Tiện ích",
+            "Gửi tin nhắn trong mạng...", Sub() Call New RalmeTix.BLLANMessage().ShowDialog(Me))
+    End Sub
+End Class
