@@ -51,7 +51,8 @@ tds_running() { [ -s "$PIDFILE" ] && kill -0 "$(cat "$PIDFILE")" 2>/dev/null; }
 
 tds_start() {
   tds_running && return 0
-  dotnet build "$ROOT/stubs/SqlServer/SqlServer.csproj" -c Release -nologo -v q -clp:ErrorsOnly >/dev/null
+  local out
+  out=$(dotnet build "$ROOT/stubs/SqlServer/SqlServer.csproj" -c Release -nologo -v q -clp:ErrorsOnly) || { echo "$out" >&2; return 1; }
   nohup dotnet "$ROOT/stubs/SqlServer/bin/Release/net10.0/SqlServer.dll" $TDSPORT \
     "Host=127.0.0.1;Port=$PORT;Username=postgres" >"$DB/sqlserver.log" 2>&1 &
   echo $! >"$PIDFILE"
