@@ -41,7 +41,7 @@ sealed class Session
     readonly TcpClient client; readonly NetworkStream net; readonly string pgBase;
     NpgsqlConnection pg;
     bool inTx; long txId;
-    readonly Dictionary<string, Dictionary<string, string>> procNames = new(StringComparer.OrdinalIgnoreCase);
+    Dictionary<string, string> dbNames;
 
     public Session(TcpClient c, string pg) { client = c; net = c.GetStream(); pgBase = pg; }
 
@@ -289,7 +289,7 @@ sealed class Session
         for (int i = 0; i < types.Length; i++)
         {
             string name = res.Names[i] == "?column?" ? "" : res.Names[i];
-            if (name == name.ToLowerInvariant() && names.TryGetValue(name, out var mixed)) name = mixed;
+            if (name == name.ToLowerInvariant() && (names.TryGetValue(name, out var mixed) || DbNames().TryGetValue(name, out mixed))) name = mixed;
             w.U32(0); w.U16(0x0009); types[i].Write(w); w.BVarChar(name);
         }
         foreach (var row in res.Rows)
@@ -386,7 +386,7 @@ sealed class Session
             }
             if (r.Names.Length > 0 && !r.Void && !onlyOutputs)
             {
-                WriteResult(w, r, ProcNames(proc));
+                WriteResult(w, r, new());
                 w.Done(DONEINPROC, MORE | COUNT | (inTx ? INXACT : 0), 0xC1, r.Rows.Count);
             }
             return true;
@@ -398,17 +398,15 @@ sealed class Session
         }
     }
 
-    /// <summary>Mixed-case spellings of the names in a function's source, for its result column names.</summary>
-    Dictionary<string, string> ProcNames(string proc)
+    /// <summary>Mixed-case spellings of the names in the database's own functions (PostgreSQL keeps names in
+    /// lower case), for result column names that the statement itself does not spell.</summary>
+    Dictionary<string, string> DbNames()
     {
-        if (procNames.TryGetValue(proc, out var map)) return map;
-        map = new Dictionary<string, string>();
-        using (var c = new NpgsqlCommand("SELECT prosrc FROM pg_proc WHERE proname = lower($1)", pg))
-        {
-            c.Parameters.Add(new NpgsqlParameter { Value = proc.Split('.').Last() });
-            using var rd = c.ExecuteReader();
-            while (rd.Read()) TSql.CaseMap(rd.GetString(0), map);
-        }
-        return procNames[proc] = map;
+        if (dbNames != null) return dbNames;
+        dbNames = new Dictionary<string, string>();
+        using var c = new NpgsqlCommand("SELECT prosrc FROM pg_proc WHERE pronamespace = 'public'::regnamespace", pg);
+        using var rd = c.ExecuteReader();
+        while (rd.Read()) TSql.CaseMap(rd.GetString(0), dbNames);
+        return dbNames;
     }
 }
