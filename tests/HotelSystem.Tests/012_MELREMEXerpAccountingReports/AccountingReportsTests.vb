@@ -157,9 +157,9 @@ Public Class AccountingReportsTests
         Dim loan As Long = Voucher("PCT", New Date(2025, 1, 1), "1288", "111", 100000000, U & "KH", "300,30,0,0")
         Voucher("PTT", New Date(2025, 1, 31), "111", "1288", 50000000, U & "KH", "0,0,1," & loan)
         Dim f = Run(Of frmTH_ThongKeThuChiTinhLaiVay)()
-        Dim rows As DataRow() = Ctl(Of lstListView)(f, "lstBangTinhLaiVay").DataSource.Select("", "ord")
+        Dim hits As DataRow() = Ctl(Of lstListView)(f, "lstBangTinhLaiVay").DataSource.Select("", "ord")
         ' After one 30-day term 100,000,000 becomes 100,900,000; the repayment leaves 50,900,000.
-        Assert.Equal(50900000, funcs.CDouble(rows(1)("Tien_Goc_Con_Lai"), 0), 2)
+        Assert.Equal(50900000, funcs.CDouble(hits(1)("Tien_Goc_Con_Lai"), 0), 2)
     End Sub
 
     <Fact>
@@ -230,5 +230,156 @@ Public Class AccountingReportsTests
         f.Show()
         Application.DoEvents()
         Assert.Equal(1, Ctl(Of lstListView)(f, "lst2").DataSource.Rows.Count)
+    End Sub
+    ''' <summary>An output VAT invoice on the January credit sale: 5,000,000 at 10 %.</summary>
+    Private Sub OutputInvoice()
+        Exec("INSERT INTO tblDM_THUE_MAU_GTGT (Mau_GTGT, dien_giai, is_in) VALUES ('01GTKT', 'out', 0), ('01GTKT_V', 'in', 1) ON CONFLICT DO NOTHING")
+        Exec("INSERT INTO tblDM_THUE (ma_thue, dien_giai) VALUES ('10', '10%') ON CONFLICT DO NOTHING")
+        Dim id As Long = Voucher("PKT", New Date(2025, 1, 16), "131", "3331", 500000, U & "KH")
+        Exec("INSERT INTO PH1300 (RecID, mau_so, so_serial, so_hd, ngay_hd, tien_dt, tien, pt_thue, tk_no, tk_co, ma_kh) VALUES (CAST(@a AS bigint), '01GTKT', 'AA', @b, '2025-01-16', 5000000, 500000, '10', '131', '3331', @c)", CStr(id), U, U & "KH")
+    End Sub
+
+    <Fact>
+    Public Sub BalanceSheet_GivesYearToDateClosingBalances()
+        JanuaryBook()
+        Run(Of frmTH_Bang_can_doi_ke_toan)(Sub(x) Ctl(Of dtpBase)(x, "ngay_ct").Value = Jan31)
+        Dim t As DataTable = Report("frmTH_Bang_can_doi_ke_toan")("Table1")
+        Assert.Equal(12000000, funcs.CDouble(t.Select("ma_tk = '111'")(0)("du_no_cuoi"), 0))
+        Assert.Equal(2000000, funcs.CDouble(t.Select("ma_tk = '131'")(0)("du_no_cuoi"), 0))
+    End Sub
+
+    <Fact>
+    Public Sub IncomeStatement_SumsThePeriodsTurnoverByAccountPair()
+        JanuaryBook()
+        Run(Of frmTH_Bao_cao_kinh_doanh_Phan1)()
+        Dim r = Report("frmTH_Bao_cao_kinh_doanh_Phan1")
+        Assert.Equal(15000000, Sum(r("Ky_nay"), "tien", "tk_co = '511'"))
+        Assert.Equal(15000000, Sum(r("LuyKeTuDauNam"), "tien", "tk_co = '511'"))
+        Assert.Equal(1000000, Sum(r("Dau_Ky_nay"), "tien", "tk_no = '111'"))
+    End Sub
+
+    <Fact>
+    Public Sub CashFlow_GivesCashMovementsByCounterAccount()
+        JanuaryBook()
+        Run(Of frmTH_Bao_cao_luu_chuyen_tien_TT)()
+        Dim r = Report("frmTH_Bao_cao_luu_chuyen_tien_TT")
+        Assert.Equal(10000000, Sum(r("Ky_nay"), "tien", "tk_no = '111' and tk_co = '511'"))
+        Assert.Equal(2000000, Sum(r("Ky_nay"), "tien", "tk_no = '642' and tk_co = '111'"))
+    End Sub
+
+    <Fact>
+    Public Sub VatReturn_GivesTurnoverAndTaxOfThePeriod()
+        JanuaryBook()
+        OutputInvoice()
+        Run(Of frmTH_To_khai_thue)()
+        Dim r = Report("frmTH_To_khai_thue")
+        Assert.Equal(500000, Sum(r("Bang_can_doi_ps_tk_trong_ky"), "tien", "tk_co = '3331'"))
+        Assert.True(r("Bang_can_doi_ps_thue_trong_ky").Rows.Count > 0)
+    End Sub
+
+    <Fact>
+    Public Sub OutputVatRegister_ListsTheInvoicesOfTheTemplate()
+        JanuaryBook()
+        OutputInvoice()
+        Dim f = Run(Of frmTH_Bang_ke_thue_dau_ra)(Sub(x)
+                                                      Ctl(Of dtpBase)(x, "CTtu_ngay").Value = Jan1
+                                                      Ctl(Of dtpBase)(x, "CTden_ngay").Value = Jan31
+                                                  End Sub)
+        Dim hits As DataRow() = Rows(f, "lst", "so_hd = '" & U & "'")
+        Assert.Equal(1, hits.Length)
+        Assert.Equal({5000000.0, 500000}, {hits(0)("tien_dt"), hits(0)("tien")}.Select(Function(o) funcs.CDouble(o, 0)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub VatInvoiceSearch_FindsTheInvoicesOfTheUnitsVouchers()
+        JanuaryBook()
+        OutputInvoice()
+        Dim f = Run(Of frmTH_FilterTax)(Sub(x)
+                                             Ctl(Of CheckBox)(x, "chkNgay_ctFilter").Checked = True
+                                             Ctl(Of dtpBase)(x, "CTtu_ngay").Value = Jan1
+                                             Ctl(Of dtpBase)(x, "CTden_ngay").Value = Jan31
+                                         End Sub)
+        Dim hits As DataRow() = Rows(f, "lstVAT", "")
+        Assert.Equal(1, hits.Length)
+        Assert.Equal("PKT", hits(0)("ma_ct"))
+    End Sub
+
+    <Fact>
+    Public Sub GeneralJournal_ListsThePeriodsPostings()
+        JanuaryBook()
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_So_nhat_ky_chung)(), "lst").DataSource
+        Assert.Equal(6, t.Rows.Count)
+        Assert.Equal(21400000, Sum(t, "tien"))
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptsJournal_ListsTheEntriesOnTheDebitAccount()
+        JanuaryBook()
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_So_nhat_ky_thu_chi)(Sub(x) x.Get_Set_Param("ma_ct") = "1", "tk_no", "111"), "lst").DataSource
+        Assert.Equal(13000000, Sum(t, "tien"))
+    End Sub
+
+    <Fact>
+    Public Sub TAccount_GivesTheAccountsMovementsPerCounterAccount()
+        JanuaryBook()
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_Tong_hop_chu_T)("ma_tk", "111"), "lst").DataSource
+        Assert.Equal(3000000, Sum(t, "ps_no", "ma_tk = '131'"))
+        Assert.Equal(2000000, Sum(t, "ps_co", "ma_tk = '642'"))
+    End Sub
+
+    <Fact>
+    Public Sub DailyBalance_GivesTheAccountsMovementsPerDay()
+        JanuaryBook()
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_Can_doi_ps_theo_ngay)("ma_tk", "111"), "lst").DataSource
+        Assert.Equal(3, t.Rows.Count)
+        Assert.Equal(2000000, Sum(t, "ps_co", "ngay_ct = #1/10/2025#"))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerAccountBalances_GiveClosingPerCustomerAndAccount()
+        JanuaryBook()
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_Can_doi_ps_cong_no_nhieu_tk)("ma_tk", "131"), "lst").DataSource
+        Assert.Equal(2000000, Sum(t, "du_no_cuoi", "ma_kh = '" & U & "KH' and ma_tk = '131'"))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerLedger_ListsTheCustomersEntriesOnTheAccount()
+        JanuaryBook()
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_So_chi_tiet_cong_no)("ma_tk", "131"), "lst").DataSource
+        Assert.Equal({5000000.0, 3000000}, {Sum(t, "ps_no"), Sum(t, "ps_co")})
+    End Sub
+
+    <Fact>
+    Public Sub VoucherRegister_KeepsTheEntriesAboveTheAmount()
+        JanuaryBook()
+        Dim f = Run(Of frmTH_Bang_ke_chung_tu)(Sub(x)
+                                                   Ctl(Of ComboBox)(x, "cbotien").Text = ">"
+                                                   Ctl(Of TextBox)(x, "tien").Text = "4000000"
+                                               End Sub)
+        Assert.Equal(15000000, Sum(Ctl(Of lstListView)(f, "lst").DataSource, "tien"))
+    End Sub
+
+    <Fact>
+    Public Sub ItemLedger_ListsTheItemsReceiptsAndIssues()
+        JanuaryBook()
+        Run(Of frmTH_So_chi_tiet_vat_tu)()
+        Dim t As DataTable = Report("frmTH_So_chi_tiet_vat_tu")("Table1")
+        Assert.Equal({10.0, 4}, {Sum(t, "luong_nhap"), Sum(t, "luong_xuat")})
+    End Sub
+
+    <Fact>
+    Public Sub IssuesRegister_ListsTheIssuedLines()
+        JanuaryBook()
+        Run(Of frmTH_Bang_ke_nhap_xuat)(Sub(x) Ctl(Of RadioButton)(x, "rdbXuat").Checked = True)
+        Dim t As DataTable = Report("frmTH_Bang_ke_nhap_xuat_CTX")("Table1")
+        Assert.Equal({4.0, 400000}, {Sum(t, "so_luong"), Sum(t, "tien")})
+    End Sub
+
+    <Fact>
+    Public Sub GoodsReceived_SumsTheReceivedItems()
+        JanuaryBook()
+        Run(Of frmTH_Hang_nhap_Hang_xuat)(Sub(x) x.Get_Set_Param("ma_ct") = "rptTH_HANG_NHAP")
+        Dim t As DataTable = Report("rptTH_HANG_NHAP")("Table1")
+        Assert.Equal(1000000, Sum(t, "tien"))
     End Sub
 End Class
