@@ -44,12 +44,12 @@ Public Class AccountingReportsTests
     End Sub
 
     ''' <summary>A general voucher with one posting line; returns its RecID.</summary>
-    Private Function Voucher(ByVal ma_ct As String, ByVal d As Date, ByVal tk_no As String, ByVal tk_co As String, ByVal tien As Double, Optional ByVal ma_kh As String = "", Optional ByVal loan As String = "0,0,0,0") As Long
+    Private Function Voucher(ByVal ma_ct As String, ByVal d As Date, ByVal tk_no As String, ByVal tk_co As String, ByVal tien As Double, Optional ByVal ma_kh As String = "", Optional ByVal loan As String = "0,0,0,0", Optional ByVal ma_km As String = "") As Long
         Dim id As Long = funcs.RndID()
         Dim l As String() = loan.Split(","c)
         Exec("INSERT INTO PH1100 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), @c, CAST(@d AS timestamp), @c, 1)", U, CStr(id), ma_ct, d.ToString("yyyy-MM-dd"))
-        Exec("INSERT INTO PH1101 (RecID, tk_no, tk_co, tien, tien_nt, ma_kh, TienLaiMoiTrieu, SoNgayVay, ThuTienGoc, RecIDRelation) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), 0, @e, CAST(@f AS numeric), CAST(@g AS int), CAST(@h AS int), CAST(@i AS bigint))",
-             CStr(id), tk_no, tk_co, CStr(tien), ma_kh, l(0), l(1), l(2), l(3))
+        Exec("INSERT INTO PH1101 (RecID, tk_no, tk_co, tien, tien_nt, ma_kh, TienLaiMoiTrieu, SoNgayVay, ThuTienGoc, RecIDRelation, ma_km) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), 0, @e, CAST(@f AS numeric), CAST(@g AS int), CAST(@h AS int), CAST(@i AS bigint), @j)",
+             CStr(id), tk_no, tk_co, CStr(tien), ma_kh, l(0), l(1), l(2), l(3), ma_km)
         Return id
     End Function
 
@@ -231,13 +231,23 @@ Public Class AccountingReportsTests
         Application.DoEvents()
         Assert.Equal(1, Ctl(Of lstListView)(f, "lst2").DataSource.Rows.Count)
     End Sub
-    ''' <summary>An output VAT invoice on the January credit sale: 5,000,000 at 10 %.</summary>
-    Private Sub OutputInvoice()
+    ''' <summary>A VAT invoice of 5,000,000 at 10 %: output (template 01GTKT, 131/3331) or input (01GTKT_V, 1331/331).</summary>
+    Private Sub Invoice(Optional ByVal input As Boolean = False)
         Exec("INSERT INTO tblDM_THUE_MAU_GTGT (Mau_GTGT, dien_giai, is_in) VALUES ('01GTKT', 'out', 0), ('01GTKT_V', 'in', 1) ON CONFLICT DO NOTHING")
         Exec("INSERT INTO tblDM_THUE (ma_thue, dien_giai) VALUES ('10', '10%') ON CONFLICT DO NOTHING")
-        Dim id As Long = Voucher("PKT", New Date(2025, 1, 16), "131", "3331", 500000, U & "KH")
-        Exec("INSERT INTO PH1300 (RecID, mau_so, so_serial, so_hd, ngay_hd, tien_dt, tien, pt_thue, tk_no, tk_co, ma_kh) VALUES (CAST(@a AS bigint), '01GTKT', 'AA', @b, '2025-01-16', 5000000, 500000, '10', '131', '3331', @c)", CStr(id), U, U & "KH")
+        Dim tk As String() = If(input, {"01GTKT_V", "1331", "331"}, {"01GTKT", "131", "3331"})
+        Dim id As Long = Voucher("PKT", New Date(2025, 1, 16), tk(1), tk(2), 500000, U & "KH")
+        Exec("INSERT INTO PH1300 (RecID, mau_so, so_serial, so_hd, ngay_hd, tien_dt, tien, pt_thue, tk_no, tk_co, ma_kh) VALUES (CAST(@a AS bigint), @d, 'AA', @b, '2025-01-16', 5000000, 500000, '10', @e, @f, @c)", CStr(id), U, U & "KH", tk(0), tk(1), tk(2))
     End Sub
+
+    ''' <summary>Runs a VAT register form for January and gives the rows of the unit's invoice.</summary>
+    Private Function VatRegister(Of F As {BaseForm, New})() As DataRow()
+        Dim frm = Run(Of F)(Sub(x)
+                                Ctl(Of dtpBase)(x, "CTtu_ngay").Value = Jan1
+                                Ctl(Of dtpBase)(x, "CTden_ngay").Value = Jan31
+                            End Sub)
+        Return Rows(frm, "lst", "so_hd = '" & U & "'")
+    End Function
 
     <Fact>
     Public Sub BalanceSheet_GivesYearToDateClosingBalances()
@@ -270,7 +280,7 @@ Public Class AccountingReportsTests
     <Fact>
     Public Sub VatReturn_GivesTurnoverAndTaxOfThePeriod()
         JanuaryBook()
-        OutputInvoice()
+        Invoice()
         Run(Of frmTH_To_khai_thue)()
         Dim r = Report("frmTH_To_khai_thue")
         Assert.Equal(500000, Sum(r("Bang_can_doi_ps_tk_trong_ky"), "tien", "tk_co = '3331'"))
@@ -280,12 +290,8 @@ Public Class AccountingReportsTests
     <Fact>
     Public Sub OutputVatRegister_ListsTheInvoicesOfTheTemplate()
         JanuaryBook()
-        OutputInvoice()
-        Dim f = Run(Of frmTH_Bang_ke_thue_dau_ra)(Sub(x)
-                                                      Ctl(Of dtpBase)(x, "CTtu_ngay").Value = Jan1
-                                                      Ctl(Of dtpBase)(x, "CTden_ngay").Value = Jan31
-                                                  End Sub)
-        Dim hits As DataRow() = Rows(f, "lst", "so_hd = '" & U & "'")
+        Invoice()
+        Dim hits As DataRow() = VatRegister(Of frmTH_Bang_ke_thue_dau_ra)()
         Assert.Equal(1, hits.Length)
         Assert.Equal({5000000.0, 500000}, {hits(0)("tien_dt"), hits(0)("tien")}.Select(Function(o) funcs.CDouble(o, 0)).ToArray())
     End Sub
@@ -293,7 +299,7 @@ Public Class AccountingReportsTests
     <Fact>
     Public Sub VatInvoiceSearch_FindsTheInvoicesOfTheUnitsVouchers()
         JanuaryBook()
-        OutputInvoice()
+        Invoice()
         Dim f = Run(Of frmTH_FilterTax)(Sub(x)
                                              Ctl(Of CheckBox)(x, "chkNgay_ctFilter").Checked = True
                                              Ctl(Of dtpBase)(x, "CTtu_ngay").Value = Jan1
@@ -381,5 +387,63 @@ Public Class AccountingReportsTests
         Run(Of frmTH_Hang_nhap_Hang_xuat)(Sub(x) x.Get_Set_Param("ma_ct") = "rptTH_HANG_NHAP")
         Dim t As DataTable = Report("rptTH_HANG_NHAP")("Table1")
         Assert.Equal(1000000, Sum(t, "tien"))
+    End Sub
+    <Fact>
+    Public Sub YearEndClose_MovesTheVouchersToTheBinAndCarriesTheirBalances()
+        JanuaryBook()
+        ' Every message box the job shows is answered Yes.
+        Dim answer As New Timer With {.Interval = 100}
+        AddHandler answer.Tick, Sub()
+                                    For Each m As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Visible AndAlso x.GetType().Name.Contains("MessageBox")).ToList()
+                                        m.DialogResult = DialogResult.Yes
+                                    Next
+                                End Sub
+        answer.Start()
+        Run(Of frmXoaDuLieu_ChuyenThanhSoDuDau)(Sub(x)
+                                                     Ctl(Of dtpBase)(x, "tu_ngay").Value = New Date(2024, 1, 1)
+                                                     Ctl(Of dtpBase)(x, "ngay_so_du").Value = New Date(2025, 2, 1)
+                                                 End Sub, "ma_tk", "411")
+        answer.Stop()
+        Dim scalar = Function(sql As String) funcs.CDouble(sqlAdapter.sqlClientExecScalar(sql.Replace("@u", "'" & U & "'"), True), 0)
+        Assert.Equal(0, scalar("select count(*) from PH1100 where madvcs = @u and del = 0 and ngay_ct < '2025-02-01'"))
+        Assert.Equal(12000000, scalar("select sum(case when tk_no = '111' then tien else -tien end) from MELREMEX_VIEW_TH00 where madvcs = @u and (tk_no = '111' or tk_co = '111')"))
+        Assert.Equal(2000000, scalar("select sum(tien) from MELREMEX_VIEW_TH00 where madvcs = @u and tk_no = '131' and ma_kh = @u + 'KH'"))
+        Assert.Equal(6, scalar("select sum(luong_nhap - luong_xuat) from MELREMEX_VIEW_TH_1500 where madvcs = @u"))
+    End Sub
+    <Fact>
+    Public Sub CostsByItem_SplitTheCostItemsTurnoverFromThePreviousPeriod()
+        Voucher("PCT", New Date(2024, 12, 20), "642", "111", 700000, ma_km:=U)
+        Voucher("PCT", New Date(2025, 1, 10), "642", "111", 2000000, ma_km:=U)
+        Dim f = Run(Of frmTH_Chi_phi_theo_khoan_muc)(Sub(x) Ctl(Of dtpBase)(x, "dau_ky_truoc").Value = New Date(2024, 12, 1), "ma_km", U)
+        Assert.Equal(2000000, Sum(Ctl(Of lstListView)(f, "lst").DataSource, "tien"))
+        Assert.Equal(1, Ctl(Of lstListView)(f, "lstDetail").DataSource.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub DeliveryRequests_SumTheRequestedItemsPerVoucher()
+        Dim id As String = CStr(funcs.RndID())
+        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, ngay_hoa_don, so_ct, ma_kh) VALUES (@a, CAST(@b AS bigint), 'DENGHIXUATHANG', '2025-01-05', '2025-01-05', 'YC1', @c)", U, id, U & "KH")
+        Exec("INSERT INTO PH1503 (RecID, ma_vt, so_luong_yeu_cau, gia, tien) VALUES (CAST(@a AS bigint), @b, 3, 100000, 300000), (CAST(@a AS bigint), @b, 2, 100000, 200000)", id, U & "VT")
+        Dim f = Run(Of frmX_BaoCaoTheoYeuCauXuatHang)()
+        Dim r As DataRow = Rows(f, "lst", "")(0)
+        Assert.Equal({5.0, 500000}, {r("so_luong_yeu_cau"), r("t_tien")}.Select(Function(o) funcs.CDouble(o, 0)).ToArray())
+        Assert.Equal(5, Sum(Ctl(Of lstListView)(f, "lstHangHoa").DataSource, "so_luong_yeu_cau"))
+    End Sub
+
+    <Fact>
+    Public Sub CustomerTAccount_PrintsTheCustomersMovementsAndOpeningBalance()
+        JanuaryBook()
+        Voucher("PKT", New Date(2024, 12, 1), "131", "511", 700000, U & "KH")
+        Run(Of frmTH_Tong_hop_chu_T_mot_khach_hang)("ma_tk", "131", "ma_kh", U & "KH")
+        Dim r = Report("frmTH_Tong_hop_chu_T_mot_khach_hang")
+        Assert.Equal(3000000, Sum(r("Table1"), "ps_co", "ma_tk = '111'"))
+        Assert.Equal(700000, funcs.CDouble(r("Table2").Rows(0)("du_no_dau"), 0))
+    End Sub
+    <Fact>
+    Public Sub InputVatRegister_ListsTheInvoicesOfTheTemplate()
+        Invoice(input:=True)
+        Dim hits As DataRow() = VatRegister(Of frmTH_Bang_ke_thue_dau_vao)()
+        Assert.Equal(1, hits.Length)
+        Assert.Equal("1331", hits(0)("tk_no"))
     End Sub
 End Class
