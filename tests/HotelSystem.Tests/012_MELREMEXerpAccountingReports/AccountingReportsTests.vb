@@ -6,6 +6,7 @@ Imports MELREMEX.erp.Accounting.Reports
 ''' The accounting reports (012) on vouchers each test writes for its own unit (madvcs), opened
 ''' and run as the menu and the user do: fill the filters, press OK, read the list or report.
 ''' </summary>
+<Collection("MELREMEX")>
 Public Class AccountingReportsTests
     Implements IDisposable
 
