@@ -129,3 +129,25 @@ RETURNS TABLE (RecID bigint, ma_ct varchar, ngay_ct timestamp, so_ct varchar, di
           NOT EXISTS (SELECT 1 FROM tblDM_VT v WHERE v.ma_vt = b.ma_vt)
        OR NOT EXISTS (SELECT 1 FROM tblDM_KHO k WHERE k.ma_kho = b.ma_kho))))
   ORDER BY a.ngay_ct, a.so_ct $$;
+
+-- Captions of the report forms (BaseForm reads tblSys_CtlText by form name)
+INSERT INTO tblSys_CtlText (idf, caption) VALUES
+  ('frmTH_Bang_can_doi_tk', 'Bảng cân đối tài khoản'), ('frmTH_Bang_can_doi_ke_toan', 'Bảng cân đối kế toán'),
+  ('frmTH_Thuyet_zaltebex_bao_cao', 'Thuyết minh báo cáo tài chính'), ('frmTH_Bao_cao_kinh_doanh_Phan1', 'Kết quả kinh doanh'),
+  ('frmTH_Bao_cao_luu_chuyen_tien_TT', 'Lưu chuyển tiền tệ (trực tiếp)'), ('frmTH_Bao_cao_luu_chuyen_tien_GT', 'Lưu chuyển tiền tệ (gián tiếp)'),
+  ('frmTH_To_khai_thue', 'Tờ khai thuế GTGT'), ('frmTH_Bang_ke_thue_dau_ra', 'Bảng kê thuế đầu ra'),
+  ('frmTH_Bang_ke_thue_dau_vao', 'Bảng kê thuế đầu vào'), ('frmTH_FilterTax', 'Tìm hóa đơn GTGT'),
+  ('frmTH_DanhSachHoaDonDienTu', 'Hóa đơn điện tử'), ('frmEinvoice_htmlViewer', 'Hóa đơn điện tử'),
+  ('frmTH_So_quy', 'Sổ quỹ'), ('frmTH_So_nhat_ky_chung', 'Sổ nhật ký chung'),
+  ('frmTH_So_nhat_ky_thu_chi', 'Sổ nhật ký thu chi'), ('frmTH_So_nhat_ky_mua_ban_hang', 'Sổ nhật ký mua bán hàng'),
+  ('frmTH_So_chi_tiet_tk', 'Sổ chi tiết tài khoản'), ('frmTH_Tong_hop_chu_T', 'Tổng hợp chữ T'),
+  ('frmTH_Tong_hop_chu_T_mot_khach_hang', 'Chữ T một khách hàng'), ('frmTH_Can_doi_ps_theo_ngay', 'Cân đối phát sinh theo ngày'),
+  ('frmTH_Can_doi_ps_cong_no', 'Cân đối phát sinh công nợ'), ('frmTH_Can_doi_ps_cong_no_nhieu_tk', 'Cân đối công nợ nhiều tài khoản'),
+  ('frmTH_So_chi_tiet_cong_no', 'Sổ chi tiết công nợ'), ('frmTH_Chi_phi_theo_khoan_muc', 'Chi phí theo khoản mục'),
+  ('frmTH_ThongKeThuChiTinhLaiVay', 'Thu chi và lãi vay'), ('frmTH_Bang_ke_chung_tu', 'Bảng kê chứng từ'),
+  ('frmTH_Nhap_xuat_ton', 'Nhập xuất tồn'), ('frmTH_Bao_cao_ton_kho', 'Tồn kho'),
+  ('frmTH_So_chi_tiet_vat_tu', 'Sổ chi tiết vật tư'), ('frmTH_Bang_ke_nhap_xuat', 'Bảng kê nhập xuất'),
+  ('frmTH_Hang_nhap_Hang_xuat', 'Tổng hợp hàng nhập, hàng xuất'), ('frmTH_BaoCaoBanHang', 'Báo cáo bán hàng'),
+  ('frmX_BaoCaoTheoYeuCauXuatHang', 'Báo cáo yêu cầu xuất hàng'), ('frmFailedPH', 'Chứng từ lỗi'),
+  ('frmXoaDuLieu_ChuyenThanhSoDuDau', 'Xóa dữ liệu, chuyển thành số dư đầu kỳ')
+ON CONFLICT (idf) DO NOTHING;
