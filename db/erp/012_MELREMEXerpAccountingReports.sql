@@ -151,3 +151,18 @@ INSERT INTO tblSys_CtlText (idf, caption) VALUES
   ('frmX_BaoCaoTheoYeuCauXuatHang', 'Báo cáo yêu cầu xuất hàng'), ('frmFailedPH', 'Chứng từ lỗi'),
   ('frmXoaDuLieu_ChuyenThanhSoDuDau', 'Xóa dữ liệu, chuyển thành số dư đầu kỳ')
 ON CONFLICT (idf) DO NOTHING;
+
+-- The chart of accounts the reports roll up (level, posting account, per-customer account) and the currencies
+INSERT INTO tblDM_TK (ma_tk, ten_tk, tk_me, bac_tk, hach_toan, tk_cn) VALUES
+  ('111', 'Tiền mặt', '', 1, 1, 0), ('112', 'Tiền gửi ngân hàng', '', 1, 1, 0), ('131', 'Phải thu của khách hàng', '', 1, 1, 1),
+  ('133', 'Thuế GTGT được khấu trừ', '', 1, 0, 0), ('1331', 'Thuế GTGT được khấu trừ của hàng hóa, dịch vụ', '133', 2, 1, 0),
+  ('1288', 'Cho vay', '', 1, 1, 1), ('152', 'Nguyên liệu, vật liệu', '', 1, 1, 0), ('153', 'Công cụ, dụng cụ', '', 1, 1, 0),
+  ('156', 'Hàng hóa', '', 1, 1, 0), ('211', 'Tài sản cố định', '', 1, 1, 0), ('214', 'Hao mòn tài sản cố định', '', 1, 1, 0),
+  ('331', 'Phải trả cho người bán', '', 1, 1, 1), ('333', 'Thuế và các khoản phải nộp Nhà nước', '', 1, 0, 0),
+  ('3331', 'Thuế GTGT phải nộp', '333', 2, 1, 0), ('334', 'Phải trả người lao động', '', 1, 1, 0), ('338', 'Phải trả, phải nộp khác', '', 1, 1, 0),
+  ('411', 'Vốn chủ sở hữu', '', 1, 1, 0), ('421', 'Lợi nhuận sau thuế chưa phân phối', '', 1, 1, 0),
+  ('511', 'Doanh thu bán hàng và cung cấp dịch vụ', '', 1, 1, 0), ('515', 'Doanh thu hoạt động tài chính', '', 1, 1, 0),
+  ('632', 'Giá vốn hàng bán', '', 1, 1, 0), ('641', 'Chi phí bán hàng', '', 1, 1, 0), ('642', 'Chi phí quản lý doanh nghiệp', '', 1, 1, 0),
+  ('711', 'Thu nhập khác', '', 1, 1, 0), ('811', 'Chi phí khác', '', 1, 1, 0), ('911', 'Xác định kết quả kinh doanh', '', 1, 1, 0)
+ON CONFLICT (ma_tk) DO NOTHING;
+INSERT INTO tblDM_NT (ma_nt, ten_nt, is_nguyen_te) VALUES ('VND', 'Đồng Việt Nam', 1), ('USD', 'Đô la Mỹ', 0) ON CONFLICT (ma_nt) DO NOTHING;

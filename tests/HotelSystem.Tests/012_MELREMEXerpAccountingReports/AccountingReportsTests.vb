@@ -447,4 +447,10 @@ Public Class AccountingReportsTests
         Assert.Equal(1, hits.Length)
         Assert.Equal("1331", hits(0)("tk_no"))
     End Sub
+    <Fact>
+    Public Sub SalesJournal_ListsTheEntriesOnTheCreditAccount()
+        JanuaryBook()
+        Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_So_nhat_ky_mua_ban_hang)(Sub(x) x.Get_Set_Param("ma_ct") = "1", "tk_co", "511"), "lst").DataSource
+        Assert.Equal(15000000, Sum(t, "tien"))
+    End Sub
 End Class
