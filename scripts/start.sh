@@ -3,6 +3,7 @@
 set -eo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+export PATH="$PWD/stubs/NetSend:$PATH"
 dotnet build 020_HotelSystem/src/HotelSystem.vbproj -nologo -v q -clp:ErrorsOnly
 bash scripts/db.sh start --keep
 cd 020_HotelSystem/src/bin/Debug/net48
