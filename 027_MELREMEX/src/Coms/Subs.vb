@@ -44,7 +44,7 @@ Namespace Coms
                     Dim name As String = entry.FullName
                     entry.Delete()
                     Using st As IO.Stream = zip.CreateEntry(name).Open()
-                        doc.Save(st)
+                        doc.Save(st, Xml.Linq.SaveOptions.DisableFormatting)
                     End Using
                 Next
             End Using

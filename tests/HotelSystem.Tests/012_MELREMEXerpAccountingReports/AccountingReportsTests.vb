@@ -453,4 +453,29 @@ Public Class AccountingReportsTests
         Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_So_nhat_ky_mua_ban_hang)(Sub(x) x.Get_Set_Param("ma_ct") = "1", "tk_co", "511"), "lst").DataSource
         Assert.Equal(15000000, Sum(t, "tien"))
     End Sub
+    <Fact>
+    Public Sub NotesTemplate_FillsTheCellsThatNameAColumnAndAccount()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), U & ".xlsx")
+        Using zip = IO.Compression.ZipFile.Open(file, IO.Compression.ZipArchiveMode.Create)
+            For Each part As String() In {({"xl/sharedStrings.xml", "<sst xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><si><t>Cash</t></si><si><t>{du_no_cuoi:111}</t></si></sst>"}),
+                                          ({"xl/worksheets/sheet1.xml", "<worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData><row r=""1""><c r=""A1"" t=""s""><v>0</v></c><c r=""B1"" t=""s""><v>1</v></c></row></sheetData></worksheet>"})}
+                Using w As New IO.StreamWriter(zip.CreateEntry(part(0)).Open())
+                    w.Write(part(1))
+                End Using
+            Next
+        End Using
+        Dim data As New DataTable
+        data.Columns.Add("ma_tk")
+        data.Columns.Add("du_no_cuoi", GetType(Double))
+        data.Rows.Add("111", 12000000)
+        data.Rows.Add("112", 5)
+        Dim filled As String = Subs.OpenAndReplaceEXCEL(file, data, "{.*}", "ma_tk", "", "")
+        Using zip = IO.Compression.ZipFile.OpenRead(filled), r As New IO.StreamReader(zip.GetEntry("xl/worksheets/sheet1.xml").Open())
+            Dim sheet As String = r.ReadToEnd()
+            Assert.Contains("<c r=""A1"" t=""s""><v>0</v></c>", sheet)
+            Assert.Contains("<c r=""B1""><v>12000000</v></c>", sheet)
+        End Using
+        IO.File.Delete(file)
+        IO.File.Delete(filled)
+    End Sub
 End Class
