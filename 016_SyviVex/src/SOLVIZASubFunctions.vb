@@ -14,7 +14,9 @@ Public Class SOLVIZASubFunctions
             Comm.CommandText = StrSql
             Comm.Connection = SQLOpen
             Comm.CommandType = CommandType.StoredProcedure
-            Comm.ExecuteReader()
+            Comm.Parameters.AddWithValue("@mvarTienTe1", IDCurrency1)
+            Comm.Parameters.AddWithValue("@mvarTienTe2", IDCurrency2)
+            Value = CDbl(Comm.ExecuteScalar())
             Return True
         Catch ex As Exception
             ' No Return follows, so the function gives False after this message.

@@ -3,7 +3,7 @@ Imports BNH_SECURYTY05
 Imports BSHotelSercurity
 
 Public Class DATA_FOMember_Cls
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 
     ''' <summary>
     ''' Shared across all instances: it counts every object created in this process, and each
@@ -882,10 +882,13 @@ Public Class DATA_FOMember_Cls
         myCommand.Parameters.AddWithValue("@mvarLinkedIn", mvarLinkedIn)
         myCommand.Parameters.AddWithValue("@mvarInstagram", mvarInstagram)
         Dim ms = New System.IO.MemoryStream
-        ' mvarAvatar must hold an Image. This line runs outside the Try, so an exception here
-        ' reaches the caller and no transaction is started.
-        mvarAvatar.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
-        myCommand.Parameters.AddWithValue("@mvarAvatar", ms.GetBuffer)
+        ' A member without a picture is saved with NULL.
+        If mvarAvatar Is Nothing Then
+            myCommand.Parameters.Add("@mvarAvatar", SqlDbType.Image).Value = DBNull.Value
+        Else
+            mvarAvatar.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+            myCommand.Parameters.AddWithValue("@mvarAvatar", ms.GetBuffer)
+        End If
         myCommand.Parameters.AddWithValue("@mvarTotalPoint2", mvarTotalPoint2)
         myCommand.Parameters.AddWithValue("@mvarNguoiDung", mvarNguoiDung.ID)
         ' The first user and time pair is stamped on every save.

@@ -1,11 +1,11 @@
-Imports FentaNor.BNHEnumData
+Imports FentaNor.ZENLETECEnumData
 ''' <summary>
 ''' Holds loyalty club members keyed in a SortedList and loads, saves and deletes them as a group.
 ''' Every member gets the connection, table name, data method and title of this collection. Any
 ''' exception is shown in a message box, and the function then returns False.
 ''' </summary>
 Public Class DATA_FOMember_Coll
-	Inherits FentaNor.BNHBaseDataClass
+	Inherits FentaNor.ZENLETECBaseDataClass
     Implements IEnumerable
 #Region "vDeclares"
     ''' <summary>
@@ -196,7 +196,7 @@ Public Class DATA_FOMember_Coll
             mObj.GooglePlus = IIf(Not IsDBNull(mRow(38)), mRow(38), "")
             mObj.LinkedIn = IIf(Not IsDBNull(mRow(39)), mRow(39), "")
             mObj.Instagram = IIf(Not IsDBNull(mRow(40)), mRow(40), "")
-            mObj.Avatar = IIf(Not IsDBNull(mRow(41)), mRow(41), 0)
+            If Not IsDBNull(mRow(41)) Then mObj.Avatar = Image.FromStream(New IO.MemoryStream(CType(mRow(41), Byte())))
             mObj.TotalPoint2 = IIf(Not IsDBNull(mRow(42)), mRow(42), 0)
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(43)), mRow(43), 0)
             mObj.TGTN = IIf(Not IsDBNull(mRow(44)), mRow(44), 0)
@@ -329,9 +329,9 @@ Public Class DATA_FOMember_Coll
             myEnum = mCol.GetEnumerator
             Do While myEnum.MoveNext
                 myDel = myEnum.Value
-                If myDel.DataIOMethod = BNHDatabeseIOMethod.ADO_Data Then
+                If myDel.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     myDel.Delete(True)
-                ElseIf myDel.DataIOMethod = BNHDatabeseIOMethod.SQL_Data Then
+                ElseIf myDel.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     myDel.Delete()
                 End If
             Loop
@@ -354,9 +354,9 @@ Public Class DATA_FOMember_Coll
             myDel = mCol.GetEnumerator
             Do While myDel.MoveNext
                 myColl = myDel.Value
-                If myColl.DataIOMethod = BNHDatabeseIOMethod.ADO_Data Then
+                If myColl.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     myColl.Save(True)
-                ElseIf myColl.DataIOMethod = BNHDatabeseIOMethod.SQL_Data Then
+                ElseIf myColl.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     myColl.Save()
                 End If
             Loop

@@ -3,7 +3,7 @@ Imports BNH_SECURYTY05
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Public Class DATA_FOLogKeyCard_CLS
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 #Region "Contructor"
     Public Sub New()
 

@@ -1,7 +1,7 @@
 Imports BNH_SECURYTY05
 Imports System.Windows.Forms
 Public Class DATA_FOLogKeyCard_COLL
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
     ''' <summary>
     ''' Values are kept in ascending key order, and that order drives enumeration, positional Item
@@ -367,9 +367,9 @@ Public Class DATA_FOLogKeyCard_COLL
                 KetQua = mEnum.Value
                 ' Each item is deleted through its own backend. An item with any other
                 ' DataIOMethod is not deleted from the database, but it is still cleared below.
-                If KetQua.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Access Then
+                If KetQua.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     KetQua.Delete(True)
-                ElseIf KetQua.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQL Then
+                ElseIf KetQua.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     KetQua.Delete()
                 End If
             End While
@@ -389,9 +389,9 @@ Public Class DATA_FOLogKeyCard_COLL
                 ObjKQ = mEnum.Value
                 ' Each item saves through its own backend, and other DataIOMethod values are
                 ' skipped. A failure stops the loop, so later items stay unsaved.
-                If ObjKQ.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Access Then
+                If ObjKQ.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     ObjKQ.Save(True)
-                ElseIf ObjKQ.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQL Then
+                ElseIf ObjKQ.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     ObjKQ.Save()
                 End If
             End While

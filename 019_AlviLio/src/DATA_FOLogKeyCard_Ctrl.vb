@@ -7,7 +7,7 @@ Imports System.Windows.Forms
 ''' Fills list views from key-card log objects. Each row's Tag holds its DATA_FOLogKeyCard_CLS so
 ''' handlers can get the record back.
 ''' </summary>
-Public Class DATA_FOLogKeyCard_Ctrl : Inherits BNHBaseDataClass
+Public Class DATA_FOLogKeyCard_Ctrl : Inherits ZENLETECBaseDataClass
 #Region "Member variables and properties"
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer

@@ -202,7 +202,7 @@ Public Class PRIRELORLockInterface
 
         ' The departure time on the card is always 13:00:00; the time part of dDep is not used.
         Dim sTimeout As String = "13:00:00"
-        Dim strArrivalTime As String
+        Dim strArrivalTime As String = dServerDate.ToString("HH:mm:ss")
         Dim strArrivalDate As String
         Dim sDepartureDate, sDepartureTime As String
         GetDateForLock(dDep.Date, sDepartureDate)
@@ -235,6 +235,7 @@ Public Class PRIRELORLockInterface
                 ' The card is already encoded when this save runs. If the save fails, the full
                 ' exception text is shown and no log row is written.
                 mObjFOLockCardInsert.Save()
+                CreatKeyCard = True
             Else
                 MessageBox.Show("Issued card failed! Code: " & nRetValue, "Guest Card", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If

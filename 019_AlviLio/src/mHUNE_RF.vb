@@ -1,11 +1,11 @@
-Module mHUNE_RF
+Public Module mHUNE_RF
     Public Const LEV_ROOM_PASS As Integer = 3
     Public Const LEV_ROOM2_PASS As Integer = 13
 
     ''' <summary>
     ''' With no Ansi or Unicode keyword, Declare marshals these strings as ANSI.
     ''' </summary>
-    Declare Function ReadMessage Lib "hunerf.dll" (ByVal Com As Integer, ByVal nBlock As Integer, ByVal Encrypt As Integer, ByRef CardNumber As Integer, ByRef CardType As Integer, ByRef PassLevel As Integer, ByRef CardPass As String, ByRef SystemCode As String, ByRef Address As String, ByRef SDateTime As String) As Integer
+    Declare Function ReadMessage Lib "hunerf.dll" (ByVal Com As Integer, ByVal nBlock As Integer, ByVal Encrypt As Integer, ByRef CardNumber As Integer, ByRef CardType As Integer, ByRef PassLevel As Integer, ByVal CardPass As String, ByVal SystemCode As String, ByVal Address As String, ByVal SDateTime As String) As Integer
 
     ''' <summary>
     ''' Packs minute\4, hour, day, month and a year term into one integer and returns it as hex.
@@ -25,7 +25,7 @@ Module mHUNE_RF
         ComPactCipherTime = Hex(COMPACT)
     End Function
 
-    Declare Function KeyCard Lib "hunerf.dll" (ByVal Com As Integer, ByVal Cardno As Integer, ByVal nBlock As Integer, ByVal Encrypt As Integer, ByRef CardPass As String, ByRef SystemCode As String, ByRef HotelCode As String, ByRef RoomPass As String, ByRef Address As String, ByRef SDIn As String, ByRef STIn As String, ByRef SDOut As String, ByRef STOut As String, ByVal Level_Pass As Integer, ByVal PassMode As Integer, ByVal AddressMode As Integer, ByVal AddressQty As Long, ByVal TimeMode As Integer, ByVal V8 As Integer, ByVal V16 As Integer, ByVal V24 As Integer, ByVal AlwaysOpen As Integer, ByVal OpenBolt As Integer, ByVal TerminateOld As Integer, ByVal ValidTimes As Integer) As Integer
+    Declare Function KeyCard Lib "hunerf.dll" (ByVal Com As Integer, ByVal Cardno As Integer, ByVal nBlock As Integer, ByVal Encrypt As Integer, ByVal CardPass As String, ByVal SystemCode As String, ByVal HotelCode As String, ByVal RoomPass As String, ByVal Address As String, ByVal SDIn As String, ByVal STIn As String, ByVal SDOut As String, ByVal STOut As String, ByVal Level_Pass As Integer, ByVal PassMode As Integer, ByVal AddressMode As Integer, ByVal AddressQty As Long, ByVal TimeMode As Integer, ByVal V8 As Integer, ByVal V16 As Integer, ByVal V24 As Integer, ByVal AlwaysOpen As Integer, ByVal OpenBolt As Integer, ByVal TerminateOld As Integer, ByVal ValidTimes As Integer) As Integer
 
 
 End Module
