@@ -58,6 +58,7 @@ Namespace CrystalDecisions.Windows.Forms
             End If
             mPage = Math.Max(1, Math.Min(pageNumber, Report.Pages.Count))
             txtPage.Text = String.Join(vbCrLf, Report.Pages(mPage - 1))
+            txtPage.Select(0, 0)
         End Sub
 
         Public Sub ShowFirstPage()
