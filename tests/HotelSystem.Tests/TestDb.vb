@@ -1,3 +1,5 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>Connections to the databases through the SQL Server stand-in, as the program's settings name them.</summary>
 Public Module TestDb
     Public ReadOnly HotelConnectionString As String = If(Environment.GetEnvironmentVariable("HOTEL_DB"), "Server=127.0.0.1,14330;Database=hotel;User ID=sa;Password=x;Encrypt=false")
