@@ -1,0 +1,44 @@
+Imports FentaNor
+Imports SyviVex
+
+Partial Class frmMain
+    ''' <summary>016's jobs: the latest exchange rate between two currencies, and the hotel settings of BHM05.INI.</summary>
+    Private Sub AddMenu016()
+        AddMenu("Tùy chọn",
+            "Tỷ giá...", Sub() ShowTyGia016(),
+            "Cấu hình khách sạn (BHM05.INI)...", Sub() ShowHotelINI016())
+    End Sub
+
+    ''' <summary>Two currency lists; the latest rate from the first to the second is shown as they change.</summary>
+    Private Sub ShowTyGia016()
+        Dim frm As New Form With {.Text = "Tỷ giá", .MdiParent = Me, .Size = New Drawing.Size(420, 150)}
+        Dim cboFrom As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(10, 10), .Width = 180}
+        Dim cboTo As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(210, 10), .Width = 180}
+        Dim lblGiaTri As New Label With {.Location = New Drawing.Point(10, 50), .AutoSize = True}
+        frm.Controls.AddRange(New Control() {cboFrom, cboTo, lblGiaTri})
+        For Each cbo As ComboBox In {cboFrom, cboTo}
+            Dim col As New BLColIndex("DMUC_CHDonViTienTe") With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer, .Title = Me.Text}
+            col.LoadAll()
+            col.ShowToComboBox(cbo)
+            AddHandler cbo.SelectedIndexChanged, Sub()
+                                                     If cboFrom.SelectedItem Is Nothing OrElse cboTo.SelectedItem Is Nothing Then Exit Sub
+                                                     Dim rate As New BLTheoDoiTyGia With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+                                                     rate.LoadLast(cboFrom.SelectedItem.ID, cboTo.SelectedItem.ID)
+                                                     lblGiaTri.Text = "1 " & cboFrom.Text & " = " & Format(rate.GiaTri, "#,##0.####") & " " & cboTo.Text
+                                                 End Sub
+        Next
+        frm.Show()
+    End Sub
+
+    ''' <summary>The settings BLHotelINI reads from BHM05.INI in the program's folder.</summary>
+    Private Sub ShowHotelINI016()
+        Dim ini As New BLHotelINI
+        If Not ini.Load() Then
+            MessageBox.Show("BHM05.INI", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        Dim frm As New Form With {.Text = "Cấu hình khách sạn", .MdiParent = Me, .Size = New Drawing.Size(480, 520)}
+        frm.Controls.Add(New PropertyGrid With {.Dock = DockStyle.Fill, .SelectedObject = ini, .ToolbarVisible = False})
+        frm.Show()
+    End Sub
+End Class

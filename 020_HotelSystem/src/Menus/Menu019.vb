@@ -1,0 +1,89 @@
+Imports FentaNor
+Imports BFOInHouseRoom05
+Imports AlviLio
+
+Partial Class frmMain
+    ''' <summary>
+    ''' 019's jobs: a key card encoded for a room's in-house guest and read back from the encoder (whose
+    ''' port is PRIRELOR_PORT of BHM05.INI), the lock system told of check-in and check-out, the key-card
+    ''' log, and the rooms' lock addresses.
+    ''' </summary>
+    Private Sub AddMenu019()
+        AddMenu("Thẻ khóa",
+            "Làm thẻ khóa...", Sub() CreateKeyCard019(),
+            "Đọc thẻ khóa...", Sub() ReadKeyCard019(),
+            "Báo nhận phòng cho hệ thống khóa...", Sub()
+                                                      Dim stay As New BFOInHouseRoom With {.DBWork = DBWork, .ID = InHouse019().ID}
+                                                      If stay.ID <> 0 AndAlso stay.Load() Then PRIRELORLockInterface.SendInfoCheckInToLockDB(DBWork, stay, NguoiDung)
+                                                  End Sub,
+            "Trả phòng thẻ khóa...", Sub()
+                                         Dim stay As BFOInHouseMini = InHouse019()
+                                         If stay.ID <> 0 Then PRIRELORLockInterface.SendInfoCheckOutToLockDB(DBWork, stay, NguoiDung)
+                                     End Sub,
+            "Nhật ký thẻ khóa", Sub() ShowKeyCardLog019(),
+            "Địa chỉ khóa phòng...", Sub() LockAddresses019(False).InputData("Địa chỉ khóa phòng", "Số phòng", "Địa chỉ khóa"))
+    End Sub
+
+    Private Function LockAddresses019(ByVal Load As Boolean) As BLColMaTenParent
+        Dim col As New BLColMaTenParent("DMUC_FOPhongLock") With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer, .Title = Me.Text}
+        If Load Then col.LoadAll()
+        Return col
+    End Function
+
+    ''' <summary>The in-house stay of the room the user names (ID 0 when there is none).</summary>
+    Private Function InHouse019() As BFOInHouseMini
+        Dim stay As New BFOInHouseMini With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+        Dim so As String = InputBox("Số phòng", "Thẻ khóa").Trim
+        If so <> "" Then stay.LoadByRoom(so, BFOInHouseMini.TypeStatusRoom.InHouse)
+        If so <> "" AndAlso stay.ID = 0 Then MessageBox.Show("Phòng " & so & " không có khách.", "Thẻ khóa", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Return stay
+    End Function
+
+    ''' <summary>The encoder's port: PRIRELOR_PORT of BHM05.INI.</summary>
+    Private Function KeyPort019() As Integer
+        Dim ini As New SyviVex.BLHotelINI
+        ini.Load()
+        Return CInt(Val(ini.PRIRELOR_PORT))
+    End Function
+
+    Private Sub CreateKeyCard019()
+        Dim stay As BFOInHouseMini = InHouse019()
+        If stay.ID = 0 Then Exit Sub
+        Dim sSystemCode As String = InputBox("Mã hệ thống khóa", "Thẻ khóa")
+        Dim sHotelCode As String = InputBox("Mã khách sạn", "Thẻ khóa")
+        PRIRELORLockInterface.CreatKeyCard(DBWork, LockAddresses019(True), stay.Room, stay.ArrivalDate, stay.DepartureDate, stay.ID,
+                                           KeyPort019(), sSystemCode, sHotelCode, NguoiDung)
+    End Sub
+
+    ''' <summary>Reads the card on the encoder and shows its number, room (by its lock address) and dates.</summary>
+    Private Sub ReadKeyCard019()
+        Dim nCardNo, nCardType, nLevel As Integer
+        Dim sPass As String = Space(32), sSystem As String = Space(32), sAddress As String = Space(32), sDates As String = Space(64)
+        Dim nRet As Integer = mHUNE_RF.ReadMessage(KeyPort019(), 4, 1, nCardNo, nCardType, nLevel, sPass, sSystem, sAddress, sDates)
+        If nRet <> 0 Then
+            MessageBox.Show("Read card failed! Code: " & nRet, "Guest Card", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        sAddress = sAddress.Split(ChrW(0))(0)
+        Dim sRoom As String = ""
+        For Each o As BLMaTenParent In LockAddresses019(True)
+            If o.Ten.Trim = sAddress Then sRoom = o.Ma
+        Next
+        MessageBox.Show("Card No: " & nCardNo & vbCrLf & "Room No: " & sRoom & " (" & sAddress & ")" & vbCrLf & sDates.Split(ChrW(0))(0),
+                        "Guest Card", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>The key-card log in its six-column list (room, guest, arrival, departure, user, time).</summary>
+    Private Sub ShowKeyCardLog019()
+        Dim col As New DATA_FOLogKeyCard_COLL With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer, .Title = Me.Text}
+        col.LoadAll()
+        Dim frm As New Form With {.Text = "Nhật ký thẻ khóa", .MdiParent = Me}
+        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+        For Each h As String In {"Số phòng", "Khách", "Ngày đến", "Ngày đi", "Người dùng", "Thời gian"}
+            lv.Columns.Add(h, 120)
+        Next
+        frm.Controls.Add(lv)
+        DATA_FOLogKeyCard_Ctrl.ShowToListView(col, lv)
+        frm.Show()
+    End Sub
+End Class

@@ -1,0 +1,32 @@
+Imports SyviVex
+
+''' <summary>Exchange rates (016) as menu 016 drives them.</summary>
+Public Class SyviVexTests
+    ''' <summary>Rates from currency A to B, inserted out of date order; returns A.</summary>
+    Private Function NewRates(ByVal cn As SqlConnection, ByVal B As Integer) As Integer
+        Dim a As Integer = New Random().Next(100000, 900000)
+        For Each r In {({"2031-05-02", "24000"}), ({"2031-05-09 08:00", "25500"}), ({"2031-05-05", "25000"})}
+            Using cmd As New SqlCommand("INSERT INTO DATA_CHTheoDoiTyGia (NgayThang, TienTe1, TienTe2, GiaTri) VALUES (@d, @a, @b, @g)", cn)
+                cmd.Parameters.AddWithValue("@d", CDate(r(0)))
+                cmd.Parameters.AddWithValue("@a", a)
+                cmd.Parameters.AddWithValue("@b", B)
+                cmd.Parameters.AddWithValue("@g", CDbl(r(1)))
+                cmd.ExecuteNonQuery()
+            End Using
+        Next
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub ExchangeRate_LatestByDateBetweenTheTwoCurrencies()
+        Using cn = TestDb.Hotel()
+            Dim a As Integer = NewRates(cn, 1)
+            Dim rate As New BLTheoDoiTyGia With {.DBWork = cn, .DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+            Assert.True(rate.LoadLast(a, 1))
+            Assert.Equal(25500.0, rate.GiaTri)
+            ' No rate the other way round.
+            Assert.True(rate.LoadLast(1, a))
+            Assert.Equal(0.0, rate.GiaTri)
+        End Using
+    End Sub
+End Class
