@@ -27,7 +27,9 @@ Partial Class frmMain
         AddMenu004()
         AddMenu012()
         AddMenu015()
-        AddMenu008()
+        AddMenu016()
+        AddMenu018()
+        AddMenu019()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>
