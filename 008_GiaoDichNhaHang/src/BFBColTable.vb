@@ -1,12 +1,12 @@
 #Region "Option & Imports"
 Option Explicit On
 
-Imports FentaNor.BNHEnumData
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECEnumData
+Imports FentaNor.ZENLETECBaseDataClass
 #End Region
 
 Public Class BFBColTable
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements IEnumerable
 #Region "CollectionClass Variables"
     ''' <summary>
@@ -537,11 +537,11 @@ Public Class BFBColTable
 
             For Each skey As Object In Lstkey
                 mObj = CType(mCol.Item(skey), BFBTable)
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.IOMethodStoreProcedure _
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery _
                 Then
                     mObj.Delete(True)
                 ElseIf mObj.DataIOMethod = _
-                    BNHDatabeseIOMethod.IOMethodObject Then
+                    ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             Next
@@ -562,10 +562,10 @@ Public Class BFBColTable
             For Each skey As Object In LSTKey
                 mObj = CType(mCol.Item(skey), BFBTable)
                 If mObj.DataIOMethod = _
-                    BNHDatabeseIOMethod.IOMethodStoreProcedure Then
+                    ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
                 ElseIf mObj.DataIOMethod = _
-                    BNHDatabeseIOMethod.IOMethodObject Then
+                    ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             Next

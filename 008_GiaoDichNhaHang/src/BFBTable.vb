@@ -11,7 +11,7 @@ Imports BSHotelSercurity
 ''' at construction.
 ''' </summary>
 Public Class BFBTable
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 #Region "enumeration"
     ''' <summary>
     ''' These numbers are what the Status column stores and what UpdateStatus sends, so renumbering

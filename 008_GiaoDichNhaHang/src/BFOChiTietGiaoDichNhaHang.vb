@@ -3,7 +3,7 @@ Imports DorriVan
 Imports BLFOPhong
 Imports Folio05
 Public Class BFOChiTietGiaoDichNhaHang
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 #Region "API"
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Public Class BFOColChiTietGiaoDichNhaHang
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements IEnumerable
 
     ''' <summary>
@@ -342,9 +342,9 @@ Public Class BFOColChiTietGiaoDichNhaHang
         Try
             Dim mv As BFOChiTietGiaoDichNhaHang
             For Each mv In mCol.Values
-                If mv.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQL Then
+                If mv.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mv.Delete(True)
-                ElseIf mv.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Access Then
+                ElseIf mv.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mv.Delete()
                 End If
             Next
@@ -358,9 +358,9 @@ Public Class BFOColChiTietGiaoDichNhaHang
         Try
             Dim mv As BFOChiTietGiaoDichNhaHang
             For Each mv In mCol.Values
-                If mv.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQL Then
+                If mv.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mv.Save(True)
-                ElseIf mv.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Access Then
+                ElseIf mv.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mv.Save()
                 End If
             Next

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports FentaNor
 
 Public Class BFOColGiaoDichNH_Monitoring
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements IEnumerable
 
     ''' <summary>

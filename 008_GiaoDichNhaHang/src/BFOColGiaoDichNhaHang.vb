@@ -1,4 +1,4 @@
-Imports FentaNor.BNHEnumData
+Imports FentaNor.ZENLETECEnumData
 ''' <summary>
 ''' Collection of restaurant bills held in a SortedList, so enumeration and positional access follow
 ''' key order, not load order. Load methods append to what is already held and never clear it first.
@@ -6,7 +6,7 @@ Imports FentaNor.BNHEnumData
 ''' rethrowing, so a caller sees only a False, Nothing or partial result.
 ''' </summary>
 Public Class BFOColGiaoDichNhaHang
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
     Private mCol As System.Collections.SortedList
     Private mvarIsSaveInput As Boolean
@@ -1006,10 +1006,10 @@ Public Class BFOColGiaoDichNhaHang
             Dim myEnum As System.Collections.IDictionaryEnumerator = mCol.GetEnumerator
             While myEnum.MoveNext
                 mObj = CType(myEnum.Current, BFOGiaoDichNhaHang)
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.Reference Then
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     'Using Delete(true) for reference retrieve only
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.Indirect Then
+                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             End While
@@ -1031,10 +1031,10 @@ Public Class BFOColGiaoDichNhaHang
             Dim myEnum As System.Collections.IDictionaryEnumerator = mCol.GetEnumerator
             While myEnum.MoveNext
                 mObj = CType(myEnum.Current, BFOGiaoDichNhaHang)
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.Reference Then
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     'Using Save(true) for reference retrieve only
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.Indirect Then
+                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             End While

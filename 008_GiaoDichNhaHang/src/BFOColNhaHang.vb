@@ -4,14 +4,14 @@ Option Explicit On
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports FentaNor
-Imports FentaNor.BNHEnumData
+Imports FentaNor.ZENLETECEnumData
 ''' <summary>
 ''' This is a collection of BFONhaHang restaurant outlets held in a SortedList. Every load and save
 ''' routine reports errors in a message box instead of raising them, and a failing function returns
 ''' False.
 ''' </summary>
 Public Class BFOColNhaHang
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements IEnumerable
 
     ''' <summary>
@@ -507,9 +507,9 @@ Public Class BFOColNhaHang
         Try
             Dim mObj As BFONhaHang
             For Each mObj In mCol.Values
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.BNHUDF Then
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.BNHNoUsing Then
+                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             Next
@@ -528,9 +528,9 @@ Public Class BFOColNhaHang
         Try
             Dim mObj As BFONhaHang
             For Each mObj In mCol.Values
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.BNHUDF Then
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.BNHNoUsing Then
+                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             Next

@@ -5,7 +5,7 @@ Imports System.Windows.Forms
 ''' surfaces only as a False or Nothing return, never as a thrown exception.
 ''' </summary>
 Public Class BFOColTicketSales
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
 #Region "Khai bao bien"
     ''' <summary>
@@ -539,9 +539,9 @@ Public Class BFOColTicketSales
         Try
             Dim mObj As BFOTicketSales
             For Each mObj In mCol.Values
-                If mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQLSercureDatabese Then
+                If mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQLDatabase Then
+                ElseIf mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             Next
@@ -561,9 +561,9 @@ Public Class BFOColTicketSales
         Try
             Dim mObj As BFOTicketSales
             For Each mObj In mCol.Values
-                If mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQLSercureDatabese Then
+                If mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQLDatabase Then
+                ElseIf mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             Next

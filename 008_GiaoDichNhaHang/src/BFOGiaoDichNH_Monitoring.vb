@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 ''' payment method and the collected totals.
 ''' </summary>
 Public Class BFOGiaoDichNH_Monitoring
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
     'local variable(s) to hold property value(s)

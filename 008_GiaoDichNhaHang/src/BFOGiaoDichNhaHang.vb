@@ -22,7 +22,7 @@ Imports System.DateTime
 ' Mã SP    : SP_DATA_FOGiaoDichNhaHang_<Insert|Update|Delete|Load>
 '*********************************************
 Public Class BFOGiaoDichNhaHang
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' A restaurant bill with up to three payment slots. Persistence goes through stored
     ''' procedures named TableName followed by _Load, _Insert, _Update, _Delete and
@@ -2827,7 +2827,7 @@ Public Class BFOGiaoDichNhaHang
             Dim mo As New BHMFolio.BFOFolio
             mo.DBWork = DBWork
             'Chuyen du lieu
-            mo.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.DBWork
+            mo.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
             'Thiết lập giá trị cho transfer
             If nIDInHouse > 0 And mvarPaymentMethod.ID = 4 Then
                 mo.InHouse = nIDInHouse
@@ -2910,7 +2910,7 @@ Public Class BFOGiaoDichNhaHang
 
             mo.DBWork = DBWork
             'Chuyen du lieu
-            mo.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.DBWork
+            mo.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
             'Thiết lập giá trị cho transfer
             If nIDInHouse > 0 And mvarPaymentMethod.ID = 4 Then
                 mo.InHouse = nIDInHouse
@@ -2969,7 +2969,7 @@ Public Class BFOGiaoDichNhaHang
             If DBWork Is Nothing Then Return Nothing
             Dim mo As New BHMFolio.BFOFolio
             mo.DBWork = DBWork
-            mo.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.DBWork
+            mo.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
             mo.FlagType = BHMDefine05.BHMDefineTypeObject.TypeFlagTypePost.FolioGuest ' 0
             mo.FlagParent = BHMDefine05.BHMDefineTypeObject.TypeFlagParent.Reservation_Cashier ' 9
             mo.ParentRoot = mvarID
@@ -3386,7 +3386,7 @@ Public Class BFOGiaoDichNhaHang
         'Cuoi cung tim tong so thuc thu
         Dim objOption As New SyviVex.BLTheoDoiTyGia
         objOption.DBWork = DBWork
-        objOption.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.DBWork
+        objOption.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
         ' TyGia is reloaded on every call from the latest rate between DonViTienFO and VND.
         ' This overwrites any rate already set on the object.
         objOption.LoadLast(mvarDonViTienFO, mLib.mOptTienVND)

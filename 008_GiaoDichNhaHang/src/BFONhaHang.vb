@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Data.SqlClient
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECBaseDataClass
 
 ''' <summary>
 ''' One restaurant outlet record. The fields are loaded and saved through stored procedures named
@@ -10,7 +10,7 @@ Imports FentaNor.BNHBaseDataClass
 ''' to itself. Each data method has a SQL Server form and an OleDb form for Access; the Access form
 ''' takes a Boolean flag whose value is never read.
 ''' </summary>
-Public Class BFONhaHang : Inherits FentaNor.BNHBaseDataClass
+Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mintCount As Integer
     Private mvarReportFileName As String
     Public Property ReportFileName() As String

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Imports BSHotelSercurity.BSHSubFunctions
 Public Class BFOTicketSales
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 #Region " Read Only Property "
     ''' <summary>
     ''' Shared across all instances in the process. It is only ever increased and never lowered when

@@ -27,9 +27,7 @@ Partial Class frmMain
         AddMenu004()
         AddMenu012()
         AddMenu015()
-        AddMenu016()
-        AddMenu018()
-        AddMenu019()
+        AddMenu008()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>

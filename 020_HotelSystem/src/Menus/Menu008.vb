@@ -1,0 +1,100 @@
+Imports FentaNor
+Imports GiaoDichNhaHang
+
+Partial Class frmMain
+    ''' <summary>GiaoDichNhaHang's jobs: outlets, dining tables and their status, ticket sales.</summary>
+    Private Sub AddMenu008()
+        AddMenu("Nhà hàng",
+            "Nhập nhà hàng...", Sub() RestCol(New BFOColNhaHang).InputData("Nhà hàng", True),
+            "Sửa nhà hàng...", Sub() EditOutlet(),
+            "Nhập bàn ăn...", Sub() InputTables(),
+            "Sửa bàn ăn...", Sub() EditTable(),
+            "Trạng thái bàn ăn...", Sub() ChangeTableStatus(),
+            "Vé bán trong ngày...", Sub() ShowTickets(),
+            "Hủy vé...", Sub() VoidTicket())
+    End Sub
+
+    Private Function RestCol(Of T As ZENLETECBaseDataClass)(ByVal obj As T) As T
+        obj.DBWork = DBWork
+        obj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+        obj.Title = Me.Text
+        Return obj
+    End Function
+
+    ''' <summary>The outlet whose code the user types, or Nothing.</summary>
+    Private Function AskOutlet() As BFONhaHang
+        Dim n As BFONhaHang = RestCol(New BFONhaHang)
+        n.Ma = InputBox("Mã nhà hàng", "Nhà hàng").Trim
+        If n.Ma = "" OrElse Not n.LoadByMa() OrElse n.ID = 0 Then Return Nothing
+        Return n
+    End Function
+
+    Private Sub EditOutlet()
+        Dim n As BFONhaHang = AskOutlet()
+        If n IsNot Nothing AndAlso n.Show("Nhà hàng " & n.Ma) Then n.Save()
+    End Sub
+
+    ''' <summary>Repeat entry of the dining tables of one outlet.</summary>
+    Private Sub InputTables()
+        Dim n As BFONhaHang = AskOutlet()
+        If n Is Nothing Then Exit Sub
+        Dim col As BFBColTable = RestCol(New BFBColTable)
+        col.NguoiDung = NguoiDung
+        col.InputData(n.ID, "Bàn ăn - " & n.Ten, True, NguoiDung)
+    End Sub
+
+    ''' <summary>The dining table whose code the user types, or Nothing.</summary>
+    Private Function AskTable() As BFBTable
+        Dim b As BFBTable = RestCol(New BFBTable)
+        b.NguoiDung = NguoiDung
+        b.Ma = InputBox("Mã bàn", "Bàn ăn").Trim
+        If b.Ma = "" OrElse Not b.LoadByMa() OrElse b.ID = 0 Then Return Nothing
+        Return b
+    End Function
+
+    Private Sub EditTable()
+        Dim b As BFBTable = AskTable()
+        If b IsNot Nothing AndAlso b.Show("Bàn " & b.Ma, NguoiDung) Then b.Save()
+    End Sub
+
+    ''' <summary>Shows a table's status and sets the one the user types (VC, VD or OCC).</summary>
+    Private Sub ChangeTableStatus()
+        Dim b As BFBTable = AskTable()
+        If b Is Nothing Then Exit Sub
+        Dim sNow As String = BFBTable.GetStatus(b.Ma, DBWork).ToString
+        Dim sNew As String = InputBox("Trạng thái của bàn " & b.Ma & ": " & sNow & vbCrLf & "Trạng thái mới (VC, VD, OCC)", "Bàn ăn", sNow).Trim.ToUpper
+        Dim nNew As BFBTable.TypeStatus
+        If sNew <> "" AndAlso [Enum].TryParse(sNew, nNew) Then BFBTable.UpdateStatus(DBWork, nNew, b.ID)
+    End Sub
+
+    ''' <summary>An MDI child with the tickets sold on the day the user types.</summary>
+    Private Sub ShowTickets()
+        Dim d As Date
+        If Not Date.TryParse(InputBox("Ngày", "Vé bán", Today.ToShortDateString), d) Then Exit Sub
+        Dim col As BFOColTicketSales = RestCol(New BFOColTicketSales)
+        col.NguoiDung = NguoiDung
+        col.TableNameNguoiDung = "BS_DMUC_NguoiDung"
+        col.LoadByNgayThang(d, d)
+        Dim frm As New Form With {.Text = "Vé bán " & d.ToShortDateString, .MdiParent = Me}
+        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+        For Each s As String In New String() {"Mã", "Seri", "Diễn giải", "Thực thu", "Hủy"}
+            lv.Columns.Add(s, 120)
+        Next
+        For Each t As BFOTicketSales In col
+            lv.Items.Add(New ListViewItem(New String() {t.ID, t.FullSeri, t.DienGiai, t.GiaTriThucThu.ToString("#,##0.00"),
+                                                       IIf(t.Status = BFOTicketSales.TypeStatus.Deactive, "x", "")}))
+        Next
+        frm.Controls.Add(lv)
+        frm.Show()
+    End Sub
+
+    ''' <summary>Voids the ticket whose ID the user types.</summary>
+    Private Sub VoidTicket()
+        Dim t As BFOTicketSales = RestCol(New BFOTicketSales)
+        t.ID = CInt(Val(InputBox("Mã vé", "Hủy vé")))
+        If t.ID = 0 OrElse Not t.Load() OrElse t.ID = 0 Then Exit Sub
+        If MessageBox.Show("Hủy vé " & t.FullSeri & "?", "Hủy vé", MessageBoxButtons.YesNo) = DialogResult.Yes Then
+            t.UpdateStatus(BFOTicketSales.TypeStatus.Deactive, NguoiDung.ID)
+        End If
+    End Sub
+End Class
