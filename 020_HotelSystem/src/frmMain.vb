@@ -28,6 +28,9 @@ Partial Class frmMain
         AddMenu012()
         AddMenu015()
         AddMenu008()
+        AddMenu016()
+        AddMenu018()
+        AddMenu019()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>
