@@ -1,0 +1,7 @@
+' Stand-in for Xceed.UI (outside code that cannot be had here): the look the grid is told to take.
+Namespace Xceed.UI
+    Public Enum UIStyle
+        System = 0
+        WindowsClassic = 1
+    End Enum
+End Namespace
