@@ -690,6 +690,7 @@ Public Class BFBColTable
                 .IDNhaHang = nIDNhaHang
                 If mObjLogin IsNot Nothing Then .UserLogin = mObjLogin
                 .mObject = New BFBTable(TableName)
+                .mObject.NhaHang = nIDNhaHang
                 .mObject.DBWork = DBWork
                 .mObject.DataIOMethod = DataIOMethod
 

@@ -170,7 +170,7 @@ Public Class BFOColGiaoDichNhaHang
                 mObj.ReportFileNameFull = Me.ReportFileNameFull
             End If
             ' Columns are read by position, so the stored procedure's column order must match
-            ' these indexes. Indexes 18, 64 and 66 to 72 are not read. A NULL becomes 0, an empty
+            ' these indexes. Indexes 64 and 66 to 72 are not read. A NULL becomes 0, an empty
             ' string or Guid.Empty, and TGTN2 becomes 1/1/1900.
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
             mObj.Parent = IIf(Not IsDBNull(mRow(1)), mRow(1), 0)
@@ -190,6 +190,7 @@ Public Class BFOColGiaoDichNhaHang
             mObj.ServicesCharge = IIf(Not IsDBNull(mRow(15)), mRow(15), 0)
             mObj.VATCharge = IIf(Not IsDBNull(mRow(16)), mRow(16), 0)
             mObj.Tips = IIf(Not IsDBNull(mRow(17)), mRow(17), 0)
+            mObj.PaymentMethod.ID = IIf(Not IsDBNull(mRow(18)), mRow(18), 0)
             mObj.So = IIf(Not IsDBNull(mRow(19)), mRow(19), "")
             mObj.DonViTienTe.ID = IIf(Not IsDBNull(mRow(20)), mRow(20), 0)
             mObj.CCMadeBy.ID = IIf(Not IsDBNull(mRow(21)), mRow(21), 0)
@@ -251,8 +252,8 @@ Public Class BFOColGiaoDichNhaHang
             If mObj.Company.ID > 0 Then
                 mObj.Company.Load()
             End If
-            mObj.NhaHang.DBWork = Me.DBWork
-            mObj.NhaHang.DataIOMethod = Me.DataIOMethod
+            mObj.SoBan.DBWork = Me.DBWork
+            mObj.SoBan.DataIOMethod = Me.DataIOMethod
             If mObj.SoBan.ID > 0 Then
 
                 mObj.SoBan.Load()
@@ -286,6 +287,9 @@ Public Class BFOColGiaoDichNhaHang
             If mObj.LyDoGiam.ID > 0 Then
                 mObj.LyDoGiam.Load()
             End If
+            mObj.PaymentMethod.DBWork = Me.DBWork
+            mObj.PaymentMethod.DataIOMethod = Me.DataIOMethod
+            If mObj.PaymentMethod.ID > 0 Then mObj.PaymentMethod.Load()
             mObj.CCMadeBy.DBWork = Me.DBWork
             mObj.CCMadeBy.DataIOMethod = Me.DataIOMethod
             If mObj.CCMadeBy.ID > 0 Then

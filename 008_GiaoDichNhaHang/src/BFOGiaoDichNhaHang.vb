@@ -1416,7 +1416,7 @@ Public Class BFOGiaoDichNhaHang
                 mvarStatusRecord = IIf(myReader.IsDBNull(32), 0, myReader.GetValue(32))
                 mvarNightAuditorRun = IIf(myReader.IsDBNull(33), 0, myReader.GetValue(33))
                 'SoBan
-                mvarSoBan.ID = IIf(myReader.IsDBNull(35), 0, myReader.GetValue(35))
+                mvarSoBan.ID = IIf(myReader.IsDBNull(34), 0, myReader.GetValue(34))
                 mvarSpecialsTaxRate = IIf(myReader.IsDBNull(35), 0, myReader.GetValue(35))
                 mvarSpecialsTaxValue = IIf(myReader.IsDBNull(36), 0, myReader.GetValue(36))
                 mvarOtherRate = IIf(myReader.IsDBNull(37), 0, myReader.GetValue(37))

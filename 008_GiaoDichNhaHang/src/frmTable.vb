@@ -143,6 +143,7 @@ Partial Friend Class frmTable
                 ' Starts a fresh table carrying the collection's DBWork, ACCWork, DataIOMethod,
                 ' Title and TableName, so the next entry is set up like the one just added.
                 mvarObjCurrent = New BFBTable(mvarCol.TableName)
+                mvarObjCurrent.NhaHang = mvarIDNhaHang
                 mvarObjCurrent.DBWork = mvarCol.DBWork
                 mvarObjCurrent.ACCWork = mvarCol.ACCWork
                 mvarObjCurrent.DataIOMethod = mvarCol.DataIOMethod
