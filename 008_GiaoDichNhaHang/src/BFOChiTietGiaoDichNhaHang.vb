@@ -461,6 +461,7 @@ Public Class BFOChiTietGiaoDichNhaHang
 
             mvarHangHoa.DBWork = DBWork
             mvarHangHoa.DataIOMethod = DataIOMethod
+            mvarHangHoa.GUID = mvarHangHoaGUID
             ' The item is found by GUID when one was stored and by numeric ID otherwise. Rows
             ' saved without a GUID still resolve this way.
             If mvarHangHoaGUID <> System.Guid.Empty Then

@@ -1009,7 +1009,7 @@ Public Class BFOColGiaoDichNhaHang
             'Neu ma day ve se la cau lenh xoa dữ liệu
             Dim myEnum As System.Collections.IDictionaryEnumerator = mCol.GetEnumerator
             While myEnum.MoveNext
-                mObj = CType(myEnum.Current, BFOGiaoDichNhaHang)
+                mObj = CType(myEnum.Value, BFOGiaoDichNhaHang)
                 If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     'Using Delete(true) for reference retrieve only
                     mObj.Delete(True)
@@ -1034,7 +1034,7 @@ Public Class BFOColGiaoDichNhaHang
             Dim mObj As BFOGiaoDichNhaHang
             Dim myEnum As System.Collections.IDictionaryEnumerator = mCol.GetEnumerator
             While myEnum.MoveNext
-                mObj = CType(myEnum.Current, BFOGiaoDichNhaHang)
+                mObj = CType(myEnum.Value, BFOGiaoDichNhaHang)
                 If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     'Using Save(true) for reference retrieve only
                     mObj.Save(True)
