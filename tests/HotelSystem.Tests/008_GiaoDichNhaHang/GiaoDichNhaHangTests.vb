@@ -151,6 +151,28 @@ Public Class GiaoDichNhaHangTests
             Assert.Equal(n.Ten, again.NhaHang.Ten)
             Assert.Equal({"Item F", "Item B"}, again.ColChiTiet.Cast(Of BFOChiTietGiaoDichNhaHang).Select(Function(x) x.HangHoa.Ten).ToArray())
             Assert.Equal(150.0, again.ColChiTiet.TongThanhTienChuaChietKhau())
+            Dim one = Obj(cn, New BFOChiTietGiaoDichNhaHang With {.ID = again.ColChiTiet.Cast(Of BFOChiTietGiaoDichNhaHang).First.ID})
+            Assert.True(one.Load())
+            Assert.Equal("Item F", one.HangHoa.Ten)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BillList_SavesAndDeletesEveryBillItHolds()
+        Using cn = TestDb.Hotel()
+            Dim n = Outlet(cn)
+            For Each total In {10.0, 20.0}
+                Assert.True(Bill(cn, n, total, Line(Item(cn, "F"), 1, total)).Save())
+            Next
+            Dim col = DayBills(cn, n)
+            For Each b As BFOGiaoDichNhaHang In col
+                b.GhiChu = "checked " & Tag
+            Next
+            Assert.True(col.Save())
+            Dim saved = DayBills(cn, n)
+            Assert.Equal({"checked " & Tag, "checked " & Tag}, saved.Cast(Of BFOGiaoDichNhaHang).Select(Function(x) x.GhiChu).ToArray())
+            Assert.True(saved.Delete())
+            Assert.Equal(0, DayBills(cn, n).Count)
         End Using
     End Sub
 
