@@ -10,7 +10,7 @@ Imports System.Windows.Forms
 ''' rethrown, so a failing method returns False or Nothing and the caller carries on.
 ''' </summary>
 Public Class BFOColTaiKhoanThongKe
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
     ''' <summary>
     ''' Items are held by key, and enumerating this collection yields them in ascending key order.
@@ -451,9 +451,9 @@ Public Class BFOColTaiKhoanThongKe
             Dim mObj As NHTransferAccount.BFOTaiKhoanThongKe
             While enumDetetes.MoveNext
                 mObj = enumDetetes.Value
-                If mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Delete Then
+                If mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.All Then
+                ElseIf mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             End While
@@ -478,9 +478,9 @@ Public Class BFOColTaiKhoanThongKe
             Dim mObj As NHTransferAccount.BFOTaiKhoanThongKe
             While enumDetetes.MoveNext
                 mObj = enumDetetes.Value
-                If mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Delete Then
+                If mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.All Then
+                ElseIf mObj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             End While

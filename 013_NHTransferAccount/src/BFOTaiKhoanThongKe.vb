@@ -9,7 +9,7 @@ Imports BNH_SECURYTY05
 ''' IsAccess overloads use ACCWork.
 ''' </summary>
 Public Class BFOTaiKhoanThongKe
-     Inherits BNHBaseDataClass
+     Inherits ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared by every instance and raised by each constructor. It is the running total of objects
     ''' created in this process.

@@ -3,7 +3,7 @@ Imports BNH_SECURYTY05
 Imports BSHotelSercurity
 Imports System.Data.SqlClient
 Public Class BLDinhMucSanPhamMELREMEX
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     ''' <summary>
     ''' Stored as an integer, so a NULL status column loads as 0, Active.
     ''' </summary>

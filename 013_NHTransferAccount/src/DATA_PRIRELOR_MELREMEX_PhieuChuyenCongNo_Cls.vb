@@ -1,4 +1,4 @@
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECBaseDataClass
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Imports BSHotelSercurity.BSHSubFunctions
@@ -9,7 +9,7 @@ Imports BNH_SECURYTY05
 ''' taking IsAccess.
 ''' </summary>
 Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared across instances. Each constructor increments it and keeps the result in mvarCountMe.
     ''' </summary>

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports FentaNor
 Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Ctrl  		
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 
     Private Shared mvarCount As Int32
     Private mvarCountMe As Int32

@@ -2,7 +2,7 @@ Option Strict Off
 Option Explicit On
 
 Imports System.Windows.Forms
-Imports FentaNor.BNHDataLibrary
+Imports FentaNor.ZENLETECDataLibrary
 Imports BNH_SECURYTY05
 Imports System.Drawing
 

@@ -6,7 +6,7 @@ Imports FentaNor
 Imports BLFOPhong05
 
 Public Class DMUC_CHDoTieuHaoPhong_Ctrl
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     ' Tinh tong so luong thanh vien trong Class
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer

@@ -186,7 +186,7 @@ Class DMUC_CHDoTieuHaoPhong_Frm
     End Function
 
     Private Sub Check_NumberData(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtRoom.KeyPress, txtSoLuong.KeyPress
-        If Not BNHDataLibrary.IsNumber(e) Then e.Handled = True
+        If Not ZENLETECDataLibrary.IsNumber(e) Then e.Handled = True
     End Sub
 
     Friend Function ShowObject() As Boolean

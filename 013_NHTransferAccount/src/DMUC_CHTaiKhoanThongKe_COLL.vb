@@ -1,10 +1,10 @@
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
-Imports FentaNor.BNHEnumData
+Imports FentaNor.ZENLETECEnumData
 Imports HotelSystemOptions
 
 Public Class DMUC_CHTaiKhoanThongKe_COLL
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements IEnumerable
     ''' <summary>
     ''' SortedList keeps items ordered by key and rejects duplicate keys. All keys in one list
@@ -518,9 +518,9 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
                 mObj = CType(enumObjs.Value, DMUC_CHTaiKhoanThongKe_Cls)
                 ' Items whose DataIOMethod is neither SQLServer nor Both are skipped. A
                 ' failure stops the loop, and items already saved stay saved.
-                If mObj.DataIOMethod = BNHDatabeseIOMethod.SQLServer Then
+                If mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHDatabeseIOMethod.Both Then
+                ElseIf mObj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             End While

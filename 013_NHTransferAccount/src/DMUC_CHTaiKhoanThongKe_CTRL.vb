@@ -1,7 +1,7 @@
 Imports FentaNor
 Imports System.Data.SqlClient
 Public Class DMUC_CHTaiKhoanThongKe_CTRL
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
     Public Enum COLL_FORM_SHOW_Type

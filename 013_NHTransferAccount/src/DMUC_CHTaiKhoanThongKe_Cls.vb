@@ -9,7 +9,7 @@ Imports System.Windows.Forms
 ''' message box and reported through the return value, not thrown.
 ''' </summary>
 Public Class DMUC_CHTaiKhoanThongKe_Cls
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 
     ''' <summary>
     ''' Shared by all instances in the process. Each constructor raises it by one.

@@ -144,11 +144,11 @@ Friend Class DMUC_CHTaiKhoanThongKe_FRM
 
 
     ''' <summary>
-    ''' Keys rejected by BNHDataLibrary.IsNumber are swallowed through e.Handled. This covers typed
+    ''' Keys rejected by ZENLETECDataLibrary.IsNumber are swallowed through e.Handled. This covers typed
     ''' keys only, so TakeObject can still meet text it cannot convert.
     ''' </summary>
     Private Sub Check_NumberData(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSoTK1.KeyPress, txtSoTK2.KeyPress, txtFlagType.KeyPress, txtStatus.KeyPress, txtSoTK3.KeyPress, txtSoTK4.KeyPress, txtSoTK5.KeyPress, txtSoTK6.KeyPress, txtSoTK7.KeyPress, txtSoTK8.KeyPress, txtSoTK9.KeyPress, txtSoTK10.KeyPress
-        If BNHDataLibrary.IsNumber(e) = False Then
+        If ZENLETECDataLibrary.IsNumber(e) = False Then
             e.Handled = True
             Exit Sub
         End If

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Drawing
 Public Class MELREMEX_VIEW_DM_BO_PHAN_Ctrl
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 #Region " Khai bao bien "
     Private Shared mvarCount As Int32
     Private mvarCountMe As Int32

@@ -2,14 +2,14 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Data.SqlClient
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECBaseDataClass
 ''' <summary>
 ''' One warehouse record. Every SQL Server method has an overload taking IsAccess that does the same
 ''' work on Access (ACCWork) instead of SQL Server (DBWork). Procedure names are TableName plus a
 ''' suffix, such as "MELREMEX_VIEW_DM_KHO_Load".
 ''' </summary>
 Public Class MELREMEX_VIEW_DM_KHO_Cls
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared by all instances. Each constructor increments it and keeps the result in mvarCountMe,
     ''' so Count is the object's creation sequence number: the third object built reports 3.

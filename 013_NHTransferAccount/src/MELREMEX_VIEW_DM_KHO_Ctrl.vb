@@ -9,7 +9,7 @@ Imports BNH_SECURYTY05
 ''' displays.
 ''' </summary>
 Public Class MELREMEX_VIEW_DM_KHO_Ctrl
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
 #Region "Properties"    

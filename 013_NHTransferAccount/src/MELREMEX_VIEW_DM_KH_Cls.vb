@@ -12,7 +12,7 @@ Imports FentaNor
 ''' TableName plus a suffix.
 ''' </summary>
 Public Class MELREMEX_VIEW_DM_KH_Cls
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     '------------- code generation start here - please do not modify this tag -------------
     Private Shared mvarCount As Integer
     ''' <summary>

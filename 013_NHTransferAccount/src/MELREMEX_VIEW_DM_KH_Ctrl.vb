@@ -2,14 +2,14 @@ Option Strict Off
 Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Data.SqlClient
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECBaseDataClass
 Imports BNH_SECURYTY05
 ''' <summary>
 ''' Shared helpers that fill list views with MELREMEX_VIEW_DM_KH_Cls records. Each row's Tag holds its
 ''' record, so a selected row can be mapped back to its object.
 ''' </summary>
 Public Class MELREMEX_VIEW_DM_KH_Ctrl
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 
     Private Shared mvarCount As Integer
 

@@ -1,7 +1,7 @@
 Imports FentaNor
 Imports System.Windows.Forms
 Public Class MELREMEX_VIEW_DM_NVL
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer

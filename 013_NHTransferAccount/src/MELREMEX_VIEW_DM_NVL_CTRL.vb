@@ -1,6 +1,6 @@
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECBaseDataClass
 Public Class MELREMEX_VIEW_DM_NVL_CTRL
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
 

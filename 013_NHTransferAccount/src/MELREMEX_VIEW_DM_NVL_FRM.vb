@@ -153,7 +153,7 @@ Friend Class MELREMEX_VIEW_DM_NVL_FRM
     End Function
     Private Sub Check_NumberData(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtcach_tinh_gia.KeyPress
         ' This filters typed keys only, since KeyPress does not fire for pasted text.
-        If BNHDataLibrary.IsNumber(e) = False Then
+        If ZENLETECDataLibrary.IsNumber(e) = False Then
             e.Handled = True
         End If
     End Sub

@@ -9,7 +9,7 @@ Imports System.Windows.Forms
 ''' SQL Server overloads use DBWork and the Access ones use ACCWork.
 ''' </summary>
 Public Class MELREMEX_VIEW_DM_VV_Cls
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 
     ''' <summary>
     ''' Counts instances across the class. Each new instance keeps its sequence number in

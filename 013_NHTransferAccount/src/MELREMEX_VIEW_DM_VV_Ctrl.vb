@@ -1,7 +1,7 @@
 Imports FentaNor
 
 Public Class MELREMEX_VIEW_DM_VV_Ctrl
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer

@@ -8,7 +8,7 @@ Imports BSHotelSercurity
 
 
 Public Class PRIRELOR_MELREMEX_DataTransfer
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Public Const TABLE_LOG_NIGHT As String = "DATA_FOLogNight"
     Private mvarConnectionString As String = ""
     Public Property ConnectionString() As String
@@ -71,7 +71,7 @@ Public Class PRIRELOR_MELREMEX_DataTransfer
             Dim fDM As New frmTreeDinhMucSanPhamMELREMEX_Dialog
             ' Init
             mColAllNhom = New BLColMaTenParent("DMUC_CHNhomHang")
-            mColAllNhom.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.SQLSever
+            mColAllNhom.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
             mColAllNhom.DBWork = SQLOpen
             mColAllNhom.Title = "Nhóm hàng"
             mColAllNhom.LoadAll()
@@ -139,7 +139,7 @@ Public Class PRIRELOR_MELREMEX_DataTransfer
             mObjTKTK.DBWork = SQLOpen
             mColAllTKTK.DBWork = SQLOpen
             mColAllTKTK.LoadAll()
-            DMUC_CHTaiKhoanThongKe_CTRL.ShowCollection(mColAllTKTK, mObjTKTK, DMUC_CHTaiKhoanThongKe_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_LIST, "Account Settings")
+            DMUC_CHTaiKhoanThongKe_CTRL.ShowCollection(mColAllTKTK, mObjTKTK, DMUC_CHTaiKhoanThongKe_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Account Settings")
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Định nghĩa chuyển đổi tài khoản", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

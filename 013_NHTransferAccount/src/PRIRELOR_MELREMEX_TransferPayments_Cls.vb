@@ -1,10 +1,10 @@
-Imports FentaNor.BNHBaseDataClass
-Imports FentaNor.BNHEnumData
+Imports FentaNor.ZENLETECBaseDataClass
+Imports FentaNor.ZENLETECEnumData
 Imports System.Data.SqlClient
 Imports System.data.OleDb
 Imports System.Windows.Forms
 Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared by every instance; each constructor adds one, so Count gives an instance its creation
     ''' sequence number starting at 1.
@@ -40,7 +40,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
             If mvarTyGia = 0 Then
                 Dim BL = New SyviVex.BLTheoDoiTyGia
                 BL.DBWork = DBWork
-                BL.DataIOMethod = BNHDatabeseIOMethod.DataThroughDB
+                BL.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer
                 ' Fetches the latest rate from the default currency into the currency numbered
                 ' mOptTienVND.
                 BL.LoadLast(mvarTienTeNgamDinh, mOptTienVND)

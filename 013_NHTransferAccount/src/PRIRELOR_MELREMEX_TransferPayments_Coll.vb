@@ -5,7 +5,7 @@ Imports FentaNor
 ''' items in key order, not in the order they were added.
 ''' </summary>
 Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
     ''' <summary>
     ''' SortedList compares keys with each other, so all keys must be of one comparable type; mixing
@@ -193,9 +193,9 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
         Try
             Dim mObj As PRIRELOR_MELREMEX_TransferPayments_Cls
             For Each mObj In mCol.Values
-                If mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.MasterDetail Then
+                If mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.BNHCoreClass Then
+                ElseIf mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Delete()
                 End If
             Next
@@ -212,9 +212,9 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
         Try
             Dim mObj As PRIRELOR_MELREMEX_TransferPayments_Cls
             For Each mObj In mCol.Values
-                If mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.MasterDetail Then
+                If mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.BNHCoreClass Then
+                ElseIf mObj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObj.Save()
                 End If
             Next

@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 ''' Shared helpers that write transfer-payment items into ListView rows.
 ''' </summary>
 Public Class PRIRELOR_MELREMEX_TransferPayments_Ctrl
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
     Public ReadOnly Property Count() As Integer

@@ -8,7 +8,7 @@ Imports FentaNor
 Imports System.Windows.Forms
 
 Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     ''' <summary>
     ''' This is shared by all instances and only ever grows. Each new object takes the next
     ''' number.
@@ -50,7 +50,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
                 myCls.DBWork = Me.DBWork
 
                 ' Thiet lap load tat
-                myCls.DataIOMethod = BNHEnumData.BNHDatabeseIOMethod.Generic
+                myCls.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
 
                 ' Load 
                 myCls.LoadLast(mvarTienTeNgamDinh, mOptTienVND)

@@ -3,7 +3,7 @@
 ''' and total columns.
 ''' </summary>
 Public Class PRIRELOR_MELREMEX_TransferRevenue_Ctrl
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     '----------------------------------------------------------------
     ' Purpose: Managment of OBJECT
     '----------------------------------------------------------------

@@ -7,7 +7,7 @@ Imports FentaNor.Module1
 ''' "_Insert", "_Update" or "_Delete", so the default table gives "DATA_FOGetInventoryTranser_Load".
 ''' </summary>
 Public Class TRANGetInventoryTranser
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 
     ' ************* Local variables *******************
     Private Shared mvarCount As Integer

@@ -5,7 +5,7 @@ Imports FentaNor.Module1
 ''' Shared helpers that show transfer lines in a ListView or open the edit form.
 ''' </summary>
 Public Class TRANGetInventoryTranser_Ctrl
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
 

@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
 Partial Public Class TRANGetMoneyTransferACC
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
 
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer

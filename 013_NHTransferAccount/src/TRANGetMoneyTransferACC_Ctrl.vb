@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.Windows.Forms
 Public Class TRANGetMoneyTransferACC_Ctrl
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
 

@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 ''' procedures named after TableName.
 ''' </summary>
 Public Class View_DOANH_THU_Cls
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     '----------------------------------------------------------------
     ' Purpose: Managment of OBJECT
     '----------------------------------------------------------------

@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 
 
 Public Class View_DOANH_THU_COLL
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
     Implements IEnumerable
     Private mCol As SortedList = New SortedList()
     Private mvarIsSaveInput As Boolean

@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports FentaNor
 
 Public Class View_DOANH_THU_CTRL
-    Inherits BNHBaseDataClass
+    Inherits ZENLETECBaseDataClass
 #Region "Define Properties"
     Shared mvarCount As Integer
     Private mvarCountMe As Integer

@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 
 Public Class View_TIEN_THU_DUOC_COLL
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
 
     ''' <summary>

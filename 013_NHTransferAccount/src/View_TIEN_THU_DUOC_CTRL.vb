@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Public Class View_TIEN_THU_DUOC_CTRL
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Private Shared mvarCount As Integer
     Private mvarCountMe As Integer
     Public Sub New()
@@ -134,7 +134,7 @@ Public Class View_TIEN_THU_DUOC_CTRL
     End Function
 
     Public Shared Function Show(ByRef mObj As View_TIEN_THU_DUOC_Cls, Optional ByRef frmCaption As String = "") As Boolean
-        Dim ofrm As View_TIEN_THU_DUOC_FRM
+        Dim ofrm As View_TIEN_THU_DUOC_FRM_COLL
     End Function
 
     Public Function ShowToXceedGrid(ByRef mCol As View_TIEN_THU_DUOC_COLL, ByRef Grid As Xceed.Grid.GridControl, Optional ByRef AddNew As Boolean = False) As Boolean
@@ -236,6 +236,6 @@ Public Class View_TIEN_THU_DUOC_CTRL
         End Try
     End Function
     Public Shared Function InputData(ByRef SQLOpen As SqlConnection, ByRef mCol As View_TIEN_THU_DUOC_COLL, Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True) As Boolean
-        Dim ofrm As View_TIEN_THU_DUOC_FRM
+        Dim ofrm As View_TIEN_THU_DUOC_FRM_COLL
     End Function
 End Class

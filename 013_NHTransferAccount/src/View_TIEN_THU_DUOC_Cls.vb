@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Public Class View_TIEN_THU_DUOC_Cls
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared by every instance and never decremented, so it counts all objects created in this
     ''' process, not live ones.

@@ -251,11 +251,11 @@ CheckFalse:
                     ' Both sides are upper-cased. With chkLike checked, "AB" also matches "XABY";
                     ' otherwise it matches only codes starting with AB.
                     If obj.ma_vt.Trim.ToUpper Like "*" & txtMa.Text.Trim.ToUpper & "*" Then
-                        obj.ShowToListView(lvChiTiet)
+                        MELREMEX_VIEW_DM_NVL_CTRL.ShowToListView(obj, lvChiTiet)
                     End If
                 Else
                     If obj.ma_vt.Trim.ToUpper Like txtMa.Text.Trim.ToUpper & "*" Then
-                        obj.ShowToListView(lvChiTiet)
+                        MELREMEX_VIEW_DM_NVL_CTRL.ShowToListView(obj, lvChiTiet)
                     End If
                 End If
             Next obj
@@ -333,11 +333,11 @@ CheckFalse:
             For Each obj In mvarColVatTuMELREMEX
                 If chkLike.Checked Then
                     If obj.ten_vt.Trim.ToUpper Like "*" & sender.Text.trim.ToUpper & "*" Then
-                        obj.ShowToListView(lvChiTiet)
+                        MELREMEX_VIEW_DM_NVL_CTRL.ShowToListView(obj, lvChiTiet)
                     End If
                 Else
                     If obj.ten_vt.Trim.ToUpper Like sender.Text.trim.ToUpper & "*" Then
-                        obj.ShowToListView(lvChiTiet)
+                        MELREMEX_VIEW_DM_NVL_CTRL.ShowToListView(obj, lvChiTiet)
                     End If
                 End If
             Next obj

@@ -183,7 +183,7 @@ Friend Class frmTRANGetInventoryTranser
     Private Sub Check_NumberData(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtIDVatTu.KeyPress, txtSoLuong.KeyPress, txtDonGia.KeyPress, txtThanhTien.KeyPress
         ' Only keystrokes are filtered, so numeric fields still go through CDbl and CInt in
         ' TakeObject.
-        If BNHDataLibrary.IsNumber(e) = False Then e.Handled = True
+        If ZENLETECDataLibrary.IsNumber(e) = False Then e.Handled = True
     End Sub
 
     Friend Function ShowObject() As Boolean

@@ -235,7 +235,7 @@ Partial Public Class frmTreeDinhMucAmenities
                 ' True.
                 mBSTheoDoiHanhDong = New BSHotelSercurity.BSTheoDoiHanhDong
                 mBSTheoDoiHanhDong.DBWork = DBW
-                mBSTheoDoiHanhDong.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.DeleteAction
+                mBSTheoDoiHanhDong.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
                 mBSTheoDoiHanhDong.ActionID = BSHotelSercurity.BSHotelEnumConst.SystemUserActionID.DeleteSub
                 mBSTheoDoiHanhDong.Parent = UserLogin
                 mBSTheoDoiHanhDong.NgayThang = Now

@@ -179,7 +179,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
                 End If
                 Dim mTrack As New BSHotelSercurity.BSTheoDoiHanhDong
                 mTrack.DBWork = Me.SQLOpen
-                mTrack.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.DBUpdate
+                mTrack.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
                 mTrack.ActionID = ActionType.Delete
                 mTrack.Parent = Me.mObjUserLogin
                 mTrack.NgayThang = Now
@@ -267,7 +267,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
             Dim mCol As New BLColDinhMucSanPhamMELREMEX
             mCol.Title = "Định mức"
             mCol.DBWork = Me.SQLOpen
-            mCol.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.DBUpdate
+            mCol.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
             'Nhap vao - them moi
             Dim mTitleInput As String = mCol.Title + ": " + mObjParent.Ten
             If mCol.InputData(mObjParent, mConts.mColAllNguyenLieu, mObjUserLogin, mTitleInput, True) Then

@@ -248,7 +248,7 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
                 Dim mTheoDoiHanhDong As New BSHotelSercurity.BSTheoDoiHanhDong
                 With mTheoDoiHanhDong
                     .DBWork = SQLOpen
-                    .DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Delete
+                    .DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
                     .ActionID = 5
                     .Parent = Me.mObjUserLogin
                     .NgayThang = Now()
@@ -381,7 +381,7 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
             Dim mColinputRegister As New BLColDinhMucSanPhamMELREMEX
             mColinputRegister.Title = "Định mức"
             mColinputRegister.DBWork = SQLOpen
-            mColinputRegister.DataIOMethod = FentaNor.BNHEnumData.BNHDatabeseIOMethod.Delete
+            mColinputRegister.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
             If mColinputRegister.InputData(mObjParent, mConts.mColAllNguyenLieu, mObjUserLogin, mColinputRegister.Title & ": " & mObjParent.Ten, True) Then
                 If Not mColAdd Is Nothing Then
                     Dim mObjAdd As BLDinhMucSanPhamMELREMEX

@@ -1,0 +1,10 @@
+''' <summary>The MELREMEX warehouses.</summary>
+Public Class MELREMEX_VIEW_DM_KHO_COLL
+    Inherits BLColBase(Of MELREMEX_VIEW_DM_KHO_Cls)
+    Public Sub New()
+        TableName = "MELREMEX_VIEW_DM_KHO"
+    End Sub
+    Public Sub New(ByVal Table As String)
+        TableName = Table
+    End Sub
+End Class
