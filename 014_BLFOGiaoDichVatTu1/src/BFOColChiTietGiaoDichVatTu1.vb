@@ -1,5 +1,5 @@
 Imports BNHBaseData60 = FentaNor
-Imports BNHEnumData60 = FentaNor.BNHEnumData
+Imports BNHEnumData60 = FentaNor.ZENLETECEnumData
 Imports BNHFunction60 = FentaNor.BNHFunction
 Imports BFOChiTietGiaoDichVatTu160 = BLFOGiaoDichVatTu1
 
@@ -8,7 +8,7 @@ Imports System.Data.SqlClient
 Imports BNHHangHoa60 = DorriVan
 Imports BNHColHangHoa60 = DorriVan.BLColVatTu1
 Public Class BFOColChiTietGiaoDichVatTu1
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
 
     Dim mCol As SortedList = New SortedList
@@ -371,9 +371,9 @@ Public Class BFOColChiTietGiaoDichVatTu1
             dem = mCol.GetEnumerator
             Do While dem.MoveNext
                 mObj = dem.Value
-                If mObj.DataIOMethod = BNHEnumData60.BNHDatabeseIOMethod.SQL_StoreProcedure Then
+                If mObj.DataIOMethod = BNHEnumData60.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Call mObj.Delete(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData60.BNHDatabeseIOMethod.DAO_Recordset Then
+                ElseIf mObj.DataIOMethod = BNHEnumData60.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Call mObj.Delete()
                 End If
             Loop
@@ -400,9 +400,9 @@ Public Class BFOColChiTietGiaoDichVatTu1
             dem = mCol.GetEnumerator
             Do While dem.MoveNext
                 mObj = dem.Value
-                If mObj.DataIOMethod = BNHEnumData60.BNHDatabeseIOMethod.SQL_StoreProcedure Then
+                If mObj.DataIOMethod = BNHEnumData60.ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Call mObj.Save(True)
-                ElseIf mObj.DataIOMethod = BNHEnumData60.BNHDatabeseIOMethod.DAO_Recordset Then
+                ElseIf mObj.DataIOMethod = BNHEnumData60.ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     Call mObj.Save()
                 End If
             Loop
@@ -460,10 +460,10 @@ Public Class BFOColChiTietGiaoDichVatTu1
     End Function
 
     ''' <summary>
-    ''' The item is looked up by its ID, so this only matches entries that were added keyed by ID.
+    ''' The item itself is looked up, whatever key it was added under.
     ''' </summary>
     Public Sub Remove(ByRef mObj As BFOChiTietGiaoDichVatTu160.BFOChiTietGiaoDichVatTu1)
-        mCol.Remove(mObj.ID)
+        If mCol.IndexOfValue(mObj) >= 0 Then mCol.RemoveAt(mCol.IndexOfValue(mObj))
     End Sub
 
     Public Sub Remove(ByRef Key As Object)

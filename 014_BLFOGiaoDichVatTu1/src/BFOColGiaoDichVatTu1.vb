@@ -2,14 +2,14 @@ Option Strict Off
 Option Explicit On
 Imports BNH_SECURYTY05.BSNguoiDung
 Imports System.Data.SqlClient
-Imports FentaNor.BNHEnumData
-Imports FentaNor.BNHBaseDataClass
+Imports FentaNor.ZENLETECEnumData
+Imports FentaNor.ZENLETECBaseDataClass
 Imports BFOInHouseRoom05.BFOInHouseMini
 Imports BFOGuest05.BFOGuest
 Imports BFOFolio05.BFOFolio
 
 Public Class BFOColGiaoDichVatTu1
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     Implements System.Collections.IEnumerable
 
     ''' <summary>
@@ -770,9 +770,9 @@ Public Class BFOColGiaoDichVatTu1
         Try
 
             For Each mObject As BFOGiaoDichVatTu1 In mCol.Values
-                If mObject.DataIOMethod = BNHDatabeseIOMethod.BNH_StoredProcedure Then
+                If mObject.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObject.Delete(True)
-                ElseIf mObject.DataIOMethod = BNHDatabeseIOMethod.BNH_DirectQuery Then
+                ElseIf mObject.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObject.Delete()
                 End If
             Next
@@ -792,9 +792,9 @@ Public Class BFOColGiaoDichVatTu1
     Public Overrides Function Save() As Boolean
         Try
             For Each mObject As BFOGiaoDichVatTu1 In mCol.Values
-                If mObject.DataIOMethod = BNHDatabeseIOMethod.BNH_StoredProcedure Then
+                If mObject.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     mObject.Save(True)
-                ElseIf mObject.DataIOMethod = BNHDatabeseIOMethod.BNH_DirectQuery Then
+                ElseIf mObject.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
                     mObject.Save()
                 End If
             Next

@@ -11,7 +11,7 @@ Imports BFOInHouseRoom05.BFOInHouseRoom
 ''' ACCWork, picked by the IsAccess overloads.
 ''' </summary>
 Public Class BFOGiaoDichVatTu1
-    Inherits FentaNor.BNHBaseDataClass
+    Inherits FentaNor.ZENLETECBaseDataClass
     ''' <summary>
     ''' Shared across all instances in the process; each constructor adds one.
     ''' </summary>
@@ -1038,7 +1038,7 @@ Public Class BFOGiaoDichVatTu1
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Rounting Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return True
+            Return False
         End Try
     End Function
 End Class

@@ -178,7 +178,7 @@ Public Class frmGiaoDichVatTu1
 
     ''' <summary>
     ''' Blocks read-only objects and rejects a date that CDate cannot parse in the thread's current
-    ''' culture. An empty date passes. The error path reads Col.Title, so Col must be set.
+    ''' culture. An empty date passes.
     ''' </summary>
     Private Function CheckValid() As Boolean
         Dim sMsg As String
@@ -206,7 +206,7 @@ Public Class frmGiaoDichVatTu1
         CheckValid = True
         Exit Function
 exit_sub:
-        MessageBox.Show(sMsg, Col.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        MessageBox.Show(sMsg, mObject.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         CheckValid = False
     End Function
 
@@ -330,7 +330,7 @@ exit_sub:
                         If aFolioCol.ID = 0 Then
                             Dim aFolio As New BFOFolio
                             aFolio.DBWork = mvarObjCurrent.DBWork
-                            aFolio.DataIOMethod = CType(3, BNHEnumData.BNHDatabeseIOMethod)
+                            aFolio.DataIOMethod = CType(3, ZENLETECEnumData.ZENLETECDatabeseIOMethod)
                             aFolio.InHouse = mvarObjectParent.ID
                             ' The room's first group folio is fetched, or created when none
                             ' exists. It is then read again so that a newly created group becomes

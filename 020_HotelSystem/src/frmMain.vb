@@ -31,6 +31,7 @@ Partial Class frmMain
         AddMenu016()
         AddMenu018()
         AddMenu019()
+        AddMenu014()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>

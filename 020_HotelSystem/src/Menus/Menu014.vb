@@ -1,0 +1,106 @@
+Imports FentaNor
+Imports BFOInHouseRoom05
+Imports BLFOGiaoDichVatTu1
+
+Partial Class frmMain
+    ''' <summary>
+    ''' 014's jobs: minibar and other-service charge slips entered for an in-house room (each posts its
+    ''' total to the stay's folio), edited, routed to another stay, and listed.
+    ''' </summary>
+    Private Sub AddMenu014()
+        Dim MiniBar As BFOGiaoDichVatTu1.TypeFlagParent = BFOGiaoDichVatTu1.TypeFlagParent.MiniBarCharge
+        Dim Other As BFOGiaoDichVatTu1.TypeFlagParent = BFOGiaoDichVatTu1.TypeFlagParent.OtherCharge
+        AddMenu("Minibar, dịch vụ",
+            "Nhập minibar...", Sub() Charges014(MiniBar).InputData(0, MiniBar, Items014(), Nothing, "Minibar", True, False, True, True, 1),
+            "Nhập minibar theo ngày kinh doanh...", Sub() InputByBusinessDate014(MiniBar),
+            "Nhập dịch vụ khác...", Sub() Charges014(Other).InputData(0, Other, Items014(), Nothing, "Dịch vụ khác", True, False, True, True, 1),
+            "Nhập dịch vụ khác theo ngày kinh doanh...", Sub() InputByBusinessDate014(Other),
+            "Sửa phiếu minibar...", Sub() EditCharge014(MiniBar),
+            "Sửa phiếu dịch vụ khác...", Sub() EditCharge014(Other),
+            "Chuyển phiếu minibar sang phòng khác...", Sub() RouteCharge014(MiniBar),
+            "Chuyển phiếu dịch vụ khác sang phòng khác...", Sub() RouteCharge014(Other),
+            "Phiếu minibar trong ngày...", Sub() ShowCharges014(MiniBar, False),
+            "Phiếu dịch vụ khác trong ngày...", Sub() ShowCharges014(Other, False),
+            "Phiếu minibar của phòng...", Sub() ShowCharges014(MiniBar, True),
+            "Phiếu dịch vụ khác của phòng...", Sub() ShowCharges014(Other, True))
+    End Sub
+
+    ''' <summary>The slip table and its line table of a kind of charge.</summary>
+    Private Function Tables014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent) As String()
+        If Flag = BFOGiaoDichVatTu1.TypeFlagParent.MiniBarCharge Then Return {"DATA_FOGiaoDichHangHoaMiniBar", "DATA_FOChiTietGiaoDichMiniBar"}
+        Return {"DATA_GiaoDichHangHoaDichVuKhac", "DATA_FOChiTietGiaoDichHangHoaDichVuKhac"}
+    End Function
+
+    Private Function Charges014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent) As BFOColGiaoDichVatTu1
+        Dim t() As String = Tables014(Flag)
+        Return New BFOColGiaoDichVatTu1(t(0)) With {.DBWork = DBWork, .Title = Me.Text, .NguoiDung = NguoiDung, .TableNameColChiTiet = t(1),
+            .IsGenNoiDung = True, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+    End Function
+
+    ''' <summary>The goods and services that a slip's lines are chosen from.</summary>
+    Private Function Items014() As DorriVan.BLColVatTu1
+        Dim col As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+        col.LoadAll()
+        Return col
+    End Function
+
+    ''' <summary>Entry dated on the business day the user types; the server's date is the slip's own date until then.</summary>
+    Private Sub InputByBusinessDate014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent)
+        Dim d, dServer As Date
+        If Not Date.TryParse(InputBox("Ngày kinh doanh", "Minibar, dịch vụ", Today.ToShortDateString), d) Then Exit Sub
+        BSHotelSercurity.BSHSubFunctions.GetServeDate(dServer, DBWork)
+        Charges014(Flag).InputData_BusinessDate(d, 0, Flag, Items014(), dServer, Nothing, "Minibar, dịch vụ", True, False, True, True, 1)
+    End Sub
+
+    ''' <summary>The slip whose number the user types, or Nothing.</summary>
+    Private Function AskCharge014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent) As BFOGiaoDichVatTu1
+        Dim t() As String = Tables014(Flag)
+        Dim slip As New BFOGiaoDichVatTu1(t(0)) With {.DBWork = DBWork, .Title = Me.Text, .TableNameColChiTiet = t(1),
+            .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+        slip.So = InputBox("Số phiếu", "Minibar, dịch vụ").Trim
+        If slip.So = "" OrElse Not slip.LoadBySo() OrElse slip.ID = 0 Then Return Nothing
+        Return slip
+    End Function
+
+    Private Sub EditCharge014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent)
+        Dim slip As BFOGiaoDichVatTu1 = AskCharge014(Flag)
+        If slip Is Nothing OrElse Not slip.Show(Flag, Items014(), Nothing, "Phiếu " & slip.So) Then Exit Sub
+        slip.NguoiDung = NguoiDung
+        slip.Save()
+    End Sub
+
+    ''' <summary>Moves a slip, and its folio line, to the in-house stay of the room the user types.</summary>
+    Private Sub RouteCharge014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent)
+        Dim slip As BFOGiaoDichVatTu1 = AskCharge014(Flag)
+        If slip Is Nothing Then Exit Sub
+        Dim stay As New BFOInHouseMini With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+        Dim so As String = InputBox("Chuyển phiếu " & slip.So & " sang phòng", "Minibar, dịch vụ").Trim
+        If so <> "" Then stay.LoadByRoom(so, BFOInHouseMini.TypeStatusRoom.InHouse)
+        If stay.ID = 0 Then Exit Sub
+        BFOGiaoDichVatTu1.RoutingFromFO(Flag, DBWork, slip.ID, stay.ID, NguoiDung.ID)
+    End Sub
+
+    ''' <summary>An MDI child with the slips of a day, or of the in-house stay of a room, and their total.</summary>
+    Private Sub ShowCharges014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent, ByVal ByRoom As Boolean)
+        Dim col As BFOColGiaoDichVatTu1 = Charges014(Flag)
+        Dim sTitle As String = InputBox(IIf(ByRoom, "Số phòng", "Ngày"), "Minibar, dịch vụ", IIf(ByRoom, "", Today.ToShortDateString)).Trim
+        If ByRoom Then
+            Dim stay As New BFOInHouseMini With {.DBWork = DBWork}
+            If sTitle <> "" Then stay.LoadByRoom(sTitle, BFOInHouseMini.TypeStatusRoom.InHouse)
+            If stay.ID = 0 Then Exit Sub
+            col.LoadByParent(stay.ID)
+        Else
+            Dim d As Date
+            If Not Date.TryParse(sTitle, d) Then Exit Sub
+            col.LoadByNgayThang(d, d)
+        End If
+        Dim frm As New Form With {.Text = sTitle & ": " & col.TongSoTien().ToString("#,##0.00"), .MdiParent = Me}
+        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+        For Each s As String In New String() {"Ngày", "Số phiếu", "Phòng", "Khách", "Tổng tiền", "Người nhập"}
+            lv.Columns.Add(s, 110)
+        Next
+        frm.Controls.Add(lv)
+        col.ShowToListView(lv)
+        frm.Show()
+    End Sub
+End Class
