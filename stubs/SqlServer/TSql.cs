@@ -2,7 +2,7 @@
 // given SQL uses to PostgreSQL. Functions and operators (getdate, isnull, len, space, isnumeric, object_id,
 // sys.objects, + on strings, the datetime/nvarchar types) live in db/*/000_SqlServer.sql; here only what
 // needs the text: [brackets], dbo., #temp/##temp tables (pg_temp), TOP n (LIMIT), N'..', INSERT without INTO,
-// @parameters ($n), and statements that follow each other without a semicolon.
+// [EXEC] proc @p = v, @parameters ($n), and statements that follow each other without a semicolon.
 using System.Text;
 
 namespace SqlServerStandIn;
@@ -81,6 +81,8 @@ static class TSql
         void Flush()
         {
             CloseLimit();
+            if (cur.Verb is "EXEC" or "EXECUTE" || list.Count == 0 && cur.Verb != "" && !Verbs.Contains(cur.Verb) && char.IsLetter(cur.Sql.ToString().TrimStart()[0]))
+                ExecCall(cur);
             if (cur.Sql.ToString().Trim().Length > 0) list.Add(cur);
             cur = new Stmt(); limits.Clear(); depth = 0; insertBody = false; prev = "";
         }
@@ -122,6 +124,35 @@ static class TSql
         }
         Flush();
         return list;
+    }
+
+    static readonly HashSet<string> Verbs = new() { "SELECT", "INSERT", "UPDATE", "DELETE", "DROP", "CREATE", "ALTER", "TRUNCATE", "WITH",
+        "VALUES", "SET", "SHOW", "BEGIN", "COMMIT", "ROLLBACK", "DECLARE", "IF", "PRINT", "GRANT", "EXPLAIN", "DO", "CALL", "DISCARD" };
+
+    /// <summary>[EXEC] name @p = v, ... (a procedure run as text) -> SELECT * FROM name("p" => v, ...).</summary>
+    static void ExecCall(Stmt s)
+    {
+        var toks = Lex(s.Sql.ToString()).Where(t => t.k != K.Space).Select(t => t.t).ToList();
+        int i = toks[0].ToUpperInvariant() is "EXEC" or "EXECUTE" ? 1 : 0;
+        var name = toks.Count > i ? toks[i++] : "";
+        while (i + 1 < toks.Count && toks[i] == ".") { name += "." + toks[i + 1]; i += 2; }
+        var args = new List<string>(); var arg = new List<string>(); int depth = 0;
+        void Add()
+        {
+            if (arg.Count == 0) return;
+            args.Add(arg.Count > 2 && arg[0].StartsWith('@') && arg[1] == "="
+                ? $"\"{arg[0][1..].ToLowerInvariant()}\" => {string.Join(" ", arg.Skip(2))}" : string.Join(" ", arg));
+            arg.Clear();
+        }
+        for (; i < toks.Count; i++)
+        {
+            if (toks[i] == "," && depth == 0) { Add(); continue; }
+            depth += toks[i] == "(" ? 1 : toks[i] == ")" ? -1 : 0;
+            arg.Add(toks[i]);
+        }
+        Add();
+        s.Sql.Clear().Append($"SELECT * FROM {name}({string.Join(", ", args)})");
+        s.Verb = "EXEC";
     }
 
     /// <summary>Adds lower-case name -> first mixed-case spelling for the words of a text (result column names).</summary>
