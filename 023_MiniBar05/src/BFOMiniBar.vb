@@ -46,6 +46,7 @@ Public Class BFOMiniBar
         For Each mObj As BLChiTietSoLuongVatTu1 In mvarHangHoa
             mObj.DBWork = DBWork
             mObj.ACCWork = ACCWork
+            mObj.TableName = mvarHangHoa.TableName
             mObj.Parent = mvarID
         Next
     End Sub

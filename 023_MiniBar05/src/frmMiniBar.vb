@@ -11,7 +11,11 @@ Friend Class frmMiniBar
     Public ColHangHoa As DorriVan.BLColVatTu1
 
     Public Sub New()
+        Me.Name = "frmMiniBar"
         Me.Text = "Mini bar"
+        lvHangHoa.Name = "lvHangHoa"
+        cmdOk.Name = "cmdOk"
+        cmdCancel.Name = "cmdCancel"
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

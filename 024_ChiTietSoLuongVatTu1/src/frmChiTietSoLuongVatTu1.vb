@@ -17,6 +17,9 @@ Friend Class frmChiTietSoLuongVatTu1
     Public mObject As BLChiTietSoLuongVatTu1
 
     Public Sub New()
+        Me.Name = "frmChiTietSoLuongVatTu1"
+        cboVatTu.Name = "cboVatTu" : dtpNgayThang.Name = "dtpNgayThang" : txtSoLuong.Name = "txtSoLuong"
+        cmdOk.Name = "cmdOk" : cmdCancel.Name = "cmdCancel" : cmdNone.Name = "cmdNone"
         Me.FormBorderStyle = FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
