@@ -32,6 +32,7 @@ Partial Class frmMain
         AddMenu018()
         AddMenu019()
         AddMenu014()
+        AddMenu013()
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>

@@ -1,0 +1,137 @@
+Imports FentaNor
+Imports MELREMEX.Coms
+Imports NHTransferAccount
+
+Partial Class frmMain
+    ''' <summary>NHTransferAccount's jobs: the transfer to the MELREMEX accounting database and its catalogues.</summary>
+    Private Sub AddMenu013()
+        AddMenu("Chuyển kế toán",
+            "Định nghĩa chuyển đổi tài khoản...", Sub() Transfer013().DinhNghiaTaiKhoanChuyenDoi(DBWork),
+            "Định mức món ăn...", Sub() Transfer013().CreateInputDinhMucMELREMEX(DBWork, Nhom013(), MonAn013(), NguoiDung, Me),
+            "Định mức món ăn (hộp thoại)...", Sub() Transfer013().CreateInputDinhMucMELREMEX_Dialog(DBWork, MonAn013(), NguoiDung, 900, 600),
+            "Định mức đồ dùng phòng...", Sub() Transfer013().CreateInputDinhMucAmenitiesMELREMEX(DBWork, Phong013(), NguoiDung, Me),
+            "Xuất kho theo hóa đơn nhà hàng trong ngày...", Sub() NightIssue013(),
+            "Chuyển một hóa đơn nhà hàng...", Sub() BillTransfer013(),
+            "Danh sách thanh toán cần chuyển...", Sub() Payments013(),
+            "Doanh thu...", Sub() View_DOANH_THU_CTRL.ShowCollection(Loaded013(New View_DOANH_THU_COLL), New View_DOANH_THU_Cls, View_DOANH_THU_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Doanh thu"),
+            "Tiền thu được...", Sub() View_TIEN_THU_DUOC_CTRL.ShowCollection(Loaded013(New View_TIEN_THU_DUOC_COLL), New View_TIEN_THU_DUOC_Cls, View_TIEN_THU_DUOC_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Tiền thu được"),
+            "Vật tư MELREMEX...", Sub() ShowMaterial013(),
+            "Bộ phận MELREMEX...", Sub() MELREMEX_VIEW_DM_BO_PHAN_Ctrl.InputData(DBWork, RestCol(New MELREMEX_VIEW_DM_BO_PHAN_COLL), NguoiDung, "Bộ phận"),
+            "Phiếu chuyển công nợ...", Sub() DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Ctrl.InputData(DBWork, RestCol(New DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Col), NguoiDung, "Phiếu chuyển công nợ"),
+            "Dòng chuyển kho...", Sub() ShowInventoryLine013())
+    End Sub
+
+    ''' <summary>The transfer with the MELREMEX connection and the user's name on its vouchers.</summary>
+    Private Function Transfer013() As PRIRELOR_MELREMEX_DataTransfer
+        Dim t As New PRIRELOR_MELREMEX_DataTransfer With {.ConnectionString = ErpConnectionString}
+        If NguoiDung IsNot Nothing Then GlobalParams.UN = NguoiDung.UserName
+        t.InitTransder(DBWork)
+        Return t
+    End Function
+
+    Private Function Loaded013(Of T As ZENLETECBaseDataClass)(ByVal col As T) As T
+        RestCol(col)
+        CallByName(col, "LoadAll", CallType.Method, New Object() {Nothing})
+        Return col
+    End Function
+
+    Private Function Nhom013() As BLColMaTenParent
+        Dim c As New BLColMaTenParent("DMUC_CHNhomHang")
+        RestCol(c).LoadAll()
+        Return c
+    End Function
+
+    ''' <summary>The dishes: goods and services sold on the restaurant bills.</summary>
+    Private Function MonAn013() As DorriVan.BLColVatTu1
+        Dim c As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu")
+        RestCol(c).LoadAll()
+        Return c
+    End Function
+
+    Private Function Phong013() As BLFOPhong05.BFOColPhong
+        Dim c As New BLFOPhong05.BFOColPhong
+        RestCol(c).LoadAll()
+        Return c
+    End Function
+
+    ''' <summary>The unit of the MELREMEX vouchers: the first one of the MELREMEX database.</summary>
+    Private Function Unit013() As String
+        If sqlAdapter.ConnectDatabase(ErpConnectionString) AndAlso GlobalParams.madvcs = "" Then
+            GlobalParams.madvcs = funcs.CString(sqlAdapter.sqlClientExecScalar("select top 1 madvcs from tblDM_DVCS order by madvcs", True))
+        End If
+        Return GlobalParams.madvcs
+    End Function
+
+    ''' <summary>The day the user types (today by default), or Nothing.</summary>
+    Private Function AskDay013(ByVal Title As String) As Date?
+        Dim s As String = InputBox("Ngày", Title, Today.ToShortDateString).Trim
+        If s = "" OrElse Not IsDate(s) Then Return Nothing
+        Return CDate(s).Date
+    End Function
+
+    ''' <summary>The mapping accounts, loaded.</summary>
+    Private Function Accounts013() As BFOColTaiKhoanThongKe
+        Dim c As New BFOColTaiKhoanThongKe
+        RestCol(c).LoadAll()
+        Return c
+    End Function
+
+    ''' <summary>The day's bills of every account that issues stock (MaTK7 set) become stock-issue vouchers.</summary>
+    Private Sub NightIssue013()
+        Dim d = AskDay013("Xuất kho theo hóa đơn nhà hàng")
+        If d Is Nothing Then Exit Sub
+        Dim t = Transfer013()
+        For Each tk As BFOTaiKhoanThongKe In Accounts013()
+            If tk.MaTK7.Trim <> "" Then t.CreatePhieuXuatKho_POS_MELREMEX(DBWork, tk, d.Value, d.Value.AddDays(1).AddSeconds(-1), Unit013(), "", NguoiDung.UserName, d.Value)
+        Next
+    End Sub
+
+    ''' <summary>One bill (by its number) becomes a stock-issue voucher and a cash receipt on its account.</summary>
+    Private Sub BillTransfer013()
+        Dim b As GiaoDichNhaHang.BFOGiaoDichNhaHang = RestCol(New GiaoDichNhaHang.BFOGiaoDichNhaHang)
+        b.So = InputBox("Số hóa đơn", "Chuyển hóa đơn").Trim
+        If b.So = "" OrElse Not b.LoadBySo() OrElse b.ID = 0 Then Exit Sub
+        Dim tk As BFOTaiKhoanThongKe = Accounts013().FilterByMa(b.MaTK)
+        If tk Is Nothing Then Exit Sub
+        Dim t = Transfer013()
+        t.CreatePhieuXuatKho_POS_MELREMEX(DBWork, tk, b, Unit013(), "", NguoiDung.UserName)
+        t.CreateHoaDonBanHang_FB_MELREMEX(DBWork, tk, b, Unit013(), "", NguoiDung.UserName)
+    End Sub
+
+    ''' <summary>A list window (MDI child) that the part's ShowToListView fills.</summary>
+    Private Sub ShowList013(ByVal Title As String, ByVal Columns() As String, ByVal Fill As Action(Of ListView))
+        Dim f As New Form With {.Text = Title, .MdiParent = Me, .Width = 800, .Height = 500}
+        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+        For Each c In Columns
+            lv.Columns.Add(c, 130)
+        Next
+        f.Controls.Add(lv)
+        Fill(lv)
+        f.Show()
+    End Sub
+
+    ''' <summary>The folio payments of a day on the accounts whose MaTK3 the user types.</summary>
+    Private Sub Payments013()
+        Dim d = AskDay013("Danh sách thanh toán")
+        If d Is Nothing Then Exit Sub
+        Dim tk As New BFOTaiKhoanThongKe With {.MaTK3 = InputBox("Tài khoản (Mã 3)", "Danh sách thanh toán").Trim}
+        Dim col As PRIRELOR_MELREMEX_TransferPayments_Coll = RestCol(New PRIRELOR_MELREMEX_TransferPayments_Coll)
+        col.LoadAllBy_User(tk, d.Value, d.Value)
+        ShowList013("Thanh toán " & d.Value.ToShortDateString, {"Phòng", "Khách", "Số tiền"},
+                    Sub(lv) PRIRELOR_MELREMEX_TransferPayments_Ctrl.ShowToListView(col, lv))
+    End Sub
+
+    Private Sub ShowMaterial013()
+        Dim c As MELREMEX_VIEW_DM_NVL_COLL = RestCol(New MELREMEX_VIEW_DM_NVL_COLL)
+        c.LoadAll()
+        Dim m = c.FindByMa_vt(InputBox("Mã vật tư", "Vật tư MELREMEX").Trim)
+        If m IsNot Nothing Then MELREMEX_VIEW_DM_NVL_CTRL.Show(m, "Vật tư " & m.ma_vt)
+    End Sub
+
+    ''' <summary>One inventory transfer line, by its number.</summary>
+    Private Sub ShowInventoryLine013()
+        Dim l As TRANGetInventoryTranser = RestCol(New TRANGetInventoryTranser)
+        l.ID = Val(InputBox("Số dòng", "Dòng chuyển kho"))
+        If l.ID <> 0 AndAlso l.Load() Then TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho")
+    End Sub
+End Class

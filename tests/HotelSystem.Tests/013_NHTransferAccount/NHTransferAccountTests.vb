@@ -1,0 +1,65 @@
+Imports NHTransferAccount
+
+''' <summary>The transfer to accounting (013) as menu 013 drives it, against both databases.</summary>
+Public Class NHTransferAccountTests
+    Private ReadOnly Key As String = New Random().Next(100000, 999999).ToString
+
+    Private Shared Function Scalar(ByVal cn As SqlConnection, ByVal sql As String, ByVal ParamArray nv() As Object) As Object
+        Using cmd As New SqlCommand(sql, cn)
+            For i As Integer = 0 To nv.Length - 2 Step 2
+                cmd.Parameters.AddWithValue(CStr(nv(i)), nv(i + 1))
+            Next
+            Return cmd.ExecuteScalar()
+        End Using
+    End Function
+
+    Private Function Transfer() As PRIRELOR_MELREMEX_DataTransfer
+        MELREMEX.Coms.GlobalParams.UN = "admin"
+        Return New PRIRELOR_MELREMEX_DataTransfer With {.ConnectionString = TestDb.ErpConnectionString}
+    End Function
+
+    ''' <summary>
+    ''' A material in MELREMEX, a dish whose norm uses 0.2 of it, and a bill of 3 dishes on the
+    ''' account R&lt;key&gt; on 2031-03-0d; returns the bill's ID.
+    ''' </summary>
+    Private Function NewBill(ByVal cn As SqlConnection, ByVal erp As SqlConnection, ByVal d As Date) As Integer
+        Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Coffee beans', 'kg', '1521')", "@m", "V" & Key)
+        Dim dish = CInt(Scalar(cn, "INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten) VALUES (@m, 'Espresso') RETURNING ID", "@m", "D" & Key))
+        Scalar(cn, "INSERT INTO DMUC_CHDinhMucSanPham (Parent, MaVT, SoLuong) VALUES (@p, @m, 0.2)", "@p", dish, "@m", "V" & Key)
+        Dim bill = CInt(Scalar(cn, "INSERT INTO DATA_FOGiaoDichNhaHang (So, NgayThang, MaTK) VALUES (@s, @d, @t) RETURNING ID",
+                               "@s", "B" & Key, "@d", d.AddHours(20), "@t", "R" & Key))
+        Scalar(cn, "INSERT INTO DATA_FOChiTietGiaoDichNhaHang (Parent, HangHoa, SoLuong, Seri, Pos) VALUES (@b, @h, 3, @m, @p)",
+               "@b", bill, "@h", dish, "@m", "V" & Key, "@p", "D" & Key)
+        Return bill
+    End Function
+
+    Private Function Account() As BFOTaiKhoanThongKe
+        Return New BFOTaiKhoanThongKe With {.Ma = "R" & Key, .Ten = "Cafe", .MaTK5 = "1111", .MaTK6 = "5113", .MaTK7 = "6211",
+                                            .MaTK8 = "1522", .MaTK9 = "K1", .MaTK10 = ""}
+    End Function
+
+    <Fact>
+    Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            Dim d As New Date(2031, 3, 1 + CInt(Key) Mod 27)
+            Dim bill = NewBill(cn, erp, d)
+            Transfer().CreatePhieuXuatKho_POS_MELREMEX(cn, Account(), d, d.AddDays(1).AddSeconds(-1), "", "", "admin", d)
+            Dim recID = CDbl(Scalar(cn, "SELECT RecID_PH15 FROM DATA_FOGiaoDichNhaHang WHERE ID = @b", "@b", bill))
+            Assert.NotEqual(0.0, recID)
+            Assert.Equal("PXKTP", Scalar(erp, "SELECT ma_ct FROM PH1500 WHERE RecID = @r", "@r", recID))
+            Using cmd As New SqlCommand("SELECT ma_vt, so_luong, ma_kho, tk_no, tk_co, ma_mon_an FROM PH1501 WHERE RecID = @r", erp)
+                cmd.Parameters.AddWithValue("@r", recID)
+                Using r = cmd.ExecuteReader()
+                    Assert.True(r.Read())
+                    Assert.Equal({"V" & Key, "0.6", "K1", "6211", "1521", "D" & Key},
+                                 {r(0), CDbl(r(1)).ToString(Globalization.CultureInfo.InvariantCulture), r(2), r(3), r(4), r(5)})
+                    Assert.False(r.Read())
+                End Using
+            End Using
+            ' The bill's lines are issued: a second run finds nothing and writes no voucher.
+            Dim n = CInt(Scalar(erp, "SELECT count(*) FROM PH1500"))
+            Transfer().CreatePhieuXuatKho_POS_MELREMEX(cn, Account(), d, d.AddDays(1).AddSeconds(-1), "", "", "admin", d)
+            Assert.Equal(n, CInt(Scalar(erp, "SELECT count(*) FROM PH1500")))
+        End Using
+    End Sub
+End Class
