@@ -533,9 +533,9 @@ Public Class BFOPhong
 
             Select Case mvarNhom
                 Case TypePhongSachBan.PhongSach
-                    strReturn = "Phòng bẩn"
-                Case TypePhongSachBan.PhongBan
                     strReturn = "Phòng sạch"
+                Case TypePhongSachBan.PhongBan
+                    strReturn = "Phòng bẩn"
 
             End Select
             Return strReturn

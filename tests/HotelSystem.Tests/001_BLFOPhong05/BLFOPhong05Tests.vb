@@ -50,7 +50,9 @@ Public Class BLFOPhong05Tests
             Dim id = NewRoom(cn, "A", NewType(cn)).ID
             Dim room As New BFOPhong With {.DBWork = cn, .DataIOMethod = SQL, .ID = id}
             Assert.True(room.Load())
+            Dim shown As String = ""
             DorriVanTests.WhenShown("frmPhong", Sub(f)
+                                                    shown = f.Controls("txtNhom").Text
                                                     f.Controls("txtGhiChu").Text = "Sea view"
                                                     CType(f.Controls("cmdOk"), Button).PerformClick()
                                                 End Sub)
@@ -60,6 +62,7 @@ Public Class BLFOPhong05Tests
             again.Load()
             Assert.Equal("Sea view", again.GhiChu)
             Assert.Equal("S1", again.ConnectingSuite)
+            Assert.Equal("Phòng sạch", shown)
         End Using
     End Sub
 
