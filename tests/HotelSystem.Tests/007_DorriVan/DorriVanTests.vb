@@ -2,6 +2,7 @@ Imports FentaNor
 Imports DorriVan
 
 ''' <summary>DorriVan's jobs through its own classes, as the start's menu drives them.</summary>
+<Collection("Forms")>
 Public Class DorriVanTests
     Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
 
