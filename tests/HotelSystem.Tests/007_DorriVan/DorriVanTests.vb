@@ -47,6 +47,10 @@ Public Class DorriVanTests
             Assert.True(all.LoadAll())
             Dim ofFood = BLColVatTu1.FindAllObjOfNhomHang(food, all)
             Assert.Equal({Tag & "Rice"}, ofFood.Cast(Of BLVatTu1).Select(Function(x) x.Ma).ToArray())
+            Dim lv As New ListView
+            lv.Columns.Add("Mã") : lv.Columns.Add("Tên")
+            ofFood.ShowToListView(lv, True)
+            Assert.Equal({"<Thêm mới...>", Tag & "Rice"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
 
             Dim again As New BLVatTu1("DMUC_CHVatTu") With {.DBWork = cn, .ID = beer.ID}
             Assert.True(again.Load())
