@@ -19,7 +19,7 @@ Public Class SyviVexTests
 
     <Fact>
     Public Sub ExchangeRate_LatestByDateBetweenTheTwoCurrencies()
-        Using cn = TestDb.Hotel()
+        Using cn = TestDb.Hotel(), msg As New MessageCloser
             Dim a As Integer = NewRates(cn, 1)
             Dim rate As New BLTheoDoiTyGia With {.DBWork = cn, .DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
             Assert.True(rate.LoadLast(a, 1))
@@ -27,6 +27,7 @@ Public Class SyviVexTests
             ' No rate the other way round.
             Assert.True(rate.LoadLast(1, a))
             Assert.Equal(0.0, rate.GiaTri)
+            Assert.Empty(msg.Texts)
         End Using
     End Sub
 End Class

@@ -4,7 +4,16 @@ Imports PRIRELORMembers
 
 ''' <summary>Loyalty members (018) with their type and photo, as menu 018 drives them.</summary>
 Public Class PRIRELORMembersTests
+    Implements IDisposable
+
     Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
+    Private ReadOnly Msg As New MessageCloser
+
+    ''' <summary>The member classes show their errors in message boxes; none may have been shown.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Msg.Dispose()
+        Assert.Empty(Msg.Texts)
+    End Sub
 
     Private Function NewMember(ByVal cn As SqlConnection, ByVal Code As String, ByVal Photo As Image) As DATA_FOMember_Cls
         Dim type As New DMUC_CHMemberType_Cls With {.DBWork = cn, .Ma = Tag, .Ten = "Gold"}

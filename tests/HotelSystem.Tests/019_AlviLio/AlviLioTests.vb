@@ -13,25 +13,15 @@ Public Class AlviLioTests
 
     Private ReadOnly cn As SqlConnection = TestDb.Hotel()
     Private ReadOnly Room As String = "K" & Guid.NewGuid.ToString("N").Substring(0, 6)
-    Private ReadOnly Messages As New List(Of String)
-    Private WithEvents MsgCloser As New Timer With {.Interval = 50}
+    Private ReadOnly Msg As New MessageCloser
 
     Public Sub New()
         Environment.SetEnvironmentVariable("HUNERF_DIR", IO.Path.GetTempPath())
-        MsgCloser.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MsgCloser.Stop()
+        Msg.Dispose()
         cn.Dispose()
-    End Sub
-
-    ''' <summary>Closes the message boxes the jobs show and keeps their texts.</summary>
-    Private Sub MsgCloser_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles MsgCloser.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-            Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-            f.Close()
-        Next
     End Sub
 
     Private Function Admin() As BSNguoiDung
@@ -76,7 +66,7 @@ Public Class AlviLioTests
         Assert.Equal(inHouse, stay.ID)
 
         Assert.True(PRIRELORLockInterface.CreatKeyCard(cn, LockList(), Room, stay.ArrivalDate, stay.DepartureDate, stay.ID, 7, "SYS1", "HOTEL1", Admin()))
-        Assert.Contains("Issued card success! Room No: " & Room, Messages)
+        Assert.Equal({"Issued card success! Room No: " & Room}, Msg.Texts)
         Dim log = Logged().Single()
         Assert.Equal({inHouse, 0}, {log.InHouse, CInt(log.Parent)})
         Assert.Equal({arr, dep}, {log.DateIn, log.DateOut})
@@ -96,7 +86,7 @@ Public Class AlviLioTests
     Public Sub KeyCard_NotLoggedWhenNoEncoderAnswersOnThePort()
         NewStay(Date.Today, Date.Today.AddDays(1))
         Assert.False(PRIRELORLockInterface.CreatKeyCard(cn, LockList(), Room, Date.Today, Date.Today.AddDays(1), 1, 0, "SYS1", "HOTEL1", Admin()))
-        Assert.Contains("Issued card failed! Code: 1", Messages)
+        Assert.Equal({"Issued card failed! Code: 1"}, Msg.Texts)
         Assert.Empty(Logged())
     End Sub
 
@@ -109,6 +99,7 @@ Public Class AlviLioTests
         Dim mini As BFOInHouseMini = stay.Cast(True)
         Assert.Equal("True", PRIRELORLockInterface.SendInfoCheckOutToLockDB(cn, mini, Admin()))
 
+        Assert.Empty(Msg.Texts)
         Dim log = Logged()
         Assert.Equal({DATA_FOLogKeyCard_CLS.LockStatus.CreateKey, DATA_FOLogKeyCard_CLS.LockStatus.CheckOutKey}, log.Select(Function(x) x.Parent).ToArray())
         Assert.Equal({"Nguyen Van A", ""}, log.Select(Function(x) x.GuestName).ToArray())
