@@ -120,6 +120,18 @@ Public Class GiaoDichNhaHangTests
             Assert.True(saved.LoadByNhaHang(n.ID))
             Assert.Equal({Tag & "T1", Tag & "T2"}, saved.Cast(Of BFBTable).Select(Function(x) x.Ma).ToArray())
             Assert.Equal(4, saved.FindByMa(Tag & "T2").SoCho)
+
+            Dim one = Obj(cn, New BFBTable With {.Ma = Tag & "T1", .NguoiDung = User})
+            Assert.True(one.LoadByMa())
+            DorriVanTests.WhenShown("frmTable", Sub(frm)
+                                                    frm.Controls("txtTen").Text = "Window"
+                                                    CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                End Sub)
+            Assert.True(one.Show("Bàn", User))
+            Assert.True(one.Save())
+            Dim again = Obj(cn, New BFBTable With {.ID = one.ID})
+            Assert.True(again.Load())
+            Assert.Equal({"Window", n.ID.ToString}, {again.Ten, again.NhaHang.ToString})
         End Using
     End Sub
 
@@ -284,6 +296,13 @@ Public Class GiaoDichNhaHangTests
             Assert.Equal({0.0, 250.0}, {p.ThanhTien, p.ThanhTien1})
             Assert.Equal(BHMDefine05.BHMDefineTypeObject.TypeFlagParent.Reservation_Cashier, p.FlagParent)
             Assert.Equal(1.0, p.SoLuong)
+            ' A guest-ledger bill of an in-house guest goes to the stay's first group folio.
+            Dim stay = New Random().Next(100000, 100000000)
+            Dim g = Obj(cn, New BFOGroupFolio With {.So = Tag, .NgayThang = Day, .InHouse = stay, .DateCreate = Day, .NguoiDung = User, .IsSpyAction = False})
+            Assert.True(g.Save())
+            b.PaymentMethod.ID = 4
+            Dim toRoom = b.CreateToFolioGuest1("12", "5111", "Restaurant", stay, 0)
+            Assert.Equal({stay, g.ID}, {toRoom.InHouse, toRoom.Parent})
             ' An unpaid bill posts no payment.
             b.PaymentBy = ""
             Assert.Null(b.CreatePaymentToFO1("12", "90001", "Cash", "5111"))
