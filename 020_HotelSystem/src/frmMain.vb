@@ -13,7 +13,9 @@ Partial Class frmMain
     Public Sub New()
         Me.Text = "Hotel"
         Me.IsMdiContainer = True
+        Me.Size = New Drawing.Size(1024, 700)
         Me.WindowState = FormWindowState.Maximized
+        MainMenu.LayoutStyle = ToolStripLayoutStyle.Flow
         Me.MainMenuStrip = MainMenu
         Me.Controls.Add(MainMenu)
     End Sub
