@@ -816,6 +816,7 @@ TIEP:
                 ' The voucher date here is the server date, not a night-audit date.
                 PhieuNhap_XuatInsertHeader(arrPhieuNhap_Nuoc, PRIRELOR_MELREMEX_ma_ct.PhieuXuatKho, nIDPhieuNhap_Nuoc, sSo_ct, funcs.To_ShortDate(dNgay), sMaBoPhan, sDienGiai, sMaDVCS, "", "", Nothing, "VND", 0, "", "", Nothing, "", sUserLogin)
                 Dim mColSubInvTransCls As New GiaoDichNhaHang.BFOColChiTietGiaoDichNhaHang
+                mColSubInvTransCls.DBWork = DBW
                 mColSubInvTransCls.LoadByParent(mObjGiaoDichNhaHang.ID)
                 Dim obj As GiaoDichNhaHang.BFOChiTietGiaoDichNhaHang
                 For Each obj In mColSubInvTransCls

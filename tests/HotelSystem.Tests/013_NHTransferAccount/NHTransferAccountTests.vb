@@ -62,4 +62,22 @@ Public Class NHTransferAccountTests
             Assert.Equal(n, CInt(Scalar(erp, "SELECT count(*) FROM PH1500")))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub BillTransfer_OneBillBecomesAStockIssueAndACashReceipt()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp(), msgs As New MessageCloser
+            Dim bill As New GiaoDichNhaHang.BFOGiaoDichNhaHang With {.DBWork = cn, .ID = NewBill(cn, erp, New Date(2031, 4, 2))}
+            Scalar(cn, "UPDATE DATA_FOGiaoDichNhaHang SET TongSoThucThu_VND = 150000 WHERE ID = @b", "@b", bill.ID)
+            bill.Load()
+            Dim t = Transfer()
+            Dim ph15 = t.CreatePhieuXuatKho_POS_MELREMEX(cn, Account(), bill, "", "", "admin")
+            Dim ph11 = t.CreateHoaDonBanHang_FB_MELREMEX(cn, Account(), bill, "", "", "admin")
+            ' The bill's own lines: its material (Seri) and dish (Pos), 3 of them.
+            Assert.Equal(3.0, CDbl(Scalar(erp, "SELECT so_luong FROM PH1501 WHERE RecID = @r AND ma_vt = @m AND ma_mon_an = @d",
+                                          "@r", ph15, "@m", "V" & Key, "@d", "D" & Key)))
+            Assert.Equal("PTT", Scalar(erp, "SELECT ma_ct FROM PH1100 WHERE RecID = @r", "@r", ph11))
+            Assert.Equal("1111 5113 150000", Scalar(erp, "SELECT tk_no || ' ' || tk_co || ' ' || round(tien)::text FROM PH1101 WHERE RecID = @r", "@r", ph11))
+            Assert.Equal(ph11 + ph15, CDbl(Scalar(cn, "SELECT RecID_PH11 + RecID_PH15 FROM DATA_FOGiaoDichNhaHang WHERE ID = @b", "@b", bill.ID)))
+        End Using
+    End Sub
 End Class
