@@ -7,11 +7,20 @@ Imports Flag = GiaoDichNhaHang.BFOChiTietGiaoDichNhaHang.TypeFlagTypeChiTietGGNH
 
 ''' <summary>GiaoDichNhaHang's jobs: outlets, dining tables, F&amp;B bills, their totals, posting, cashier reports, monitoring, tickets.</summary>
 Public Class GiaoDichNhaHangTests
+    Implements IDisposable
+
+    Private ReadOnly Msg As New MessageCloser
     Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
     Private ReadOnly SQL As ZENLETECEnumData.ZENLETECDatabeseIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
     Private ReadOnly User As New BSNguoiDung With {.ID = 1}
     ''' <summary>A day of its own for each test run, so date-range loads see only this run's bills.</summary>
     Private ReadOnly Day As Date = #1/1/2040#.AddDays(New Random().Next(0, 200000))
+
+    ''' <summary>The restaurant classes show their errors in message boxes; none may have been shown.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Msg.Dispose()
+        Assert.Empty(Msg.Texts)
+    End Sub
 
     Private Function Obj(Of T As ZENLETECBaseDataClass)(ByVal cn As SqlConnection, ByVal o As T) As T
         o.DBWork = cn
