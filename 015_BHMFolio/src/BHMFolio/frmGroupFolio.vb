@@ -33,6 +33,7 @@ Public Class frmGroupFolio
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOK.Click
         If Not mObject.TakeObject() Then Exit Sub
+        If mObject.DateCreate = Date.MinValue Then mObject.DateCreate = CDate(mObject.NgayThang)
         If Not InputData Then
             DialogResult = DialogResult.OK
             Exit Sub
