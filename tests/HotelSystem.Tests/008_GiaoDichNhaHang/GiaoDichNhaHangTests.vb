@@ -221,6 +221,35 @@ Public Class GiaoDichNhaHangTests
     End Sub
 
     <Fact>
+    Public Sub BillAmounts_RecalculatedWithDiscountServiceChargeVATAndTheLatestRate()
+        Using cn = TestDb.Hotel()
+            Dim fx = New Random().Next(100000, 900000)
+            Using cmd As New SqlCommand("INSERT INTO DATA_CHTheoDoiTyGia (NgayThang, TienTe1, TienTe2, GiaTri) VALUES (@d, @a, 1, 25000)", cn)
+                cmd.Parameters.AddWithValue("@d", Now)
+                cmd.Parameters.AddWithValue("@a", fx)
+                cmd.ExecuteNonQuery()
+            End Using
+            Dim b = Bill(cn, Outlet(cn), 0, Line(Item(cn, "F"), 4, 250000))
+            b.TyLeGiamTru = 10
+            b.IsCS = True
+            b.IsVAT = True
+            b.TyleSC = 5
+            b.TyleVAT = 10
+            b.IsChongLenThue = True
+            b.DonViTienFO = fx
+            b.DonViTienTe.Ten = "VND"
+            b.ReCalculatorAmount1()
+            Assert.Equal({-100000.0, 900000.0, 45000.0, 94500.0, 25000.0}, {b.SoTienGiamTru, b.TongSoTien, b.ServicesCharge, b.VATCharge, b.TyGia})
+            Assert.Equal({1039500.0, 41.58}, {b.TongSoThucThu_VND, b.TongSoThucThu})
+            ' A bill in USD keeps its total and converts it to VND; without IsChongLenThue VAT leaves the service charge out.
+            b.DonViTienTe.Ten = "USD"
+            b.IsChongLenThue = False
+            b.ReCalculatorAmount1()
+            Assert.Equal({90000.0, 1035000.0, 25875000000.0}, {b.VATCharge, b.TongSoThucThu, b.TongSoThucThu_VND})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SalesSplit_FoodBeverageAndOtherByGoodsGroupLeavingOutIncorrectLines()
         Using cn = TestDb.Hotel()
             Dim wrong = Line(Item(cn, "B"), 1, 1000)
