@@ -5,6 +5,15 @@ Imports BHMDefine05.BHMDefineTypeObject
 
 ''' <summary>BHMFolio's jobs (folio lines, postings, night audit, balances, group folios, payments, VAT invoices).</summary>
 Public Class BHMFolioTests
+    Implements IDisposable
+
+    Private ReadOnly Msg As New MessageCloser
+    ''' <summary>The folio classes show their errors in message boxes; none may have been shown.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Msg.Dispose()
+        Assert.Empty(Msg.Texts)
+    End Sub
+
     Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
     Private ReadOnly Stay As Integer = New Random().Next(100000, 100000000)
     Private ReadOnly SQL As ZENLETECEnumData.ZENLETECDatabeseIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
