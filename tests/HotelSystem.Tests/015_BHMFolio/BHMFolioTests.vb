@@ -209,6 +209,33 @@ Public Class BHMFolioTests
     End Sub
 
     <Fact>
+    Public Sub GroupFolioList_BatchEntryAndRevenueByPaymentMethod()
+        Using cn = TestDb.Hotel()
+            Dim col = Obj(cn, New BFOColGroupFolio)
+            DorriVanTests.WhenShown("frmGroupFolio", Sub(frm)
+                                                         For Each x In {"A", "B"}
+                                                             frm.Controls("txtSo").Text = Tag & x
+                                                             frm.Controls("txtTongSoTien").Text = If(x = "A", "100", "200")
+                                                             CType(frm.Controls("cmdOK"), Button).PerformClick()
+                                                         Next
+                                                         CType(frm.Controls("cmdNone"), Button).PerformClick()
+                                                     End Sub)
+            Assert.True(col.InputData("Nhóm folio", True))
+            Dim a = col.Cast(Of BFOGroupFolio).Single(Function(x) x.So = Tag & "A")
+            For Each m In {1, 2, 3}
+                Dim p = Obj(cn, New BFOPayment With {.Parent = a.ID, .SoTien = 10 * m, .NgayThang = Day, .NguoiDung = User})
+                p.PaymentBy.ID = m
+                Assert.True(p.Save())
+            Next
+            Dim loaded = Obj(cn, New BFOColGroupFolio)
+            Assert.True(loaded.LoadLikeSo(Tag))
+            Dim total, cash, card As Double
+            Assert.True(loaded.StatisticRevenue(total, cash, card))
+            Assert.Equal({300.0, 10, 20}, {total, cash, card})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Payment_EnteredInItsDialogIsPostedToTheFolioAsACreditLine()
         Using cn = TestDb.Hotel()
             Dim g = Group(cn)
