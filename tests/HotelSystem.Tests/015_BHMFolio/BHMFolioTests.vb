@@ -4,6 +4,7 @@ Imports BNH_SECURYTY05
 Imports BHMDefine05.BHMDefineTypeObject
 
 ''' <summary>BHMFolio's jobs (folio lines, postings, night audit, balances, group folios, payments, VAT invoices).</summary>
+<Collection("Forms")>
 Public Class BHMFolioTests
     Implements IDisposable
 
