@@ -75,7 +75,10 @@ case "$1" in
     load hotel "$ROOT/db/hotel"
     load melremex "$ROOT/db/erp" ;;
   stop)
-    if tds_running; then kill "$(cat "$PIDFILE")"; fi
+    if tds_running; then
+      kill "$(cat "$PIDFILE")"
+      for _ in $(seq 20); do tds_running || break; sleep 0.25; done
+    fi
     rm -f "$PIDFILE"
     if [ -s "$PGDATA/PG_VERSION" ] && as_pg "$PGBIN/pg_ctl" -D "$PGDATA" status >/dev/null 2>&1; then
       as_pg "$PGBIN/pg_ctl" -D "$PGDATA" -w -s stop -m fast

@@ -254,12 +254,12 @@ sealed class Session
     static Result Buffer(NpgsqlDataReader r)
     {
         var res = new Result { Names = new string[r.FieldCount], PgTypes = new string[r.FieldCount], Types = new Type[r.FieldCount] };
-        for (int i = 0; i < r.FieldCount; i++) { res.Names[i] = r.GetName(i); res.PgTypes[i] = r.GetDataTypeName(i); res.Types[i] = r.GetFieldType(i); }
+        for (int i = 0; i < r.FieldCount; i++) { res.Names[i] = r.GetName(i); res.PgTypes[i] = r.GetDataTypeName(i); res.Types[i] = Clr(r.GetFieldType(i)); }
         if (r.FieldCount > 0 && !res.Void)
             while (r.Read())
             {
                 var row = new object[r.FieldCount];
-                for (int i = 0; i < row.Length; i++) row[i] = r.IsDBNull(i) ? null : Normalize(r.GetValue(i), ref res.Types[i]);
+                for (int i = 0; i < row.Length; i++) row[i] = r.IsDBNull(i) ? null : Normalize(r.GetValue(i));
                 res.Rows.Add(row);
             }
         while (r.NextResult()) { }
@@ -267,19 +267,22 @@ sealed class Session
         return res;
     }
 
-    static object Normalize(object v, ref Type t)
+    /// <summary>The .NET type a column is sent as: dates as DateTime, the types TDS lacks as text.</summary>
+    static Type Clr(Type t) =>
+        t == typeof(DateOnly) || t == typeof(DateTimeOffset) ? typeof(DateTime) : t == typeof(byte) ? typeof(short)
+        : new[] { typeof(short), typeof(int), typeof(long), typeof(float), typeof(double), typeof(decimal), typeof(bool),
+                  typeof(Guid), typeof(byte[]), typeof(DateTime) }.Contains(t) ? t : typeof(string);
+
+    static object Normalize(object v) => v switch
     {
-        switch (v)
-        {
-            case DateOnly d: t = typeof(DateTime); return d.ToDateTime(TimeOnly.MinValue);
-            case DateTime d: return d.Kind == DateTimeKind.Utc ? d.ToLocalTime() : d;
-            case DateTimeOffset o: t = typeof(DateTime); return o.LocalDateTime;
-            case short or int or long or float or double or decimal or bool or Guid or byte[]: return v;
-            case byte b: return (short)b;
-            case TimeOnly tm: t = typeof(string); return tm.ToString("HH:mm:ss.FFFFFFF", CultureInfo.InvariantCulture);
-            default: t = typeof(string); return Convert.ToString(v, CultureInfo.InvariantCulture);
-        }
-    }
+        DateOnly d => d.ToDateTime(TimeOnly.MinValue),
+        DateTime d => d.Kind == DateTimeKind.Utc ? d.ToLocalTime() : d,
+        DateTimeOffset o => o.LocalDateTime,
+        short or int or long or float or double or decimal or bool or Guid or byte[] => v,
+        byte b => (short)b,
+        TimeOnly tm => tm.ToString("HH:mm:ss.FFFFFFF", CultureInfo.InvariantCulture),
+        _ => Convert.ToString(v, CultureInfo.InvariantCulture)
+    };
 
     void WriteResult(Buf w, Result res, Dictionary<string, string> names)
     {
