@@ -1,0 +1,212 @@
+Imports System.Reflection
+Imports FentaNor
+Imports BHMFolio
+Imports BNH_SECURYTY05
+Imports BLFOGiaoDichVatTu1
+Imports BLFOGiaoDichVatTu1.BFOGiaoDichVatTu1
+
+''' <summary>014's jobs: minibar and other-service charges entered for an in-house room and posted to its folio, edited, routed, listed.</summary>
+Public Class BLFOGiaoDichVatTu1Tests
+    Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
+    Private ReadOnly Company As Integer = New Random().Next(100000, 100000000)
+    Private ReadOnly SQL As ZENLETECEnumData.ZENLETECDatabeseIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+    Private ReadOnly User As New BSNguoiDung With {.ID = 1}
+
+    ''' <summary>An in-house stay (status 1) of room "R&lt;tag&gt;&lt;n&gt;" for the company.</summary>
+    Private Function Stay(ByVal cn As SqlConnection, ByVal n As Integer) As Integer
+        Dim cmd As New SqlCommand("INSERT INTO DATA_FOTransactRooms (So, NgayDen, NgayDi, Status, Company, FullName) VALUES (@so, @a, @d, 1, @c, @f) RETURNING ID", cn)
+        cmd.Parameters.AddWithValue("@so", "R" & Tag & n)
+        cmd.Parameters.AddWithValue("@a", Today)
+        cmd.Parameters.AddWithValue("@d", Today.AddDays(2))
+        cmd.Parameters.AddWithValue("@c", Company)
+        cmd.Parameters.AddWithValue("@f", "Guest " & Tag & n)
+        Return CInt(cmd.ExecuteScalar())
+    End Function
+
+    Private Sub NewItem(ByVal cn As SqlConnection, ByVal Name As String, ByVal Price As Double)
+        Dim cmd As New SqlCommand("INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, DonGia) VALUES (@m, @t, @g)", cn)
+        cmd.Parameters.AddWithValue("@m", Tag & Name)
+        cmd.Parameters.AddWithValue("@t", Name & " " & Tag)
+        cmd.Parameters.AddWithValue("@g", Price)
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ''' <summary>Clicks an item of the main window's menu, built as the program starts it (frmMain is Friend to the start).</summary>
+    Private Sub Click(ByVal cn As SqlConnection, ByVal Item As String)
+        Dim frm = CType(Activator.CreateInstance(Type.GetType("HotelSystem.frmMain, HotelSystem")), Form)
+        frm.GetType().GetField("DBWork").SetValue(frm, cn)
+        frm.GetType().GetField("NguoiDung").SetValue(frm, User)
+        frm.GetType().GetMethod("BuildMenu").Invoke(frm, Nothing)
+        For Each top As ToolStripMenuItem In frm.MainMenuStrip.Items
+            For Each it As ToolStripItem In top.DropDownItems
+                If it.Text = Item Then
+                    it.PerformClick()
+                    Return
+                End If
+            Next
+        Next
+        Assert.Fail("No menu item " & Item)
+    End Sub
+
+    Private Shared Sub Handler(ByVal frm As Form, ByVal Name As String, ByVal Sender As Object)
+        frm.GetType().GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(frm, {Sender, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Drives the charge entry form as a clerk does: the room (its stay's company discount comes in),
+    ''' one line per item code with its quantity, the slip number, then OK and Close.
+    ''' </summary>
+    Private Sub WhenEntryShown(ByVal Room As String, ByVal So As String, ByVal Lines As String(,), Optional ByVal Free As Boolean = False)
+        DorriVanTests.WhenShown("frmGiaoDichVatTu1",
+            Sub(frm)
+                Dim txtRoomNo = frm.Controls("txtRoomNo")
+                txtRoomNo.Text = Room
+                Handler(frm, "txtRoomNo_LostFocus", txtRoomNo)
+                DorriVanTests.WhenShown("frmChiTietGiaoDichVatTu1",
+                    Sub(dlg)
+                        For i As Integer = 0 To Lines.GetLength(0) - 1
+                            dlg.Controls("txtMa").Text = Tag & Lines(i, 0)
+                            dlg.Controls("txtSoLuong").Text = Lines(i, 1)
+                            CType(dlg.Controls("cmdOk"), Button).PerformClick()
+                        Next
+                        CType(dlg.Controls("cmdNone"), Button).PerformClick()
+                    End Sub)
+                Dim lv = CType(frm.Controls("lvColChiTiet"), ListView)
+                lv.Items(0).Selected = True
+                Handler(frm, "lvColChiTiet_DoubleClick", lv)
+                frm.Controls("txtSo").Text = So
+                CType(frm.Controls("chkFreeCharge"), CheckBox).Checked = Free
+                CType(frm.Controls("cmdOk"), Button).PerformClick()
+                CType(frm.Controls("cmdNone"), Button).PerformClick()
+            End Sub)
+    End Sub
+
+    Private Function Slips(ByVal cn As SqlConnection, ByVal Flag As TypeFlagParent) As BFOColGiaoDichVatTu1
+        Dim mini As Boolean = Flag = TypeFlagParent.MiniBarCharge
+        Return New BFOColGiaoDichVatTu1(IIf(mini, "DATA_FOGiaoDichHangHoaMiniBar", "DATA_GiaoDichHangHoaDichVuKhac")) With {.DBWork = cn, .DataIOMethod = SQL,
+            .TableNameColChiTiet = IIf(mini, "DATA_FOChiTietGiaoDichMiniBar", "DATA_FOChiTietGiaoDichHangHoaDichVuKhac")}
+    End Function
+
+    Private Function FolioLine(ByVal cn As SqlConnection, ByVal Slip As Integer, ByVal Flag As TypeFlagParent) As BFOFolio
+        Dim f As New BFOFolio With {.DBWork = cn, .DataIOMethod = SQL, .ParentRoot = Slip, .FlagParent = Flag}
+        f.LoadByParentRootAndFlagParent()
+        Return f
+    End Function
+
+    Private Function Audit(ByVal cn As SqlConnection, ByVal TableID As Integer, ByVal Slip As Integer) As Object
+        Dim cmd As New SqlCommand("SELECT ActionID FROM BS_DATA_TheoDoiHoatDong WHERE TableID = @t AND ObjectID = @o", cn)
+        cmd.Parameters.AddWithValue("@t", TableID)
+        cmd.Parameters.AddWithValue("@o", Slip)
+        Return cmd.ExecuteScalar()
+    End Function
+
+    <Fact>
+    Public Sub MinibarEntry_FromTheMenuPostsTheChargeToTheStaysFirstGroupFolio()
+        Using cn = TestDb.Hotel()
+            NewItem(cn, "Beer", 100)
+            ' An earlier minibar slip of the company gave 10 %, so the new one starts with it.
+            Dim before As New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .Parent = Stay(cn, 1), .So = "MB0" & Tag, .TyLeGiamTru = 10}
+            Assert.True(before.Save())
+            Dim nStay = Stay(cn, 2)
+            WhenEntryShown("R" & Tag & "2", "MB" & Tag, {{"Beer", "2"}})
+            Click(cn, "Nhập minibar...")
+
+            Dim col = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Assert.True(col.LoadByParent(nStay))
+            Dim slip = col.Item(0)
+            ' 200 less 10 % is 180, service charge 5 % is 9, VAT 10 % of 189 is 18.9.
+            Assert.Equal({"MB" & Tag, "200", "20", "9", "18.9", "207.9"},
+                         {slip.So, slip.ThanhTien.ToString, slip.SoTienGiamTru.ToString, slip.ServicesCharge.ToString, slip.VATCharge.ToString, slip.TongSoTien.ToString})
+            Assert.Equal({2.0, 100, 200}, {slip.ColChiTiet.Item(0).SoLuong, slip.ColChiTiet.Item(0).DonGia, slip.ColChiTiet.Item(0).ThanhTien})
+            Dim f = FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge)
+            Assert.Equal({"202", "207.9", nStay.ToString, BFOGroupFolio.GetFirstGroupFolio(cn, nStay).ToString},
+                         {f.MaTK, f.ThanhTien.ToString, f.InHouse.ToString, f.Parent.ToString})
+            Assert.NotEqual(0, f.Parent)
+            Assert.Equal(28, Audit(cn, 65, slip.ID))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OtherServiceEntry_PostsAccount205NamedAfterTheFirstItem()
+        Using cn = TestDb.Hotel()
+            NewItem(cn, "Taxi", 50)
+            Dim nStay = Stay(cn, 1)
+            WhenEntryShown("R" & Tag & "1", "DV" & Tag, {{"Taxi", "3"}})
+            Click(cn, "Nhập dịch vụ khác...")
+
+            Dim col = Slips(cn, TypeFlagParent.OtherCharge)
+            Assert.True(col.LoadByParent(nStay))
+            Dim slip = col.Item(0)
+            Dim f = FolioLine(cn, slip.ID, TypeFlagParent.OtherCharge)
+            ' 150, service charge 7.5, VAT 15.75.
+            Assert.Equal({"205", "Taxi " & Tag & " -#DV" & Tag, "173.25"}, {f.MaTK, f.DienGiai, f.ThanhTien.ToString})
+            Assert.Equal(40, Audit(cn, 66, slip.ID))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FreeCharge_IsKeptAndAuditedButNotPostedAndListsSplitCharges()
+        Using cn = TestDb.Hotel()
+            NewItem(cn, "Water", 20)
+            Dim nStay = Stay(cn, 1)
+            WhenEntryShown("R" & Tag & "1", "FC" & Tag, {{"Water", "1"}}, Free:=True)
+            Click(cn, "Nhập minibar...")
+            Dim free = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Assert.True(free.LoadByParentTypeCharge(nStay, TypeStatusCharge.FreeCharge))
+            Dim slip = free.Item(0)
+            Assert.True(slip.FreeCharge)
+            Assert.Equal(0, FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge).ID)
+            Assert.Equal(28, Audit(cn, 65, slip.ID))
+            Dim charged = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Assert.True(charged.LoadByParentTypeCharge(nStay, TypeStatusCharge.Charge))
+            Assert.Equal(0, charged.Count)
+            Dim day = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Assert.True(day.LoadByNgayThangANDFreeCharge(slip.NgayThang, slip.NgayThang))
+            Assert.Contains(day.Cast(Of BFOGiaoDichVatTu1)(), Function(x) x.ID = slip.ID)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChargeEdit_NewDiscountUpdatesTheSlipAndItsFolioLine()
+        Using cn = TestDb.Hotel()
+            NewItem(cn, "Cola", 100)
+            Dim nStay = Stay(cn, 1)
+            WhenEntryShown("R" & Tag & "1", "ED" & Tag, {{"Cola", "1"}})
+            Click(cn, "Nhập minibar...")
+            Dim slip As New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .So = "ED" & Tag, .TableNameColChiTiet = "DATA_FOChiTietGiaoDichMiniBar"}
+            Assert.True(slip.LoadBySo())
+            DorriVanTests.WhenShown("frmGiaoDichVatTu1", Sub(frm)
+                                                              frm.Controls("txtTyLeGiamTru").Text = "50"
+                                                              CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                          End Sub)
+            Assert.True(slip.Show(TypeFlagParent.MiniBarCharge, New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = cn}))
+            Assert.True(slip.Save())
+            ' 100 less 50 % is 50, service charge 2.5, VAT 5.25.
+            Dim again As New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .ID = slip.ID, .TableNameColChiTiet = "DATA_FOChiTietGiaoDichMiniBar"}
+            Assert.True(again.Load())
+            Assert.Equal({"50", "57.75", "1"}, {again.TyLeGiamTru.ToString, again.TongSoTien.ToString, again.ColChiTiet.Count.ToString})
+            Assert.Equal(57.75, FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge).ThanhTien)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChargeRouting_MovesTheSlipAndItsFolioLineToTheOtherStay()
+        Using cn = TestDb.Hotel()
+            NewItem(cn, "Nuts", 40)
+            Dim nFrom = Stay(cn, 1), nTo = Stay(cn, 2)
+            Dim target As New BFOGroupFolio With {.DBWork = cn, .DataIOMethod = SQL, .IsSpyAction = False}
+            Assert.True(target.CreateGroupFolio(nTo, 1))
+            WhenEntryShown("R" & Tag & "1", "RT" & Tag, {{"Nuts", "1"}})
+            Click(cn, "Nhập minibar...")
+            Dim col = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Assert.True(col.LoadBySo("RT" & Tag))
+            Dim slip = col.Item(0)
+            Assert.True(BFOGiaoDichVatTu1.RoutingFromFO(TypeFlagParent.MiniBarCharge, cn, slip.ID, nTo, User.ID))
+            Dim moved = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Assert.True(moved.LoadByParent(nTo))
+            Assert.Equal(slip.ID, moved.Item(0).ID)
+            Dim f = FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge)
+            Assert.Equal({nTo, BFOGroupFolio.GetFirstGroupFolio(cn, nTo)}, {f.InHouse, f.Parent})
+        End Using
+    End Sub
+End Class
