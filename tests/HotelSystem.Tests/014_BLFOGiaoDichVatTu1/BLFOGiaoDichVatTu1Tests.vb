@@ -167,7 +167,7 @@ Public Class BLFOGiaoDichVatTu1Tests
     End Sub
 
     <Fact>
-    Public Sub ChargeEdit_NewDiscountUpdatesTheSlipAndItsFolioLine()
+    Public Sub ChargeEdit_NewQuantityAndDiscountUpdateTheSlipAndItsFolioLine()
         Using cn = TestDb.Hotel()
             NewItem(cn, "Cola", 100)
             Dim nStay = Stay(cn, 1)
@@ -175,17 +175,28 @@ Public Class BLFOGiaoDichVatTu1Tests
             Click(cn, "Nhập minibar...")
             Dim slip As New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .So = "ED" & Tag, .TableNameColChiTiet = "DATA_FOChiTietGiaoDichMiniBar"}
             Assert.True(slip.LoadBySo())
-            DorriVanTests.WhenShown("frmGiaoDichVatTu1", Sub(frm)
-                                                              frm.Controls("txtTyLeGiamTru").Text = "50"
-                                                              CType(frm.Controls("cmdOk"), Button).PerformClick()
-                                                          End Sub)
-            Assert.True(slip.Show(TypeFlagParent.MiniBarCharge, New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = cn}))
+            Dim items As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = cn}
+            items.LoadAll()
+            DorriVanTests.WhenShown("frmGiaoDichVatTu1",
+                Sub(frm)
+                    DorriVanTests.WhenShown("frmChiTietGiaoDichVatTu1", Sub(dlg)
+                                                                            dlg.Controls("txtSoLuong").Text = "2"
+                                                                            CType(dlg.Controls("cmdOk"), Button).PerformClick()
+                                                                        End Sub)
+                    Dim lv = CType(frm.Controls("lvColChiTiet"), ListView)
+                    lv.Items(1).Selected = True
+                    Handler(frm, "lvColChiTiet_DoubleClick", lv)
+                    frm.Controls("txtTyLeGiamTru").Text = "50"
+                    CType(frm.Controls("cmdOk"), Button).PerformClick()
+                End Sub)
+            Assert.True(slip.Show(TypeFlagParent.MiniBarCharge, items))
             Assert.True(slip.Save())
-            ' 100 less 50 % is 50, service charge 2.5, VAT 5.25.
+            ' 200 less 50 % is 100, service charge 5, VAT 10.5.
             Dim again As New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .ID = slip.ID, .TableNameColChiTiet = "DATA_FOChiTietGiaoDichMiniBar"}
             Assert.True(again.Load())
-            Assert.Equal({"50", "57.75", "1"}, {again.TyLeGiamTru.ToString, again.TongSoTien.ToString, again.ColChiTiet.Count.ToString})
-            Assert.Equal(57.75, FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge).ThanhTien)
+            Assert.Equal({"50", "115.5", "1", "2", "200"}, {again.TyLeGiamTru.ToString, again.TongSoTien.ToString, again.ColChiTiet.Count.ToString,
+                                                          again.ColChiTiet.Item(0).SoLuong.ToString, again.ColChiTiet.Item(0).ThanhTien.ToString})
+            Assert.Equal(115.5, FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge).ThanhTien)
         End Using
     End Sub
 
@@ -208,5 +219,35 @@ Public Class BLFOGiaoDichVatTu1Tests
             Dim f = FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge)
             Assert.Equal({nTo, BFOGroupFolio.GetFirstGroupFolio(cn, nTo)}, {f.InHouse, f.Parent})
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChargeList_ShowsTheStaysSlipsWithRoomAndTotal()
+        Using cn = TestDb.Hotel()
+            Dim nStay = Stay(cn, 1)
+            For Each amount In {120.5, 79.5}
+                Assert.True(New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .Parent = nStay, .So = "L" & Tag, .TongSoTien = amount, .NgayThang = Today}.Save())
+            Next
+            Dim col = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Dim d As Date = Today
+            Assert.True(col.LoadByParentAndDate(nStay, d, d))
+            Assert.Equal(200, col.TongSoTien())
+            Dim lv As New ListView
+            For i As Integer = 1 To 6
+                lv.Columns.Add("")
+            Next
+            col.ShowToListView(lv)
+            Assert.Equal({"L" & Tag, "R" & Tag & "1", "79.50"}, {lv.Items(1).SubItems(1).Text, lv.Items(1).SubItems(2).Text, lv.Items(1).SubItems(4).Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SlipLines_ARemovedLineNoLongerCountsInTheTotal()
+        Dim col As New BFOColChiTietGiaoDichVatTu1
+        Dim a As New BFOChiTietGiaoDichVatTu1 With {.ID = 7, .ThanhTien = 30}
+        col.Add(a)
+        col.Add(New BFOChiTietGiaoDichVatTu1 With {.ID = 8, .ThanhTien = 12})
+        col.Remove(a)
+        Assert.Equal(12, col.TongSoTien())
     End Sub
 End Class
