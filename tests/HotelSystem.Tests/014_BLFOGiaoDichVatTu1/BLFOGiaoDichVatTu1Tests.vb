@@ -6,7 +6,17 @@ Imports BLFOGiaoDichVatTu1
 Imports BLFOGiaoDichVatTu1.BFOGiaoDichVatTu1
 
 ''' <summary>014's jobs: minibar and other-service charges entered for an in-house room and posted to its folio, edited, routed, listed.</summary>
+<Collection("Forms")>
 Public Class BLFOGiaoDichVatTu1Tests
+    Implements IDisposable
+
+    Private ReadOnly Msg As New MessageCloser
+    ''' <summary>The classes and forms show their errors in message boxes; none may be left unchecked.</summary>
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Msg.Dispose()
+        Assert.Empty(Msg.Texts)
+    End Sub
+
     Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
     Private ReadOnly Company As Integer = New Random().Next(100000, 100000000)
     Private ReadOnly SQL As ZENLETECEnumData.ZENLETECDatabeseIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
@@ -218,6 +228,10 @@ Public Class BLFOGiaoDichVatTu1Tests
             Assert.Equal(slip.ID, moved.Item(0).ID)
             Dim f = FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge)
             Assert.Equal({nTo, BFOGroupFolio.GetFirstGroupFolio(cn, nTo)}, {f.InHouse, f.Parent})
+            ' Only minibar and other-service slips can be routed; any other kind is refused.
+            Assert.False(BFOGiaoDichVatTu1.RoutingFromFO(TypeFlagParent.LaundryCharge, cn, slip.ID, nFrom, User.ID))
+            Assert.Single(Msg.Texts)
+            Msg.Texts.Clear()
         End Using
     End Sub
 
