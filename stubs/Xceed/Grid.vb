@@ -461,12 +461,9 @@ Namespace Xceed.Grid
 
         Private Sub View_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
             If mSyncing Then Exit Sub
+            ' The view drops its current cell when it is (re)bound or shown; the grid keeps its own.
             Dim vc = View.CurrentCell
-            If vc Is Nothing Then
-                SetCurrent(Nothing, Nothing)
-            Else
-                SetCurrent(DataRows(vc.RowIndex), Columns(vc.ColumnIndex))
-            End If
+            If vc IsNot Nothing Then SetCurrent(DataRows(vc.RowIndex), Columns(vc.ColumnIndex))
         End Sub
 
         Private Sub View_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)

@@ -38,6 +38,43 @@ Public Class NHTransferAccountTests
                                             .MaTK8 = "1522", .MaTK9 = "K1", .MaTK10 = ""}
     End Function
 
+    ''' <summary>Runs Act on the first shown form of type TypeName.</summary>
+    Private Shared Sub WhenShown(ByVal TypeName As String, ByVal Act As Action(Of Form))
+        Dim tmr As New Timer With {.Interval = 50}
+        AddHandler tmr.Tick, Sub()
+                                 Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType().Name = TypeName AndAlso x.Visible)
+                                 If f Is Nothing Then Exit Sub
+                                 tmr.Stop()
+                                 Act(f)
+                             End Sub
+        tmr.Start()
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal Name As String) As T
+        Return CType(f.Controls.Find(Name, True)(0), T)
+    End Function
+
+    <Fact>
+    Public Sub AccountMapping_ARowPickedInTheGridIsEditedAndSaved()
+        Using cn = TestDb.Hotel()
+            Dim acc As New DMUC_CHTaiKhoanThongKe_Cls With {.DBWork = cn, .Ma = "M" & Key, .Ten = "Bar", .MaTK7 = "6211"}
+            Assert.True(acc.Save())
+            Dim seen As String = Nothing
+            WhenShown("DMUC_CHTaiKhoanThongKe_FRM_COLL",
+                      Sub(f)
+                          Dim grid = Ctl(Of Xceed.Grid.GridControl)(f, "Grid")
+                          grid.CurrentRow = grid.DataRows.First(Function(r) CType(r.Tag, DMUC_CHTaiKhoanThongKe_Cls).Ma = "M" & Key)
+                          seen = Ctl(Of TextBox)(f, "txtMaTK7").Text
+                          Ctl(Of TextBox)(f, "txtMaTK7").Text = "6212"
+                          Ctl(Of Button)(f, "cmdOk").PerformClick()
+                          Ctl(Of Button)(f, "cmdClose").PerformClick()
+                      End Sub)
+            Transfer().DinhNghiaTaiKhoanChuyenDoi(cn)
+            Assert.Equal("6211", seen)
+            Assert.Equal("6212", Scalar(cn, "SELECT MaTK7 FROM DMUC_CHTaiKhoanThongKe WHERE ID = @i", "@i", acc.ID))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp()
