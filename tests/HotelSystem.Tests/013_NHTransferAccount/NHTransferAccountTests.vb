@@ -76,6 +76,45 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub PaymentList_TheFolioPaymentsOfTheAccountBetweenTwoDates()
+        Using cn = TestDb.Hotel()
+            For Each p In {({"2031-05-01 09:00", "101", "9"}), ({"2031-05-02 18:00", "102", "9"}), ({"2031-05-03 08:00", "103", "9"}), ({"2031-05-02 10:00", "104", "0"})}
+                Scalar(cn, "INSERT INTO DATA_FOFolio (NgayThang, FlagParent, MaTK, SoPhong, ThanhTien1, DienGiai) VALUES (@d, @f, @t, @r, 500000, 'Cash')",
+                       "@d", CDate(p(0)), "@f", CInt(p(2)), "@t", "P" & Key & "1", "@r", p(1))
+            Next
+            Dim col As New PRIRELOR_MELREMEX_TransferPayments_Coll With {.DBWork = cn}
+            Assert.True(col.LoadAllBy_User(New BFOTaiKhoanThongKe With {.MaTK3 = "P" & Key}, #5/1/2031#, #5/2/2031#))
+            Assert.Equal({"101", "102"}, col.Cast(Of PRIRELOR_MELREMEX_TransferPayments_Cls).Select(Function(x) x.SoPhong).OrderBy(Function(x) x).ToArray())
+            Assert.Equal(1000000.0, col.Cast(Of PRIRELOR_MELREMEX_TransferPayments_Cls).Sum(Function(x) x.TongSo))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DishNorms_TheDishPickedInTheTreeShowsItsMaterialsAndCost()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Milk', 'l', '1521')", "@m", "N" & Key)
+            Dim grp = CInt(Scalar(cn, "INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES ('F', @t) RETURNING ID", "@t", "Food " & Key))
+            Dim dish = CInt(Scalar(cn, "INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, NhomHang) VALUES (@m, 'Latte', @g) RETURNING ID", "@m", "L" & Key, "@g", grp))
+            Scalar(cn, "INSERT INTO DMUC_CHDinhMucSanPham (Parent, HangHoa, MaVT, SoLuong, ThanhTien) SELECT @d, ID, ma_vt, 0.25, 5000 FROM MELREMEX_VIEW_DM_NVL WHERE ma_vt = @m",
+                   "@d", dish, "@m", "N" & Key)
+            Dim nhom As New FentaNor.BLColMaTenParent("DMUC_CHNhomHang") With {.DBWork = cn}
+            Dim monAn As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = cn}
+            nhom.LoadAll()
+            monAn.LoadAll()
+            Transfer().CreateInputDinhMucMELREMEX(cn, nhom, monAn, Nothing)
+            Dim f = Application.OpenForms.Cast(Of Form).First(Function(x) x.GetType().Name = "frmTreeDinhMucSanPhamMELREMEX")
+            Dim tv = Ctl(Of TreeView)(f, "tvTree")
+            tv.SelectedNode = tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("Food " & Key))
+            tv.SelectedNode = tv.SelectedNode.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("Latte"))
+            Dim lv = Ctl(Of ListView)(f, "lvListview")
+            Assert.Equal({"Add New...", "N" & Key}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
+            Assert.Equal({"Milk", "l", "0.25"}, {lv.Items(1).SubItems(1).Text, lv.Items(1).SubItems(2).Text, lv.Items(1).SubItems(3).Text})
+            Assert.EndsWith("Cost: 5000", f.Text)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp()
             Dim d As New Date(2031, 3, 1 + CInt(Key) Mod 27)
