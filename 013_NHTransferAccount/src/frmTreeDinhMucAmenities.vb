@@ -91,9 +91,7 @@ Partial Public Class frmTreeDinhMucAmenities
                 DMUC_CHDoTieuHaoPhong_Ctrl.InputData(DBW, mConts.mColAllNguyenLieu, mPhong, mCol, UserLogin, mBoPhan, IsPrivate)
 
                 If Not mCol Is Nothing And mCol.Count > 0 Then
-                    For Each mObj In mCol
-                        DMUC_CHDoTieuHaoPhong_Ctrl.ShowToListView(mCol, Me.lvListview, False)
-                    Next
+                    DMUC_CHDoTieuHaoPhong_Ctrl.ShowToListView(mCol, Me.lvListview, False)
                 End If
             End If
 
@@ -157,9 +155,7 @@ Partial Public Class frmTreeDinhMucAmenities
 
                     DMUC_CHDoTieuHaoPhong_Ctrl.InputData(DBW, mConts.mColAllNguyenLieu, mPhong, mCol, UserLogin, mBoPhan, IsPrivate)
                     If Not mCol Is Nothing And mCol.Count > 0 Then
-                        For Each mObj In mCol
-                            DMUC_CHDoTieuHaoPhong_Ctrl.ShowToListView(mCol, Me.lvListview, False)
-                        Next
+                        DMUC_CHDoTieuHaoPhong_Ctrl.ShowToListView(mCol, Me.lvListview, False)
                     End If
                 End If
             ElseIf TypeOf lvListview.SelectedItems(0).Tag Is DMUC_CHDoTieuHaoPhong_Cls Then

@@ -115,6 +115,39 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub RoomAmenityNorms_LinesEnteredForARoomAreSavedAndListedOnce()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Soap', 'pc', '1531')", "@m", "A" & Key)
+            Dim room As New BLFOPhong05.BFOPhong With {.ID = CInt(Key), .So = "R" & Key}
+            room.Loai.Ma = "DLX"
+            Dim rooms As New BLFOPhong05.BFOColPhong
+            rooms.Add(room)
+            Dim t = Transfer()
+            t.InitTransder(cn)
+            t.CreateInputDinhMucAmenitiesMELREMEX(cn, rooms, New BNH_SECURYTY05.BSNguoiDung With {.ID = 1, .UserName = "admin"})
+            Dim f = Application.OpenForms.Cast(Of Form).First(Function(x) x.GetType().Name = "frmTreeDinhMucAmenities")
+            Dim tv = Ctl(Of TreeView)(f, "tvTree")
+            tv.SelectedNode = tv.Nodes(0).Nodes(0)
+            WhenShown("frmChiTietDinhMucAmenitiesMELREMEX",
+                      Sub(d)
+                          Dim cbo = Ctl(Of ComboBox)(d, "cboHangHoa")
+                          cbo.SelectedItem = cbo.Items.Cast(Of MELREMEX_VIEW_DM_NVL).First(Function(x) x.ma_vt = "A" & Key)
+                          For Each q In {"2", "3"}
+                              Ctl(Of TextBox)(d, "txtSoLuong").Text = q
+                              Ctl(Of Button)(d, "cmdOk").PerformClick()
+                          Next
+                          Ctl(Of Button)(d, "cmdNone").PerformClick()
+                      End Sub)
+            CType(f, frmTreeDinhMucAmenities).mnuAddObject.PerformClick()
+            Dim lv = Ctl(Of ListView)(f, "lvListview")
+            Assert.Equal(3, lv.Items.Count)
+            Assert.Equal("2 3", Scalar(cn, "SELECT string_agg(SoLuong::text, ' ' ORDER BY ID) FROM DMUC_CHDoTieuHaoPhong WHERE Room = @r AND Ma_VT_MELREMEX = @m",
+                                       "@r", room.ID, "@m", "A" & Key))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp()
             Dim d As New Date(2031, 3, 1 + CInt(Key) Mod 27)
