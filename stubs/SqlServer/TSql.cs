@@ -2,7 +2,7 @@
 // given SQL uses to PostgreSQL. Functions and operators (getdate, isnull, len, space, isnumeric, object_id,
 // sys.objects, + on strings, the datetime/nvarchar types) live in db/*/000_SqlServer.sql; here only what
 // needs the text: [brackets], dbo., #temp/##temp tables (pg_temp), TOP n (LIMIT), N'..', INSERT without INTO,
-// [EXEC] proc @p = v, @parameters ($n), and statements that follow each other without a semicolon.
+// [EXEC] proc @p = v, UPDATE t SET t.col = v, @parameters ($n), and statements that follow each other without a semicolon.
 using System.Text;
 
 namespace SqlServerStandIn;
@@ -66,7 +66,7 @@ static class TSql
         var list = new List<Stmt>();
         var cur = new Stmt();
         var limits = new Dictionary<int, string>();
-        int depth = 0; string prev = ""; bool insertBody = false;
+        int depth = 0; string prev = ""; bool insertBody = false, inSet = false;
 
         int Next(int i) { do i++; while (i < toks.Count && toks[i].k == K.Space); return i; }
         string Tok(int i) => i < toks.Count ? toks[i].t : "";
@@ -84,7 +84,7 @@ static class TSql
             if (cur.Verb is "EXEC" or "EXECUTE" || list.Count == 0 && cur.Verb != "" && !Verbs.Contains(cur.Verb) && char.IsLetter(cur.Sql.ToString().TrimStart()[0]))
                 ExecCall(cur);
             if (cur.Sql.ToString().Trim().Length > 0) list.Add(cur);
-            cur = new Stmt(); limits.Clear(); depth = 0; insertBody = false; prev = "";
+            cur = new Stmt(); limits.Clear(); depth = 0; insertBody = inSet = false; prev = "";
         }
 
         for (int i = 0; i < toks.Count; i++)
@@ -102,6 +102,8 @@ static class TSql
             if (k == K.Word)
             {
                 if (u == "DBO" && Tok(i + 1) == ".") { i++; continue; }
+                if (depth == 0 && cur.Verb == "UPDATE") inSet = u == "SET" || inSet && u is not ("WHERE" or "FROM");
+                if (inSet && depth == 0 && Tok(i + 1) == "." && Tok(Next(i + 2)) == "=") { i++; continue; } // SET t.col = v
                 if (u == "TOP" && prev is "SELECT" or "DISTINCT" or "ALL")
                 {
                     int j = Next(i); string n = Tok(j);
