@@ -145,8 +145,8 @@ Public Class BLDonGiaVatTu
             ' return False.
             mvarNgayThang = CDate(txtNgayThang.Text.Trim)
             ' An empty price box stores 0.
-            mvarDonGiaNhap = IIf(txtDonGiaNhap.Text.Trim <> "", CDbl(txtDonGiaNhap.Text.Trim), 0)
-            mvarDonGiaXuat = IIf(txtDonGiaXuat.Text.Trim <> "", CDbl(txtDonGiaXuat.Text.Trim), 0)
+            mvarDonGiaNhap = If(txtDonGiaNhap.Text.Trim <> "", CDbl(txtDonGiaNhap.Text.Trim), 0)
+            mvarDonGiaXuat = If(txtDonGiaXuat.Text.Trim <> "", CDbl(txtDonGiaXuat.Text.Trim), 0)
             mvarGhiChu = txtGhiChu.Text.Trim
             TakeObject = True
         Catch ex As Exception

@@ -10,9 +10,9 @@ Partial Class frmDonGiaVatTu
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents cmdCancel As System.Windows.Forms.Button
-    Friend WithEvents cmdOk As System.Windows.Forms.Button
-    Friend WithEvents cmdNone As System.Windows.Forms.Button
+    Public WithEvents cmdCancel As System.Windows.Forms.Button
+    Public WithEvents cmdOk As System.Windows.Forms.Button
+    Public WithEvents cmdNone As System.Windows.Forms.Button
     Friend WithEvents lblVatTu As System.Windows.Forms.Label
     Public WithEvents txtVatTu As System.Windows.Forms.TextBox
     Friend WithEvents lblNgayThang As System.Windows.Forms.Label

@@ -25,7 +25,12 @@ Public Class DorriVanTests
                                  For Each f As Form In Application.OpenForms
                                      If f.Name = Name AndAlso f.Visible Then
                                          tmr.Stop()
-                                         Act(f)
+                                         Try
+                                             Act(f)
+                                         Catch ex As Exception
+                                             ' A failing step closes the dialog, so the test ends and reports it.
+                                             f.Close()
+                                         End Try
                                          Exit For
                                      End If
                                  Next
@@ -121,6 +126,42 @@ Public Class DorriVanTests
             Assert.Contains(lv.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "Coffee " & Tag)
             Assert.True(row.Delete())
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PriceHistory_EntryDialogSavesEachDatedPrice()
+        Using cn = TestDb.Hotel()
+            Dim col As New BLColDonGiaVatTu With {.DBWork = cn, .TableName = "DMUC_CHDonGiaVatTu"}
+            WhenShown("frmDonGiaVatTu", Sub(f)
+                                            Dim ok = CType(f.Controls("cmdOk"), Button)
+                                            Assert.False(ok.Enabled)
+                                            f.Controls("txtNgayThang").Text = "03/15/2020"
+                                            f.Controls("txtDonGiaNhap").Text = "10"
+                                            f.Controls("txtGhiChu").Text = Tag
+                                            ok.PerformClick()
+                                            CType(f.Controls("cmdNone"), Button).PerformClick()
+                                        End Sub)
+            Assert.True(col.InputData("Đơn giá vật tư"))
+            Dim saved = col.Cast(Of BLDonGiaVatTu).Single()
+            Dim again As New BLColDonGiaVatTu With {.DBWork = cn, .TableName = "DMUC_CHDonGiaVatTu"}
+            again.LoadAll()
+            Dim row = again.Cast(Of BLDonGiaVatTu).Single(Function(x) x.ID = saved.ID)
+            Assert.Equal(#3/15/2020#, row.NgayThang)
+            Assert.Equal(10.0, row.DonGiaNhap)
+            Assert.Equal(Tag, row.GhiChu)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GoodsGroups_FindChildrenAndRootsByParent()
+        Dim col As New DMUC_CHNhomHang_Coll
+        Dim root As New DMUC_CHNhomHang_Cls With {.ID = 1}
+        For Each g In {New DMUC_CHNhomHang_Cls With {.ID = 2, .Parent = 1}, New DMUC_CHNhomHang_Cls With {.ID = 3, .Parent = 2},
+                       New DMUC_CHNhomHang_Cls With {.ID = 4, .Parent = 9}, root}
+            col.Add(g)
+        Next
+        Assert.Equal({2}, col.FindChildOfObject(root).Cast(Of DMUC_CHNhomHang_Cls).Select(Function(x) x.ID).ToArray())
+        Assert.Equal({1}, col.FindAllChildrent(0).Cast(Of DMUC_CHNhomHang_Cls).Select(Function(x) x.ID).ToArray())
     End Sub
 
     <Fact>
