@@ -135,7 +135,7 @@ Public Class View_DOANH_THU_Cls
     End Function
     Public Overrides Function Save() As Boolean
         Dim sp_com As New SqlCommand
-        If mvarMaTK3 = 0 Then
+        If mvarMaTK3 = "" Then
             sp_com.CommandText = TableName & "_Insert"
             sp_com.Parameters.AddWithValue("@mvarMaTK3", mvarMaTK3)
             sp_com.Parameters("@mvarMaTK3").Direction = ParameterDirection.Output
@@ -150,7 +150,7 @@ Public Class View_DOANH_THU_Cls
         sp_com.Parameters.AddWithValue("@mvarTongSo", mvarTongSo)
         Try
             sp_com.ExecuteNonQuery()
-            If mvarMaTK3 = 0 Then mvarMaTK3 = sp_com.Parameters("@mvarMaTK3").Value
+            If mvarMaTK3 = "" Then mvarMaTK3 = sp_com.Parameters("@mvarMaTK3").Value
             Save = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -188,7 +188,7 @@ Public Class View_DOANH_THU_Cls
     Public Overrides Function Delete() As Boolean
         Dim sp_com As New SqlCommand
 
-        If mvarMaTK3 = 0 Then
+        If mvarMaTK3 = "" Then
             Delete = True
             Exit Function
         End If
@@ -213,7 +213,7 @@ Public Class View_DOANH_THU_Cls
     Public Function DeleteByParent() As Boolean
         Dim sp_com As New SqlCommand
 
-        If mvarMaTK3 = 0 Then
+        If mvarMaTK3 = "" Then
             DeleteByParent = True
             Exit Function
         End If

@@ -85,6 +85,7 @@ Public Class View_DOANH_THU_COLL
     Private Function GetObject(ByRef mObj As View_DOANH_THU_Cls, ByRef mRow As Object) As Boolean
         Try
             If mObj Is Nothing Then mObj = New View_DOANH_THU_Cls
+            mObj.DBWork = DBWork
             mObj.TableName = TableName
             mObj.DataIOMethod = DataIOMethod
             mObj.Title = Title
@@ -112,7 +113,6 @@ Public Class View_DOANH_THU_COLL
         Dim aValues As Object
         Dim aObjects As Object()
 
-        MsgBox("Kiem tra lai function Load all")
         Try
             aSQLstring = TableName & "_Load"
             aSQLcommand.CommandText = aSQLstring

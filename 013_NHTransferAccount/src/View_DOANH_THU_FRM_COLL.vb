@@ -376,6 +376,7 @@ Friend Class View_DOANH_THU_FRM_COLL
         If mvarObjCurrent Is Nothing Then mvarObjCurrent = New View_DOANH_THU_Cls
         Try
             With mvarObjCurrent
+                txtMaTK3.Text = .MaTK3
                 txtGhiChu.Text = .GhiChu
                 txtSoPhong.Text = .SoPhong
                 ' Zero is shown as "0". Other values are grouped with two decimals, so 1234567.5
@@ -392,6 +393,7 @@ Friend Class View_DOANH_THU_FRM_COLL
 
     Friend Function TakeObject() As Boolean
         Try
+            mvarObjCurrent.MaTK3 = txtMaTK3.Text.Trim
             mvarObjCurrent.GhiChu = txtGhiChu.Text.Trim
             mvarObjCurrent.SoPhong = txtSoPhong.Text.Trim
             ' An empty box saves as 0. CDbl reads the grouped text that ShowObject wrote, using
@@ -480,7 +482,6 @@ Friend Class View_DOANH_THU_FRM_COLL
 #Region "Update Object"
 
     Private Function InsertObject() As Boolean
-        MsgBox("Kiem tra lai function Insert")
         mvarObjCurrent = New View_DOANH_THU_Cls
         mvarObjCurrent.SET_DEF_VAL()
         ShowObject()
@@ -489,7 +490,6 @@ Friend Class View_DOANH_THU_FRM_COLL
     Private Function UpdateObject() As Boolean
         Dim bolInsert As Boolean
         Dim UpdateOK As Boolean
-        MsgBox("Kiem tra lai function Update")
         ' AndAlso makes TakeObject run only after CheckValid passes, so rejected input never
         ' reaches the object.
         If CheckValid() AndAlso TakeObject() Then

@@ -64,6 +64,7 @@ Public Class View_TIEN_THU_DUOC_COLL
     Private Function GetObject(ByRef mObj As View_TIEN_THU_DUOC_Cls, ByRef mRow As Object) As Boolean
         Try
             If mObj Is Nothing Then mObj = New View_TIEN_THU_DUOC_Cls
+            mObj.DBWork = Me.DBWork
             mObj.TableName = Me.TableName
             mObj.DataIOMethod = Me.DataIOMethod
             mObj.Title = Me.Title

@@ -158,7 +158,7 @@ Public Class View_TIEN_THU_DUOC_Cls
 
     Public Overrides Function Save() As Boolean
         Dim mySQL As SqlCommand = New SqlCommand
-        If mvarSoPhong = 0 Then
+        If mvarSoPhong = "" Then
             mySQL.CommandText = TableName & "_Insert"
             mySQL.Parameters.AddWithValue("@mvarSoPhong", mvarSoPhong)
             mySQL.Parameters("@mvarSoPhong").Direction = ParameterDirection.Output
@@ -181,7 +181,7 @@ Public Class View_TIEN_THU_DUOC_Cls
         Try
             ' thuc hien command
             mySQL.ExecuteNonQuery()
-            If mvarSoPhong = 0 Then
+            If mvarSoPhong = "" Then
                 ' The insert procedure writes the room back through the output parameter, so it
                 ' can only be read after execution.
                 mvarSoPhong = mySQL.Parameters("@mvarSoPhong").Value
@@ -228,7 +228,7 @@ Public Class View_TIEN_THU_DUOC_Cls
     ''' </summary>
     Public Overrides Function Delete() As Boolean
         Dim mySQL As SqlCommand = New SqlCommand
-        If mvarSoPhong = 0 Then Return True
+        If mvarSoPhong = "" Then Return True
         mySQL = New SqlCommand
         mySQL.CommandText = TableName & "_Delete"
         mySQL.Connection = DBWork
@@ -256,7 +256,7 @@ Public Class View_TIEN_THU_DUOC_Cls
     ''' </summary>
     Public Function DeleteByParent() As Boolean
         Dim mySQL As SqlCommand = New SqlCommand
-        If mvarSoPhong = 0 Then Return True
+        If mvarSoPhong = "" Then Return True
         mySQL = New SqlCommand
         mySQL.CommandText = TableName & "_Delete_ByParent"
         mySQL.Connection = DBWork

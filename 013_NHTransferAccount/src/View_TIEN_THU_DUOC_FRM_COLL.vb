@@ -412,6 +412,7 @@ Friend Class View_TIEN_THU_DUOC_FRM_COLL
         If mvarObjCurrent Is Nothing Then mvarObjCurrent = New View_TIEN_THU_DUOC_Cls
         Try
             With mvarObjCurrent
+                txtSoPhong.Text = .SoPhong
                 txtFullName.Text = .FullName
                 txtMaTK3.Text = .MaTK3
                 txtGhiChu.Text = .GhiChu
@@ -430,6 +431,7 @@ Friend Class View_TIEN_THU_DUOC_FRM_COLL
     Friend Function TakeObject() As Boolean
         Try
             ' Trường nào bắt buộc nhập dữ liệu thì kiểm tra khi Taking giá trị
+            mvarObjCurrent.SoPhong = txtSoPhong.Text.Trim
             mvarObjCurrent.FullName = txtFullName.Text.Trim
             mvarObjCurrent.MaTK3 = txtMaTK3.Text.Trim
             mvarObjCurrent.GhiChu = txtGhiChu.Text.Trim
@@ -521,7 +523,6 @@ Friend Class View_TIEN_THU_DUOC_FRM_COLL
     End Sub
 
     Private Function InsertObject() As Boolean
-        MsgBox("Kiem tra lai function Insert")
         mvarObjCurrent = New View_TIEN_THU_DUOC_Cls
         mvarObjCurrent.SET_DEF_VAL()
         ShowObject()

@@ -147,6 +147,42 @@ Public Class NHTransferAccountTests
         End Using
     End Sub
 
+    ''' <summary>Picks the grid row whose key (property KeyName) is Value, types Text into the box, saves and closes.</summary>
+    Private Shared Sub EditViewRow(ByVal FormType As String, ByVal KeyName As String, ByVal Value As String, ByVal Box As String, ByVal Text As String)
+        WhenShown(FormType,
+                  Sub(f)
+                      Dim grid = Ctl(Of Xceed.Grid.GridControl)(f, "Grid")
+                      grid.CurrentRow = grid.DataRows.First(Function(r) CStr(CallByName(r.Tag, KeyName, CallType.Get)) = Value)
+                      Ctl(Of TextBox)(f, Box).Text = Text
+                      Ctl(Of Button)(f, "cmdOk").PerformClick()
+                      Ctl(Of Button)(f, "cmdClose").PerformClick()
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RevenueView_ARowPickedInTheGridIsUpdated()
+        Using cn = TestDb.Hotel()
+            Scalar(cn, "INSERT INTO View_DOANH_THU (MaTK3, GhiChu, SoPhong, TongSo) VALUES (@k, 'Room', '101', 2500000)", "@k", "T" & Key)
+            Dim col As New View_DOANH_THU_COLL With {.DBWork = cn}
+            col.LoadAll()
+            EditViewRow("View_DOANH_THU_FRM_COLL", "MaTK3", "T" & Key, "txtGhiChu", "Room and breakfast")
+            View_DOANH_THU_CTRL.ShowCollection(col, New View_DOANH_THU_Cls, View_DOANH_THU_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Doanh thu")
+            Assert.Equal("Room and breakfast 101", Scalar(cn, "SELECT GhiChu || ' ' || SoPhong FROM View_DOANH_THU WHERE MaTK3 = @k", "@k", "T" & Key))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CollectedMoneyView_ARowPickedInTheGridIsUpdated()
+        Using cn = TestDb.Hotel()
+            Scalar(cn, "INSERT INTO View_TIEN_THU_DUOC (SoPhong, FullName, MaTK3, GhiChu, TongSo, UserName) VALUES (@k, 'Ann Lee', '1111', 'Cash', 800000, 'admin')", "@k", "S" & Key)
+            Dim col As New View_TIEN_THU_DUOC_COLL With {.DBWork = cn}
+            col.LoadAll()
+            EditViewRow("View_TIEN_THU_DUOC_FRM_COLL", "SoPhong", "S" & Key, "txtFullName", "Ann Lee-Smith")
+            View_TIEN_THU_DUOC_CTRL.ShowCollection(col, New View_TIEN_THU_DUOC_Cls, View_TIEN_THU_DUOC_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Tiền thu được")
+            Assert.Equal("Ann Lee-Smith", Scalar(cn, "SELECT FullName FROM View_TIEN_THU_DUOC WHERE SoPhong = @k", "@k", "S" & Key))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp()
