@@ -184,6 +184,44 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub DebtTransferVouchers_EnteredVoucherIsSavedAndFoundByItsDate()
+        Using cn = TestDb.Hotel()
+            Dim d As Date = #1/1/2032#.AddDays(CInt(Key))
+            WhenShown("DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm",
+                      Sub(f)
+                          Ctl(Of TextBox)(f, "txtNgayThang").Text = d.ToString("yyyy-MM-dd")
+                          Ctl(Of TextBox)(f, "txtLoaiChungTu").Text = "PKT"
+                          Ctl(Of TextBox)(f, "txtRecID").Text = Key
+                          Ctl(Of Button)(f, "cmdOk").PerformClick()
+                          Ctl(Of Button)(f, "cmdNone").PerformClick()
+                      End Sub)
+            Dim col As New DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Col With {.DBWork = cn}
+            DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Ctrl.InputData(cn, col, New BNH_SECURYTY05.BSNguoiDung With {.ID = 1}, "Phiếu chuyển công nợ")
+            Assert.Equal(1, col.Count)
+            Dim v As New DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls With {.DBWork = cn}
+            Assert.True(v.LoadBuNgayThang(d))
+            Assert.Equal({"PKT", Key}, {v.LoaiChungTu, CStr(v.RecID)})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MelremexDepartments_EnteredDepartmentGoesIntoTheMelremexCatalogue()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            WhenShown("MELREMEX_VIEW_DM_BO_PHAN_frm",
+                      Sub(f)
+                          Ctl(Of TextBox)(f, "txtma_bo_phan").Text = "BP" & Key
+                          Ctl(Of TextBox)(f, "txtten_bo_phan").Text = "Kitchen"
+                          Ctl(Of Button)(f, "cmdOk").PerformClick()
+                          Ctl(Of Button)(f, "cmdNone").PerformClick()
+                      End Sub)
+            Dim col As New MELREMEX_VIEW_DM_BO_PHAN_COLL With {.DBWork = cn}
+            MELREMEX_VIEW_DM_BO_PHAN_Ctrl.InputData(cn, col, New BNH_SECURYTY05.BSNguoiDung With {.ID = 1}, "Bộ phận")
+            Assert.NotEqual(0, col(0).ID)
+            Assert.Equal("Kitchen", Scalar(erp, "SELECT ten_bo_phan FROM tblDM_BO_PHAN WHERE ID = @i AND ma_bo_phan = @m", "@i", col(0).ID, "@m", "BP" & Key))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp()
             Dim d As New Date(2031, 3, 1 + CInt(Key) Mod 27)
