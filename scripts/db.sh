@@ -20,7 +20,12 @@ psql_q() { PGOPTIONS="$PGOPTIONS -c client_min_messages=warning" "$PGBIN/psql" -
 
 pg_start() {
   mkdir -p "$DB/run"
-  [ "$(id -u)" = 0 ] && chown postgres "$DB/run"
+  if [ "$(id -u)" = 0 ]; then
+    chown postgres "$DB/run"
+    # the postgres user must be able to reach .db: let it through folders closed to others
+    local d=$DB
+    until as_pg test -x "$DB/run"; do d=$(dirname "$d"); [ "$d" = / ] && break; chmod o+x "$d"; done
+  fi
   if [ ! -s "$PGDATA/PG_VERSION" ]; then
     mkdir -p "$PGDATA"
     [ "$(id -u)" = 0 ] && chown postgres "$PGDATA"
