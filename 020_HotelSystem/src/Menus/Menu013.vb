@@ -132,6 +132,6 @@ Partial Class frmMain
     Private Sub ShowInventoryLine013()
         Dim l As TRANGetInventoryTranser = RestCol(New TRANGetInventoryTranser)
         l.ID = Val(InputBox("Số dòng", "Dòng chuyển kho"))
-        If l.ID <> 0 AndAlso l.Load() Then TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho")
+        If l.ID <> 0 AndAlso l.Load() AndAlso TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho") Then l.Save()
     End Sub
 End Class

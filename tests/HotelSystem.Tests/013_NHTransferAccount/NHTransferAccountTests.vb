@@ -222,6 +222,21 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub InventoryTransferLine_ShownEditedAndSaved()
+        Using cn = TestDb.Hotel()
+            Dim l As New TRANGetInventoryTranser With {.DBWork = cn}
+            l.ID = CInt(Scalar(cn, "INSERT INTO DATA_FOGetInventoryTranser (MaVT, TenVT, SoLuong, IDVatTu) VALUES (@m, 'Rice', 5, 7) RETURNING ID", "@m", "I" & Key))
+            WhenShown("frmTRANGetInventoryTranser",
+                      Sub(f)
+                          Ctl(Of TextBox)(f, "txtSoLuong").Text = "7.5"
+                          Ctl(Of Button)(f, "cmdOk").PerformClick()
+                      End Sub)
+            Assert.True(l.Load() AndAlso TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho") AndAlso l.Save())
+            Assert.Equal("I" & Key & " Rice 7.5", Scalar(cn, "SELECT MaVT || ' ' || TenVT || ' ' || SoLuong::text FROM DATA_FOGetInventoryTranser WHERE ID = @i", "@i", l.ID))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp()
             Dim d As New Date(2031, 3, 1 + CInt(Key) Mod 27)
