@@ -155,7 +155,13 @@ sealed class Session
         w.Token(0xE3, b => { b.U8(18); b.U8(0); b.U8(0); });
     }
 
-    void Exec(string sql) { using var c = new NpgsqlCommand(sql, pg); c.ExecuteNonQuery(); }
+    void Exec(string sql) { Ensure(); using var c = new NpgsqlCommand(sql, pg); c.ExecuteNonQuery(); }
+
+    /// <summary>Reopens a PostgreSQL connection that was broken (e.g. by db.sh reload); its transaction is gone.</summary>
+    void Ensure()
+    {
+        if (pg.State != System.Data.ConnectionState.Open) { pg.Close(); pg.Open(); inTx = false; }
+    }
 
     void Transaction(byte[] d, Buf w)
     {
@@ -205,7 +211,7 @@ sealed class Session
     /// <summary>Runs one PostgreSQL statement (inside a transaction behind a savepoint, so an error keeps the transaction).</summary>
     T Run<T>(string sql, IEnumerable<object> args, Func<NpgsqlDataReader, T> read)
     {
-        if (pg.State != System.Data.ConnectionState.Open) { pg.Close(); pg.Open(); inTx = false; } // e.g. after db.sh reload
+        Ensure();
         if (inTx) Exec("SAVEPOINT tds_stmt");
         try
         {
