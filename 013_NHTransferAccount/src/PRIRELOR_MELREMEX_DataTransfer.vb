@@ -980,7 +980,7 @@ TIEP:
         _cqh.addParam("madvcs", madvcs)
         'Set Update QueryUpdateQuery
         _cqh.addParam("RecID", RecID)
-        _cqh.CreateUpdateQuery("RecID=" & RecID)
+        arrQuery.Add(_cqh.CreateUpdateQuery("RecID=" & RecID))
         Return True
     End Function
     ''' <summary>
@@ -1179,7 +1179,7 @@ TIEP:
         _cqh.addParam("dien_giai", dien_giai)
         _cqh.addParam("ma_kh", ma_kh)
         _cqh.addParam("RecID", RecID)
-        _cqh.CreateUpdateQuery("RecID=" & RecID)
+        arrQuery.Add(_cqh.CreateUpdateQuery("RecID=" & RecID))
     End Sub
     '-------------------------------------------------------------------------------------------------
     Public Function PhieuNhap_XuatDeleteHeader(ByRef SQLOpenMELREMEX As SqlClient.SqlConnection, ByVal RecID As Double) As Boolean
@@ -1263,7 +1263,7 @@ TIEP:
         _cqh.addParam("madvcs", madvcs)
         'Set Update QueryUpdateQuery
         _cqh.addParam("RecID", RecID)
-        _cqh.CreateUpdateQuery("RecID=" & RecID)
+        arrQuery.Add(_cqh.CreateUpdateQuery("RecID=" & RecID))
         Return True
     End Function
     '--------------------------------------------------------------------------------------- ph1501 phieu Xuat Kho Insert detail-----------------------------------
@@ -1305,7 +1305,7 @@ TIEP:
         _cqh.addParam("ma_vv", ma_vu_viec)
         _cqh.addParam("ma_km", ma_khoan_muc)
         _cqh.addParam("RecID", RecID)
-        _cqh.CreateUpdateQuery("RecID=" & RecID)
+        arrQuery.Add(_cqh.CreateUpdateQuery("RecID=" & RecID))
         Return True
     End Function
 

@@ -237,6 +237,22 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub VoucherBuilder_AReceiptWrittenThenUpdatedInMelremex()
+        Using erp = TestDb.Erp()
+            Dim t = Transfer()
+            Dim rec As Double = MELREMEX.Coms.funcs.RndID, q As New List(Of String)
+            t.PhieuThuInsertHeader(q, rec, "PT" & Key, #6/1/2031#, #6/1/2031#, "", "Deposit", "")
+            t.PhieuThuInsertDetail(q, rec, "1111", "131", 300000, "Deposit")
+            Assert.True(t.ExecQuery(q, TestDb.ErpConnectionString))
+            q.Clear()
+            t.PhieuThuUpdateHeader(q, rec, "PT" & Key, #6/2/2031#, #6/2/2031#, "", "Deposit, room 101", "")
+            t.PhieuThuUpdateDetail(q, rec, "1111", "131", 350000, "Deposit, room 101")
+            Assert.True(t.ExecQuery(q, TestDb.ErpConnectionString))
+            Assert.Equal("Deposit, room 101 2031-06-02 350000", Scalar(erp, "SELECT h.dien_giai || ' ' || h.ngay_ct::date::text || ' ' || round(d.tien)::text FROM PH1100 h JOIN PH1101 d ON d.RecID = h.RecID WHERE h.RecID = @r", "@r", rec))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub NightlyStockIssue_BillsBecomeOneVoucherAndAreStampedWithItsRecID()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp()
             Dim d As New Date(2031, 3, 1 + CInt(Key) Mod 27)
