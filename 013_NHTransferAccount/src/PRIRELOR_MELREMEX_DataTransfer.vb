@@ -400,10 +400,11 @@ TIEP:
                         sMaNhom = GetMaNhom_ByMaHangPRIRELOR(DBW, sMamon_an)
                         ' Group codes "F" and "OF" (any case) go to the food voucher with MaTK9.
                         ' Every other group goes to the drink voucher with MaTK10, including ""
-                        ' when the dish has no group. When bNoQuestion is True neither flag is
-                        ' set, and the line falls to the last Else into arrPhieu_Input.
+                        ' when the dish has no group. When bNoQuestion is True every line goes to
+                        ' the food voucher with MaTK9.
                         If bNoQuestion Then
                             sTK_VT = mOBjTKTK.MaTK9.Trim
+                            bIsNuoc = True
                         ElseIf sMaNhom.ToUpper = "F" Or sMaNhom.ToUpper = "OF" Then
                             sTK_VT = mOBjTKTK.MaTK9.Trim
                             bIsNuoc = True

@@ -22,14 +22,16 @@ Public Class NHTransferAccountTests
     ''' A material in MELREMEX, a dish whose norm uses 0.2 of it, and a bill of 3 dishes on the
     ''' account R&lt;key&gt; on 2031-03-0d; returns the bill's ID.
     ''' </summary>
-    Private Function NewBill(ByVal cn As SqlConnection, ByVal erp As SqlConnection, ByVal d As Date) As Integer
-        Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Coffee beans', 'kg', '1521')", "@m", "V" & Key)
-        Dim dish = CInt(Scalar(cn, "INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten) VALUES (@m, 'Espresso') RETURNING ID", "@m", "D" & Key))
-        Scalar(cn, "INSERT INTO DMUC_CHDinhMucSanPham (Parent, MaVT, SoLuong) VALUES (@p, @m, 0.2)", "@p", dish, "@m", "V" & Key)
+    Private Function NewBill(ByVal cn As SqlConnection, ByVal erp As SqlConnection, ByVal d As Date, Optional ByVal Sfx As String = "", Optional ByVal Group As String = "") As Integer
+        Dim k = Key & Sfx
+        Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Coffee beans', 'kg', '1521')", "@m", "V" & k)
+        Dim grp = If(Group = "", 0, CInt(Scalar(cn, "INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES (@g, @g) RETURNING ID", "@g", Group)))
+        Dim dish = CInt(Scalar(cn, "INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, NhomHang) VALUES (@m, 'Espresso', @g) RETURNING ID", "@m", "D" & k, "@g", grp))
+        Scalar(cn, "INSERT INTO DMUC_CHDinhMucSanPham (Parent, MaVT, SoLuong) VALUES (@p, @m, 0.2)", "@p", dish, "@m", "V" & k)
         Dim bill = CInt(Scalar(cn, "INSERT INTO DATA_FOGiaoDichNhaHang (So, NgayThang, MaTK) VALUES (@s, @d, @t) RETURNING ID",
-                               "@s", "B" & Key, "@d", d.AddHours(20), "@t", "R" & Key))
+                               "@s", "B" & k, "@d", d.AddHours(20), "@t", "R" & Key))
         Scalar(cn, "INSERT INTO DATA_FOChiTietGiaoDichNhaHang (Parent, HangHoa, SoLuong, Seri, Pos) VALUES (@b, @h, 3, @m, @p)",
-               "@b", bill, "@h", dish, "@m", "V" & Key, "@p", "D" & Key)
+               "@b", bill, "@h", dish, "@m", "V" & k, "@p", "D" & k)
         Return bill
     End Function
 
@@ -249,6 +251,30 @@ Public Class NHTransferAccountTests
             t.PhieuThuUpdateDetail(q, rec, "1111", "131", 350000, "Deposit, room 101")
             Assert.True(t.ExecQuery(q, TestDb.ErpConnectionString))
             Assert.Equal("Deposit, room 101 2031-06-02 350000", Scalar(erp, "SELECT h.dien_giai || ' ' || h.ngay_ct::date::text || ' ' || round(d.tien)::text FROM PH1100 h JOIN PH1101 d ON d.RecID = h.RecID WHERE h.RecID = @r", "@r", rec))
+        End Using
+    End Sub
+
+    ''' <summary>Warehouse (ma_kho) and debit account (tk_no) of the stock lines of material V&lt;key&gt;&lt;Sfx&gt;.</summary>
+    Private Function IssuedTo(ByVal erp As SqlConnection, ByVal Sfx As String) As String
+        Return CStr(Scalar(erp, "SELECT string_agg(ma_kho || '/' || tk_no, ' ') FROM PH1501 WHERE ma_vt = @m", "@m", "V" & Key & Sfx))
+    End Function
+
+    <Fact>
+    Public Sub NightlyStockIssue_SplitDebitAccountsSendFoodAndDrinksToTheirWarehouses()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            Dim d As New Date(2031, 7, 1 + CInt(Key) Mod 27)
+            NewBill(cn, erp, d, "f", "F")
+            NewBill(cn, erp, d, "d")
+            Dim tk = Account()
+            tk.MaTK7 = "6211;6212"
+            tk.MaTK10 = "K2"
+            Transfer().CreatePhieuXuatKho_POS_MELREMEX(cn, tk, d, d.AddDays(1).AddSeconds(-1), "", "", "admin", d)
+            Assert.Equal({"K1/6211", "K2/6212"}, {IssuedTo(erp, "f"), IssuedTo(erp, "d")})
+            ' With no drink warehouse every line goes to the food voucher.
+            NewBill(cn, erp, d, "x")
+            tk.MaTK10 = ""
+            Transfer().CreatePhieuXuatKho_POS_MELREMEX(cn, tk, d, d.AddDays(1).AddSeconds(-1), "", "", "admin", d)
+            Assert.Equal("K1/6211", IssuedTo(erp, "x"))
         End Using
     End Sub
 
