@@ -149,6 +149,26 @@ Public Class NHTransferAccountTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub RoomAmenityNorms_CopiedToTheOtherRoomsOfTheSameTypeOnly()
+        Using cn = TestDb.Hotel()
+            Dim rooms As New BLFOPhong05.BFOColPhong
+            For i As Integer = 0 To 2
+                Dim r As New BLFOPhong05.BFOPhong With {.ID = CInt(Key) * 10 + i, .So = "C" & Key & i}
+                r.Loai.ID = If(i = 2, 2, 1)
+                rooms.Add(r)
+            Next
+            Scalar(cn, "INSERT INTO DMUC_CHDoTieuHaoPhong (Parent, Room, RoomNo, Ma_VT_MELREMEX, SoLuong) VALUES (@r, @r, 'A', 'TOWEL', 2)", "@r", CInt(Key) * 10)
+            Transfer().CreateInputDinhMucAmenitiesMELREMEX(cn, rooms, Nothing)
+            Dim f = CType(Application.OpenForms.Cast(Of Form).First(Function(x) TypeOf x Is frmTreeDinhMucAmenities), frmTreeDinhMucAmenities)
+            Dim tv = Ctl(Of TreeView)(f, "tvTree")
+            tv.SelectedNode = tv.Nodes(0).Nodes(0)
+            CType(f.GetType().GetProperty("mnuCopyAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MenuItem).PerformClick()
+            f.Close()
+            Assert.Equal("1 0", Scalar(cn, "SELECT count(*) FILTER (WHERE Room = @r + 1) || ' ' || count(*) FILTER (WHERE Room = @r + 2) FROM DMUC_CHDoTieuHaoPhong WHERE Ma_VT_MELREMEX = 'TOWEL'", "@r", CInt(Key) * 10))
+        End Using
+    End Sub
+
     ''' <summary>Picks the grid row whose key (property KeyName) is Value, types Text into the box, saves and closes.</summary>
     Private Shared Sub EditViewRow(ByVal FormType As String, ByVal KeyName As String, ByVal Value As String, ByVal Box As String, ByVal Text As String)
         WhenShown(FormType,
