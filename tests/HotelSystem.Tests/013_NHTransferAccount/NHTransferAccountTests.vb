@@ -169,6 +169,71 @@ Public Class NHTransferAccountTests
         End Using
     End Sub
 
+    ''' <summary>A workbook whose first sheet holds Rows from row 3 on (strings inline, numbers as values).</summary>
+    Private Shared Function NewWorkbook(ByVal ParamArray Rows()() As Object) As String
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath(), "norms" & Guid.NewGuid.ToString("N") & ".xlsx")
+        Dim cells As String = ""
+        For i As Integer = 0 To Rows.Length - 1
+            cells &= "<row r=""" & (i + 3) & """>"
+            For c As Integer = 0 To Rows(i).Length - 1
+                Dim ref = ChrW(65 + c) & (i + 3), v = Rows(i)(c)
+                cells &= If(TypeOf v Is String, "<c r=""" & ref & """ t=""inlineStr""><is><t>" & CStr(v) & "</t></is></c>",
+                            "<c r=""" & ref & """><v>" & CDbl(v).ToString(Globalization.CultureInfo.InvariantCulture) & "</v></c>")
+            Next
+            cells &= "</row>"
+        Next
+        Dim parts As New Dictionary(Of String, String) From {
+            {"[Content_Types].xml", "<Types xmlns=""http://schemas.openxmlformats.org/package/2006/content-types""><Default Extension=""rels"" ContentType=""application/vnd.openxmlformats-package.relationships+xml""/><Default Extension=""xml"" ContentType=""application/xml""/><Override PartName=""/xl/workbook.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.sheet.main+xml""/><Override PartName=""/xl/worksheets/sheet1.xml"" ContentType=""application/vnd.openxmlformats-officedocument.spreadsheetml.worksheet+xml""/></Types>"},
+            {"_rels/.rels", "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/officeDocument"" Target=""xl/workbook.xml""/></Relationships>"},
+            {"xl/workbook.xml", "<workbook xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main"" xmlns:r=""http://schemas.openxmlformats.org/officeDocument/2006/relationships""><sheets><sheet name=""Sheet1"" sheetId=""1"" r:id=""rId1""/></sheets></workbook>"},
+            {"xl/_rels/workbook.xml.rels", "<Relationships xmlns=""http://schemas.openxmlformats.org/package/2006/relationships""><Relationship Id=""rId1"" Type=""http://schemas.openxmlformats.org/officeDocument/2006/relationships/worksheet"" Target=""worksheets/sheet1.xml""/></Relationships>"},
+            {"xl/worksheets/sheet1.xml", "<worksheet xmlns=""http://schemas.openxmlformats.org/spreadsheetml/2006/main""><sheetData>" & cells & "</sheetData></worksheet>"}}
+        Using zip = IO.Compression.ZipFile.Open(path, IO.Compression.ZipArchiveMode.Create)
+            For Each p In parts
+                Using w As New IO.StreamWriter(zip.CreateEntry(p.Key).Open())
+                    w.Write(p.Value)
+                End Using
+            Next
+        End Using
+        Return path
+    End Function
+
+    <Fact>
+    Public Sub DishNorms_ImportedFromTheWorkbookTheUserPicks()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Sugar', 'kg', '1521')", "@m", "S" & Key)
+            Dim grp = CInt(Scalar(cn, "INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES ('F', @t) RETURNING ID", "@t", "Cakes " & Key))
+            Dim dish = CInt(Scalar(cn, "INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, NhomHang) VALUES (@m, 'Flan', @g) RETURNING ID", "@m", "K" & Key, "@g", grp))
+            ' Row 3: a known material, row 4: an unknown code (skipped), row 5 empty: the end.
+            Dim book = NewWorkbook({"S" & Key, "", "", 20000, 0.5, "caramel"}, {"NOPE" & Key, "", "", 1, 1, ""})
+            Dim nhom As New FentaNor.BLColMaTenParent("DMUC_CHNhomHang") With {.DBWork = cn}
+            Dim monAn As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = cn}
+            nhom.LoadAll()
+            monAn.LoadAll()
+            Dim t = Transfer()
+            t.InitTransder(cn)
+            t.CreateInputDinhMucMELREMEX(cn, nhom, monAn, New BNH_SECURYTY05.BSNguoiDung With {.ID = 1, .UserName = "admin"})
+            Dim f = Application.OpenForms.Cast(Of Form).First(Function(x) TypeOf x Is frmTreeDinhMucSanPhamMELREMEX)
+            Dim tv = Ctl(Of TreeView)(f, "tvTree")
+            tv.SelectedNode = tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("Cakes " & Key))
+            tv.SelectedNode = tv.SelectedNode.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("Flan"))
+            ' The file dialog: the file name typed, then Open.
+            WhenShown("DialogForm",
+                      Sub(d)
+                          Dim all = AllControls(d).ToList()
+                          all.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = book
+                          all.OfType(Of Button).First(Function(b) b.Text.Contains("Open")).PerformClick()
+                      End Sub)
+            CType(f.GetType().GetProperty("MenuItem2", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MenuItem).PerformClick()
+            f.Close()
+            Assert.Equal("1 20000 0.5 10000 caramel", Scalar(cn, "SELECT count(*) || ' ' || max(DonGia) || ' ' || max(SoLuong) || ' ' || max(ThanhTien) || ' ' || max(GhiChu) FROM DMUC_CHDinhMucSanPham WHERE Parent = @d", "@d", dish))
+        End Using
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control).SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
     ''' <summary>Picks the grid row whose key (property KeyName) is Value, types Text into the box, saves and closes.</summary>
     Private Shared Sub EditViewRow(ByVal FormType As String, ByVal KeyName As String, ByVal Value As String, ByVal Box As String, ByVal Text As String)
         WhenShown(FormType,
