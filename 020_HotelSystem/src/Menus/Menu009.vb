@@ -6,6 +6,7 @@ Partial Class frmMain
     ''' <summary>009's security jobs: rights of users and of groups, and the audit log.</summary>
     Private Sub AddMenu009()
         AddMenu("Bảo mật",
+            "Danh mục quyền...", Sub() NewColMaTenParent("BS_DMUC_Quyen").ChoiseItemInListview("Quyền"),
             "Phân quyền người dùng...", Sub() ShowPhanQuyen009(False),
             "Phân quyền nhóm...", Sub() ShowPhanQuyen009(True),
             "Ghi hoạt động...", Sub() ShowTheoDoiHanhDong009(),
