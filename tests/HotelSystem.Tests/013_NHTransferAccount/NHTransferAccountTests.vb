@@ -403,6 +403,7 @@ Public Class NHTransferAccountTests
             Assert.Equal("PTT", Scalar(erp, "SELECT ma_ct FROM PH1100 WHERE RecID = @r", "@r", ph11))
             Assert.Equal("1111 5113 150000", Scalar(erp, "SELECT tk_no || ' ' || tk_co || ' ' || round(tien)::text FROM PH1101 WHERE RecID = @r", "@r", ph11))
             Assert.Equal(ph11 + ph15, CDbl(Scalar(cn, "SELECT RecID_PH11 + RecID_PH15 FROM DATA_FOGiaoDichNhaHang WHERE ID = @b", "@b", bill.ID)))
+            Assert.Equal(True, Scalar(cn, "SELECT bool_and(DaDinhLuong) FROM DATA_FOChiTietGiaoDichNhaHang WHERE Parent = @b", "@b", bill.ID))
         End Using
     End Sub
 End Class
