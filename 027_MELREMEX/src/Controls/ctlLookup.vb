@@ -36,7 +36,7 @@ Namespace Controls
         Public Property Set_DefaultFilter As String
         Public Property Set_Select_tk_tonghop As Boolean = True
         Public Property Set_AllowEmpty As Boolean = True
-        Public Property Set_AcceptPublicValue As Boolean
+        Public Property Set_AcceptPublicValue As Boolean = True
         Public Property Set_AllowReturnMultiValues As Boolean
         Public Property ty_gia As Double
 

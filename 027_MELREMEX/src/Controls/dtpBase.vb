@@ -79,6 +79,12 @@ Namespace Controls
             AddHandler dtp.ValueChanged, Sub(s, e) RaiseEvent ValueChanged()
         End Sub
 
+        ''' <summary>The box starts as its style says, not at the date the designer stored.</summary>
+        Protected Overrides Sub OnCreateControl()
+            MyBase.OnCreateControl()
+            Setdtp_Style = mStyle
+        End Sub
+
         Public Property Value As Date
             Get
                 Return dtp.Value.Date
