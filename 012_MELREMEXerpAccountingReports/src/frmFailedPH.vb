@@ -20,7 +20,8 @@ Public Class frmFailedPH
     End Sub
     Private Sub frmFailedPH_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' The tab to open comes from the caller's "index" parameter. Tab 0 is the first list and
-        ' tab 1 the second.
+        ' tab 1 the second. Tab 0 is already selected, so its list is filled here.
         tbc.SelectedIndex = funcs.CInt64(Me.Get_Set_Param("index", "string"))
+        If tbc.SelectedIndex = 0 Then tbc_SelectedIndexChanged(tbc, EventArgs.Empty)
     End Sub
 End Class

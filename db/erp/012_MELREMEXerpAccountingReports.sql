@@ -166,3 +166,8 @@ INSERT INTO tblDM_TK (ma_tk, ten_tk, tk_me, bac_tk, hach_toan, tk_cn) VALUES
   ('711', 'Thu nhập khác', '', 1, 1, 0), ('811', 'Chi phí khác', '', 1, 1, 0), ('911', 'Xác định kết quả kinh doanh', '', 1, 1, 0)
 ON CONFLICT (ma_tk) DO NOTHING;
 INSERT INTO tblDM_NT (ma_nt, ten_nt, is_nguyen_te) VALUES ('VND', 'Đồng Việt Nam', 1), ('USD', 'Đô la Mỹ', 0) ON CONFLICT (ma_nt) DO NOTHING;
+-- The VAT register forms the output (is_in = 0) and input (is_in = 1) registers list: 02/GTGT is the form the
+-- transfer (013) posts the hotel's sales invoices under
+INSERT INTO tblDM_THUE_MAU_GTGT (Mau_GTGT, dien_giai, is_in) VALUES
+  ('02/GTGT', 'Hóa đơn, chứng từ hàng hóa, dịch vụ bán ra', 0), ('01/GTGT', 'Hóa đơn, chứng từ hàng hóa, dịch vụ mua vào', 1)
+ON CONFLICT (Mau_GTGT) DO NOTHING;

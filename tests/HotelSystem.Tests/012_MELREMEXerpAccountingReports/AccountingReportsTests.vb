@@ -231,6 +231,13 @@ Public Class AccountingReportsTests
         f.Show()
         Application.DoEvents()
         Assert.Equal(1, Ctl(Of lstListView)(f, "lst2").DataSource.Rows.Count)
+        ' The stock tab, opened first: a voucher with no lines.
+        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct) VALUES (@a, CAST(@b AS bigint), 'PXKTP', '2025-01-01', 'X')", U, CStr(funcs.RndID()))
+        f = New frmFailedPH
+        f.Get_Set_Param("index") = "0"
+        f.Show()
+        Application.DoEvents()
+        Assert.Equal(1, Ctl(Of lstListView)(f, "lst1").DataSource.Rows.Count)
     End Sub
     ''' <summary>A VAT invoice of 5,000,000 at 10 %: output (template 01GTKT, 131/3331) or input (01GTKT_V, 1331/331).</summary>
     Private Sub Invoice(Optional ByVal input As Boolean = False)
@@ -246,6 +253,7 @@ Public Class AccountingReportsTests
         Dim frm = Run(Of F)(Sub(x)
                                 Ctl(Of dtpBase)(x, "CTtu_ngay").Value = Jan1
                                 Ctl(Of dtpBase)(x, "CTden_ngay").Value = Jan31
+                                Ctl(Of ComboBox)(x, "Mau_GTGT").SelectedValue = If(TypeOf x Is frmTH_Bang_ke_thue_dau_vao, "01GTKT_V", "01GTKT")
                             End Sub)
         Return Rows(frm, "lst", "so_hd = '" & U & "'")
     End Function
