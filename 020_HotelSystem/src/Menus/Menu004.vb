@@ -5,6 +5,8 @@ Partial Class frmMain
     ''' <summary>BL05KhachHang1's job: customers and companies (frmKhachHang1).</summary>
     Private Sub AddMenu004()
         AddMenu("Khách hàng",
+            "Loại khách hàng...", Sub() NewColIndex("DMUC_CHFlagType", True).ChoiseItemInListview("Loại khách hàng"),
+            "Mã giá...", Sub() NewColIndex("DMUC_FORateCode", True).ChoiseItemInListview("Mã giá"),
             "Nhập khách hàng...", Sub() NewColKhachHang1(False).InputData(NewColIndex("DMUC_CHFlagType", True), NewColIndex("DMUC_FORateCode", True), "Khách hàng"),
             "Khách hàng...", Sub()
                                  Dim obj As BLKhachHang1 = NewColKhachHang1(True).ChoiseItemInListview("Khách hàng")
