@@ -167,7 +167,9 @@ Public Class BLChiTietSoLuongVatTu1
 
     Public Function ShowToListView(ByRef Lv As Object, ByVal nPos As Integer) As Boolean
         If TypeOf Lv Is ListView Then
-            Return ShowToListView(CType(Lv, ListView).Items(nPos))
+            ' A local, not Items(nPos) itself: ByRef on the indexer would write the item back into the list.
+            Dim lvi As Object = CType(Lv, ListView).Items(nPos)
+            Return ShowToListView(lvi)
         End If
         Return ShowToListView(Lv)
     End Function

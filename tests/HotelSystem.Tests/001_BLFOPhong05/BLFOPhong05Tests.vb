@@ -124,6 +124,9 @@ Public Class BLFOPhong05Tests
             again.ShowDoDung(lv)
             Assert.IsType(Of String)(lv.Items(0).Tag)
             Assert.Equal({towel.Ten, "2"}, {lv.Items(1).SubItems(1).Text, lv.Items(1).SubItems(2).Text})
+            CType(lv.Items(1).Tag, BLChiTietSoLuongVatTu1).SoLuong = 3
+            Assert.True(CType(lv.Items(1).Tag, BLChiTietSoLuongVatTu1).ShowToListView(lv, 1))
+            Assert.Equal("3", lv.Items(1).SubItems(2).Text)
             Dim stock = again.MiniBar.HangHoa.Cast(Of BLChiTietSoLuongVatTu1).Single()
             Assert.Equal({towel.Ten, "5"}, {stock.TenVatTu, stock.SoLuong.ToString})
         End Using
