@@ -91,7 +91,7 @@ Partial Class BFOColorType_frm
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(452, 147)
+        Me.cmdCancel.Location = New System.Drawing.Point(452, 440)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 25)
         Me.cmdCancel.TabIndex = 5
@@ -99,7 +99,7 @@ Partial Class BFOColorType_frm
         '
         'cmdOk
         '
-        Me.cmdOk.Location = New System.Drawing.Point(373, 147)
+        Me.cmdOk.Location = New System.Drawing.Point(373, 440)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
         Me.cmdOk.TabIndex = 4
@@ -108,7 +108,7 @@ Partial Class BFOColorType_frm
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(510, 440)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
@@ -116,7 +116,7 @@ Partial Class BFOColorType_frm
         'cmdPrint
         '
         Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(100, 147)
+        Me.cmdPrint.Location = New System.Drawing.Point(100, 440)
         Me.cmdPrint.Name = "cmdPrint"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&Print"
@@ -124,7 +124,7 @@ Partial Class BFOColorType_frm
         'cmdHelp
         '
         Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(200, 147)
+        Me.cmdPrint.Location = New System.Drawing.Point(200, 440)
         Me.cmdPrint.Name = "cmdHelp"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&Help"
@@ -132,14 +132,14 @@ Partial Class BFOColorType_frm
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 14)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 12)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -168,14 +168,14 @@ Partial Class BFOColorType_frm
         'lblMa
         '
         Me.lblMa.AutoSize = True
-        Me.lblMa.Location = New System.Drawing.Point(37, 42)
+        Me.lblMa.Location = New System.Drawing.Point(37, 70)
         Me.lblMa.Name = "lblMa"
         Me.lblMa.Size = New System.Drawing.Size(87, 19)
         Me.lblMa.Text = "Ma"
         '
         'txtMa
         '
-        Me.txtMa.Location = New System.Drawing.Point(147, 40)
+        Me.txtMa.Location = New System.Drawing.Point(147, 68)
         Me.txtMa.MaxLength = 10
         Me.txtMa.Name = "txtMa"
         Me.txtMa.Size = New System.Drawing.Size(116, 23)
@@ -185,14 +185,14 @@ Partial Class BFOColorType_frm
         'lblNhom
         '
         Me.lblNhom.AutoSize = True
-        Me.lblNhom.Location = New System.Drawing.Point(37, 42)
+        Me.lblNhom.Location = New System.Drawing.Point(37, 98)
         Me.lblNhom.Name = "lblNhom"
         Me.lblNhom.Size = New System.Drawing.Size(87, 19)
         Me.lblNhom.Text = "Nhom"
         '
         'txtNhom
         '
-        Me.txtNhom.Location = New System.Drawing.Point(147, 40)
+        Me.txtNhom.Location = New System.Drawing.Point(147, 96)
         Me.txtNhom.MaxLength = 30
         Me.txtNhom.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtNhom.Name = "txtNhom"
@@ -203,14 +203,14 @@ Partial Class BFOColorType_frm
         'lblCode
         '
         Me.lblCode.AutoSize = True
-        Me.lblCode.Location = New System.Drawing.Point(37, 42)
+        Me.lblCode.Location = New System.Drawing.Point(37, 126)
         Me.lblCode.Name = "lblCode"
         Me.lblCode.Size = New System.Drawing.Size(87, 19)
         Me.lblCode.Text = "Code"
         '
         'txtCode
         '
-        Me.txtCode.Location = New System.Drawing.Point(147, 40)
+        Me.txtCode.Location = New System.Drawing.Point(147, 124)
         Me.txtCode.MaxLength = 10
         Me.txtCode.Name = "txtCode"
         Me.txtCode.Size = New System.Drawing.Size(116, 23)
@@ -220,14 +220,14 @@ Partial Class BFOColorType_frm
         'lblColor
         '
         Me.lblColor.AutoSize = True
-        Me.lblColor.Location = New System.Drawing.Point(37, 42)
+        Me.lblColor.Location = New System.Drawing.Point(37, 154)
         Me.lblColor.Name = "lblColor"
         Me.lblColor.Size = New System.Drawing.Size(87, 19)
         Me.lblColor.Text = "Color"
         '
         'txtColor
         '
-        Me.txtColor.Location = New System.Drawing.Point(147, 40)
+        Me.txtColor.Location = New System.Drawing.Point(147, 152)
         Me.txtColor.MaxLength = 30
         Me.txtColor.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtColor.Name = "txtColor"
@@ -238,14 +238,14 @@ Partial Class BFOColorType_frm
         'lblColorName
         '
         Me.lblColorName.AutoSize = True
-        Me.lblColorName.Location = New System.Drawing.Point(37, 42)
+        Me.lblColorName.Location = New System.Drawing.Point(37, 182)
         Me.lblColorName.Name = "lblColorName"
         Me.lblColorName.Size = New System.Drawing.Size(87, 19)
         Me.lblColorName.Text = "ColorName"
         '
         'txtColorName
         '
-        Me.txtColorName.Location = New System.Drawing.Point(147, 40)
+        Me.txtColorName.Location = New System.Drawing.Point(147, 180)
         Me.txtColorName.MaxLength = 20
         Me.txtColorName.Name = "txtColorName"
         Me.txtColorName.Size = New System.Drawing.Size(116, 23)
@@ -255,14 +255,14 @@ Partial Class BFOColorType_frm
         'lblColorConstant
         '
         Me.lblColorConstant.AutoSize = True
-        Me.lblColorConstant.Location = New System.Drawing.Point(37, 42)
+        Me.lblColorConstant.Location = New System.Drawing.Point(37, 210)
         Me.lblColorConstant.Name = "lblColorConstant"
         Me.lblColorConstant.Size = New System.Drawing.Size(87, 19)
         Me.lblColorConstant.Text = "ColorConstant"
         '
         'txtColorConstant
         '
-        Me.txtColorConstant.Location = New System.Drawing.Point(147, 40)
+        Me.txtColorConstant.Location = New System.Drawing.Point(147, 208)
         Me.txtColorConstant.MaxLength = 30
         Me.txtColorConstant.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtColorConstant.Name = "txtColorConstant"
@@ -273,14 +273,14 @@ Partial Class BFOColorType_frm
         'lblStatus
         '
         Me.lblStatus.AutoSize = True
-        Me.lblStatus.Location = New System.Drawing.Point(37, 42)
+        Me.lblStatus.Location = New System.Drawing.Point(37, 238)
         Me.lblStatus.Name = "lblStatus"
         Me.lblStatus.Size = New System.Drawing.Size(87, 19)
         Me.lblStatus.Text = "Status"
         '
         'txtStatus
         '
-        Me.txtStatus.Location = New System.Drawing.Point(147, 40)
+        Me.txtStatus.Location = New System.Drawing.Point(147, 236)
         Me.txtStatus.MaxLength = 30
         Me.txtStatus.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtStatus.Name = "txtStatus"
@@ -291,14 +291,14 @@ Partial Class BFOColorType_frm
         'lblFlagType
         '
         Me.lblFlagType.AutoSize = True
-        Me.lblFlagType.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType.Location = New System.Drawing.Point(37, 266)
         Me.lblFlagType.Name = "lblFlagType"
         Me.lblFlagType.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType.Text = "FlagType"
         '
         'txtFlagType
         '
-        Me.txtFlagType.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType.Location = New System.Drawing.Point(147, 264)
         Me.txtFlagType.MaxLength = 30
         Me.txtFlagType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType.Name = "txtFlagType"
@@ -309,14 +309,14 @@ Partial Class BFOColorType_frm
         'lblNguoiDung
         '
         Me.lblNguoiDung.AutoSize = True
-        Me.lblNguoiDung.Location = New System.Drawing.Point(37, 42)
+        Me.lblNguoiDung.Location = New System.Drawing.Point(37, 294)
         Me.lblNguoiDung.Name = "lblNguoiDung"
         Me.lblNguoiDung.Size = New System.Drawing.Size(87, 19)
         Me.lblNguoiDung.Text = "NguoiDung"
         '
         'cboNguoiDung
         '
-        Me.cboNguoiDung.Location = New System.Drawing.Point(147, 40)
+        Me.cboNguoiDung.Location = New System.Drawing.Point(147, 292)
         Me.cboNguoiDung.Name = "cboNguoiDung"
         Me.cboNguoiDung.Size = New System.Drawing.Size(116, 23)
         Me.cboNguoiDung.TabIndex = 10
@@ -326,14 +326,14 @@ Partial Class BFOColorType_frm
         'lblCapDo
         '
         Me.lblCapDo.AutoSize = True
-        Me.lblCapDo.Location = New System.Drawing.Point(37, 42)
+        Me.lblCapDo.Location = New System.Drawing.Point(37, 322)
         Me.lblCapDo.Name = "lblCapDo"
         Me.lblCapDo.Size = New System.Drawing.Size(87, 19)
         Me.lblCapDo.Text = "CapDo"
         '
         'txtCapDo
         '
-        Me.txtCapDo.Location = New System.Drawing.Point(147, 40)
+        Me.txtCapDo.Location = New System.Drawing.Point(147, 320)
         Me.txtCapDo.MaxLength = 30
         Me.txtCapDo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtCapDo.Name = "txtCapDo"
@@ -344,14 +344,14 @@ Partial Class BFOColorType_frm
         'lblTGTN
         '
         Me.lblTGTN.AutoSize = True
-        Me.lblTGTN.Location = New System.Drawing.Point(37, 42)
+        Me.lblTGTN.Location = New System.Drawing.Point(37, 350)
         Me.lblTGTN.Name = "lblTGTN"
         Me.lblTGTN.Size = New System.Drawing.Size(87, 19)
         Me.lblTGTN.Text = "TGTN"
         '
         'txtTGTN
         '
-        Me.txtTGTN.Location = New System.Drawing.Point(147, 40)
+        Me.txtTGTN.Location = New System.Drawing.Point(147, 348)
         Me.txtTGTN.MaxLength = 15
         Me.txtTGTN.Name = "txtTGTN"
         Me.txtTGTN.Size = New System.Drawing.Size(116, 23)
@@ -361,14 +361,14 @@ Partial Class BFOColorType_frm
         'lblNguoiDung2
         '
         Me.lblNguoiDung2.AutoSize = True
-        Me.lblNguoiDung2.Location = New System.Drawing.Point(37, 42)
+        Me.lblNguoiDung2.Location = New System.Drawing.Point(37, 378)
         Me.lblNguoiDung2.Name = "lblNguoiDung2"
         Me.lblNguoiDung2.Size = New System.Drawing.Size(87, 19)
         Me.lblNguoiDung2.Text = "NguoiDung2"
         '
         'cboNguoiDung2
         '
-        Me.cboNguoiDung2.Location = New System.Drawing.Point(147, 40)
+        Me.cboNguoiDung2.Location = New System.Drawing.Point(147, 376)
         Me.cboNguoiDung2.Name = "cboNguoiDung2"
         Me.cboNguoiDung2.Size = New System.Drawing.Size(116, 23)
         Me.cboNguoiDung2.TabIndex = 13
@@ -378,14 +378,14 @@ Partial Class BFOColorType_frm
         'lblTGTN2
         '
         Me.lblTGTN2.AutoSize = True
-        Me.lblTGTN2.Location = New System.Drawing.Point(37, 42)
+        Me.lblTGTN2.Location = New System.Drawing.Point(37, 406)
         Me.lblTGTN2.Name = "lblTGTN2"
         Me.lblTGTN2.Size = New System.Drawing.Size(87, 19)
         Me.lblTGTN2.Text = "TGTN2"
         '
         'txtTGTN2
         '
-        Me.txtTGTN2.Location = New System.Drawing.Point(147, 40)
+        Me.txtTGTN2.Location = New System.Drawing.Point(147, 404)
         Me.txtTGTN2.MaxLength = 15
         Me.txtTGTN2.Name = "txtTGTN2"
         Me.txtTGTN2.Size = New System.Drawing.Size(116, 23)
@@ -397,7 +397,7 @@ Partial Class BFOColorType_frm
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(600, 477)
         Me.Controls.Add(Me.txtID)
         Me.Controls.Add(Me.lblID)
         Me.Controls.Add(Me.txtParent)

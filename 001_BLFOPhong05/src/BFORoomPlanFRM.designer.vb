@@ -104,7 +104,7 @@ Partial Class BFORoomPlanFRM
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(452, 147)
+        Me.cmdCancel.Location = New System.Drawing.Point(452, 524)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 25)
         Me.cmdCancel.TabIndex = 5
@@ -112,7 +112,7 @@ Partial Class BFORoomPlanFRM
         '
         'cmdOk
         '
-        Me.cmdOk.Location = New System.Drawing.Point(373, 147)
+        Me.cmdOk.Location = New System.Drawing.Point(373, 524)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
         Me.cmdOk.TabIndex = 4
@@ -121,7 +121,7 @@ Partial Class BFORoomPlanFRM
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(510, 524)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
@@ -129,12 +129,12 @@ Partial Class BFORoomPlanFRM
         'cmdPrint
         '
         Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(100, 147)
+        Me.cmdPrint.Location = New System.Drawing.Point(100, 524)
         Me.cmdPrint.Name = "cmdPrint"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&Print"
         Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(200, 147)
+        Me.cmdPrint.Location = New System.Drawing.Point(200, 524)
         Me.cmdPrint.Name = "cmdHelp"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&Help"
@@ -142,14 +142,14 @@ Partial Class BFORoomPlanFRM
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 14)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 12)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -178,14 +178,14 @@ Partial Class BFORoomPlanFRM
         'lblCode
         '
         Me.lblCode.AutoSize = True
-        Me.lblCode.Location = New System.Drawing.Point(37, 42)
+        Me.lblCode.Location = New System.Drawing.Point(37, 70)
         Me.lblCode.Name = "lblCode"
         Me.lblCode.Size = New System.Drawing.Size(87, 19)
         Me.lblCode.Text = "Code"
         '
         'txtCode
         '
-        Me.txtCode.Location = New System.Drawing.Point(147, 40)
+        Me.txtCode.Location = New System.Drawing.Point(147, 68)
         Me.txtCode.MaxLength = 10
         Me.txtCode.Name = "txtCode"
         Me.txtCode.Size = New System.Drawing.Size(116, 23)
@@ -195,14 +195,14 @@ Partial Class BFORoomPlanFRM
         'lblRoomNo
         '
         Me.lblRoomNo.AutoSize = True
-        Me.lblRoomNo.Location = New System.Drawing.Point(37, 42)
+        Me.lblRoomNo.Location = New System.Drawing.Point(37, 98)
         Me.lblRoomNo.Name = "lblRoomNo"
         Me.lblRoomNo.Size = New System.Drawing.Size(87, 19)
         Me.lblRoomNo.Text = "RoomNo"
         '
         'txtRoomNo
         '
-        Me.txtRoomNo.Location = New System.Drawing.Point(147, 40)
+        Me.txtRoomNo.Location = New System.Drawing.Point(147, 96)
         Me.txtRoomNo.MaxLength = 10
         Me.txtRoomNo.Name = "txtRoomNo"
         Me.txtRoomNo.Size = New System.Drawing.Size(116, 23)
@@ -212,14 +212,14 @@ Partial Class BFORoomPlanFRM
         'lblRoomName
         '
         Me.lblRoomName.AutoSize = True
-        Me.lblRoomName.Location = New System.Drawing.Point(37, 42)
+        Me.lblRoomName.Location = New System.Drawing.Point(37, 126)
         Me.lblRoomName.Name = "lblRoomName"
         Me.lblRoomName.Size = New System.Drawing.Size(87, 19)
         Me.lblRoomName.Text = "RoomName"
         '
         'txtRoomName
         '
-        Me.txtRoomName.Location = New System.Drawing.Point(147, 40)
+        Me.txtRoomName.Location = New System.Drawing.Point(147, 124)
         Me.txtRoomName.MaxLength = 50
         Me.txtRoomName.Name = "txtRoomName"
         Me.txtRoomName.Size = New System.Drawing.Size(116, 23)
@@ -229,14 +229,14 @@ Partial Class BFORoomPlanFRM
         'lblHouse
         '
         Me.lblHouse.AutoSize = True
-        Me.lblHouse.Location = New System.Drawing.Point(37, 42)
+        Me.lblHouse.Location = New System.Drawing.Point(37, 154)
         Me.lblHouse.Name = "lblHouse"
         Me.lblHouse.Size = New System.Drawing.Size(87, 19)
         Me.lblHouse.Text = "House"
         '
         'txtHouse
         '
-        Me.txtHouse.Location = New System.Drawing.Point(147, 40)
+        Me.txtHouse.Location = New System.Drawing.Point(147, 152)
         Me.txtHouse.MaxLength = 10
         Me.txtHouse.Name = "txtHouse"
         Me.txtHouse.Size = New System.Drawing.Size(116, 23)
@@ -246,14 +246,14 @@ Partial Class BFORoomPlanFRM
         'lblSection
         '
         Me.lblSection.AutoSize = True
-        Me.lblSection.Location = New System.Drawing.Point(37, 42)
+        Me.lblSection.Location = New System.Drawing.Point(37, 182)
         Me.lblSection.Name = "lblSection"
         Me.lblSection.Size = New System.Drawing.Size(87, 19)
         Me.lblSection.Text = "Section"
         '
         'txtSection
         '
-        Me.txtSection.Location = New System.Drawing.Point(147, 40)
+        Me.txtSection.Location = New System.Drawing.Point(147, 180)
         Me.txtSection.MaxLength = 10
         Me.txtSection.Name = "txtSection"
         Me.txtSection.Size = New System.Drawing.Size(116, 23)
@@ -263,14 +263,14 @@ Partial Class BFORoomPlanFRM
         'lblFloorName
         '
         Me.lblFloorName.AutoSize = True
-        Me.lblFloorName.Location = New System.Drawing.Point(37, 42)
+        Me.lblFloorName.Location = New System.Drawing.Point(37, 210)
         Me.lblFloorName.Name = "lblFloorName"
         Me.lblFloorName.Size = New System.Drawing.Size(87, 19)
         Me.lblFloorName.Text = "FloorName"
         '
         'txtFloorName
         '
-        Me.txtFloorName.Location = New System.Drawing.Point(147, 40)
+        Me.txtFloorName.Location = New System.Drawing.Point(147, 208)
         Me.txtFloorName.MaxLength = 20
         Me.txtFloorName.Name = "txtFloorName"
         Me.txtFloorName.Size = New System.Drawing.Size(116, 23)
@@ -280,14 +280,14 @@ Partial Class BFORoomPlanFRM
         'lblFloor
         '
         Me.lblFloor.AutoSize = True
-        Me.lblFloor.Location = New System.Drawing.Point(37, 42)
+        Me.lblFloor.Location = New System.Drawing.Point(37, 238)
         Me.lblFloor.Name = "lblFloor"
         Me.lblFloor.Size = New System.Drawing.Size(87, 19)
         Me.lblFloor.Text = "Floor"
         '
         'txtFloor
         '
-        Me.txtFloor.Location = New System.Drawing.Point(147, 40)
+        Me.txtFloor.Location = New System.Drawing.Point(147, 236)
         Me.txtFloor.MaxLength = 30
         Me.txtFloor.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFloor.Name = "txtFloor"
@@ -298,14 +298,14 @@ Partial Class BFORoomPlanFRM
         'lblX
         '
         Me.lblX.AutoSize = True
-        Me.lblX.Location = New System.Drawing.Point(37, 42)
+        Me.lblX.Location = New System.Drawing.Point(37, 266)
         Me.lblX.Name = "lblX"
         Me.lblX.Size = New System.Drawing.Size(87, 19)
         Me.lblX.Text = "X"
         '
         'txtX
         '
-        Me.txtX.Location = New System.Drawing.Point(147, 40)
+        Me.txtX.Location = New System.Drawing.Point(147, 264)
         Me.txtX.MaxLength = 30
         Me.txtX.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtX.Name = "txtX"
@@ -316,14 +316,14 @@ Partial Class BFORoomPlanFRM
         'lblY
         '
         Me.lblY.AutoSize = True
-        Me.lblY.Location = New System.Drawing.Point(37, 42)
+        Me.lblY.Location = New System.Drawing.Point(37, 294)
         Me.lblY.Name = "lblY"
         Me.lblY.Size = New System.Drawing.Size(87, 19)
         Me.lblY.Text = "Y"
         '
         'txtY
         '
-        Me.txtY.Location = New System.Drawing.Point(147, 40)
+        Me.txtY.Location = New System.Drawing.Point(147, 292)
         Me.txtY.MaxLength = 30
         Me.txtY.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtY.Name = "txtY"
@@ -334,14 +334,14 @@ Partial Class BFORoomPlanFRM
         'lblL
         '
         Me.lblL.AutoSize = True
-        Me.lblL.Location = New System.Drawing.Point(37, 42)
+        Me.lblL.Location = New System.Drawing.Point(37, 322)
         Me.lblL.Name = "lblL"
         Me.lblL.Size = New System.Drawing.Size(87, 19)
         Me.lblL.Text = "L"
         '
         'txtL
         '
-        Me.txtL.Location = New System.Drawing.Point(147, 40)
+        Me.txtL.Location = New System.Drawing.Point(147, 320)
         Me.txtL.MaxLength = 30
         Me.txtL.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtL.Name = "txtL"
@@ -352,14 +352,14 @@ Partial Class BFORoomPlanFRM
         'lblR
         '
         Me.lblR.AutoSize = True
-        Me.lblR.Location = New System.Drawing.Point(37, 42)
+        Me.lblR.Location = New System.Drawing.Point(37, 350)
         Me.lblR.Name = "lblR"
         Me.lblR.Size = New System.Drawing.Size(87, 19)
         Me.lblR.Text = "R"
         '
         'txtR
         '
-        Me.txtR.Location = New System.Drawing.Point(147, 40)
+        Me.txtR.Location = New System.Drawing.Point(147, 348)
         Me.txtR.MaxLength = 30
         Me.txtR.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtR.Name = "txtR"
@@ -370,14 +370,14 @@ Partial Class BFORoomPlanFRM
         'lblU
         '
         Me.lblU.AutoSize = True
-        Me.lblU.Location = New System.Drawing.Point(37, 42)
+        Me.lblU.Location = New System.Drawing.Point(37, 378)
         Me.lblU.Name = "lblU"
         Me.lblU.Size = New System.Drawing.Size(87, 19)
         Me.lblU.Text = "U"
         '
         'txtU
         '
-        Me.txtU.Location = New System.Drawing.Point(147, 40)
+        Me.txtU.Location = New System.Drawing.Point(147, 376)
         Me.txtU.MaxLength = 30
         Me.txtU.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtU.Name = "txtU"
@@ -388,14 +388,14 @@ Partial Class BFORoomPlanFRM
         'lblD
         '
         Me.lblD.AutoSize = True
-        Me.lblD.Location = New System.Drawing.Point(37, 42)
+        Me.lblD.Location = New System.Drawing.Point(37, 406)
         Me.lblD.Name = "lblD"
         Me.lblD.Size = New System.Drawing.Size(87, 19)
         Me.lblD.Text = "D"
         '
         'txtD
         '
-        Me.txtD.Location = New System.Drawing.Point(147, 40)
+        Me.txtD.Location = New System.Drawing.Point(147, 404)
         Me.txtD.MaxLength = 30
         Me.txtD.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtD.Name = "txtD"
@@ -406,14 +406,14 @@ Partial Class BFORoomPlanFRM
         'lblFlagType
         '
         Me.lblFlagType.AutoSize = True
-        Me.lblFlagType.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType.Location = New System.Drawing.Point(37, 434)
         Me.lblFlagType.Name = "lblFlagType"
         Me.lblFlagType.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType.Text = "FlagType"
         '
         'txtFlagType
         '
-        Me.txtFlagType.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType.Location = New System.Drawing.Point(147, 432)
         Me.txtFlagType.MaxLength = 30
         Me.txtFlagType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType.Name = "txtFlagType"
@@ -424,14 +424,14 @@ Partial Class BFORoomPlanFRM
         'lblStatus
         '
         Me.lblStatus.AutoSize = True
-        Me.lblStatus.Location = New System.Drawing.Point(37, 42)
+        Me.lblStatus.Location = New System.Drawing.Point(37, 462)
         Me.lblStatus.Name = "lblStatus"
         Me.lblStatus.Size = New System.Drawing.Size(87, 19)
         Me.lblStatus.Text = "Status"
         '
         'txtStatus
         '
-        Me.txtStatus.Location = New System.Drawing.Point(147, 40)
+        Me.txtStatus.Location = New System.Drawing.Point(147, 460)
         Me.txtStatus.MaxLength = 30
         Me.txtStatus.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtStatus.Name = "txtStatus"
@@ -442,14 +442,14 @@ Partial Class BFORoomPlanFRM
         'lblRoomType
         '
         Me.lblRoomType.AutoSize = True
-        Me.lblRoomType.Location = New System.Drawing.Point(37, 42)
+        Me.lblRoomType.Location = New System.Drawing.Point(37, 490)
         Me.lblRoomType.Name = "lblRoomType"
         Me.lblRoomType.Size = New System.Drawing.Size(87, 19)
         Me.lblRoomType.Text = "RoomType"
         '
         'txtRoomType
         '
-        Me.txtRoomType.Location = New System.Drawing.Point(147, 40)
+        Me.txtRoomType.Location = New System.Drawing.Point(147, 488)
         Me.txtRoomType.MaxLength = 30
         Me.txtRoomType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtRoomType.Name = "txtRoomType"
@@ -462,7 +462,7 @@ Partial Class BFORoomPlanFRM
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(600, 561)
         Me.Controls.Add(Me.txtID)
         Me.Controls.Add(Me.lblID)
         Me.Controls.Add(Me.txtParent)
