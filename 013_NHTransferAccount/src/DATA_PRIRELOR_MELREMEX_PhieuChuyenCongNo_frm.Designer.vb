@@ -95,14 +95,14 @@ Partial Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 16)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 14)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -113,14 +113,14 @@ Partial Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm
         'lblParent
         '
         Me.lblParent.AutoSize = True
-        Me.lblParent.Location = New System.Drawing.Point(37, 42)
+        Me.lblParent.Location = New System.Drawing.Point(37, 46)
         Me.lblParent.Name = "lblParent"
         Me.lblParent.Size = New System.Drawing.Size(87, 19)
         Me.lblParent.Text = "Parent"
         '
         'txtParent
         '
-        Me.txtParent.Location = New System.Drawing.Point(147, 40)
+        Me.txtParent.Location = New System.Drawing.Point(147, 44)
         Me.txtParent.MaxLength = 30
         Me.txtParent.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtParent.Name = "txtParent"
@@ -131,14 +131,14 @@ Partial Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm
         'lblNgayThang
         '
         Me.lblNgayThang.AutoSize = True
-        Me.lblNgayThang.Location = New System.Drawing.Point(37, 42)
+        Me.lblNgayThang.Location = New System.Drawing.Point(37, 76)
         Me.lblNgayThang.Name = "lblNgayThang"
         Me.lblNgayThang.Size = New System.Drawing.Size(87, 19)
         Me.lblNgayThang.Text = "NgayThang"
         '
         'txtNgayThang
         '
-        Me.txtNgayThang.Location = New System.Drawing.Point(147, 40)
+        Me.txtNgayThang.Location = New System.Drawing.Point(147, 74)
         Me.txtNgayThang.MaxLength = 15
         Me.txtNgayThang.Name = "txtNgayThang"
         Me.txtNgayThang.Size = New System.Drawing.Size(116, 23)
@@ -148,14 +148,14 @@ Partial Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm
         'lblLoaiChungTu
         '
         Me.lblLoaiChungTu.AutoSize = True
-        Me.lblLoaiChungTu.Location = New System.Drawing.Point(37, 42)
+        Me.lblLoaiChungTu.Location = New System.Drawing.Point(37, 106)
         Me.lblLoaiChungTu.Name = "lblLoaiChungTu"
         Me.lblLoaiChungTu.Size = New System.Drawing.Size(87, 19)
         Me.lblLoaiChungTu.Text = "LoaiChungTu"
         '
         'txtLoaiChungTu
         '
-        Me.txtLoaiChungTu.Location = New System.Drawing.Point(147, 40)
+        Me.txtLoaiChungTu.Location = New System.Drawing.Point(147, 104)
         Me.txtLoaiChungTu.MaxLength = 10
         Me.txtLoaiChungTu.Name = "txtLoaiChungTu"
         Me.txtLoaiChungTu.Size = New System.Drawing.Size(116, 23)
@@ -165,14 +165,14 @@ Partial Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm
         'lblRecID
         '
         Me.lblRecID.AutoSize = True
-        Me.lblRecID.Location = New System.Drawing.Point(37, 42)
+        Me.lblRecID.Location = New System.Drawing.Point(290, 16)
         Me.lblRecID.Name = "lblRecID"
         Me.lblRecID.Size = New System.Drawing.Size(87, 19)
         Me.lblRecID.Text = "RecID"
         '
         'txtRecID
         '
-        Me.txtRecID.Location = New System.Drawing.Point(147, 40)
+        Me.txtRecID.Location = New System.Drawing.Point(400, 14)
         Me.txtRecID.MaxLength = 30
         Me.txtRecID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtRecID.Name = "txtRecID"
@@ -183,14 +183,14 @@ Partial Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm
         'lblTGTN
         '
         Me.lblTGTN.AutoSize = True
-        Me.lblTGTN.Location = New System.Drawing.Point(37, 42)
+        Me.lblTGTN.Location = New System.Drawing.Point(290, 46)
         Me.lblTGTN.Name = "lblTGTN"
         Me.lblTGTN.Size = New System.Drawing.Size(87, 19)
         Me.lblTGTN.Text = "TGTN"
         '
         'txtTGTN
         '
-        Me.txtTGTN.Location = New System.Drawing.Point(147, 40)
+        Me.txtTGTN.Location = New System.Drawing.Point(400, 44)
         Me.txtTGTN.MaxLength = 15
         Me.txtTGTN.Name = "txtTGTN"
         Me.txtTGTN.Size = New System.Drawing.Size(116, 23)
@@ -200,14 +200,14 @@ Partial Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_frm
         'lblNguoiDung
         '
         Me.lblNguoiDung.AutoSize = True
-        Me.lblNguoiDung.Location = New System.Drawing.Point(37, 42)
+        Me.lblNguoiDung.Location = New System.Drawing.Point(290, 76)
         Me.lblNguoiDung.Name = "lblNguoiDung"
         Me.lblNguoiDung.Size = New System.Drawing.Size(87, 19)
         Me.lblNguoiDung.Text = "NguoiDung"
         '
         'cboNguoiDung
         '
-        Me.cboNguoiDung.Location = New System.Drawing.Point(147, 40)
+        Me.cboNguoiDung.Location = New System.Drawing.Point(400, 74)
         Me.cboNguoiDung.Name = "cboNguoiDung"
         Me.cboNguoiDung.Size = New System.Drawing.Size(116, 23)
         Me.cboNguoiDung.TabIndex = 6

@@ -91,14 +91,14 @@ Partial Class MELREMEX_VIEW_DM_BO_PHAN_frm
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 16)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 14)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -109,14 +109,14 @@ Partial Class MELREMEX_VIEW_DM_BO_PHAN_frm
         'lblmadvcs
         '
         Me.lblmadvcs.AutoSize = True
-        Me.lblmadvcs.Location = New System.Drawing.Point(37, 42)
+        Me.lblmadvcs.Location = New System.Drawing.Point(37, 46)
         Me.lblmadvcs.Name = "lblmadvcs"
         Me.lblmadvcs.Size = New System.Drawing.Size(87, 19)
         Me.lblmadvcs.Text = "madvcs"
         '
         'txtmadvcs
         '
-        Me.txtmadvcs.Location = New System.Drawing.Point(147, 40)
+        Me.txtmadvcs.Location = New System.Drawing.Point(147, 44)
         Me.txtmadvcs.MaxLength = 50
         Me.txtmadvcs.Name = "txtmadvcs"
         Me.txtmadvcs.Size = New System.Drawing.Size(116, 23)
@@ -126,14 +126,14 @@ Partial Class MELREMEX_VIEW_DM_BO_PHAN_frm
         'lblma_bo_phan
         '
         Me.lblma_bo_phan.AutoSize = True
-        Me.lblma_bo_phan.Location = New System.Drawing.Point(37, 42)
+        Me.lblma_bo_phan.Location = New System.Drawing.Point(37, 76)
         Me.lblma_bo_phan.Name = "lblma_bo_phan"
         Me.lblma_bo_phan.Size = New System.Drawing.Size(87, 19)
         Me.lblma_bo_phan.Text = "ma_bo_phan"
         '
         'txtma_bo_phan
         '
-        Me.txtma_bo_phan.Location = New System.Drawing.Point(147, 40)
+        Me.txtma_bo_phan.Location = New System.Drawing.Point(147, 74)
         Me.txtma_bo_phan.MaxLength = 50
         Me.txtma_bo_phan.Name = "txtma_bo_phan"
         Me.txtma_bo_phan.Size = New System.Drawing.Size(116, 23)
@@ -143,14 +143,14 @@ Partial Class MELREMEX_VIEW_DM_BO_PHAN_frm
         'lblten_bo_phan
         '
         Me.lblten_bo_phan.AutoSize = True
-        Me.lblten_bo_phan.Location = New System.Drawing.Point(37, 42)
+        Me.lblten_bo_phan.Location = New System.Drawing.Point(37, 106)
         Me.lblten_bo_phan.Name = "lblten_bo_phan"
         Me.lblten_bo_phan.Size = New System.Drawing.Size(87, 19)
         Me.lblten_bo_phan.Text = "ten_bo_phan"
         '
         'txtten_bo_phan
         '
-        Me.txtten_bo_phan.Location = New System.Drawing.Point(147, 40)
+        Me.txtten_bo_phan.Location = New System.Drawing.Point(147, 104)
         Me.txtten_bo_phan.MaxLength = 200
         Me.txtten_bo_phan.Name = "txtten_bo_phan"
         Me.txtten_bo_phan.Size = New System.Drawing.Size(116, 23)
@@ -160,14 +160,14 @@ Partial Class MELREMEX_VIEW_DM_BO_PHAN_frm
         'lblIn_Lookup
         '
         Me.lblIn_Lookup.AutoSize = True
-        Me.lblIn_Lookup.Location = New System.Drawing.Point(37, 42)
+        Me.lblIn_Lookup.Location = New System.Drawing.Point(290, 16)
         Me.lblIn_Lookup.Name = "lblIn_Lookup"
         Me.lblIn_Lookup.Size = New System.Drawing.Size(87, 19)
         Me.lblIn_Lookup.Text = "In_Lookup"
         '
         'txtIn_Lookup
         '
-        Me.txtIn_Lookup.Location = New System.Drawing.Point(147, 40)
+        Me.txtIn_Lookup.Location = New System.Drawing.Point(400, 14)
         Me.txtIn_Lookup.Name = "txtIn_Lookup"
         Me.txtIn_Lookup.Size = New System.Drawing.Size(116, 23)
         Me.txtIn_Lookup.TabIndex = 4
