@@ -291,14 +291,14 @@ Partial Class View_DOANH_THU_FRM_COLL
         'lblMaTK3
         '
         Me.lblMaTK3.AutoSize = True
-        Me.lblMaTK3.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK3.Location = New System.Drawing.Point(37, 34)
         Me.lblMaTK3.Name = "lblMaTK3"
         Me.lblMaTK3.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK3.Text = "Matk3"
         '
         'txtMaTK3
         '
-        Me.txtMaTK3.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK3.Location = New System.Drawing.Point(147, 32)
         Me.txtMaTK3.MaxLength = 10
         Me.txtMaTK3.Name = "txtMaTK3"
         Me.txtMaTK3.Size = New System.Drawing.Size(116, 23)
@@ -309,14 +309,14 @@ Partial Class View_DOANH_THU_FRM_COLL
         'lblGhiChu
         '
         Me.lblGhiChu.AutoSize = True
-        Me.lblGhiChu.Location = New System.Drawing.Point(37, 42)
+        Me.lblGhiChu.Location = New System.Drawing.Point(37, 62)
         Me.lblGhiChu.Name = "lblGhiChu"
         Me.lblGhiChu.Size = New System.Drawing.Size(87, 19)
         Me.lblGhiChu.Text = "Ghichu"
         '
         'txtGhiChu
         '
-        Me.txtGhiChu.Location = New System.Drawing.Point(147, 40)
+        Me.txtGhiChu.Location = New System.Drawing.Point(147, 60)
         Me.txtGhiChu.MaxLength = 100
         Me.txtGhiChu.Name = "txtGhiChu"
         Me.txtGhiChu.Size = New System.Drawing.Size(116, 23)
@@ -328,14 +328,14 @@ Partial Class View_DOANH_THU_FRM_COLL
         'lblSoPhong
         '
         Me.lblSoPhong.AutoSize = True
-        Me.lblSoPhong.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoPhong.Location = New System.Drawing.Point(37, 90)
         Me.lblSoPhong.Name = "lblSoPhong"
         Me.lblSoPhong.Size = New System.Drawing.Size(87, 19)
         Me.lblSoPhong.Text = "Sophong"
         '
         'txtSoPhong
         '
-        Me.txtSoPhong.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoPhong.Location = New System.Drawing.Point(147, 88)
         Me.txtSoPhong.MaxLength = 6
         Me.txtSoPhong.Name = "txtSoPhong"
         Me.txtSoPhong.Size = New System.Drawing.Size(116, 23)
@@ -346,14 +346,14 @@ Partial Class View_DOANH_THU_FRM_COLL
         'lblTongSo
         '
         Me.lblTongSo.AutoSize = True
-        Me.lblTongSo.Location = New System.Drawing.Point(37, 42)
+        Me.lblTongSo.Location = New System.Drawing.Point(37, 118)
         Me.lblTongSo.Name = "lblTongSo"
         Me.lblTongSo.Size = New System.Drawing.Size(87, 19)
         Me.lblTongSo.Text = "Tongso"
         '
         'txtTongSo
         '
-        Me.txtTongSo.Location = New System.Drawing.Point(147, 40)
+        Me.txtTongSo.Location = New System.Drawing.Point(147, 116)
         Me.txtTongSo.MaxLength = 30
         Me.txtTongSo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtTongSo.Name = "txtTongSo"
@@ -367,7 +367,7 @@ Partial Class View_DOANH_THU_FRM_COLL
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(640, 590)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.txtMaTK3)
@@ -395,6 +395,7 @@ Partial Class View_DOANH_THU_FRM_COLL
         Me.Name = "View_DOANH_THU_FRM"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "View_DOANH_THU_FRM"
+        Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.MenuStrip.ResumeLayout(False)
         Me.MenuStrip.PerformLayout()

@@ -341,14 +341,14 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         'lblSoPhong
         '
         Me.lblSoPhong.AutoSize = True
-        Me.lblSoPhong.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoPhong.Location = New System.Drawing.Point(37, 34)
         Me.lblSoPhong.Name = "lblSoPhong"
         Me.lblSoPhong.Size = New System.Drawing.Size(87, 19)
         Me.lblSoPhong.Text = "Sophong"
         '
         'txtSoPhong
         '
-        Me.txtSoPhong.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoPhong.Location = New System.Drawing.Point(147, 32)
         Me.txtSoPhong.MaxLength = 5
         Me.txtSoPhong.Name = "txtSoPhong"
         Me.txtSoPhong.Size = New System.Drawing.Size(116, 23)
@@ -359,14 +359,14 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         'lblFullName
         '
         Me.lblFullName.AutoSize = True
-        Me.lblFullName.Location = New System.Drawing.Point(37, 42)
+        Me.lblFullName.Location = New System.Drawing.Point(37, 62)
         Me.lblFullName.Name = "lblFullName"
         Me.lblFullName.Size = New System.Drawing.Size(87, 19)
         Me.lblFullName.Text = "Fullname"
         '
         'txtFullName
         '
-        Me.txtFullName.Location = New System.Drawing.Point(147, 40)
+        Me.txtFullName.Location = New System.Drawing.Point(147, 60)
         Me.txtFullName.MaxLength = 50
         Me.txtFullName.Name = "txtFullName"
         Me.txtFullName.Size = New System.Drawing.Size(116, 23)
@@ -377,14 +377,14 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         'lblMaTK3
         '
         Me.lblMaTK3.AutoSize = True
-        Me.lblMaTK3.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK3.Location = New System.Drawing.Point(37, 90)
         Me.lblMaTK3.Name = "lblMaTK3"
         Me.lblMaTK3.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK3.Text = "Matk3"
         '
         'txtMaTK3
         '
-        Me.txtMaTK3.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK3.Location = New System.Drawing.Point(147, 88)
         Me.txtMaTK3.MaxLength = 10
         Me.txtMaTK3.Name = "txtMaTK3"
         Me.txtMaTK3.Size = New System.Drawing.Size(116, 23)
@@ -395,14 +395,14 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         'lblGhiChu
         '
         Me.lblGhiChu.AutoSize = True
-        Me.lblGhiChu.Location = New System.Drawing.Point(37, 42)
+        Me.lblGhiChu.Location = New System.Drawing.Point(37, 118)
         Me.lblGhiChu.Name = "lblGhiChu"
         Me.lblGhiChu.Size = New System.Drawing.Size(87, 19)
         Me.lblGhiChu.Text = "Ghichu"
         '
         'txtGhiChu
         '
-        Me.txtGhiChu.Location = New System.Drawing.Point(147, 40)
+        Me.txtGhiChu.Location = New System.Drawing.Point(147, 116)
         Me.txtGhiChu.MaxLength = 100
         Me.txtGhiChu.Name = "txtGhiChu"
         Me.txtGhiChu.Size = New System.Drawing.Size(116, 23)
@@ -414,14 +414,14 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         'lblTongSo
         '
         Me.lblTongSo.AutoSize = True
-        Me.lblTongSo.Location = New System.Drawing.Point(37, 42)
+        Me.lblTongSo.Location = New System.Drawing.Point(290, 34)
         Me.lblTongSo.Name = "lblTongSo"
         Me.lblTongSo.Size = New System.Drawing.Size(87, 19)
         Me.lblTongSo.Text = "Tongso"
         '
         'txtTongSo
         '
-        Me.txtTongSo.Location = New System.Drawing.Point(147, 40)
+        Me.txtTongSo.Location = New System.Drawing.Point(400, 32)
         Me.txtTongSo.MaxLength = 30
         Me.txtTongSo.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtTongSo.Name = "txtTongSo"
@@ -433,14 +433,14 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         'lblUserName
         '
         Me.lblUserName.AutoSize = True
-        Me.lblUserName.Location = New System.Drawing.Point(37, 42)
+        Me.lblUserName.Location = New System.Drawing.Point(290, 62)
         Me.lblUserName.Name = "lblUserName"
         Me.lblUserName.Size = New System.Drawing.Size(87, 19)
         Me.lblUserName.Text = "Username"
         '
         'txtUserName
         '
-        Me.txtUserName.Location = New System.Drawing.Point(147, 40)
+        Me.txtUserName.Location = New System.Drawing.Point(400, 60)
         Me.txtUserName.MaxLength = 30
         Me.txtUserName.Name = "txtUserName"
         Me.txtUserName.Size = New System.Drawing.Size(116, 23)
@@ -453,7 +453,7 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(640, 590)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.txtSoPhong)
@@ -485,6 +485,7 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         Me.Name = "View_TIEN_THU_DUOC_FRM"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "View_TIEN_THU_DUOC_FRM"
+        Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)
         Me.MenuStrip.ResumeLayout(False)
         Me.MenuStrip.PerformLayout()
