@@ -119,14 +119,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 16)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 14)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -137,14 +137,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lblmadvcs
         '
         Me.lblmadvcs.AutoSize = True
-        Me.lblmadvcs.Location = New System.Drawing.Point(37, 42)
+        Me.lblmadvcs.Location = New System.Drawing.Point(37, 46)
         Me.lblmadvcs.Name = "lblmadvcs"
         Me.lblmadvcs.Size = New System.Drawing.Size(87, 19)
         Me.lblmadvcs.Text = "madvcs"
         '
         'txtmadvcs
         '
-        Me.txtmadvcs.Location = New System.Drawing.Point(147, 40)
+        Me.txtmadvcs.Location = New System.Drawing.Point(147, 44)
         Me.txtmadvcs.MaxLength = 50
         Me.txtmadvcs.Name = "txtmadvcs"
         Me.txtmadvcs.Size = New System.Drawing.Size(116, 23)
@@ -154,14 +154,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lblcach_tinh_gia
         '
         Me.lblcach_tinh_gia.AutoSize = True
-        Me.lblcach_tinh_gia.Location = New System.Drawing.Point(37, 42)
+        Me.lblcach_tinh_gia.Location = New System.Drawing.Point(37, 76)
         Me.lblcach_tinh_gia.Name = "lblcach_tinh_gia"
         Me.lblcach_tinh_gia.Size = New System.Drawing.Size(87, 19)
         Me.lblcach_tinh_gia.Text = "cach_tinh_gia"
         '
         'txtcach_tinh_gia
         '
-        Me.txtcach_tinh_gia.Location = New System.Drawing.Point(147, 40)
+        Me.txtcach_tinh_gia.Location = New System.Drawing.Point(147, 74)
         Me.txtcach_tinh_gia.MaxLength = 30
         Me.txtcach_tinh_gia.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtcach_tinh_gia.Name = "txtcach_tinh_gia"
@@ -172,14 +172,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lblma_vt
         '
         Me.lblma_vt.AutoSize = True
-        Me.lblma_vt.Location = New System.Drawing.Point(37, 42)
+        Me.lblma_vt.Location = New System.Drawing.Point(37, 106)
         Me.lblma_vt.Name = "lblma_vt"
         Me.lblma_vt.Size = New System.Drawing.Size(87, 19)
         Me.lblma_vt.Text = "ma_vt"
         '
         'txtma_vt
         '
-        Me.txtma_vt.Location = New System.Drawing.Point(147, 40)
+        Me.txtma_vt.Location = New System.Drawing.Point(147, 104)
         Me.txtma_vt.MaxLength = 50
         Me.txtma_vt.Name = "txtma_vt"
         Me.txtma_vt.Size = New System.Drawing.Size(116, 23)
@@ -189,14 +189,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lblten_vt
         '
         Me.lblten_vt.AutoSize = True
-        Me.lblten_vt.Location = New System.Drawing.Point(37, 42)
+        Me.lblten_vt.Location = New System.Drawing.Point(290, 16)
         Me.lblten_vt.Name = "lblten_vt"
         Me.lblten_vt.Size = New System.Drawing.Size(87, 19)
         Me.lblten_vt.Text = "ten_vt"
         '
         'txtten_vt
         '
-        Me.txtten_vt.Location = New System.Drawing.Point(147, 40)
+        Me.txtten_vt.Location = New System.Drawing.Point(400, 14)
         Me.txtten_vt.MaxLength = 200
         Me.txtten_vt.Name = "txtten_vt"
         Me.txtten_vt.Size = New System.Drawing.Size(116, 23)
@@ -206,14 +206,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lbldvt
         '
         Me.lbldvt.AutoSize = True
-        Me.lbldvt.Location = New System.Drawing.Point(37, 42)
+        Me.lbldvt.Location = New System.Drawing.Point(290, 46)
         Me.lbldvt.Name = "lbldvt"
         Me.lbldvt.Size = New System.Drawing.Size(87, 19)
         Me.lbldvt.Text = "dvt"
         '
         'txtdvt
         '
-        Me.txtdvt.Location = New System.Drawing.Point(147, 40)
+        Me.txtdvt.Location = New System.Drawing.Point(400, 44)
         Me.txtdvt.MaxLength = 50
         Me.txtdvt.Name = "txtdvt"
         Me.txtdvt.Size = New System.Drawing.Size(116, 23)
@@ -223,14 +223,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lbltk_vt
         '
         Me.lbltk_vt.AutoSize = True
-        Me.lbltk_vt.Location = New System.Drawing.Point(37, 42)
+        Me.lbltk_vt.Location = New System.Drawing.Point(290, 76)
         Me.lbltk_vt.Name = "lbltk_vt"
         Me.lbltk_vt.Size = New System.Drawing.Size(87, 19)
         Me.lbltk_vt.Text = "tk_vt"
         '
         'txttk_vt
         '
-        Me.txttk_vt.Location = New System.Drawing.Point(147, 40)
+        Me.txttk_vt.Location = New System.Drawing.Point(400, 74)
         Me.txttk_vt.MaxLength = 50
         Me.txttk_vt.Name = "txttk_vt"
         Me.txttk_vt.Size = New System.Drawing.Size(116, 23)
@@ -240,14 +240,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lbltk_gv
         '
         Me.lbltk_gv.AutoSize = True
-        Me.lbltk_gv.Location = New System.Drawing.Point(37, 42)
+        Me.lbltk_gv.Location = New System.Drawing.Point(290, 106)
         Me.lbltk_gv.Name = "lbltk_gv"
         Me.lbltk_gv.Size = New System.Drawing.Size(87, 19)
         Me.lbltk_gv.Text = "tk_gv"
         '
         'txttk_gv
         '
-        Me.txttk_gv.Location = New System.Drawing.Point(147, 40)
+        Me.txttk_gv.Location = New System.Drawing.Point(400, 104)
         Me.txttk_gv.MaxLength = 50
         Me.txttk_gv.Name = "txttk_gv"
         Me.txttk_gv.Size = New System.Drawing.Size(116, 23)
@@ -257,14 +257,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lbltk_dt
         '
         Me.lbltk_dt.AutoSize = True
-        Me.lbltk_dt.Location = New System.Drawing.Point(37, 42)
+        Me.lbltk_dt.Location = New System.Drawing.Point(543, 16)
         Me.lbltk_dt.Name = "lbltk_dt"
         Me.lbltk_dt.Size = New System.Drawing.Size(87, 19)
         Me.lbltk_dt.Text = "tk_dt"
         '
         'txttk_dt
         '
-        Me.txttk_dt.Location = New System.Drawing.Point(147, 40)
+        Me.txttk_dt.Location = New System.Drawing.Point(653, 14)
         Me.txttk_dt.MaxLength = 50
         Me.txttk_dt.Name = "txttk_dt"
         Me.txttk_dt.Size = New System.Drawing.Size(116, 23)
@@ -274,14 +274,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lbltk_tl
         '
         Me.lbltk_tl.AutoSize = True
-        Me.lbltk_tl.Location = New System.Drawing.Point(37, 42)
+        Me.lbltk_tl.Location = New System.Drawing.Point(543, 46)
         Me.lbltk_tl.Name = "lbltk_tl"
         Me.lbltk_tl.Size = New System.Drawing.Size(87, 19)
         Me.lbltk_tl.Text = "tk_tl"
         '
         'txttk_tl
         '
-        Me.txttk_tl.Location = New System.Drawing.Point(147, 40)
+        Me.txttk_tl.Location = New System.Drawing.Point(653, 44)
         Me.txttk_tl.MaxLength = 50
         Me.txttk_tl.Name = "txttk_tl"
         Me.txttk_tl.Size = New System.Drawing.Size(116, 23)
@@ -291,14 +291,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lbltk_spdd
         '
         Me.lbltk_spdd.AutoSize = True
-        Me.lbltk_spdd.Location = New System.Drawing.Point(37, 42)
+        Me.lbltk_spdd.Location = New System.Drawing.Point(543, 76)
         Me.lbltk_spdd.Name = "lbltk_spdd"
         Me.lbltk_spdd.Size = New System.Drawing.Size(87, 19)
         Me.lbltk_spdd.Text = "tk_spdd"
         '
         'txttk_spdd
         '
-        Me.txttk_spdd.Location = New System.Drawing.Point(147, 40)
+        Me.txttk_spdd.Location = New System.Drawing.Point(653, 74)
         Me.txttk_spdd.MaxLength = 50
         Me.txttk_spdd.Name = "txttk_spdd"
         Me.txttk_spdd.Size = New System.Drawing.Size(116, 23)
@@ -308,14 +308,14 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'lblIn_Lookup
         '
         Me.lblIn_Lookup.AutoSize = True
-        Me.lblIn_Lookup.Location = New System.Drawing.Point(37, 42)
+        Me.lblIn_Lookup.Location = New System.Drawing.Point(543, 106)
         Me.lblIn_Lookup.Name = "lblIn_Lookup"
         Me.lblIn_Lookup.Size = New System.Drawing.Size(87, 19)
         Me.lblIn_Lookup.Text = "In_Lookup"
         '
         'txtIn_Lookup
         '
-        Me.txtIn_Lookup.Location = New System.Drawing.Point(147, 40)
+        Me.txtIn_Lookup.Location = New System.Drawing.Point(653, 104)
         Me.txtIn_Lookup.Name = "txtIn_Lookup"
         Me.txtIn_Lookup.Size = New System.Drawing.Size(116, 23)
         Me.txtIn_Lookup.TabIndex = 11
@@ -326,7 +326,7 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(780, 194)
         Me.Controls.Add(Me.txtID)
         Me.Controls.Add(Me.lblID)
         Me.Controls.Add(Me.txtmadvcs)

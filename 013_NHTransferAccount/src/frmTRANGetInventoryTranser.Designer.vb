@@ -85,7 +85,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 16)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(21, 17)
         Me.lblID.TabIndex = 1
@@ -93,7 +93,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(304, 72)
+        Me.txtID.Location = New System.Drawing.Point(147, 14)
         Me.txtID.MaxLength = 30
         Me.txtID.Name = "txtID"
         Me.txtID.Size = New System.Drawing.Size(116, 23)
@@ -104,7 +104,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblParent
         '
         Me.lblParent.AutoSize = True
-        Me.lblParent.Location = New System.Drawing.Point(37, 42)
+        Me.lblParent.Location = New System.Drawing.Point(37, 46)
         Me.lblParent.Name = "lblParent"
         Me.lblParent.Size = New System.Drawing.Size(50, 17)
         Me.lblParent.TabIndex = 2
@@ -112,7 +112,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtParent
         '
-        Me.txtParent.Location = New System.Drawing.Point(182, 81)
+        Me.txtParent.Location = New System.Drawing.Point(147, 44)
         Me.txtParent.MaxLength = 30
         Me.txtParent.Name = "txtParent"
         Me.txtParent.Size = New System.Drawing.Size(116, 23)
@@ -123,7 +123,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblIDVatTu
         '
         Me.lblIDVatTu.AutoSize = True
-        Me.lblIDVatTu.Location = New System.Drawing.Point(37, 42)
+        Me.lblIDVatTu.Location = New System.Drawing.Point(37, 76)
         Me.lblIDVatTu.Name = "lblIDVatTu"
         Me.lblIDVatTu.Size = New System.Drawing.Size(59, 17)
         Me.lblIDVatTu.TabIndex = 3
@@ -131,7 +131,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtIDVatTu
         '
-        Me.txtIDVatTu.Location = New System.Drawing.Point(134, 81)
+        Me.txtIDVatTu.Location = New System.Drawing.Point(147, 74)
         Me.txtIDVatTu.MaxLength = 30
         Me.txtIDVatTu.Name = "txtIDVatTu"
         Me.txtIDVatTu.Size = New System.Drawing.Size(116, 23)
@@ -142,7 +142,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblMaVT
         '
         Me.lblMaVT.AutoSize = True
-        Me.lblMaVT.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaVT.Location = New System.Drawing.Point(37, 106)
         Me.lblMaVT.Name = "lblMaVT"
         Me.lblMaVT.Size = New System.Drawing.Size(45, 17)
         Me.lblMaVT.TabIndex = 4
@@ -150,7 +150,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtMaVT
         '
-        Me.txtMaVT.Location = New System.Drawing.Point(118, 72)
+        Me.txtMaVT.Location = New System.Drawing.Point(147, 104)
         Me.txtMaVT.MaxLength = 50
         Me.txtMaVT.Name = "txtMaVT"
         Me.txtMaVT.Size = New System.Drawing.Size(116, 23)
@@ -160,7 +160,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblTenVT
         '
         Me.lblTenVT.AutoSize = True
-        Me.lblTenVT.Location = New System.Drawing.Point(37, 42)
+        Me.lblTenVT.Location = New System.Drawing.Point(290, 16)
         Me.lblTenVT.Name = "lblTenVT"
         Me.lblTenVT.Size = New System.Drawing.Size(51, 17)
         Me.lblTenVT.TabIndex = 5
@@ -168,7 +168,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtTenVT
         '
-        Me.txtTenVT.Location = New System.Drawing.Point(147, 40)
+        Me.txtTenVT.Location = New System.Drawing.Point(400, 14)
         Me.txtTenVT.MaxLength = 100
         Me.txtTenVT.Name = "txtTenVT"
         Me.txtTenVT.Size = New System.Drawing.Size(116, 23)
@@ -178,7 +178,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblSoLuong
         '
         Me.lblSoLuong.AutoSize = True
-        Me.lblSoLuong.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoLuong.Location = New System.Drawing.Point(290, 46)
         Me.lblSoLuong.Name = "lblSoLuong"
         Me.lblSoLuong.Size = New System.Drawing.Size(65, 17)
         Me.lblSoLuong.TabIndex = 6
@@ -186,7 +186,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtSoLuong
         '
-        Me.txtSoLuong.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoLuong.Location = New System.Drawing.Point(400, 44)
         Me.txtSoLuong.MaxLength = 30
         Me.txtSoLuong.Name = "txtSoLuong"
         Me.txtSoLuong.Size = New System.Drawing.Size(116, 23)
@@ -197,7 +197,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblDonGia
         '
         Me.lblDonGia.AutoSize = True
-        Me.lblDonGia.Location = New System.Drawing.Point(37, 42)
+        Me.lblDonGia.Location = New System.Drawing.Point(290, 76)
         Me.lblDonGia.Name = "lblDonGia"
         Me.lblDonGia.Size = New System.Drawing.Size(56, 17)
         Me.lblDonGia.TabIndex = 7
@@ -205,7 +205,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtDonGia
         '
-        Me.txtDonGia.Location = New System.Drawing.Point(147, 40)
+        Me.txtDonGia.Location = New System.Drawing.Point(400, 74)
         Me.txtDonGia.MaxLength = 30
         Me.txtDonGia.Name = "txtDonGia"
         Me.txtDonGia.Size = New System.Drawing.Size(116, 23)
@@ -216,7 +216,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblThanhTien
         '
         Me.lblThanhTien.AutoSize = True
-        Me.lblThanhTien.Location = New System.Drawing.Point(37, 42)
+        Me.lblThanhTien.Location = New System.Drawing.Point(290, 106)
         Me.lblThanhTien.Name = "lblThanhTien"
         Me.lblThanhTien.Size = New System.Drawing.Size(77, 17)
         Me.lblThanhTien.TabIndex = 8
@@ -224,7 +224,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtThanhTien
         '
-        Me.txtThanhTien.Location = New System.Drawing.Point(147, 40)
+        Me.txtThanhTien.Location = New System.Drawing.Point(400, 104)
         Me.txtThanhTien.MaxLength = 30
         Me.txtThanhTien.Name = "txtThanhTien"
         Me.txtThanhTien.Size = New System.Drawing.Size(116, 23)
@@ -235,7 +235,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblMaTK
         '
         Me.lblMaTK.AutoSize = True
-        Me.lblMaTK.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK.Location = New System.Drawing.Point(543, 16)
         Me.lblMaTK.Name = "lblMaTK"
         Me.lblMaTK.Size = New System.Drawing.Size(45, 17)
         Me.lblMaTK.TabIndex = 9
@@ -243,7 +243,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtMaTK
         '
-        Me.txtMaTK.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK.Location = New System.Drawing.Point(653, 14)
         Me.txtMaTK.MaxLength = 20
         Me.txtMaTK.Name = "txtMaTK"
         Me.txtMaTK.Size = New System.Drawing.Size(116, 23)
@@ -253,7 +253,7 @@ Partial Class frmTRANGetInventoryTranser
         'lblUserName
         '
         Me.lblUserName.AutoSize = True
-        Me.lblUserName.Location = New System.Drawing.Point(37, 42)
+        Me.lblUserName.Location = New System.Drawing.Point(543, 46)
         Me.lblUserName.Name = "lblUserName"
         Me.lblUserName.Size = New System.Drawing.Size(75, 17)
         Me.lblUserName.TabIndex = 10
@@ -261,7 +261,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'txtUserName
         '
-        Me.txtUserName.Location = New System.Drawing.Point(147, 40)
+        Me.txtUserName.Location = New System.Drawing.Point(653, 44)
         Me.txtUserName.MaxLength = 30
         Me.txtUserName.Name = "txtUserName"
         Me.txtUserName.Size = New System.Drawing.Size(116, 23)
@@ -273,7 +273,7 @@ Partial Class frmTRANGetInventoryTranser
         Me.AcceptButton = Me.cmdOk
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(780, 194)
         Me.Controls.Add(Me.txtID)
         Me.Controls.Add(Me.lblID)
         Me.Controls.Add(Me.txtParent)
