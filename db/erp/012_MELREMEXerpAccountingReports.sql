@@ -118,13 +118,15 @@ RETURNS TABLE (RecID bigint, ma_ct varchar, ngay_ct timestamp, so_ct varchar, di
        OR NOT EXISTS (SELECT 1 FROM tblDM_TK t WHERE t.ma_tk = b.tk_co AND t.hach_toan = 1))))
   ORDER BY a.ngay_ct, a.so_ct $$;
 
--- Stock vouchers of a unit that fail validation: no lines, or an item or warehouse not in the catalogues
+-- Stock vouchers of a unit that fail validation: no lines (stock lines, or requested lines of a delivery request),
+-- or an item or warehouse not in the catalogues
 CREATE OR REPLACE FUNCTION Melremex_Valid_PH15(madvcs varchar)
 RETURNS TABLE (RecID bigint, ma_ct varchar, ngay_ct timestamp, so_ct varchar, dien_giai varchar, loi text) LANGUAGE sql AS $$
   SELECT a.RecID, a.ma_ct, a.ngay_ct, a.so_ct, a.dien_giai,
          CASE WHEN NOT EXISTS (SELECT 1 FROM PH1501 b WHERE b.RecID = a.RecID) THEN 'no lines' ELSE 'item or warehouse missing' END
   FROM PH1500 a
-  WHERE a.Del = 0 AND a.madvcs = $1 AND (NOT EXISTS (SELECT 1 FROM PH1501 b WHERE b.RecID = a.RecID)
+  WHERE a.Del = 0 AND a.madvcs = $1 AND ((NOT EXISTS (SELECT 1 FROM PH1501 b WHERE b.RecID = a.RecID)
+       AND NOT EXISTS (SELECT 1 FROM PH1503 r WHERE r.RecID = a.RecID))
      OR EXISTS (SELECT 1 FROM PH1501 b WHERE b.RecID = a.RecID AND (
           NOT EXISTS (SELECT 1 FROM tblDM_VT v WHERE v.ma_vt = b.ma_vt)
        OR NOT EXISTS (SELECT 1 FROM tblDM_KHO k WHERE k.ma_kho = b.ma_kho))))

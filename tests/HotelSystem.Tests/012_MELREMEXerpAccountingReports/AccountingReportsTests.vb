@@ -231,8 +231,11 @@ Public Class AccountingReportsTests
         f.Show()
         Application.DoEvents()
         Assert.Equal(1, Ctl(Of lstListView)(f, "lst2").DataSource.Rows.Count)
-        ' The stock tab, opened first: a voucher with no lines.
+        ' The stock tab, opened first: a voucher with no lines; a delivery request keeps its lines in PH1503.
         Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct) VALUES (@a, CAST(@b AS bigint), 'PXKTP', '2025-01-01', 'X')", U, CStr(funcs.RndID()))
+        Dim req As String = CStr(funcs.RndID())
+        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct) VALUES (@a, CAST(@b AS bigint), 'DENGHIXUATHANG', '2025-01-01', 'R')", U, req)
+        Exec("INSERT INTO PH1503 (RecID, ma_vt, so_luong_yeu_cau) VALUES (CAST(@a AS bigint), @b, 1)", req, U & "VT")
         f = New frmFailedPH
         f.Get_Set_Param("index") = "0"
         f.Show()
