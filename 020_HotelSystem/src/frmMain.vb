@@ -56,4 +56,12 @@ Partial Class frmMain
             MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+
+    ''' <summary>Hands a part's object the hotel database, the SQL Server path and the window's title.</summary>
+    Private Function WithDB(Of T As FentaNor.ZENLETECBaseDataClass)(ByVal obj As T) As T
+        obj.DBWork = DBWork
+        obj.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+        obj.Title = Me.Text
+        Return obj
+    End Function
 End Class

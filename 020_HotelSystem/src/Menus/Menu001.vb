@@ -31,48 +31,41 @@ Partial Class frmMain
                                          BFOPhongMini.UpdateTrangThaiPhongSachBan(DBWork, 1 - nhom, so)
                                      End Sub,
             "Nhập loại phòng...", Sub() NewColRoomType().InputData(RoomUser(), "Loại phòng"),
-            "Nhập màu...", Sub() BFOColorType_CTRL.InputData(DBWork, NewRoomCol(New BFOColorType_Coll), RoomUser(), "Màu"),
-            "Nhập sơ đồ phòng...", Sub() NewRoomCol(New BFORoomPlanCOLL).InputData(RoomUser(), "Sơ đồ phòng"))
+            "Nhập màu...", Sub() BFOColorType_CTRL.InputData(DBWork, WithDB(New BFOColorType_Coll), RoomUser(), "Màu"),
+            "Nhập sơ đồ phòng...", Sub() WithDB(New BFORoomPlanCOLL).InputData(RoomUser(), "Sơ đồ phòng"))
     End Sub
 
     Private Function RoomUser() As BNH_SECURYTY05.BSNguoiDung
         Return TryCast(NguoiDung, BNH_SECURYTY05.BSNguoiDung)
     End Function
 
-    Private Function NewRoomCol(Of T As ZENLETECBaseDataClass)(ByVal col As T) As T
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
-        Return col
-    End Function
-
     Private Function NewColPhong(ByVal Load As Boolean) As BFOColPhong
-        Dim col As BFOColPhong = NewRoomCol(New BFOColPhong)
+        Dim col As BFOColPhong = WithDB(New BFOColPhong)
         col.NguoiDung = RoomUser()
         If Load Then col.LoadAll()
         Return col
     End Function
 
     Private Function NewColPhongMini() As BFOColPhongMini
-        Return NewRoomCol(New BFOColPhongMini)
+        Return WithDB(New BFOColPhongMini)
     End Function
 
     Private Function NewColRoomType() As BFOColRoomType
-        Dim col As BFOColRoomType = NewRoomCol(New BFOColRoomType)
+        Dim col As BFOColRoomType = WithDB(New BFOColRoomType)
         col.LoadAll()
         Return col
     End Function
 
     ''' <summary>Goods for in-room items and the mini bar: the materials catalogue.</summary>
     Private Function RoomGoods() As DorriVan.BLColVatTu1
-        Dim col As DorriVan.BLColVatTu1 = NewRoomCol(New DorriVan.BLColVatTu1)
+        Dim col As DorriVan.BLColVatTu1 = WithDB(New DorriVan.BLColVatTu1)
         col.LoadAll()
         Return col
     End Function
 
     Private Sub EditPhong(ByVal So As String)
         If So.Trim = "" Then Exit Sub
-        Dim room As BFOPhong = NewRoomCol(New BFOPhong)
+        Dim room As BFOPhong = WithDB(New BFOPhong)
         room.So = So.Trim
         If Not room.LoadBySo() OrElse room.ID = 0 Then Exit Sub
         If room.Show(RoomGoods(), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), RoomGoods(),

@@ -5,7 +5,7 @@ Partial Class frmMain
     ''' <summary>GiaoDichNhaHang's jobs: outlets, dining tables and their status, ticket sales.</summary>
     Private Sub AddMenu008()
         AddMenu("Nhà hàng",
-            "Nhập nhà hàng...", Sub() RestCol(New BFOColNhaHang).InputData("Nhà hàng", True),
+            "Nhập nhà hàng...", Sub() WithDB(New BFOColNhaHang).InputData("Nhà hàng", True),
             "Sửa nhà hàng...", Sub() EditOutlet(),
             "Nhập bàn ăn...", Sub() InputTables(),
             "Sửa bàn ăn...", Sub() EditTable(),
@@ -14,16 +14,9 @@ Partial Class frmMain
             "Hủy vé...", Sub() VoidTicket())
     End Sub
 
-    Private Function RestCol(Of T As ZENLETECBaseDataClass)(ByVal obj As T) As T
-        obj.DBWork = DBWork
-        obj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        obj.Title = Me.Text
-        Return obj
-    End Function
-
     ''' <summary>The outlet whose code the user types, or Nothing.</summary>
     Private Function AskOutlet() As BFONhaHang
-        Dim n As BFONhaHang = RestCol(New BFONhaHang)
+        Dim n As BFONhaHang = WithDB(New BFONhaHang)
         n.Ma = InputBox("Mã nhà hàng", "Nhà hàng").Trim
         If n.Ma = "" OrElse Not n.LoadByMa() OrElse n.ID = 0 Then Return Nothing
         Return n
@@ -38,14 +31,14 @@ Partial Class frmMain
     Private Sub InputTables()
         Dim n As BFONhaHang = AskOutlet()
         If n Is Nothing Then Exit Sub
-        Dim col As BFBColTable = RestCol(New BFBColTable)
+        Dim col As BFBColTable = WithDB(New BFBColTable)
         col.NguoiDung = NguoiDung
         col.InputData(n.ID, "Bàn ăn - " & n.Ten, True, NguoiDung)
     End Sub
 
     ''' <summary>The dining table whose code the user types, or Nothing.</summary>
     Private Function AskTable() As BFBTable
-        Dim b As BFBTable = RestCol(New BFBTable)
+        Dim b As BFBTable = WithDB(New BFBTable)
         b.NguoiDung = NguoiDung
         b.Ma = InputBox("Mã bàn", "Bàn ăn").Trim
         If b.Ma = "" OrElse Not b.LoadByMa() OrElse b.ID = 0 Then Return Nothing
@@ -71,7 +64,7 @@ Partial Class frmMain
     Private Sub ShowTickets()
         Dim d As Date
         If Not Date.TryParse(InputBox("Ngày", "Vé bán", Today.ToShortDateString), d) Then Exit Sub
-        Dim col As BFOColTicketSales = RestCol(New BFOColTicketSales)
+        Dim col As BFOColTicketSales = WithDB(New BFOColTicketSales)
         col.NguoiDung = NguoiDung
         col.TableNameNguoiDung = "BS_DMUC_NguoiDung"
         col.LoadByNgayThang(d, d)
@@ -90,7 +83,7 @@ Partial Class frmMain
 
     ''' <summary>Voids the ticket whose ID the user types.</summary>
     Private Sub VoidTicket()
-        Dim t As BFOTicketSales = RestCol(New BFOTicketSales)
+        Dim t As BFOTicketSales = WithDB(New BFOTicketSales)
         t.ID = CInt(Val(InputBox("Mã vé", "Hủy vé")))
         If t.ID = 0 OrElse Not t.Load() OrElse t.ID = 0 Then Exit Sub
         If MessageBox.Show("Hủy vé " & t.FullSeri & "?", "Hủy vé", MessageBoxButtons.YesNo) = DialogResult.Yes Then

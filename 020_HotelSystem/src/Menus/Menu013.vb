@@ -16,8 +16,8 @@ Partial Class frmMain
             "Doanh thu...", Sub() View_DOANH_THU_CTRL.ShowCollection(Loaded013(New View_DOANH_THU_COLL), New View_DOANH_THU_Cls, View_DOANH_THU_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Doanh thu"),
             "Tiền thu được...", Sub() View_TIEN_THU_DUOC_CTRL.ShowCollection(Loaded013(New View_TIEN_THU_DUOC_COLL), New View_TIEN_THU_DUOC_Cls, View_TIEN_THU_DUOC_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Tiền thu được"),
             "Vật tư MELREMEX...", Sub() ShowMaterial013(),
-            "Bộ phận MELREMEX...", Sub() MELREMEX_VIEW_DM_BO_PHAN_Ctrl.InputData(DBWork, RestCol(New MELREMEX_VIEW_DM_BO_PHAN_COLL), NguoiDung, "Bộ phận"),
-            "Phiếu chuyển công nợ...", Sub() DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Ctrl.InputData(DBWork, RestCol(New DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Col), NguoiDung, "Phiếu chuyển công nợ"),
+            "Bộ phận MELREMEX...", Sub() MELREMEX_VIEW_DM_BO_PHAN_Ctrl.InputData(DBWork, WithDB(New MELREMEX_VIEW_DM_BO_PHAN_COLL), NguoiDung, "Bộ phận"),
+            "Phiếu chuyển công nợ...", Sub() DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Ctrl.InputData(DBWork, WithDB(New DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Col), NguoiDung, "Phiếu chuyển công nợ"),
             "Dòng chuyển kho...", Sub() ShowInventoryLine013())
     End Sub
 
@@ -30,27 +30,27 @@ Partial Class frmMain
     End Function
 
     Private Function Loaded013(Of T As ZENLETECBaseDataClass)(ByVal col As T) As T
-        RestCol(col)
+        WithDB(col)
         CallByName(col, "LoadAll", CallType.Method, New Object() {Nothing})
         Return col
     End Function
 
     Private Function Nhom013() As BLColMaTenParent
         Dim c As New BLColMaTenParent("DMUC_CHNhomHang")
-        RestCol(c).LoadAll()
+        WithDB(c).LoadAll()
         Return c
     End Function
 
     ''' <summary>The dishes: goods and services sold on the restaurant bills.</summary>
     Private Function MonAn013() As DorriVan.BLColVatTu1
         Dim c As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu")
-        RestCol(c).LoadAll()
+        WithDB(c).LoadAll()
         Return c
     End Function
 
     Private Function Phong013() As BLFOPhong05.BFOColPhong
         Dim c As New BLFOPhong05.BFOColPhong
-        RestCol(c).LoadAll()
+        WithDB(c).LoadAll()
         Return c
     End Function
 
@@ -72,7 +72,7 @@ Partial Class frmMain
     ''' <summary>The mapping accounts, loaded.</summary>
     Private Function Accounts013() As BFOColTaiKhoanThongKe
         Dim c As New BFOColTaiKhoanThongKe
-        RestCol(c).LoadAll()
+        WithDB(c).LoadAll()
         Return c
     End Function
 
@@ -88,7 +88,7 @@ Partial Class frmMain
 
     ''' <summary>One bill (by its number) becomes a stock-issue voucher and a cash receipt on its account.</summary>
     Private Sub BillTransfer013()
-        Dim b As GiaoDichNhaHang.BFOGiaoDichNhaHang = RestCol(New GiaoDichNhaHang.BFOGiaoDichNhaHang)
+        Dim b As GiaoDichNhaHang.BFOGiaoDichNhaHang = WithDB(New GiaoDichNhaHang.BFOGiaoDichNhaHang)
         b.So = InputBox("Số hóa đơn", "Chuyển hóa đơn").Trim
         If b.So = "" OrElse Not b.LoadBySo() OrElse b.ID = 0 Then Exit Sub
         Dim tk As BFOTaiKhoanThongKe = Accounts013().FilterByMa(b.MaTK)
@@ -115,14 +115,14 @@ Partial Class frmMain
         Dim d = AskDay013("Danh sách thanh toán")
         If d Is Nothing Then Exit Sub
         Dim tk As New BFOTaiKhoanThongKe With {.MaTK3 = InputBox("Tài khoản (Mã 3)", "Danh sách thanh toán").Trim}
-        Dim col As PRIRELOR_MELREMEX_TransferPayments_Coll = RestCol(New PRIRELOR_MELREMEX_TransferPayments_Coll)
+        Dim col As PRIRELOR_MELREMEX_TransferPayments_Coll = WithDB(New PRIRELOR_MELREMEX_TransferPayments_Coll)
         col.LoadAllBy_User(tk, d.Value, d.Value)
         ShowList013("Thanh toán " & d.Value.ToShortDateString, {"Phòng", "Khách", "Số tiền"},
                     Sub(lv) PRIRELOR_MELREMEX_TransferPayments_Ctrl.ShowToListView(col, lv))
     End Sub
 
     Private Sub ShowMaterial013()
-        Dim c As MELREMEX_VIEW_DM_NVL_COLL = RestCol(New MELREMEX_VIEW_DM_NVL_COLL)
+        Dim c As MELREMEX_VIEW_DM_NVL_COLL = WithDB(New MELREMEX_VIEW_DM_NVL_COLL)
         c.LoadAll()
         Dim m = c.FindByMa_vt(InputBox("Mã vật tư", "Vật tư MELREMEX").Trim)
         If m IsNot Nothing Then MELREMEX_VIEW_DM_NVL_CTRL.Show(m, "Vật tư " & m.ma_vt)
@@ -130,7 +130,7 @@ Partial Class frmMain
 
     ''' <summary>One inventory transfer line, by its number.</summary>
     Private Sub ShowInventoryLine013()
-        Dim l As TRANGetInventoryTranser = RestCol(New TRANGetInventoryTranser)
+        Dim l As TRANGetInventoryTranser = WithDB(New TRANGetInventoryTranser)
         l.ID = Val(InputBox("Số dòng", "Dòng chuyển kho"))
         If l.ID <> 0 AndAlso l.Load() AndAlso TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho") Then l.Save()
     End Sub

@@ -7,9 +7,9 @@ Partial Class frmMain
         AddMenu("Folio",
             "Sửa dòng folio...", Sub() EditFolio(False),
             "Điều chỉnh dòng folio...", Sub() EditFolio(True),
-            "Nhập dòng folio...", Sub() FolioCol(New BFOColFolio).InputData("Dòng folio", True),
+            "Nhập dòng folio...", Sub() WithDB(New BFOColFolio).InputData("Dòng folio", True),
             "Dòng folio của nhóm...", Sub() ShowGroupLines(),
-            "Nhập nhóm folio...", Sub() FolioCol(New BFOColGroupFolio).InputData("Nhóm folio", True),
+            "Nhập nhóm folio...", Sub() WithDB(New BFOColGroupFolio).InputData("Nhóm folio", True),
             "Sửa nhóm folio...", Sub() EditGroupFolio(),
             "Tạo nhóm folio cho lượt ở...", Sub() FolioGroup(0).CreateGroupFolio(CInt(Val(InputBox("Mã lượt ở", "Nhóm folio"))), 1),
             "Thanh toán nhóm folio...", Sub() PayGroupFolio(),
@@ -19,28 +19,21 @@ Partial Class frmMain
             "Sửa hóa đơn VAT...", Sub() EditInvoice(InputBox("Số hóa đơn", "Hóa đơn VAT")))
     End Sub
 
-    Private Function FolioCol(Of T As ZENLETECBaseDataClass)(ByVal obj As T) As T
-        obj.DBWork = DBWork
-        obj.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        obj.Title = Me.Text
-        Return obj
-    End Function
-
     Private Function FolioGroup(ByVal ID As Integer) As BFOGroupFolio
-        Dim g As BFOGroupFolio = FolioCol(New BFOGroupFolio)
+        Dim g As BFOGroupFolio = WithDB(New BFOGroupFolio)
         g.NguoiDung = NguoiDung
         g.ID = ID
         Return g
     End Function
 
     Private Function FolioPayments() As BFOColPayment
-        Dim col As BFOColPayment = FolioCol(New BFOColPayment)
+        Dim col As BFOColPayment = WithDB(New BFOColPayment)
         col.NguoiDung = NguoiDung
         Return col
     End Function
 
     Private Function DefaultCurrency() As BLIndex
-        Dim c As BLIndex = FolioCol(New BLIndex("DMUC_CHDonViTienTe"))
+        Dim c As BLIndex = WithDB(New BLIndex("DMUC_CHDonViTienTe"))
         c.ID = 1
         c.Load()
         Return c
@@ -56,7 +49,7 @@ Partial Class frmMain
 
     ''' <summary>Edits a folio line by its ID, or posts a correction line that reverses it.</summary>
     Private Sub EditFolio(ByVal Correction As Boolean)
-        Dim f As BFOFolio = FolioCol(New BFOFolio)
+        Dim f As BFOFolio = WithDB(New BFOFolio)
         f.ID = CInt(Val(InputBox("Mã dòng folio", "Folio")))
         If f.ID = 0 OrElse Not f.Load() OrElse f.ID = 0 Then Exit Sub
         If Correction Then f = f.Correction(f, NguoiDung)
@@ -72,7 +65,7 @@ Partial Class frmMain
     Private Sub ShowGroupLines()
         Dim g As BFOGroupFolio = AskGroupFolio()
         If g Is Nothing Then Exit Sub
-        Dim col As BFOColFolio = FolioCol(New BFOColFolio)
+        Dim col As BFOColFolio = WithDB(New BFOColFolio)
         col.LoadByParent(g.ID)
         Dim frm As New Form With {.Text = "Nhóm folio " & g.So & ": số dư " & col.Balance().ToString("#,##0.00"), .MdiParent = Me}
         Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
@@ -88,14 +81,14 @@ Partial Class frmMain
     Private Sub PayGroupFolio()
         Dim g As BFOGroupFolio = AskGroupFolio()
         If g Is Nothing Then Exit Sub
-        Dim p As BFOPayment = FolioCol(New BFOPayment)
+        Dim p As BFOPayment = WithDB(New BFOPayment)
         p.NguoiDung = NguoiDung
         p.Parent = g.ID
         p.NgayThang = Now
         Dim dLocal As Double, sCC As String = ""
         If Not p.Show(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True), NewColIndex("DMUC_CHDonViTienTe", True),
                       "Thanh toán " & g.So, NguoiDung, DefaultCurrency(), dLocal, sCC) OrElse Not p.Save() Then Exit Sub
-        Dim f As BFOFolio = FolioCol(New BFOFolio)
+        Dim f As BFOFolio = WithDB(New BFOFolio)
         p.Cast(f, g.ID, dLocal, sCC)
         f.NguoiDung = NguoiDung
         f.InHouse = g.InHouse
@@ -105,7 +98,7 @@ Partial Class frmMain
 
     ''' <summary>A new VAT invoice (blank number) or the invoice with this number.</summary>
     Private Sub EditInvoice(ByVal So As String)
-        Dim inv As BFOInvoiceVAT = FolioCol(New BFOInvoiceVAT)
+        Dim inv As BFOInvoiceVAT = WithDB(New BFOInvoiceVAT)
         inv.NguoiDung = NguoiDung
         If So.Trim <> "" Then
             inv.So = So.Trim
