@@ -8,7 +8,6 @@
 -- Lookups (FentaNor BLIndex): payment methods, card issuers, currencies (010 creates the currencies).
 SELECT fentanor_index_table('DMUC_CHPaymentMethod');
 SELECT fentanor_index_table('DMUC_CHCreditCardMadeBy');
-SELECT fentanor_index_table('DMUC_CHDonViTienTe');
 INSERT INTO dmuc_chpaymentmethod (id, ten) VALUES (1, 'Cash'), (2, 'Credit Card'), (3, 'City Ledger'),
   (4, 'Guest Ledger'), (5, 'ENT'), (6, 'HSU') ON CONFLICT (id) DO NOTHING;
 INSERT INTO dmuc_chcreditcardmadeby (id, ten) VALUES (1, 'VISA'), (2, 'MASTER'), (3, 'AMEX'), (4, 'JCB'),
