@@ -1,4 +1,3 @@
-Imports FentaNor
 Imports BLFOPhong05
 
 Partial Class frmMain
@@ -6,7 +5,7 @@ Partial Class frmMain
     Private Sub AddMenu001()
         AddMenu("Phòng",
             "Sửa phòng...", Sub() EditPhong(InputBox("Số phòng", "Sửa phòng")),
-            "Nhập phòng...", Sub() NewColPhong(False).InputData(RoomGoods(), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), RoomGoods(),
+            "Nhập phòng...", Sub() NewColPhong(False).InputData(NewColVatTu1(True), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), NewColVatTu1(True),
                                                                  NewColIndex("DMUC_CHDonViTienTe", True), "Phòng", True, RoomUser()),
             "Danh sách phòng", Sub() ShowRoomList("Danh sách phòng", Sub(lv) NewColPhong(True).ShowToListView(lv)),
             "Phòng trống hôm nay", Sub() ShowRoomList("Phòng trống", Sub(lv)
@@ -56,19 +55,12 @@ Partial Class frmMain
         Return col
     End Function
 
-    ''' <summary>Goods for in-room items and the mini bar: the materials catalogue.</summary>
-    Private Function RoomGoods() As DorriVan.BLColVatTu1
-        Dim col As DorriVan.BLColVatTu1 = WithDB(New DorriVan.BLColVatTu1)
-        col.LoadAll()
-        Return col
-    End Function
-
     Private Sub EditPhong(ByVal So As String)
         If So.Trim = "" Then Exit Sub
         Dim room As BFOPhong = WithDB(New BFOPhong)
         room.So = So.Trim
         If Not room.LoadBySo() OrElse room.ID = 0 Then Exit Sub
-        If room.Show(RoomGoods(), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), RoomGoods(),
+        If room.Show(NewColVatTu1(True), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), NewColVatTu1(True),
                      NewColIndex("DMUC_CHDonViTienTe", True), "Phòng " & room.So, RoomUser()) Then room.Save()
     End Sub
 

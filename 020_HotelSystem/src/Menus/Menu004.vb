@@ -1,4 +1,3 @@
-Imports FentaNor
 Imports BL05KhachHang1
 
 Partial Class frmMain
@@ -15,10 +14,7 @@ Partial Class frmMain
     End Sub
 
     Private Function NewColKhachHang1(ByVal Load As Boolean) As BLColKhachHang1
-        Dim col As New BLColKhachHang1
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
+        Dim col As BLColKhachHang1 = WithDB(New BLColKhachHang1)
         col.IsSaveInput = True
         If Load Then col.LoadAll()
         Return col

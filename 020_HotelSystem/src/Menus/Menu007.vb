@@ -36,40 +36,35 @@ Partial Class frmMain
     End Sub
 
     Private Function NewColVatTu1(ByVal Load As Boolean) As BLColVatTu1
-        Dim col As New BLColVatTu1
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
+        Dim col As BLColVatTu1 = WithDB(New BLColVatTu1)
         If Load Then col.LoadAll()
         Return col
     End Function
 
     Private Function NewColVatTu(ByVal Load As Boolean) As BLColVatTu
-        Dim col As New BLColVatTu
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
+        Dim col As BLColVatTu = WithDB(New BLColVatTu)
         If Load Then col.LoadAll()
         Return col
     End Function
 
     Private Function NewColDonGiaVatTu(ByVal Load As Boolean) As BLColDonGiaVatTu
-        Dim col As New BLColDonGiaVatTu
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+        Dim col As BLColDonGiaVatTu = WithDB(New BLColDonGiaVatTu)
         col.TableName = "DMUC_CHDonGiaVatTu"
-        col.Title = Me.Text
         If Load Then col.LoadAll()
         Return col
     End Function
 
     Private Function NewColNhomHang(ByVal Load As Boolean) As DMUC_CHNhomHang_Coll
-        Dim col As New DMUC_CHNhomHang_Coll
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
+        Dim col As DMUC_CHNhomHang_Coll = WithDB(New DMUC_CHNhomHang_Coll)
         col.IsSaveInput = True
         If Load Then col.LoadAll()
+        Return col
+    End Function
+
+    ''' <summary>The goods and services sold on the restaurant bills and the minibar and service slips.</summary>
+    Private Function GoodsAndServices() As BLColVatTu1
+        Dim col As BLColVatTu1 = WithDB(New BLColVatTu1("DMUC_CHHangHoaDichVu"))
+        col.LoadAll()
         Return col
     End Function
 

@@ -1,4 +1,3 @@
-Imports FentaNor
 Imports GiaoDichNhaHang
 
 Partial Class frmMain

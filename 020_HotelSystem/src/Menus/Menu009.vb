@@ -15,18 +15,10 @@ Partial Class frmMain
 
     ''' <summary>Opens frmPhanQuyenNguoiDung (users) or frmPhanQuyenNhom (groups, IsNhom).</summary>
     Private Sub ShowPhanQuyen009(ByVal IsNhom As Boolean)
-        Dim io = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        Dim colQuyen As New BLColMaTenParent("BS_DMUC_Quyen")
-        colQuyen.DBWork = DBWork
-        colQuyen.DataIOMethod = io
-        colQuyen.LoadAll()
-        Dim colNhom As New BSColNhom
-        colNhom.DBWork = DBWork
-        colNhom.DataIOMethod = io
+        Dim colQuyen As BLColMaTenParent = NewColMaTenParent("BS_DMUC_Quyen")
+        Dim colNhom As BSColNhom = WithDB(New BSColNhom)
         colNhom.LoadAll()
-        Dim colNguoiDung As New BSColNguoiDung
-        colNguoiDung.DBWork = DBWork
-        colNguoiDung.DataIOMethod = io
+        Dim colNguoiDung As BSColNguoiDung = WithDB(New BSColNguoiDung)
         colNguoiDung.LoadAll()
         Dim frm As Object
         If IsNhom Then frm = New frmPhanQuyenNhom Else frm = New frmPhanQuyenNguoiDung
@@ -43,10 +35,7 @@ Partial Class frmMain
 
     ''' <summary>A new audit entry of the current user at the server's time; saved on OK.</summary>
     Private Sub ShowTheoDoiHanhDong009()
-        Dim o As New BSTheoDoiHanhDong
-        o.DBWork = DBWork
-        o.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        o.Title = Me.Text
+        Dim o As BSTheoDoiHanhDong = WithDB(New BSTheoDoiHanhDong)
         o.Parent = NguoiDung
         GetServeDate(o.NgayThang, DBWork)
         If o.Show() Then o.Save()
@@ -54,10 +43,7 @@ Partial Class frmMain
 
     ''' <summary>The audit log in frmListviewBS.</summary>
     Private Sub ShowColTheoDoiHanhDong009()
-        Dim col As New BSColTheoDoiHanhDong
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
+        Dim col As BSColTheoDoiHanhDong = WithDB(New BSColTheoDoiHanhDong)
         col.LoadAll()
         Dim frm As New frmListviewBS
         frm.MdiParent = Me

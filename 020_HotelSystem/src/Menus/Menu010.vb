@@ -12,19 +12,13 @@ Partial Class frmMain
     End Sub
 
     Private Function NewColIndex(ByVal Table As String, ByVal Load As Boolean) As BLColIndex
-        Dim col As New BLColIndex(Table)
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
+        Dim col As BLColIndex = WithDB(New BLColIndex(Table))
         If Load Then col.LoadAll()
         Return col
     End Function
 
     Private Function NewColMaTenParent(ByVal Table As String, Optional ByVal Load As Boolean = True) As BLColMaTenParent
-        Dim col As New BLColMaTenParent(Table)
-        col.DBWork = DBWork
-        col.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
-        col.Title = Me.Text
+        Dim col As BLColMaTenParent = WithDB(New BLColMaTenParent(Table))
         If Load Then col.LoadAll()
         Return col
     End Function

@@ -7,8 +7,8 @@ Partial Class frmMain
     Private Sub AddMenu013()
         AddMenu("Chuyển kế toán",
             "Định nghĩa chuyển đổi tài khoản...", Sub() Transfer013().DinhNghiaTaiKhoanChuyenDoi(DBWork),
-            "Định mức món ăn...", Sub() Transfer013().CreateInputDinhMucMELREMEX(DBWork, Nhom013(), MonAn013(), NguoiDung, Me),
-            "Định mức món ăn (hộp thoại)...", Sub() Transfer013().CreateInputDinhMucMELREMEX_Dialog(DBWork, MonAn013(), NguoiDung, 900, 600),
+            "Định mức món ăn...", Sub() Transfer013().CreateInputDinhMucMELREMEX(DBWork, NewColMaTenParent("DMUC_CHNhomHang"), GoodsAndServices(), NguoiDung, Me),
+            "Định mức món ăn (hộp thoại)...", Sub() Transfer013().CreateInputDinhMucMELREMEX_Dialog(DBWork, GoodsAndServices(), NguoiDung, 900, 600),
             "Định mức đồ dùng phòng...", Sub() Transfer013().CreateInputDinhMucAmenitiesMELREMEX(DBWork, Phong013(), NguoiDung, Me),
             "Xuất kho theo hóa đơn nhà hàng trong ngày...", Sub() NightIssue013(),
             "Chuyển một hóa đơn nhà hàng...", Sub() BillTransfer013(),
@@ -33,19 +33,6 @@ Partial Class frmMain
         WithDB(col)
         CallByName(col, "LoadAll", CallType.Method, New Object() {Nothing})
         Return col
-    End Function
-
-    Private Function Nhom013() As BLColMaTenParent
-        Dim c As New BLColMaTenParent("DMUC_CHNhomHang")
-        WithDB(c).LoadAll()
-        Return c
-    End Function
-
-    ''' <summary>The dishes: goods and services sold on the restaurant bills.</summary>
-    Private Function MonAn013() As DorriVan.BLColVatTu1
-        Dim c As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu")
-        WithDB(c).LoadAll()
-        Return c
     End Function
 
     Private Function Phong013() As BLFOPhong05.BFOColPhong

@@ -1,4 +1,3 @@
-Imports FentaNor
 Imports BFOInHouseRoom05
 Imports BLFOGiaoDichVatTu1
 
@@ -11,9 +10,9 @@ Partial Class frmMain
         Dim MiniBar As BFOGiaoDichVatTu1.TypeFlagParent = BFOGiaoDichVatTu1.TypeFlagParent.MiniBarCharge
         Dim Other As BFOGiaoDichVatTu1.TypeFlagParent = BFOGiaoDichVatTu1.TypeFlagParent.OtherCharge
         AddMenu("Minibar, dịch vụ",
-            "Nhập minibar...", Sub() Charges014(MiniBar).InputData(0, MiniBar, Items014(), Nothing, "Minibar", True, False, True, True, 1),
+            "Nhập minibar...", Sub() Charges014(MiniBar).InputData(0, MiniBar, GoodsAndServices(), Nothing, "Minibar", True, False, True, True, 1),
             "Nhập minibar theo ngày kinh doanh...", Sub() InputByBusinessDate014(MiniBar),
-            "Nhập dịch vụ khác...", Sub() Charges014(Other).InputData(0, Other, Items014(), Nothing, "Dịch vụ khác", True, False, True, True, 1),
+            "Nhập dịch vụ khác...", Sub() Charges014(Other).InputData(0, Other, GoodsAndServices(), Nothing, "Dịch vụ khác", True, False, True, True, 1),
             "Nhập dịch vụ khác theo ngày kinh doanh...", Sub() InputByBusinessDate014(Other),
             "Sửa phiếu minibar...", Sub() EditCharge014(MiniBar),
             "Sửa phiếu dịch vụ khác...", Sub() EditCharge014(Other),
@@ -33,15 +32,7 @@ Partial Class frmMain
 
     Private Function Charges014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent) As BFOColGiaoDichVatTu1
         Dim t() As String = Tables014(Flag)
-        Return New BFOColGiaoDichVatTu1(t(0)) With {.DBWork = DBWork, .Title = Me.Text, .NguoiDung = NguoiDung, .TableNameColChiTiet = t(1),
-            .IsGenNoiDung = True, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
-    End Function
-
-    ''' <summary>The goods and services that a slip's lines are chosen from.</summary>
-    Private Function Items014() As DorriVan.BLColVatTu1
-        Dim col As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
-        col.LoadAll()
-        Return col
+        Return WithDB(New BFOColGiaoDichVatTu1(t(0)) With {.NguoiDung = NguoiDung, .TableNameColChiTiet = t(1), .IsGenNoiDung = True})
     End Function
 
     ''' <summary>Entry dated on the business day the user types; the server's date is the slip's own date until then.</summary>
@@ -49,14 +40,13 @@ Partial Class frmMain
         Dim d, dServer As Date
         If Not Date.TryParse(InputBox("Ngày kinh doanh", "Minibar, dịch vụ", Today.ToShortDateString), d) Then Exit Sub
         BSHotelSercurity.BSHSubFunctions.GetServeDate(dServer, DBWork)
-        Charges014(Flag).InputData_BusinessDate(d, 0, Flag, Items014(), dServer, Nothing, "Minibar, dịch vụ", True, False, True, True, 1)
+        Charges014(Flag).InputData_BusinessDate(d, 0, Flag, GoodsAndServices(), dServer, Nothing, "Minibar, dịch vụ", True, False, True, True, 1)
     End Sub
 
     ''' <summary>The slip whose number the user types, or Nothing.</summary>
     Private Function AskCharge014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent) As BFOGiaoDichVatTu1
         Dim t() As String = Tables014(Flag)
-        Dim slip As New BFOGiaoDichVatTu1(t(0)) With {.DBWork = DBWork, .Title = Me.Text, .TableNameColChiTiet = t(1),
-            .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+        Dim slip As BFOGiaoDichVatTu1 = WithDB(New BFOGiaoDichVatTu1(t(0)) With {.TableNameColChiTiet = t(1)})
         slip.So = InputBox("Số phiếu", "Minibar, dịch vụ").Trim
         If slip.So = "" OrElse Not slip.LoadBySo() OrElse slip.ID = 0 Then Return Nothing
         Return slip
@@ -64,7 +54,7 @@ Partial Class frmMain
 
     Private Sub EditCharge014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent)
         Dim slip As BFOGiaoDichVatTu1 = AskCharge014(Flag)
-        If slip Is Nothing OrElse Not slip.Show(Flag, Items014(), Nothing, "Phiếu " & slip.So) Then Exit Sub
+        If slip Is Nothing OrElse Not slip.Show(Flag, GoodsAndServices(), Nothing, "Phiếu " & slip.So) Then Exit Sub
         slip.NguoiDung = NguoiDung
         slip.Save()
     End Sub
@@ -73,7 +63,7 @@ Partial Class frmMain
     Private Sub RouteCharge014(ByVal Flag As BFOGiaoDichVatTu1.TypeFlagParent)
         Dim slip As BFOGiaoDichVatTu1 = AskCharge014(Flag)
         If slip Is Nothing Then Exit Sub
-        Dim stay As New BFOInHouseMini With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+        Dim stay As BFOInHouseMini = WithDB(New BFOInHouseMini)
         Dim so As String = InputBox("Chuyển phiếu " & slip.So & " sang phòng", "Minibar, dịch vụ").Trim
         If so <> "" Then stay.LoadByRoom(so, BFOInHouseMini.TypeStatusRoom.InHouse)
         If stay.ID = 0 Then Exit Sub
@@ -85,7 +75,7 @@ Partial Class frmMain
         Dim col As BFOColGiaoDichVatTu1 = Charges014(Flag)
         Dim sTitle As String = InputBox(IIf(ByRoom, "Số phòng", "Ngày"), "Minibar, dịch vụ", IIf(ByRoom, "", Today.ToShortDateString)).Trim
         If ByRoom Then
-            Dim stay As New BFOInHouseMini With {.DBWork = DBWork}
+            Dim stay As BFOInHouseMini = WithDB(New BFOInHouseMini)
             If sTitle <> "" Then stay.LoadByRoom(sTitle, BFOInHouseMini.TypeStatusRoom.InHouse)
             If stay.ID = 0 Then Exit Sub
             col.LoadByParent(stay.ID)

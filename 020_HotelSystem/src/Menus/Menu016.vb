@@ -1,4 +1,3 @@
-Imports FentaNor
 Imports SyviVex
 
 Partial Class frmMain
@@ -17,12 +16,10 @@ Partial Class frmMain
         Dim lblGiaTri As New Label With {.Location = New Drawing.Point(10, 50), .AutoSize = True}
         frm.Controls.AddRange(New Control() {cboFrom, cboTo, lblGiaTri})
         For Each cbo As ComboBox In {cboFrom, cboTo}
-            Dim col As New BLColIndex("DMUC_CHDonViTienTe") With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer, .Title = Me.Text}
-            col.LoadAll()
-            col.ShowToComboBox(cbo)
+            NewColIndex("DMUC_CHDonViTienTe", True).ShowToComboBox(cbo)
             AddHandler cbo.SelectedIndexChanged, Sub()
                                                      If cboFrom.SelectedItem Is Nothing OrElse cboTo.SelectedItem Is Nothing Then Exit Sub
-                                                     Dim rate As New BLTheoDoiTyGia With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+                                                     Dim rate As BLTheoDoiTyGia = WithDB(New BLTheoDoiTyGia)
                                                      rate.LoadLast(cboFrom.SelectedItem.ID, cboTo.SelectedItem.ID)
                                                      lblGiaTri.Text = "1 " & cboFrom.Text & " = " & Format(rate.GiaTri, "#,##0.####") & " " & cboTo.Text
                                                  End Sub

@@ -1,30 +1,22 @@
-Imports FentaNor
 Imports PRIRELORMembers
 
 Partial Class frmMain
     ''' <summary>018's jobs: member types, and loyalty members with their type and photo.</summary>
     Private Sub AddMenu018()
         AddMenu("Hội viên",
-            "Loại hội viên...", Sub() MemberTypes018(False).InputData("Loại hội viên", "Mã", "Tên"),
+            "Loại hội viên...", Sub() NewColMaTenParent("DMUC_CHMemberType", False).InputData("Loại hội viên", "Mã", "Tên"),
             "Hội viên...", Sub() ShowMembers018())
     End Sub
 
-    Private Function MemberTypes018(ByVal Load As Boolean) As BLColMaTenParent
-        Dim col As New BLColMaTenParent("DMUC_CHMemberType") With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer, .Title = Me.Text}
-        If Load Then col.LoadAll()
-        Return col
-    End Function
-
     ''' <summary>The member list (DATA_FOMember_Coll); the chosen member's fields, type and photo are edited, then saved or deleted.</summary>
     Private Sub ShowMembers018()
-        Dim io = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
         Dim frm As New Form With {.Text = "Hội viên", .MdiParent = Me, .Size = New Drawing.Size(580, 400)}
         Dim cboMember As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(110, 10), .Width = 300}
         Dim cboType As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(110, 40), .Width = 300}
         Dim pic As New PictureBox With {.Location = New Drawing.Point(430, 10), .Size = New Drawing.Size(120, 150), .SizeMode = PictureBoxSizeMode.Zoom, .BorderStyle = BorderStyle.FixedSingle}
         frm.Controls.AddRange(New Control() {New Label With {.Text = "Hội viên", .Location = New Drawing.Point(10, 13)}, cboMember,
                                             New Label With {.Text = "Loại", .Location = New Drawing.Point(10, 43)}, cboType, pic})
-        MemberTypes018(True).ShowToComboBox(cboType)
+        NewColMaTenParent("DMUC_CHMemberType").ShowToComboBox(cboType)
         Dim fields As String() = {"Code", "Name", "FullName", "Passport", "Address", "Mobile", "Email", "Notes"}
         Dim boxes As New List(Of TextBox)
         For i As Integer = 0 To fields.Length - 1
@@ -44,9 +36,9 @@ Partial Class frmMain
                              Next
                              pic.Image = m.Avatar
                          End Sub
-        Dim newMember = Function() New DATA_FOMember_Cls With {.DBWork = DBWork, .DataIOMethod = io, .Title = Me.Text}
+        Dim newMember = Function() WithDB(New DATA_FOMember_Cls)
         Dim fill = Sub()
-                       Dim col As New DATA_FOMember_Coll With {.DBWork = DBWork, .DataIOMethod = io, .Title = Me.Text}
+                       Dim col As DATA_FOMember_Coll = WithDB(New DATA_FOMember_Coll)
                        col.LoadAll()
                        col.ShowToComboBox(cboMember)
                        showMember(newMember())

@@ -21,18 +21,12 @@ Partial Class frmMain
                                          If stay.ID <> 0 Then PRIRELORLockInterface.SendInfoCheckOutToLockDB(DBWork, stay, NguoiDung)
                                      End Sub,
             "Nhật ký thẻ khóa", Sub() ShowKeyCardLog019(),
-            "Địa chỉ khóa phòng...", Sub() LockAddresses019(False).InputData("Địa chỉ khóa phòng", "Số phòng", "Địa chỉ khóa"))
+            "Địa chỉ khóa phòng...", Sub() NewColMaTenParent("DMUC_FOPhongLock", False).InputData("Địa chỉ khóa phòng", "Số phòng", "Địa chỉ khóa"))
     End Sub
-
-    Private Function LockAddresses019(ByVal Load As Boolean) As BLColMaTenParent
-        Dim col As New BLColMaTenParent("DMUC_FOPhongLock") With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer, .Title = Me.Text}
-        If Load Then col.LoadAll()
-        Return col
-    End Function
 
     ''' <summary>The in-house stay of the room the user names (ID 0 when there is none).</summary>
     Private Function InHouse019() As BFOInHouseMini
-        Dim stay As New BFOInHouseMini With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer}
+        Dim stay As BFOInHouseMini = WithDB(New BFOInHouseMini)
         Dim so As String = InputBox("Số phòng", "Thẻ khóa").Trim
         If so <> "" Then stay.LoadByRoom(so, BFOInHouseMini.TypeStatusRoom.InHouse)
         If so <> "" AndAlso stay.ID = 0 Then MessageBox.Show("Phòng " & so & " không có khách.", "Thẻ khóa", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -51,7 +45,7 @@ Partial Class frmMain
         If stay.ID = 0 Then Exit Sub
         Dim sSystemCode As String = InputBox("Mã hệ thống khóa", "Thẻ khóa")
         Dim sHotelCode As String = InputBox("Mã khách sạn", "Thẻ khóa")
-        PRIRELORLockInterface.CreatKeyCard(DBWork, LockAddresses019(True), stay.Room, stay.ArrivalDate, stay.DepartureDate, stay.ID,
+        PRIRELORLockInterface.CreatKeyCard(DBWork, NewColMaTenParent("DMUC_FOPhongLock"), stay.Room, stay.ArrivalDate, stay.DepartureDate, stay.ID,
                                            KeyPort019(), sSystemCode, sHotelCode, NguoiDung)
     End Sub
 
@@ -66,7 +60,7 @@ Partial Class frmMain
         End If
         sAddress = sAddress.Split(ChrW(0))(0)
         Dim sRoom As String = ""
-        For Each o As BLMaTenParent In LockAddresses019(True)
+        For Each o As BLMaTenParent In NewColMaTenParent("DMUC_FOPhongLock")
             If o.Ten.Trim = sAddress Then sRoom = o.Ma
         Next
         MessageBox.Show("Card No: " & nCardNo & vbCrLf & "Room No: " & sRoom & " (" & sAddress & ")" & vbCrLf & sDates.Split(ChrW(0))(0),
@@ -75,7 +69,7 @@ Partial Class frmMain
 
     ''' <summary>The key-card log in its six-column list (room, guest, arrival, departure, user, time).</summary>
     Private Sub ShowKeyCardLog019()
-        Dim col As New DATA_FOLogKeyCard_COLL With {.DBWork = DBWork, .DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer, .Title = Me.Text}
+        Dim col As DATA_FOLogKeyCard_COLL = WithDB(New DATA_FOLogKeyCard_COLL)
         col.LoadAll()
         Dim frm As New Form With {.Text = "Nhật ký thẻ khóa", .MdiParent = Me}
         Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
