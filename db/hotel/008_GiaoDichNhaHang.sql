@@ -12,13 +12,13 @@ SELECT fentanor_matenparent_table('DATA_FBCaptainOrder');
 SELECT fentanor_matenparent_table('DATA_PRINT_CAPTAINORDER_LOG');
 
 -- Goods and services sold on the bills (DorriVan BLVatTu1 on table DMUC_CHHangHoaDichVu): the material layout.
-CREATE TABLE IF NOT EXISTS dmuc_chhanghoadichvu (LIKE dmuc_chvattu INCLUDING DEFAULTS INCLUDING IDENTITY);
-ALTER TABLE dmuc_chhanghoadichvu DROP CONSTRAINT IF EXISTS dmuc_chhanghoadichvu_pkey;
-ALTER TABLE dmuc_chhanghoadichvu ADD PRIMARY KEY (id);
+CREATE TABLE IF NOT EXISTS dmuc_chhanghoadichvu (LIKE dmuc_chvattu INCLUDING DEFAULTS INCLUDING IDENTITY INCLUDING INDEXES);
 CREATE OR REPLACE FUNCTION dmuc_chhanghoadichvu_load(mvarid integer) RETURNS SETOF dmuc_chhanghoadichvu LANGUAGE sql AS
   $$ SELECT * FROM dmuc_chhanghoadichvu WHERE id = mvarid $$;
 CREATE OR REPLACE FUNCTION dmuc_chhanghoadichvu_load_guid(mvarguid uuid) RETURNS SETOF dmuc_chhanghoadichvu LANGUAGE sql AS
   $$ SELECT * FROM dmuc_chhanghoadichvu WHERE guid = mvarguid $$;
+CREATE OR REPLACE FUNCTION dmuc_chhanghoadichvu_load_all() RETURNS SETOF dmuc_chhanghoadichvu LANGUAGE sql AS
+  $$ SELECT * FROM dmuc_chhanghoadichvu ORDER BY id $$;
 
 -- ============================================================ DMUC_FONhaHang (BFONhaHang, BFOColNhaHang)
 CREATE TABLE IF NOT EXISTS dmuc_fonhahang (

@@ -111,8 +111,3 @@ CREATE OR REPLACE FUNCTION data_fogiaodichhanghoaminibar_lastdiscount_bycompany(
   RETURNS double precision LANGUAGE sql AS
   $$ SELECT m.tylegiamtru FROM data_fogiaodichhanghoaminibar m JOIN data_fotransactrooms t ON t.id = m.parent
      WHERE t.company = mvarcompany ORDER BY m.id DESC LIMIT 1 $$;
-
--- The goods and services that slip lines are chosen from (DorriVan BLColVatTu1 on DMUC_CHHangHoaDichVu,
--- whose table 008 creates).
-CREATE OR REPLACE FUNCTION dmuc_chhanghoadichvu_load_all() RETURNS SETOF dmuc_chhanghoadichvu LANGUAGE sql AS
-  $$ SELECT * FROM dmuc_chhanghoadichvu ORDER BY id $$;
