@@ -64,4 +64,17 @@ Partial Class frmMain
         obj.Title = Me.Text
         Return obj
     End Function
+
+    ''' <summary>Shows an MDI child with a list of these columns that Fill fills.</summary>
+    Private Function ShowList(ByVal Title As String, ByVal Columns() As String, ByVal ColumnWidth As Integer, ByVal Fill As Action(Of ListView)) As Form
+        Dim frm As New Form With {.Text = Title, .MdiParent = Me}
+        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
+        For Each s As String In Columns
+            lv.Columns.Add(s, ColumnWidth)
+        Next
+        frm.Controls.Add(lv)
+        Fill(lv)
+        frm.Show()
+        Return frm
+    End Function
 End Class

@@ -66,13 +66,6 @@ Partial Class frmMain
 
     ''' <summary>An MDI child listing rooms: number, type, condition, occupancy.</summary>
     Private Sub ShowRoomList(ByVal Caption As String, ByVal Fill As Action(Of ListView))
-        Dim frm As New Form With {.Text = Caption, .MdiParent = Me}
-        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-        For Each col As String In New String() {"Số phòng", "Loại phòng", "Tình trạng", "Trạng thái"}
-            lv.Columns.Add(col, 120)
-        Next
-        frm.Controls.Add(lv)
-        Fill(lv)
-        frm.Show()
+        ShowList(Caption, {"Số phòng", "Loại phòng", "Tình trạng", "Trạng thái"}, 120, Fill)
     End Sub
 End Class

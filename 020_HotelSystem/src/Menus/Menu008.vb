@@ -67,17 +67,13 @@ Partial Class frmMain
         col.NguoiDung = NguoiDung
         col.TableNameNguoiDung = "BS_DMUC_NguoiDung"
         col.LoadByNgayThang(d, d)
-        Dim frm As New Form With {.Text = "Vé bán " & d.ToShortDateString, .MdiParent = Me}
-        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-        For Each s As String In New String() {"Mã", "Seri", "Diễn giải", "Thực thu", "Hủy"}
-            lv.Columns.Add(s, 120)
-        Next
-        For Each t As BFOTicketSales In col
-            lv.Items.Add(New ListViewItem(New String() {t.ID, t.FullSeri, t.DienGiai, t.GiaTriThucThu.ToString("#,##0.00"),
-                                                       IIf(t.Status = BFOTicketSales.TypeStatus.Deactive, "x", "")}))
-        Next
-        frm.Controls.Add(lv)
-        frm.Show()
+        ShowList("Vé bán " & d.ToShortDateString, {"Mã", "Seri", "Diễn giải", "Thực thu", "Hủy"}, 120,
+                 Sub(lv)
+                     For Each t As BFOTicketSales In col
+                         lv.Items.Add(New ListViewItem(New String() {t.ID, t.FullSeri, t.DienGiai, t.GiaTriThucThu.ToString("#,##0.00"),
+                                                                    IIf(t.Status = BFOTicketSales.TypeStatus.Deactive, "x", "")}))
+                     Next
+                 End Sub)
     End Sub
 
     ''' <summary>Voids the ticket whose ID the user types.</summary>

@@ -85,18 +85,6 @@ Partial Class frmMain
         t.CreateHoaDonBanHang_FB_MELREMEX(DBWork, tk, b, Unit013(), "", NguoiDung.UserName)
     End Sub
 
-    ''' <summary>A list window (MDI child) that the part's ShowToListView fills.</summary>
-    Private Sub ShowList013(ByVal Title As String, ByVal Columns() As String, ByVal Fill As Action(Of ListView))
-        Dim f As New Form With {.Text = Title, .MdiParent = Me, .Width = 800, .Height = 500}
-        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-        For Each c In Columns
-            lv.Columns.Add(c, 130)
-        Next
-        f.Controls.Add(lv)
-        Fill(lv)
-        f.Show()
-    End Sub
-
     ''' <summary>The folio payments of a day on the accounts whose MaTK3 the user types.</summary>
     Private Sub Payments013()
         Dim d = AskDay013("Danh sách thanh toán")
@@ -104,8 +92,8 @@ Partial Class frmMain
         Dim tk As New BFOTaiKhoanThongKe With {.MaTK3 = InputBox("Tài khoản (Mã 3)", "Danh sách thanh toán").Trim}
         Dim col As PRIRELOR_MELREMEX_TransferPayments_Coll = WithDB(New PRIRELOR_MELREMEX_TransferPayments_Coll)
         col.LoadAllBy_User(tk, d.Value, d.Value)
-        ShowList013("Thanh toán " & d.Value.ToShortDateString, {"Phòng", "Khách", "Số tiền"},
-                    Sub(lv) PRIRELOR_MELREMEX_TransferPayments_Ctrl.ShowToListView(col, lv))
+        ShowList("Thanh toán " & d.Value.ToShortDateString, {"Phòng", "Khách", "Số tiền"}, 130,
+                 Sub(lv) PRIRELOR_MELREMEX_TransferPayments_Ctrl.ShowToListView(col, lv)).Size = New Drawing.Size(800, 500)
     End Sub
 
     Private Sub ShowMaterial013()

@@ -84,13 +84,7 @@ Partial Class frmMain
             If Not Date.TryParse(sTitle, d) Then Exit Sub
             col.LoadByNgayThang(d, d)
         End If
-        Dim frm As New Form With {.Text = sTitle & ": " & col.TongSoTien().ToString("#,##0.00"), .MdiParent = Me}
-        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-        For Each s As String In New String() {"Ngày", "Số phiếu", "Phòng", "Khách", "Tổng tiền", "Người nhập"}
-            lv.Columns.Add(s, 110)
-        Next
-        frm.Controls.Add(lv)
-        col.ShowToListView(lv)
-        frm.Show()
+        ShowList(sTitle & ": " & col.TongSoTien().ToString("#,##0.00"), {"Ngày", "Số phiếu", "Phòng", "Khách", "Tổng tiền", "Người nhập"}, 110,
+                 Sub(lv) col.ShowToListView(lv))
     End Sub
 End Class

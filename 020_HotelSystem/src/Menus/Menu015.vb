@@ -67,14 +67,8 @@ Partial Class frmMain
         If g Is Nothing Then Exit Sub
         Dim col As BFOColFolio = WithDB(New BFOColFolio)
         col.LoadByParent(g.ID)
-        Dim frm As New Form With {.Text = "Nhóm folio " & g.So & ": số dư " & col.Balance().ToString("#,##0.00"), .MdiParent = Me}
-        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-        For Each s As String In New String() {"Ngày", "Chứng từ", "Diễn giải", "Đơn giá", "Số lượng", "Thành tiền"}
-            lv.Columns.Add(s, 110)
-        Next
-        frm.Controls.Add(lv)
-        col.ShowToListView(lv)
-        frm.Show()
+        ShowList("Nhóm folio " & g.So & ": số dư " & col.Balance().ToString("#,##0.00"), {"Ngày", "Chứng từ", "Diễn giải", "Đơn giá", "Số lượng", "Thành tiền"}, 110,
+                 Sub(lv) col.ShowToListView(lv))
     End Sub
 
     ''' <summary>Takes a payment for a group folio and posts it to the folio as a credit line.</summary>

@@ -71,13 +71,7 @@ Partial Class frmMain
     Private Sub ShowKeyCardLog019()
         Dim col As DATA_FOLogKeyCard_COLL = WithDB(New DATA_FOLogKeyCard_COLL)
         col.LoadAll()
-        Dim frm As New Form With {.Text = "Nhật ký thẻ khóa", .MdiParent = Me}
-        Dim lv As New ListView With {.Dock = DockStyle.Fill, .View = View.Details, .FullRowSelect = True}
-        For Each h As String In {"Số phòng", "Khách", "Ngày đến", "Ngày đi", "Người dùng", "Thời gian"}
-            lv.Columns.Add(h, 120)
-        Next
-        frm.Controls.Add(lv)
-        DATA_FOLogKeyCard_Ctrl.ShowToListView(col, lv)
-        frm.Show()
+        ShowList("Nhật ký thẻ khóa", {"Số phòng", "Khách", "Ngày đến", "Ngày đi", "Người dùng", "Thời gian"}, 120,
+                 Sub(lv) DATA_FOLogKeyCard_Ctrl.ShowToListView(col, lv))
     End Sub
 End Class
