@@ -10,13 +10,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvByCus", Namespace="http://tempuri.org/", Order=0)]
         public listInvByCusRequestBody Body;
-        
-        public listInvByCusRequest() {
-        }
-        
-        public listInvByCusRequest(listInvByCusRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -39,17 +32,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=4)]
         public string userPass;
-        
-        public listInvByCusRequestBody() {
-        }
-        
-        public listInvByCusRequestBody(string cusCode, string fromDate, string toDate, string userName, string userPass) {
-            this.cusCode = cusCode;
-            this.fromDate = fromDate;
-            this.toDate = toDate;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -60,13 +42,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvByCusResponse", Namespace="http://tempuri.org/", Order=0)]
         public listInvByCusResponseBody Body;
-        
-        public listInvByCusResponse() {
-        }
-        
-        public listInvByCusResponse(listInvByCusResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -77,13 +52,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string listInvByCusResult;
-        
-        public listInvByCusResponseBody() {
-        }
-        
-        public listInvByCusResponseBody(string listInvByCusResult) {
-            this.listInvByCusResult = listInvByCusResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -94,13 +62,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="SearchInv", Namespace="http://tempuri.org/", Order=0)]
         public SearchInvRequestBody Body;
-        
-        public SearchInvRequest() {
-        }
-        
-        public SearchInvRequest(SearchInvRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -144,24 +105,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=11)]
         public string userPass;
-        
-        public SearchInvRequestBody() {
-        }
-        
-        public SearchInvRequestBody(string cusCode, string pattern, string serial, string fromDate, string toDate, string invNumber, System.Nullable<int> invStatus, System.Nullable<int> page, System.Nullable<int> cussignStatus, System.Nullable<int> payment, string userName, string userPass) {
-            this.cusCode = cusCode;
-            this.pattern = pattern;
-            this.serial = serial;
-            this.fromDate = fromDate;
-            this.toDate = toDate;
-            this.invNumber = invNumber;
-            this.invStatus = invStatus;
-            this.page = page;
-            this.cussignStatus = cussignStatus;
-            this.payment = payment;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -172,13 +115,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="SearchInvResponse", Namespace="http://tempuri.org/", Order=0)]
         public SearchInvResponseBody Body;
-        
-        public SearchInvResponse() {
-        }
-        
-        public SearchInvResponse(SearchInvResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -189,13 +125,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string SearchInvResult;
-        
-        public SearchInvResponseBody() {
-        }
-        
-        public SearchInvResponseBody(string SearchInvResult) {
-            this.SearchInvResult = SearchInvResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -206,13 +135,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getCatalogView", Namespace="http://tempuri.org/", Order=0)]
         public getCatalogViewRequestBody Body;
-        
-        public getCatalogViewRequest() {
-        }
-        
-        public getCatalogViewRequest(getCatalogViewRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -229,15 +151,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getCatalogViewRequestBody() {
-        }
-        
-        public getCatalogViewRequestBody(string invToken, string userName, string userPass) {
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -248,13 +161,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getCatalogViewResponse", Namespace="http://tempuri.org/", Order=0)]
         public getCatalogViewResponseBody Body;
-        
-        public getCatalogViewResponse() {
-        }
-        
-        public getCatalogViewResponse(getCatalogViewResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -265,13 +171,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getCatalogViewResult;
-        
-        public getCatalogViewResponseBody() {
-        }
-        
-        public getCatalogViewResponseBody(string getCatalogViewResult) {
-            this.getCatalogViewResult = getCatalogViewResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -282,13 +181,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvView", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewRequestBody Body;
-        
-        public getInvViewRequest() {
-        }
-        
-        public getInvViewRequest(getInvViewRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -305,15 +197,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getInvViewRequestBody() {
-        }
-        
-        public getInvViewRequestBody(string invToken, string userName, string userPass) {
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -324,13 +207,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewResponse", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewResponseBody Body;
-        
-        public getInvViewResponse() {
-        }
-        
-        public getInvViewResponse(getInvViewResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -341,13 +217,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getInvViewResult;
-        
-        public getInvViewResponseBody() {
-        }
-        
-        public getInvViewResponseBody(string getInvViewResult) {
-            this.getInvViewResult = getInvViewResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -358,13 +227,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewNoPay", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewNoPayRequestBody Body;
-        
-        public getInvViewNoPayRequest() {
-        }
-        
-        public getInvViewNoPayRequest(getInvViewNoPayRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -381,15 +243,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getInvViewNoPayRequestBody() {
-        }
-        
-        public getInvViewNoPayRequestBody(string invToken, string userName, string userPass) {
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -400,13 +253,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewNoPayResponse", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewNoPayResponseBody Body;
-        
-        public getInvViewNoPayResponse() {
-        }
-        
-        public getInvViewNoPayResponse(getInvViewNoPayResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -417,13 +263,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getInvViewNoPayResult;
-        
-        public getInvViewNoPayResponseBody() {
-        }
-        
-        public getInvViewNoPayResponseBody(string getInvViewNoPayResult) {
-            this.getInvViewNoPayResult = getInvViewNoPayResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -434,13 +273,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForStore", Namespace="http://tempuri.org/", Order=0)]
         public convertForStoreRequestBody Body;
-        
-        public convertForStoreRequest() {
-        }
-        
-        public convertForStoreRequest(convertForStoreRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -457,15 +289,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public convertForStoreRequestBody() {
-        }
-        
-        public convertForStoreRequestBody(string invToken, string userName, string userPass) {
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -476,13 +299,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForStoreResponse", Namespace="http://tempuri.org/", Order=0)]
         public convertForStoreResponseBody Body;
-        
-        public convertForStoreResponse() {
-        }
-        
-        public convertForStoreResponse(convertForStoreResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -493,13 +309,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string convertForStoreResult;
-        
-        public convertForStoreResponseBody() {
-        }
-        
-        public convertForStoreResponseBody(string convertForStoreResult) {
-            this.convertForStoreResult = convertForStoreResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -510,13 +319,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForVerify", Namespace="http://tempuri.org/", Order=0)]
         public convertForVerifyRequestBody Body;
-        
-        public convertForVerifyRequest() {
-        }
-        
-        public convertForVerifyRequest(convertForVerifyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -533,15 +335,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public convertForVerifyRequestBody() {
-        }
-        
-        public convertForVerifyRequestBody(string invToken, string userName, string userPass) {
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -552,13 +345,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForVerifyResponse", Namespace="http://tempuri.org/", Order=0)]
         public convertForVerifyResponseBody Body;
-        
-        public convertForVerifyResponse() {
-        }
-        
-        public convertForVerifyResponse(convertForVerifyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -569,13 +355,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string convertForVerifyResult;
-        
-        public convertForVerifyResponseBody() {
-        }
-        
-        public convertForVerifyResponseBody(string convertForVerifyResult) {
-            this.convertForVerifyResult = convertForVerifyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -586,13 +365,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInv", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvRequestBody Body;
-        
-        public downloadInvRequest() {
-        }
-        
-        public downloadInvRequest(downloadInvRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -609,15 +381,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvRequestBody() {
-        }
-        
-        public downloadInvRequestBody(string invToken, string userName, string userPass) {
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -628,13 +391,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvResponseBody Body;
-        
-        public downloadInvResponse() {
-        }
-        
-        public downloadInvResponse(downloadInvResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -645,13 +401,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvResult;
-        
-        public downloadInvResponseBody() {
-        }
-        
-        public downloadInvResponseBody(string downloadInvResult) {
-            this.downloadInvResult = downloadInvResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -662,13 +411,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvNoPay", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvNoPayRequestBody Body;
-        
-        public downloadInvNoPayRequest() {
-        }
-        
-        public downloadInvNoPayRequest(downloadInvNoPayRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -685,15 +427,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvNoPayRequestBody() {
-        }
-        
-        public downloadInvNoPayRequestBody(string invToken, string userName, string userPass) {
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -704,13 +437,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvNoPayResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvNoPayResponseBody Body;
-        
-        public downloadInvNoPayResponse() {
-        }
-        
-        public downloadInvNoPayResponse(downloadInvNoPayResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -721,13 +447,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvNoPayResult;
-        
-        public downloadInvNoPayResponseBody() {
-        }
-        
-        public downloadInvNoPayResponseBody(string downloadInvNoPayResult) {
-            this.downloadInvNoPayResult = downloadInvNoPayResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -738,13 +457,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDF", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFRequestBody Body;
-        
-        public downloadInvPDFRequest() {
-        }
-        
-        public downloadInvPDFRequest(downloadInvPDFRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -761,15 +473,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvPDFRequestBody() {
-        }
-        
-        public downloadInvPDFRequestBody(string token, string userName, string userPass) {
-            this.token = token;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -780,13 +483,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDFResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFResponseBody Body;
-        
-        public downloadInvPDFResponse() {
-        }
-        
-        public downloadInvPDFResponse(downloadInvPDFResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -797,13 +493,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvPDFResult;
-        
-        public downloadInvPDFResponseBody() {
-        }
-        
-        public downloadInvPDFResponseBody(string downloadInvPDFResult) {
-            this.downloadInvPDFResult = downloadInvPDFResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -814,13 +503,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDFNoPay", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFNoPayRequestBody Body;
-        
-        public downloadInvPDFNoPayRequest() {
-        }
-        
-        public downloadInvPDFNoPayRequest(downloadInvPDFNoPayRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -837,15 +519,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvPDFNoPayRequestBody() {
-        }
-        
-        public downloadInvPDFNoPayRequestBody(string token, string userName, string userPass) {
-            this.token = token;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -856,13 +529,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDFNoPayResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFNoPayResponseBody Body;
-        
-        public downloadInvPDFNoPayResponse() {
-        }
-        
-        public downloadInvPDFNoPayResponse(downloadInvPDFNoPayResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -873,13 +539,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvPDFNoPayResult;
-        
-        public downloadInvPDFNoPayResponseBody() {
-        }
-        
-        public downloadInvPDFNoPayResponseBody(string downloadInvPDFNoPayResult) {
-            this.downloadInvPDFNoPayResult = downloadInvPDFNoPayResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -890,13 +549,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvByCusFkey", Namespace="http://tempuri.org/", Order=0)]
         public listInvByCusFkeyRequestBody Body;
-        
-        public listInvByCusFkeyRequest() {
-        }
-        
-        public listInvByCusFkeyRequest(listInvByCusFkeyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -919,17 +571,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=4)]
         public string userPass;
-        
-        public listInvByCusFkeyRequestBody() {
-        }
-        
-        public listInvByCusFkeyRequestBody(string key, string fromDate, string toDate, string userName, string userPass) {
-            this.key = key;
-            this.fromDate = fromDate;
-            this.toDate = toDate;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -940,13 +581,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvByCusFkeyResponse", Namespace="http://tempuri.org/", Order=0)]
         public listInvByCusFkeyResponseBody Body;
-        
-        public listInvByCusFkeyResponse() {
-        }
-        
-        public listInvByCusFkeyResponse(listInvByCusFkeyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -957,13 +591,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string listInvByCusFkeyResult;
-        
-        public listInvByCusFkeyResponseBody() {
-        }
-        
-        public listInvByCusFkeyResponseBody(string listInvByCusFkeyResult) {
-            this.listInvByCusFkeyResult = listInvByCusFkeyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -974,13 +601,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvByCusFkeyVNP", Namespace="http://tempuri.org/", Order=0)]
         public listInvByCusFkeyVNPRequestBody Body;
-        
-        public listInvByCusFkeyVNPRequest() {
-        }
-        
-        public listInvByCusFkeyVNPRequest(listInvByCusFkeyVNPRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1003,17 +623,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=4)]
         public string userPass;
-        
-        public listInvByCusFkeyVNPRequestBody() {
-        }
-        
-        public listInvByCusFkeyVNPRequestBody(string key, string fromDate, string toDate, string userName, string userPass) {
-            this.key = key;
-            this.fromDate = fromDate;
-            this.toDate = toDate;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1024,13 +633,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvByCusFkeyVNPResponse", Namespace="http://tempuri.org/", Order=0)]
         public listInvByCusFkeyVNPResponseBody Body;
-        
-        public listInvByCusFkeyVNPResponse() {
-        }
-        
-        public listInvByCusFkeyVNPResponse(listInvByCusFkeyVNPResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1041,13 +643,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string listInvByCusFkeyVNPResult;
-        
-        public listInvByCusFkeyVNPResponseBody() {
-        }
-        
-        public listInvByCusFkeyVNPResponseBody(string listInvByCusFkeyVNPResult) {
-            this.listInvByCusFkeyVNPResult = listInvByCusFkeyVNPResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1058,13 +653,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getcatalogViewFkey", Namespace="http://tempuri.org/", Order=0)]
         public getcatalogViewFkeyRequestBody Body;
-        
-        public getcatalogViewFkeyRequest() {
-        }
-        
-        public getcatalogViewFkeyRequest(getcatalogViewFkeyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1081,15 +669,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getcatalogViewFkeyRequestBody() {
-        }
-        
-        public getcatalogViewFkeyRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1100,13 +679,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getcatalogViewFkeyResponse", Namespace="http://tempuri.org/", Order=0)]
         public getcatalogViewFkeyResponseBody Body;
-        
-        public getcatalogViewFkeyResponse() {
-        }
-        
-        public getcatalogViewFkeyResponse(getcatalogViewFkeyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1117,13 +689,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getcatalogViewFkeyResult;
-        
-        public getcatalogViewFkeyResponseBody() {
-        }
-        
-        public getcatalogViewFkeyResponseBody(string getcatalogViewFkeyResult) {
-            this.getcatalogViewFkeyResult = getcatalogViewFkeyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1134,13 +699,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDFFkey", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFFkeyRequestBody Body;
-        
-        public downloadInvPDFFkeyRequest() {
-        }
-        
-        public downloadInvPDFFkeyRequest(downloadInvPDFFkeyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1157,15 +715,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvPDFFkeyRequestBody() {
-        }
-        
-        public downloadInvPDFFkeyRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1176,13 +725,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDFFkeyResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFFkeyResponseBody Body;
-        
-        public downloadInvPDFFkeyResponse() {
-        }
-        
-        public downloadInvPDFFkeyResponse(downloadInvPDFFkeyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1193,13 +735,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvPDFFkeyResult;
-        
-        public downloadInvPDFFkeyResponseBody() {
-        }
-        
-        public downloadInvPDFFkeyResponseBody(string downloadInvPDFFkeyResult) {
-            this.downloadInvPDFFkeyResult = downloadInvPDFFkeyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1210,13 +745,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDFFkeyNoPay", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFFkeyNoPayRequestBody Body;
-        
-        public downloadInvPDFFkeyNoPayRequest() {
-        }
-        
-        public downloadInvPDFFkeyNoPayRequest(downloadInvPDFFkeyNoPayRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1233,15 +761,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvPDFFkeyNoPayRequestBody() {
-        }
-        
-        public downloadInvPDFFkeyNoPayRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1252,13 +771,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvPDFFkeyNoPayResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvPDFFkeyNoPayResponseBody Body;
-        
-        public downloadInvPDFFkeyNoPayResponse() {
-        }
-        
-        public downloadInvPDFFkeyNoPayResponse(downloadInvPDFFkeyNoPayResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1269,13 +781,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvPDFFkeyNoPayResult;
-        
-        public downloadInvPDFFkeyNoPayResponseBody() {
-        }
-        
-        public downloadInvPDFFkeyNoPayResponseBody(string downloadInvPDFFkeyNoPayResult) {
-            this.downloadInvPDFFkeyNoPayResult = downloadInvPDFFkeyNoPayResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1286,13 +791,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewFkeyByStaff", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewFkeyByStaffRequestBody Body;
-        
-        public getInvViewFkeyByStaffRequest() {
-        }
-        
-        public getInvViewFkeyByStaffRequest(getInvViewFkeyByStaffRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1309,15 +807,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getInvViewFkeyByStaffRequestBody() {
-        }
-        
-        public getInvViewFkeyByStaffRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1328,13 +817,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewFkeyByStaffResponse", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewFkeyByStaffResponseBody Body;
-        
-        public getInvViewFkeyByStaffResponse() {
-        }
-        
-        public getInvViewFkeyByStaffResponse(getInvViewFkeyByStaffResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1345,13 +827,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getInvViewFkeyByStaffResult;
-        
-        public getInvViewFkeyByStaffResponseBody() {
-        }
-        
-        public getInvViewFkeyByStaffResponseBody(string getInvViewFkeyByStaffResult) {
-            this.getInvViewFkeyByStaffResult = getInvViewFkeyByStaffResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1362,13 +837,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewFkey", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewFkeyRequestBody Body;
-        
-        public getInvViewFkeyRequest() {
-        }
-        
-        public getInvViewFkeyRequest(getInvViewFkeyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1385,15 +853,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getInvViewFkeyRequestBody() {
-        }
-        
-        public getInvViewFkeyRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1404,13 +863,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewFkeyResponse", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewFkeyResponseBody Body;
-        
-        public getInvViewFkeyResponse() {
-        }
-        
-        public getInvViewFkeyResponse(getInvViewFkeyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1421,13 +873,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getInvViewFkeyResult;
-        
-        public getInvViewFkeyResponseBody() {
-        }
-        
-        public getInvViewFkeyResponseBody(string getInvViewFkeyResult) {
-            this.getInvViewFkeyResult = getInvViewFkeyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1438,13 +883,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewFkeyNoPay", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewFkeyNoPayRequestBody Body;
-        
-        public getInvViewFkeyNoPayRequest() {
-        }
-        
-        public getInvViewFkeyNoPayRequest(getInvViewFkeyNoPayRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1461,15 +899,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getInvViewFkeyNoPayRequestBody() {
-        }
-        
-        public getInvViewFkeyNoPayRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1480,13 +909,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getInvViewFkeyNoPayResponse", Namespace="http://tempuri.org/", Order=0)]
         public getInvViewFkeyNoPayResponseBody Body;
-        
-        public getInvViewFkeyNoPayResponse() {
-        }
-        
-        public getInvViewFkeyNoPayResponse(getInvViewFkeyNoPayResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1497,13 +919,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getInvViewFkeyNoPayResult;
-        
-        public getInvViewFkeyNoPayResponseBody() {
-        }
-        
-        public getInvViewFkeyNoPayResponseBody(string getInvViewFkeyNoPayResult) {
-            this.getInvViewFkeyNoPayResult = getInvViewFkeyNoPayResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1514,13 +929,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForStoreFkey", Namespace="http://tempuri.org/", Order=0)]
         public convertForStoreFkeyRequestBody Body;
-        
-        public convertForStoreFkeyRequest() {
-        }
-        
-        public convertForStoreFkeyRequest(convertForStoreFkeyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1537,15 +945,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public convertForStoreFkeyRequestBody() {
-        }
-        
-        public convertForStoreFkeyRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1556,13 +955,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForStoreFkeyResponse", Namespace="http://tempuri.org/", Order=0)]
         public convertForStoreFkeyResponseBody Body;
-        
-        public convertForStoreFkeyResponse() {
-        }
-        
-        public convertForStoreFkeyResponse(convertForStoreFkeyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1573,13 +965,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string convertForStoreFkeyResult;
-        
-        public convertForStoreFkeyResponseBody() {
-        }
-        
-        public convertForStoreFkeyResponseBody(string convertForStoreFkeyResult) {
-            this.convertForStoreFkeyResult = convertForStoreFkeyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1590,13 +975,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForVerifyFkey", Namespace="http://tempuri.org/", Order=0)]
         public convertForVerifyFkeyRequestBody Body;
-        
-        public convertForVerifyFkeyRequest() {
-        }
-        
-        public convertForVerifyFkeyRequest(convertForVerifyFkeyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1613,15 +991,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public convertForVerifyFkeyRequestBody() {
-        }
-        
-        public convertForVerifyFkeyRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1632,13 +1001,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="convertForVerifyFkeyResponse", Namespace="http://tempuri.org/", Order=0)]
         public convertForVerifyFkeyResponseBody Body;
-        
-        public convertForVerifyFkeyResponse() {
-        }
-        
-        public convertForVerifyFkeyResponse(convertForVerifyFkeyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1649,13 +1011,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string convertForVerifyFkeyResult;
-        
-        public convertForVerifyFkeyResponseBody() {
-        }
-        
-        public convertForVerifyFkeyResponseBody(string convertForVerifyFkeyResult) {
-            this.convertForVerifyFkeyResult = convertForVerifyFkeyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1666,13 +1021,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvFkey", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvFkeyRequestBody Body;
-        
-        public downloadInvFkeyRequest() {
-        }
-        
-        public downloadInvFkeyRequest(downloadInvFkeyRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1689,15 +1037,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvFkeyRequestBody() {
-        }
-        
-        public downloadInvFkeyRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1708,13 +1047,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvFkeyResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvFkeyResponseBody Body;
-        
-        public downloadInvFkeyResponse() {
-        }
-        
-        public downloadInvFkeyResponse(downloadInvFkeyResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1725,13 +1057,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvFkeyResult;
-        
-        public downloadInvFkeyResponseBody() {
-        }
-        
-        public downloadInvFkeyResponseBody(string downloadInvFkeyResult) {
-            this.downloadInvFkeyResult = downloadInvFkeyResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1742,13 +1067,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvFkeyNoPay", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvFkeyNoPayRequestBody Body;
-        
-        public downloadInvFkeyNoPayRequest() {
-        }
-        
-        public downloadInvFkeyNoPayRequest(downloadInvFkeyNoPayRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1765,15 +1083,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public downloadInvFkeyNoPayRequestBody() {
-        }
-        
-        public downloadInvFkeyNoPayRequestBody(string fkey, string userName, string userPass) {
-            this.fkey = fkey;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1784,13 +1093,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="downloadInvFkeyNoPayResponse", Namespace="http://tempuri.org/", Order=0)]
         public downloadInvFkeyNoPayResponseBody Body;
-        
-        public downloadInvFkeyNoPayResponse() {
-        }
-        
-        public downloadInvFkeyNoPayResponse(downloadInvFkeyNoPayResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1801,13 +1103,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string downloadInvFkeyNoPayResult;
-        
-        public downloadInvFkeyNoPayResponseBody() {
-        }
-        
-        public downloadInvFkeyNoPayResponseBody(string downloadInvFkeyNoPayResult) {
-            this.downloadInvFkeyNoPayResult = downloadInvFkeyNoPayResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1818,13 +1113,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getDigest", Namespace="http://tempuri.org/", Order=0)]
         public getDigestRequestBody Body;
-        
-        public getDigestRequest() {
-        }
-        
-        public getDigestRequest(getDigestRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1844,16 +1132,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=3)]
         public string userPass;
-        
-        public getDigestRequestBody() {
-        }
-        
-        public getDigestRequestBody(string cusCode, string invToken, string userName, string userPass) {
-            this.cusCode = cusCode;
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1864,13 +1142,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getDigestResponse", Namespace="http://tempuri.org/", Order=0)]
         public getDigestResponseBody Body;
-        
-        public getDigestResponse() {
-        }
-        
-        public getDigestResponse(getDigestResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1881,13 +1152,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getDigestResult;
-        
-        public getDigestResponseBody() {
-        }
-        
-        public getDigestResponseBody(string getDigestResult) {
-            this.getDigestResult = getDigestResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1898,13 +1162,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="ConfirmSiganture", Namespace="http://tempuri.org/", Order=0)]
         public ConfirmSigantureRequestBody Body;
-        
-        public ConfirmSigantureRequest() {
-        }
-        
-        public ConfirmSigantureRequest(ConfirmSigantureRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1924,16 +1181,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=3)]
         public string userPass;
-        
-        public ConfirmSigantureRequestBody() {
-        }
-        
-        public ConfirmSigantureRequestBody(string signValue, string invToken, string userName, string userPass) {
-            this.signValue = signValue;
-            this.invToken = invToken;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1944,13 +1191,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="ConfirmSigantureResponse", Namespace="http://tempuri.org/", Order=0)]
         public ConfirmSigantureResponseBody Body;
-        
-        public ConfirmSigantureResponse() {
-        }
-        
-        public ConfirmSigantureResponse(ConfirmSigantureResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1961,13 +1201,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string ConfirmSigantureResult;
-        
-        public ConfirmSigantureResponseBody() {
-        }
-        
-        public ConfirmSigantureResponseBody(string ConfirmSigantureResult) {
-            this.ConfirmSigantureResult = ConfirmSigantureResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -1978,13 +1211,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getCus", Namespace="http://tempuri.org/", Order=0)]
         public getCusRequestBody Body;
-        
-        public getCusRequest() {
-        }
-        
-        public getCusRequest(getCusRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2001,15 +1227,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getCusRequestBody() {
-        }
-        
-        public getCusRequestBody(string cusCode, string userName, string userPass) {
-            this.cusCode = cusCode;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2020,13 +1237,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getCusResponse", Namespace="http://tempuri.org/", Order=0)]
         public getCusResponseBody Body;
-        
-        public getCusResponse() {
-        }
-        
-        public getCusResponse(getCusResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2037,13 +1247,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getCusResult;
-        
-        public getCusResponseBody() {
-        }
-        
-        public getCusResponseBody(string getCusResult) {
-            this.getCusResult = getCusResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2054,13 +1257,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getStaff", Namespace="http://tempuri.org/", Order=0)]
         public getStaffRequestBody Body;
-        
-        public getStaffRequest() {
-        }
-        
-        public getStaffRequest(getStaffRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2077,15 +1273,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=2)]
         public string userPass;
-        
-        public getStaffRequestBody() {
-        }
-        
-        public getStaffRequestBody(string accountName, string userName, string userPass) {
-            this.accountName = accountName;
-            this.userName = userName;
-            this.userPass = userPass;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2096,13 +1283,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="getStaffResponse", Namespace="http://tempuri.org/", Order=0)]
         public getStaffResponseBody Body;
-        
-        public getStaffResponse() {
-        }
-        
-        public getStaffResponse(getStaffResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2113,13 +1293,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string getStaffResult;
-        
-        public getStaffResponseBody() {
-        }
-        
-        public getStaffResponseBody(string getStaffResult) {
-            this.getStaffResult = getStaffResult;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2130,13 +1303,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvFromNoToNo", Namespace="http://tempuri.org/", Order=0)]
         public listInvFromNoToNoRequestBody Body;
-        
-        public listInvFromNoToNoRequest() {
-        }
-        
-        public listInvFromNoToNoRequest(listInvFromNoToNoRequestBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2147,13 +1313,6 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.ServiceModel.MessageBodyMemberAttribute(Name="listInvFromNoToNoResponse", Namespace="http://tempuri.org/", Order=0)]
         public listInvFromNoToNoResponseBody Body;
-        
-        public listInvFromNoToNoResponse() {
-        }
-        
-        public listInvFromNoToNoResponse(listInvFromNoToNoResponseBody Body) {
-            this.Body = Body;
-        }
     }
     
     [System.Diagnostics.DebuggerStepThroughAttribute()]
@@ -2164,12 +1323,5 @@ namespace MELREMEX.eInvoices.VNPT_PortalWs {
         
         [System.Runtime.Serialization.DataMemberAttribute(EmitDefaultValue=false, Order=0)]
         public string listInvFromNoToNoResult;
-        
-        public listInvFromNoToNoResponseBody() {
-        }
-        
-        public listInvFromNoToNoResponseBody(string listInvFromNoToNoResult) {
-            this.listInvFromNoToNoResult = listInvFromNoToNoResult;
-        }
     }
 }
