@@ -51,7 +51,7 @@ CREATE TABLE IF NOT EXISTS data_fomember (
   nguoidung2 integer NOT NULL DEFAULT 0,
   tgtn2 timestamp);
 CREATE OR REPLACE FUNCTION data_fomember_load(mvarid integer) RETURNS SETOF data_fomember LANGUAGE sql AS
-  $$ SELECT * FROM data_fomember WHERE id = mvarid ORDER BY id $$;
+  $$ SELECT * FROM data_fomember WHERE id = mvarid $$;
 CREATE OR REPLACE FUNCTION data_fomember_load_bycode(mvarcode text) RETURNS SETOF data_fomember LANGUAGE sql AS
   $$ SELECT * FROM data_fomember WHERE code = mvarcode ORDER BY id $$;
 CREATE OR REPLACE FUNCTION data_fomember_load_byguest(mvarguest integer) RETURNS SETOF data_fomember LANGUAGE sql AS
@@ -59,7 +59,7 @@ CREATE OR REPLACE FUNCTION data_fomember_load_byguest(mvarguest integer) RETURNS
 CREATE OR REPLACE FUNCTION data_fomember_load_bykhachhang(mvarkhachhang integer) RETURNS SETOF data_fomember LANGUAGE sql AS
   $$ SELECT * FROM data_fomember WHERE khachhang = mvarkhachhang ORDER BY id $$;
 CREATE OR REPLACE FUNCTION data_fomember_load_all() RETURNS SETOF data_fomember LANGUAGE sql AS
-  $$ SELECT * FROM data_fomember WHERE true ORDER BY id $$;
+  $$ SELECT * FROM data_fomember ORDER BY id $$;
 CREATE OR REPLACE FUNCTION data_fomember_insert(INOUT mvarid integer, mvarguid uuid, mvarparent integer, mvarparentguid uuid, mvarguest integer, mvarguestguid uuid, mvarkhachhang integer, mvarkhachhangguid uuid, mvarcode text, mvarname text, mvarfullname text, mvarmembertype integer, mvarmembertypeguid uuid, mvarjointdate timestamp, mvarvaliddate timestamp, mvarpassport text, mvarpassportdate timestamp, mvaraddress text, mvaraddress2 text, mvargeoaddress uuid, mvarmobile text, mvarmobile2 text, mvarphone text, mvarlanguage integer, mvarbirthday timestamp, mvartotalpoint double precision, mvartotalrevenue double precision, mvarwifename text, mvarbirthdaywife timestamp, mvarnotes text, mvarflag integer, mvarflag2 integer, mvarflag3 text, mvarflag4 text, mvaremail text, mvarwifeemail text, mvarfacebook text, mvartwitter text, mvargoogleplus text, mvarlinkedin text, mvarinstagram text, mvaravatar bytea, mvartotalpoint2 double precision, mvarnguoidung integer, mvartgtn timestamp, mvarnguoidung2 integer, mvartgtn2 timestamp) LANGUAGE sql AS
   $$ INSERT INTO data_fomember (guid, parent, parentguid, guest, guestguid, khachhang, khachhangguid, code, name, fullname, membertype, membertypeguid, jointdate, validdate, passport, passportdate, address, address2, geoaddress, mobile, mobile2, phone, language, birthday, totalpoint, totalrevenue, wifename, birthdaywife, notes, flag, flag2, flag3, flag4, email, wifeemail, facebook, twitter, googleplus, linkedin, instagram, avatar, totalpoint2, nguoidung, tgtn, nguoidung2, tgtn2)
      VALUES (mvarguid, mvarparent, mvarparentguid, mvarguest, mvarguestguid, mvarkhachhang, mvarkhachhangguid, mvarcode, mvarname, mvarfullname, mvarmembertype, mvarmembertypeguid, mvarjointdate, mvarvaliddate, mvarpassport, mvarpassportdate, mvaraddress, mvaraddress2, mvargeoaddress, mvarmobile, mvarmobile2, mvarphone, mvarlanguage, mvarbirthday, mvartotalpoint, mvartotalrevenue, mvarwifename, mvarbirthdaywife, mvarnotes, mvarflag, mvarflag2, mvarflag3, mvarflag4, mvaremail, mvarwifeemail, mvarfacebook, mvartwitter, mvargoogleplus, mvarlinkedin, mvarinstagram, mvaravatar, mvartotalpoint2, mvarnguoidung, mvartgtn, mvarnguoidung2, mvartgtn2) RETURNING id $$;
