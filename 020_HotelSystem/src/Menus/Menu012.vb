@@ -51,7 +51,7 @@ Partial Class frmMain
     Private Sub ShowReport012(ByVal f As BaseForm, ByVal ParamArray Params() As String)
         If Not sqlAdapter.ConnectDatabase(ErpConnectionString) Then Throw New InvalidOperationException("MELREMEX: " & ErpConnectionString)
         If NguoiDung IsNot Nothing Then GlobalParams.UN = NguoiDung.UserName
-        If GlobalParams.madvcs = "" Then GlobalParams.madvcs = funcs.CString(sqlAdapter.sqlClientExecScalar("select top 1 madvcs from tblDM_DVCS order by madvcs", True))
+        ErpUnit()
         For i As Integer = 0 To Params.Length - 2 Step 2
             f.Get_Set_Param(Params(i)) = Params(i + 1)
         Next

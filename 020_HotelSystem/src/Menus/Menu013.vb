@@ -42,7 +42,7 @@ Partial Class frmMain
     End Function
 
     ''' <summary>The unit of the MELREMEX vouchers: the first one of the MELREMEX database.</summary>
-    Private Function Unit013() As String
+    Private Function ErpUnit() As String
         If sqlAdapter.ConnectDatabase(ErpConnectionString) AndAlso GlobalParams.madvcs = "" Then
             GlobalParams.madvcs = funcs.CString(sqlAdapter.sqlClientExecScalar("select top 1 madvcs from tblDM_DVCS order by madvcs", True))
         End If
@@ -69,7 +69,7 @@ Partial Class frmMain
         If d Is Nothing Then Exit Sub
         Dim t = Transfer013()
         For Each tk As BFOTaiKhoanThongKe In Accounts013()
-            If tk.MaTK7.Trim <> "" Then t.CreatePhieuXuatKho_POS_MELREMEX(DBWork, tk, d.Value, d.Value.AddDays(1).AddSeconds(-1), Unit013(), "", NguoiDung.UserName, d.Value)
+            If tk.MaTK7.Trim <> "" Then t.CreatePhieuXuatKho_POS_MELREMEX(DBWork, tk, d.Value, d.Value.AddDays(1).AddSeconds(-1), ErpUnit(), "", NguoiDung.UserName, d.Value)
         Next
     End Sub
 
@@ -81,8 +81,8 @@ Partial Class frmMain
         Dim tk As BFOTaiKhoanThongKe = Accounts013().FilterByMa(b.MaTK)
         If tk Is Nothing Then Exit Sub
         Dim t = Transfer013()
-        t.CreatePhieuXuatKho_POS_MELREMEX(DBWork, tk, b, Unit013(), "", NguoiDung.UserName)
-        t.CreateHoaDonBanHang_FB_MELREMEX(DBWork, tk, b, Unit013(), "", NguoiDung.UserName)
+        t.CreatePhieuXuatKho_POS_MELREMEX(DBWork, tk, b, ErpUnit(), "", NguoiDung.UserName)
+        t.CreateHoaDonBanHang_FB_MELREMEX(DBWork, tk, b, ErpUnit(), "", NguoiDung.UserName)
     End Sub
 
     ''' <summary>The folio payments of a day on the accounts whose MaTK3 the user types.</summary>
