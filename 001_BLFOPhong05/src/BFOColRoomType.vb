@@ -22,11 +22,6 @@ Public Class BFOColRoomType
     Public Sub Add(ByRef mObj As BFORoomType)
         mCol.Add(mObj)
     End Sub
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return mCol.Count
-        End Get
-    End Property
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return mCol.GetEnumerator
     End Function

@@ -21,11 +21,6 @@ Public Class BFOColorType_Coll
     Public Sub Add(ByRef mObj As BFOColorType)
         mCol.Add(mObj)
     End Sub
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return mCol.Count
-        End Get
-    End Property
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return mCol.GetEnumerator
     End Function

@@ -38,11 +38,6 @@ Public Class BLColChiTietSoLuongVatTu1
     Public Sub Add(ByRef mObj As BLChiTietSoLuongVatTu1)
         mCol.Add(mObj)
     End Sub
-    Public ReadOnly Property Count() As Integer
-        Get
-            Return mCol.Count
-        End Get
-    End Property
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return mCol.GetEnumerator
     End Function
