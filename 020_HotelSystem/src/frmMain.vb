@@ -38,7 +38,7 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>Adds a top-level menu with one item per job.</summary>
-    Private Function AddMenu(ByVal Text As String, ByVal ParamArray Jobs() As Object) As ToolStripMenuItem
+    Private Sub AddMenu(ByVal Text As String, ByVal ParamArray Jobs() As Object)
         Dim mnu As New ToolStripMenuItem(Text)
         For i As Integer = 0 To Jobs.Length - 1 Step 2
             Dim d As [Delegate] = CType(Jobs(i + 1), [Delegate])
@@ -46,8 +46,7 @@ Partial Class frmMain
             mnu.DropDownItems.Add(CStr(Jobs(i)), Nothing, Sub() RunJob(job))
         Next
         MainMenu.Items.Add(mnu)
-        Return mnu
-    End Function
+    End Sub
 
     Private Sub RunJob(ByVal Job As Action)
         Try

@@ -6,7 +6,7 @@ Partial Class frmMain
         AddMenu("Phòng",
             "Sửa phòng...", Sub() EditPhong(InputBox("Số phòng", "Sửa phòng")),
             "Nhập phòng...", Sub() NewColPhong(False).InputData(NewColVatTu1(True), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), NewColVatTu1(True),
-                                                                 NewColIndex("DMUC_CHDonViTienTe", True), "Phòng", True, RoomUser()),
+                                                                 NewColIndex("DMUC_CHDonViTienTe", True), "Phòng", True, NguoiDung),
             "Danh sách phòng", Sub() ShowRoomList("Danh sách phòng", Sub(lv) NewColPhong(True).ShowToListView(lv)),
             "Phòng trống hôm nay", Sub() ShowRoomList("Phòng trống", Sub(lv)
                                                                         Dim col As BFOColPhongMini = NewColPhongMini()
@@ -29,18 +29,14 @@ Partial Class frmMain
                                          Dim nhom As BFOPhongMini.TypePhongSachBan = BFOPhongMini.GetTrangThaiPhong_SachBan(so, DBWork)
                                          BFOPhongMini.UpdateTrangThaiPhongSachBan(DBWork, 1 - nhom, so)
                                      End Sub,
-            "Nhập loại phòng...", Sub() NewColRoomType().InputData(RoomUser(), "Loại phòng"),
-            "Nhập màu...", Sub() BFOColorType_CTRL.InputData(DBWork, WithDB(New BFOColorType_Coll), RoomUser(), "Màu"),
-            "Nhập sơ đồ phòng...", Sub() WithDB(New BFORoomPlanCOLL).InputData(RoomUser(), "Sơ đồ phòng"))
+            "Nhập loại phòng...", Sub() NewColRoomType().InputData(NguoiDung, "Loại phòng"),
+            "Nhập màu...", Sub() BFOColorType_CTRL.InputData(DBWork, WithDB(New BFOColorType_Coll), NguoiDung, "Màu"),
+            "Nhập sơ đồ phòng...", Sub() WithDB(New BFORoomPlanCOLL).InputData(NguoiDung, "Sơ đồ phòng"))
     End Sub
-
-    Private Function RoomUser() As BNH_SECURYTY05.BSNguoiDung
-        Return TryCast(NguoiDung, BNH_SECURYTY05.BSNguoiDung)
-    End Function
 
     Private Function NewColPhong(ByVal Load As Boolean) As BFOColPhong
         Dim col As BFOColPhong = WithDB(New BFOColPhong)
-        col.NguoiDung = RoomUser()
+        col.NguoiDung = NguoiDung
         If Load Then col.LoadAll()
         Return col
     End Function
@@ -61,7 +57,7 @@ Partial Class frmMain
         room.So = So.Trim
         If Not room.LoadBySo() OrElse room.ID = 0 Then Exit Sub
         If room.Show(NewColVatTu1(True), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), NewColVatTu1(True),
-                     NewColIndex("DMUC_CHDonViTienTe", True), "Phòng " & room.So, RoomUser()) Then room.Save()
+                     NewColIndex("DMUC_CHDonViTienTe", True), "Phòng " & room.So, NguoiDung) Then room.Save()
     End Sub
 
     ''' <summary>An MDI child listing rooms: number, type, condition, occupancy.</summary>
