@@ -146,11 +146,6 @@ Namespace Xceed.Grid
         Public Property CanBeSelected As Boolean = True
         Public Property CanBeCurrent As Boolean = True
         Public Property Visible As Boolean = True
-        Public ReadOnly Property GridControl As GridControl
-            Get
-                Return Grid
-            End Get
-        End Property
     End Class
 
     ''' <summary>A row with one cell per column of its grid.</summary>
@@ -189,18 +184,6 @@ Namespace Xceed.Grid
                 mFont = value
                 If View IsNot Nothing Then View.DefaultCellStyle.Font = value
             End Set
-        End Property
-
-        Public ReadOnly Property Index As Integer
-            Get
-                Return If(Grid Is Nothing, -1, Grid.DataRows.IndexOf(Me))
-            End Get
-        End Property
-
-        Public ReadOnly Property IsSelected As Boolean
-            Get
-                Return Grid IsNot Nothing AndAlso Grid.SelectedRows.Contains(Me)
-            End Get
         End Property
 
         ''' <summary>Ends the edit: the row shows the values its cells hold.</summary>
@@ -535,98 +518,10 @@ Namespace Xceed.Grid
 End Namespace
 
 Namespace Xceed.Grid.Collections
-    Public Class ColumnList
-        Implements IEnumerable(Of Column)
-        Private ReadOnly mGrid As GridControl
-        Private ReadOnly mItems As New List(Of Column)
-
-        Friend Sub New(ByVal grid As GridControl)
-            mGrid = grid
-        End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mItems.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As Column
-            Get
-                Return mItems(index)
-            End Get
-        End Property
-
-        ''' <summary>The column of that field name, whatever its case; Nothing when there is none.</summary>
-        Default Public ReadOnly Property Item(ByVal fieldName As String) As Column
-            Get
-                Return mItems.Find(Function(c) String.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase))
-            End Get
-        End Property
-
-        Public Function IndexOf(ByVal column As Column) As Integer
-            Return mItems.IndexOf(column)
-        End Function
-
-        Public Sub Add(ByVal column As Column)
-            mItems.Add(column)
-            mGrid.ColumnAdded(column)
-        End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of Column) Implements IEnumerable(Of Column).GetEnumerator
-            Return mItems.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
-    End Class
-
-    Public Class CellList
-        Implements IEnumerable(Of Cell)
-        Private ReadOnly mItems As New List(Of Cell)
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mItems.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As Cell
-            Get
-                Return mItems(index)
-            End Get
-        End Property
-
-        ''' <summary>The cell of the column with that field name, whatever its case.</summary>
-        Default Public ReadOnly Property Item(ByVal fieldName As String) As Cell
-            Get
-                Dim c = mItems.Find(Function(x) String.Equals(x.ParentColumn.FieldName, fieldName, StringComparison.OrdinalIgnoreCase))
-                If c Is Nothing Then Throw New ArgumentException("No column has the field name " & fieldName & ".", NameOf(fieldName))
-                Return c
-            End Get
-        End Property
-
-        Friend Sub Add(ByVal cell As Cell)
-            mItems.Add(cell)
-        End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of Cell) Implements IEnumerable(Of Cell).GetEnumerator
-            Return mItems.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
-    End Class
-
-    Public Class RowList
-        Implements IEnumerable(Of Row)
-        Protected ReadOnly Grid As GridControl
-        Friend ReadOnly Items As New List(Of Row)
-
-        Friend Sub New(ByVal grid As GridControl)
-            Me.Grid = grid
-        End Sub
+    ''' <summary>What the grid's lists share: their items in order, counted and read by index.</summary>
+    Public MustInherit Class ItemList(Of T)
+        Implements IEnumerable(Of T)
+        Friend ReadOnly Items As New List(Of T)
 
         Public ReadOnly Property Count As Integer
             Get
@@ -634,15 +529,70 @@ Namespace Xceed.Grid.Collections
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(ByVal index As Integer) As Row
+        Default Public ReadOnly Property Item(ByVal index As Integer) As T
             Get
                 Return Items(index)
             End Get
         End Property
 
-        Public Function Contains(ByVal row As Row) As Boolean
-            Return Items.Contains(row)
+        Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
+            Return Items.GetEnumerator()
         End Function
+
+        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
+            Return GetEnumerator()
+        End Function
+    End Class
+
+    Public Class ColumnList
+        Inherits ItemList(Of Column)
+        Private ReadOnly mGrid As GridControl
+
+        Friend Sub New(ByVal grid As GridControl)
+            mGrid = grid
+        End Sub
+
+        ''' <summary>The column of that field name, whatever its case; Nothing when there is none.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal fieldName As String) As Column
+            Get
+                Return Items.Find(Function(c) String.Equals(c.FieldName, fieldName, StringComparison.OrdinalIgnoreCase))
+            End Get
+        End Property
+
+        Public Function IndexOf(ByVal column As Column) As Integer
+            Return Items.IndexOf(column)
+        End Function
+
+        Public Sub Add(ByVal column As Column)
+            Items.Add(column)
+            mGrid.ColumnAdded(column)
+        End Sub
+    End Class
+
+    Public Class CellList
+        Inherits ItemList(Of Cell)
+
+        ''' <summary>The cell of the column with that field name, whatever its case.</summary>
+        Default Public Overloads ReadOnly Property Item(ByVal fieldName As String) As Cell
+            Get
+                Dim c = Items.Find(Function(x) String.Equals(x.ParentColumn.FieldName, fieldName, StringComparison.OrdinalIgnoreCase))
+                If c Is Nothing Then Throw New ArgumentException("No column has the field name " & fieldName & ".", NameOf(fieldName))
+                Return c
+            End Get
+        End Property
+
+        Friend Sub Add(ByVal cell As Cell)
+            Items.Add(cell)
+        End Sub
+    End Class
+
+    Public Class RowList
+        Inherits ItemList(Of Row)
+        Protected ReadOnly Grid As GridControl
+
+        Friend Sub New(ByVal grid As GridControl)
+            Me.Grid = grid
+        End Sub
 
         ''' <summary>Adds a fixed row; a column manager row takes one cell per column, now and later.</summary>
         Public Overridable Sub Add(ByVal row As Row)
@@ -655,60 +605,27 @@ Namespace Xceed.Grid.Collections
                 header.Attach(Grid)
             End If
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of Row) Implements IEnumerable(Of Row).GetEnumerator
-            Return Items.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
     End Class
 
     Public Class DataRowList
-        Implements IEnumerable(Of DataRow)
+        Inherits ItemList(Of DataRow)
         Private ReadOnly mGrid As GridControl
-        Private ReadOnly mItems As New List(Of DataRow)
 
         Friend Sub New(ByVal grid As GridControl)
             mGrid = grid
         End Sub
 
-        Public ReadOnly Property Count As Integer
-            Get
-                Return mItems.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(ByVal index As Integer) As DataRow
-            Get
-                Return mItems(index)
-            End Get
-        End Property
-
-        Public Function IndexOf(ByVal row As DataRow) As Integer
-            Return mItems.IndexOf(row)
-        End Function
-
         ''' <summary>Adds an empty row at the end, with one cell per column, and returns it.</summary>
         Public Function AddNew() As DataRow
             Dim r = mGrid.NewDataRow()
-            mItems.Add(r)
+            Items.Add(r)
             Return r
         End Function
 
         Public Sub Clear()
-            mItems.Clear()
+            Items.Clear()
             mGrid.RowsCleared()
         End Sub
-
-        Public Function GetEnumerator() As IEnumerator(Of DataRow) Implements IEnumerable(Of DataRow).GetEnumerator
-            Return mItems.GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
-        End Function
     End Class
 
     ''' <summary>The selected data rows. In SelectionMode.One a row that is selected also becomes current.</summary>
