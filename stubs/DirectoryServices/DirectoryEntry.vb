@@ -38,7 +38,7 @@ Namespace System.DirectoryServices
             End Get
         End Property
 
-        Public Shared ReadOnly Property Workgroup() As String
+        Private Shared ReadOnly Property Workgroup() As String
             Get
                 Dim s As String = Environment.GetEnvironmentVariable("WORKGROUP")
                 Return If(String.IsNullOrEmpty(s), "WORKGROUP", s)

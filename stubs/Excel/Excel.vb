@@ -19,7 +19,7 @@ Namespace Microsoft.Office.Interop.Excel
             Using stream = File.Open(Filename, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                 Using reader = ExcelReaderFactory.CreateReader(stream)
                     Do
-                        Dim sheet As New Worksheet(reader.Name)
+                        Dim sheet As New Worksheet
                         Do While reader.Read()
                             Dim row(reader.FieldCount - 1) As Object
                             For c As Integer = 0 To reader.FieldCount - 1
@@ -49,26 +49,16 @@ Namespace Microsoft.Office.Interop.Excel
 
     Public Class Sheets
         Friend ReadOnly Items As New List(Of Worksheet)
-        ''' <summary>A sheet by its number, counted from 1, or by its name.</summary>
-        Default Public ReadOnly Property Item(ByVal Index As Object) As Worksheet
+        ''' <summary>A sheet by its number, counted from 1.</summary>
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As Worksheet
             Get
-                If TypeOf Index Is String Then Return Items.Find(Function(s) String.Equals(s.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
-                Return Items(CInt(Index) - 1)
-            End Get
-        End Property
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
+                Return Items(Index - 1)
             End Get
         End Property
     End Class
 
     Public Class Worksheet
         Friend ReadOnly Rows As New List(Of Object())
-        Friend Sub New(ByVal name As String)
-            Me.Name = name
-        End Sub
-        Public ReadOnly Property Name As String
         Public ReadOnly Property Cells As New CellRange(Me)
         Public Sub Activate()
         End Sub
