@@ -7,10 +7,8 @@ Imports System.Text
 
 Namespace CrystalDecisions.CrystalReports.Engine
     Public Class ReportDocument
-        Implements IDisposable
-
-        Public Const LinesPerPage As Integer = 60
-        Public Const LineWidth As Integer = 110
+        Private Const LinesPerPage As Integer = 60
+        Private Const LineWidth As Integer = 110
         Private mFileName As String = ""
         Private ReadOnly mDatabase As New Database
         Private ReadOnly mParameters As New List(Of KeyValuePair(Of String, Object))
@@ -21,11 +19,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public ReadOnly Property Database As Database
             Get
                 Return mDatabase
-            End Get
-        End Property
-        Public ReadOnly Property FileName As String
-            Get
-                Return mFileName
             End Get
         End Property
 
@@ -59,7 +52,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
             mPages = Nothing
         End Sub
 
-        Public ReadOnly Property Pages As List(Of List(Of String))
+        Friend ReadOnly Property Pages As List(Of List(Of String))
             Get
                 If mPages Is Nothing Then
                     mPages = New List(Of List(Of String))
@@ -141,15 +134,6 @@ Namespace CrystalDecisions.CrystalReports.Engine
                                           End Sub
                 doc.Print()
             End Using
-        End Sub
-
-        Public Sub Close()
-            mDatabase.Tables.Clear()
-            mPages = Nothing
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Close()
         End Sub
     End Class
 

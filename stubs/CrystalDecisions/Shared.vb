@@ -7,7 +7,6 @@ Namespace CrystalDecisions.Shared
     End Enum
 
     Public Enum ExportFormatType
-        NoFormat = 0
         PortableDocFormat = 5
     End Enum
 

@@ -6,8 +6,6 @@ Imports CrystalDecisions.Shared
 Namespace CrystalDecisions.Windows.Forms
     Public Enum ToolPanelViewType
         None = 0
-        GroupTree = 1
-        ParameterPanel = 2
     End Enum
 
     Public Class CrystalReportViewer
