@@ -22,7 +22,7 @@ namespace EInvoice
     public class Invoice
     {
         public string Seller, Pattern, Serial, No, Key, ReservationCode, TransactionId, Status = "Đã phát hành";
-        public string OriginalNo, BuyerName, BuyerTaxCode, BuyerAddress, Note, Currency;
+        public string BuyerName, BuyerTaxCode, BuyerAddress, Note;
         public int Seq, AdjustmentType, AdjustmentInvoiceType;
         public DateTime Issued;
         public double Total, Tax, TotalWithTax;
@@ -50,11 +50,6 @@ namespace EInvoice
             listener.Prefixes.Add(prefix);
             listener.Start();
             new Thread(Serve) { IsBackground = true }.Start();
-        }
-
-        public void Stop()
-        {
-            listener.Close();
         }
 
         private void Serve()
@@ -238,7 +233,7 @@ namespace EInvoice
             if (items == null || items.Count == 0) return Error("ITEM_INFO_EMPTY", "itemInfo is required");
             Invoice inv = new Invoice
             {
-                Seller = seller, Pattern = (string)g["templateCode"], Serial = (string)g["invoiceSeries"], Currency = (string)g["currencyCode"],
+                Seller = seller, Pattern = (string)g["templateCode"], Serial = (string)g["invoiceSeries"],
                 AdjustmentType = (int?)g["adjustmentType"] ?? 1, AdjustmentInvoiceType = (int?)g["adjustmentInvoiceType"] ?? 0,
                 Issued = new DateTime(1970, 1, 1).AddMilliseconds((long?)g["invoiceIssuedDate"] ?? 0), Note = (string)g["invoiceNote"],
                 BuyerName = (string)req.SelectToken("buyerInfo.buyerName"), BuyerTaxCode = (string)req.SelectToken("buyerInfo.buyerTaxCode"), BuyerAddress = (string)req.SelectToken("buyerInfo.buyerAddressLine"),
@@ -253,7 +248,6 @@ namespace EInvoice
                 if (original.Cancelled) return Error("ORIGINAL_INVOICE_CANCELLED", "Original invoice is cancelled: " + original.No);
                 if (inv.AdjustmentType == 5 && inv.AdjustmentInvoiceType != 1 && inv.AdjustmentInvoiceType != 2)
                     return Error("ADJUSTMENT_INVOICE_TYPE_INVALID", "adjustmentInvoiceType must be 1 (amount) or 2 (information)");
-                inv.OriginalNo = original.No;
                 inv.Status = inv.AdjustmentType == 3 ? "Thay thế " + original.No : (inv.AdjustmentInvoiceType == 1 ? "Điều chỉnh tiền " : "Điều chỉnh thông tin ") + original.No;
             }
             foreach (JToken it in items)
