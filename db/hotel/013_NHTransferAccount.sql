@@ -70,10 +70,12 @@ CREATE OR REPLACE FUNCTION dmuc_chdotieuhaophong_load_byroom(mvarroom integer) R
 SELECT nh_family('DATA_FOGetMoneyTransferACC', 'Parent integer, MaTK text, TenTK text, SoTien float8, SoTien1 float8,
   SoTienVND float8, SoTien1VND float8, InHouse integer, InHouseOrigin integer, SoPhong text, UserName text, GhiCHu text,
   FlagType integer, FlagType1 float8');
+-- The family's _Load gives way to the one below, also when the file is loaded again.
+DROP FUNCTION IF EXISTS data_fogetinventorytranser_load(integer);
 SELECT nh_family('DATA_FOGetInventoryTranser', 'Parent integer, IDVatTu integer, MaVT text, TenVT text, SoLuong float8,
   DonGia float8, ThanhTien float8, MaTK text, UserName text');
 -- The line as the inventory transfer reads it: code, name, quantity, material.
-DROP FUNCTION IF EXISTS data_fogetinventorytranser_load(integer);
+DROP FUNCTION data_fogetinventorytranser_load(integer);
 CREATE OR REPLACE FUNCTION data_fogetinventorytranser_load(mvarid integer)
   RETURNS TABLE(MaVT text, TenVT text, SoLuong float8, IDVatTu integer) LANGUAGE sql AS
   $$ SELECT mavt, tenvt, soluong, idvattu FROM data_fogetinventorytranser WHERE id = mvarid $$;
