@@ -12,10 +12,7 @@ Public Class BSHotelEnumConst
         DeleteSub = 3
     End Enum
     Public Enum ActionType
-        Insert = 1
-        Show = 2
         Delete = 3
-        Update = 4
     End Enum
 End Class
 

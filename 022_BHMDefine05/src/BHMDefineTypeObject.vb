@@ -8,7 +8,6 @@ Public Class BHMDefineTypeObject
     Public Enum TypeFlagParent As Integer
         Room = 0
         Restaurant = 1
-        _1_Group = 1
         MiniBar = 2
         Laundry = 3
         Unkwon = 5
