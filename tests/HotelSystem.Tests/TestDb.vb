@@ -16,4 +16,11 @@ Public Module TestDb
         cn.Open()
         Return cn
     End Function
+
+    ''' <summary>Hands a part's object the connection and the SQL Server path, as the menu does.</summary>
+    Public Function Obj(Of T As FentaNor.ZENLETECBaseDataClass)(ByVal cn As SqlConnection, ByVal o As T) As T
+        o.DBWork = cn
+        o.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
+        Return o
+    End Function
 End Module

@@ -26,20 +26,14 @@ Public Class BLFOPhong05Tests
         Return r
     End Function
 
-    Private Function Col(Of T As ZENLETECBaseDataClass)(ByVal cn As SqlConnection, ByVal c As T) As T
-        c.DBWork = cn
-        c.DataIOMethod = SQL
-        Return c
-    End Function
-
     Private Function Conditions(ByVal cn As SqlConnection) As BLColIndex
-        Dim c = Col(cn, New BLColIndex("DMUC_CHTinhTrang"))
+        Dim c = Obj(cn, New BLColIndex("DMUC_CHTinhTrang"))
         c.LoadAll()
         Return c
     End Function
 
     Private Function Types(ByVal cn As SqlConnection) As BFOColRoomType
-        Dim c = Col(cn, New BFOColRoomType)
+        Dim c = Obj(cn, New BFOColRoomType)
         c.LoadAll()
         Return c
     End Function
@@ -56,7 +50,7 @@ Public Class BLFOPhong05Tests
                                                     f.Controls("txtGhiChu").Text = "Sea view"
                                                     CType(f.Controls("cmdOk"), Button).PerformClick()
                                                 End Sub)
-            Assert.True(room.Show(Nothing, Conditions(cn), Types(cn), Nothing, Col(cn, New BLColIndex("DMUC_CHDonViTienTe")), "Phòng", User))
+            Assert.True(room.Show(Nothing, Conditions(cn), Types(cn), Nothing, Obj(cn, New BLColIndex("DMUC_CHDonViTienTe")), "Phòng", User))
             Assert.True(room.Save())
             Dim again As New BFOPhong With {.DBWork = cn, .ID = id}
             again.Load()
@@ -70,7 +64,7 @@ Public Class BLFOPhong05Tests
     Public Sub BatchRoomEntry_SavesEachRoomWithItsTypeAndMiniBar()
         Using cn = TestDb.Hotel()
             Dim type = NewType(cn)
-            Dim rooms = Col(cn, New BFOColPhong With {.NguoiDung = User})
+            Dim rooms = Obj(cn, New BFOColPhong With {.NguoiDung = User})
             DorriVanTests.WhenShown("frmPhong", Sub(f)
                                                     Dim cbo = CType(f.Controls("cboLoai"), ComboBox)
                                                     For Each so In {"B1", "B2"}
@@ -80,8 +74,8 @@ Public Class BLFOPhong05Tests
                                                     Next
                                                     CType(f.Controls("cmdNone"), Button).PerformClick()
                                                 End Sub)
-            Assert.True(rooms.InputData(Nothing, Conditions(cn), Types(cn), Nothing, Col(cn, New BLColIndex("DMUC_CHDonViTienTe")), "Phòng", True, User))
-            Dim saved = Col(cn, New BFOColPhong)
+            Assert.True(rooms.InputData(Nothing, Conditions(cn), Types(cn), Nothing, Obj(cn, New BLColIndex("DMUC_CHDonViTienTe")), "Phòng", True, User))
+            Dim saved = Obj(cn, New BFOColPhong)
             saved.LoadLikeSo(Tag)
             Assert.Equal({Tag & "B1", Tag & "B2"}, saved.Cast(Of BFOPhong).Select(Function(r) r.So).ToArray())
             Assert.All(saved.Cast(Of BFOPhong), Sub(r)
@@ -96,9 +90,9 @@ Public Class BLFOPhong05Tests
         Using cn = TestDb.Hotel()
             Dim towel As New DorriVan.BLVatTu1("DMUC_CHVatTu") With {.DBWork = cn, .Ma = Tag, .Ten = "Towel " & Tag}
             Assert.True(towel.Save())
-            Dim goods = Col(cn, New DorriVan.BLColVatTu1)
+            Dim goods = Obj(cn, New DorriVan.BLColVatTu1)
             goods.LoadAll()
-            Dim items = Col(cn, New BLColChiTietSoLuongVatTu1("DATA_FOChiTietDoDungTrongPhong"))
+            Dim items = Obj(cn, New BLColChiTietSoLuongVatTu1("DATA_FOChiTietDoDungTrongPhong"))
             DorriVanTests.WhenShown("frmChiTietSoLuongVatTu1", Sub(f)
                                                                    Dim cbo = CType(f.Controls("cboVatTu"), ComboBox)
                                                                    cbo.SelectedIndex = cbo.FindStringExact(towel.Ten)
@@ -168,7 +162,7 @@ Public Class BLFOPhong05Tests
             NewRoom(cn, "E1", type).UpdateTrangThaiPhong(BFOPhong.TypeTrangThaiCoKhongKhach.CoKhach)
             NewRoom(cn, "E2", type)
             NewRoom(cn, "E3", type, Floor + 1)
-            Dim rooms = Col(cn, New BFOColPhong)
+            Dim rooms = Obj(cn, New BFOColPhong)
             Assert.True(rooms.LoadLikeSo(Tag))
             Assert.Equal(2, rooms.CountRoomByFloor(Floor))
             Assert.Equal(1, rooms.CountRoomByTrangThai(BFOPhong.TypeTrangThaiCoKhongKhach.CoKhach))
@@ -191,7 +185,7 @@ Public Class BLFOPhong05Tests
             Dim a = NewRoom(cn, "F1", type), b = NewRoom(cn, "F2", type)
             Dim day As New Date(2031, 5, 1)
             Assign(cn, a.So, day, day.AddDays(3))
-            Dim vacant = Col(cn, New BFOColPhongMini), occ = Col(cn, New BFOColPhongMini), later = Col(cn, New BFOColPhongMini)
+            Dim vacant = Obj(cn, New BFOColPhongMini), occ = Obj(cn, New BFOColPhongMini), later = Obj(cn, New BFOColPhongMini)
             vacant.LoadAllVacant(day.AddDays(1), day.AddDays(2), type.ID)
             occ.LoadAllOCC(day.AddDays(1), day.AddDays(2), type.ID)
             later.LoadAllVacant(day.AddDays(5), day.AddDays(6), type.ID)
@@ -210,7 +204,7 @@ Public Class BLFOPhong05Tests
             BFOPhongMini.UpdateTrangThaiPhongSachBan(cn, BFOPhongMini.TypePhongSachBan.PhongBan, a.So)
             Assert.Equal(BFOPhongMini.TypePhongSachBan.PhongBan, BFOPhongMini.GetTrangThaiPhong_SachBan(a.So, cn))
             Assert.Equal(BFOPhongMini.TypePhongSachBan.PhongSach, BFOPhongMini.GetTrangThaiPhong_SachBan(b.So, cn))
-            Dim dirty = Col(cn, New BFOColPhongMini)
+            Dim dirty = Obj(cn, New BFOColPhongMini)
             dirty.LoadBy_VC_VD(BFOPhongMini.TypePhongSachBan.PhongBan)
             Assert.NotNull(dirty.FindBySo(a.So))
             Assert.Null(dirty.FindBySo(b.So))
@@ -218,7 +212,7 @@ Public Class BLFOPhong05Tests
             Assert.Equal(BFOPhongMini.TypePhongSachBan.PhongBan, BFOPhongMini.GetTrangThaiPhong_SachBan(b.So, cn))
 
             b.UpdateTrangThaiPhong(BFOPhong.TypeTrangThaiCoKhongKhach.CoKhach)
-            Dim occupied = Col(cn, New BFOColPhongMini)
+            Dim occupied = Obj(cn, New BFOColPhongMini)
             occupied.LoadByTrangThai(BFOPhongMini.TypeTrangThaiCoKhongKhach.CoKhach)
             Assert.NotNull(occupied.FindBySo(b.So))
             Assert.Null(occupied.FindBySo(a.So))
@@ -235,7 +229,7 @@ Public Class BLFOPhong05Tests
                                                           CType(f.Controls("cmdOk"), Button).PerformClick()
                                                           CType(f.Controls("cmdNone"), Button).PerformClick()
                                                       End Sub)
-            Dim entered = Col(cn, New BFOColRoomType)
+            Dim entered = Obj(cn, New BFOColRoomType)
             Assert.True(entered.InputData(User, "Loại phòng"))
             Dim saved = Types(cn).Cast(Of BFORoomType).Single(Function(t) t.Ma = Tag)
             Assert.Equal({"Suite " & Tag, "250"}, {saved.Ten, saved.DonGia.ToString})
@@ -246,7 +240,7 @@ Public Class BLFOPhong05Tests
     <Fact>
     Public Sub ColourTypes_BatchEntrySavesAndConvertsToArgbColour()
         Using cn = TestDb.Hotel()
-            Dim colours = Col(cn, New BFOColorType_Coll)
+            Dim colours = Obj(cn, New BFOColorType_Coll)
             DorriVanTests.WhenShown("BFOColorType_frm", Sub(f)
                                                             f.Controls("txtMa").Text = Tag
                                                             f.Controls("txtFlagType").Text = "255"
@@ -266,7 +260,7 @@ Public Class BLFOPhong05Tests
     <Fact>
     Public Sub RoomPlan_BatchEntrySavesRoomPosition()
         Using cn = TestDb.Hotel()
-            Dim plan = Col(cn, New BFORoomPlanCOLL)
+            Dim plan = Obj(cn, New BFORoomPlanCOLL)
             DorriVanTests.WhenShown("BFORoomPlanFRM", Sub(f)
                                                           f.Controls("txtRoomNo").Text = Tag
                                                           f.Controls("txtFloor").Text = "3"

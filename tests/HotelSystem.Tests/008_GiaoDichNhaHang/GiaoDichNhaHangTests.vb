@@ -11,7 +11,6 @@ Public Class GiaoDichNhaHangTests
 
     Private ReadOnly Msg As New MessageCloser
     Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
-    Private ReadOnly SQL As ZENLETECEnumData.ZENLETECDatabeseIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
     Private ReadOnly User As New BSNguoiDung With {.ID = 1}
     ''' <summary>A day of its own for each test run, so date-range loads see only this run's bills.</summary>
     Private ReadOnly Day As Date = #1/1/2040#.AddDays(New Random().Next(0, 200000))
@@ -21,12 +20,6 @@ Public Class GiaoDichNhaHangTests
         Msg.Dispose()
         Assert.Empty(Msg.Texts)
     End Sub
-
-    Private Function Obj(Of T As ZENLETECBaseDataClass)(ByVal cn As SqlConnection, ByVal o As T) As T
-        o.DBWork = cn
-        o.DataIOMethod = SQL
-        Return o
-    End Function
 
     Private Function Outlet(ByVal cn As SqlConnection) As BFONhaHang
         Dim n = Obj(cn, New BFONhaHang With {.Ma = Tag, .Ten = "Outlet " & Tag})

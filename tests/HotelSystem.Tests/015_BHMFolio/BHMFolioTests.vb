@@ -17,15 +17,8 @@ Public Class BHMFolioTests
 
     Private ReadOnly Tag As String = Guid.NewGuid.ToString("N").Substring(0, 8)
     Private ReadOnly Stay As Integer = New Random().Next(100000, 100000000)
-    Private ReadOnly SQL As ZENLETECEnumData.ZENLETECDatabeseIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
     Private ReadOnly User As New BSNguoiDung With {.ID = 1}
     Private ReadOnly Day As Date = #3/15/2031#
-
-    Private Function Obj(Of T As ZENLETECBaseDataClass)(ByVal cn As SqlConnection, ByVal o As T) As T
-        o.DBWork = cn
-        o.DataIOMethod = SQL
-        Return o
-    End Function
 
     Private Function Line(ByVal cn As SqlConnection, ByVal Flag As TypeFlagParent, ByVal Debit As Double, Optional ByVal Credit As Double = 0,
                           Optional ByVal MaTK As String = "", Optional ByVal nTag As TypeTagDetailsObject = TypeTagDetailsObject.RoomCharge,
