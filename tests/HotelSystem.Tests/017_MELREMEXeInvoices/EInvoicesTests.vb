@@ -18,8 +18,7 @@ Public Class EInvoicesTests
     Private Shared ReadOnly Server As EInvoice.EInvoiceServer = StartServer()
     Private ReadOnly U As String = "E" & Guid.NewGuid.ToString("N").Substring(0, 8)
     Private ReadOnly cn As SqlConnection = TestDb.Erp()
-    Private ReadOnly Messages As New List(Of String)
-    Private WithEvents MsgCloser As New System.Windows.Forms.Timer With {.Interval = 50}
+    Private ReadOnly Msg As New MessageCloser
     Private Shared ReadOnly Day As New Date(2025, 3, 10)
 
     ''' <summary>The stand-in on a free loopback port; the services' addresses are the settings the program reads.</summary>
@@ -38,23 +37,14 @@ Public Class EInvoicesTests
         Assert.True(sqlAdapter.ConnectDatabase(TestDb.ErpConnectionString))
         GlobalParams.madvcs = U
         Exec("INSERT INTO tblDM_DVCS (madvcs, tendvcs, ms_thue, dia_chi, eInvoice_UserName, eInvoice_Password, eInvoice_AccUserName, eInvoice_AccPassword) VALUES (@a, 'Khach san A', @a, 'Ha Noi', 'hotel', 'secret', 'hotel-admin', 'secret')", U)
-        MsgCloser.Start()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        MsgCloser.Stop()
+        Msg.Dispose()
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
             f.Dispose()
         Next
         cn.Dispose()
-    End Sub
-
-    ''' <summary>Closes the message boxes the jobs show and keeps their texts.</summary>
-    Private Sub MsgCloser_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles MsgCloser.Tick
-        For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.GetType().Name = "MessageBoxForm").ToList()
-            Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)))
-            f.Close()
-        Next
     End Sub
 
     Private Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
@@ -139,7 +129,7 @@ Public Class EInvoicesTests
         Dim id As Long = InvoiceVoucher(140000)
         Assert.False(frmTH_DanhSachHoaDonDienTu.TaoHoaDonVATDienTu_Check(id, TestDb.ErpConnectionString))
         Assert.Null(frmTH_DanhSachHoaDonDienTu.TaoHoaDonVATDienTu(id, TestDb.ErpConnectionString, False, ""))
-        Assert.Contains("Số tiền thuế trên hóa đơn khác với tổng tiền thuế của chi tiết hàng hóa", Messages)
+        Assert.Contains("Số tiền thuế trên hóa đơn khác với tổng tiền thuế của chi tiết hàng hóa", Msg.Texts)
         Assert.Equal("", funcs.CString(PH1300(id)("eInvoice_reservationCode")))
     End Sub
 
@@ -172,6 +162,6 @@ Public Class EInvoicesTests
         press("btnHuyHoaDonDienTu")
         Assert.Equal(1, CInt(PH1300(id)("eInvoice_IsCancel")))
         press("btnHuyHoaDonDienTu")
-        Assert.Contains(Messages, Function(m) m.Contains("already cancelled"))
+        Assert.Contains(Msg.Texts, Function(m) m.Contains("already cancelled"))
     End Sub
 End Class
