@@ -28,7 +28,6 @@ Public Class SerialDevice
     Public ReadOnly Cards As New List(Of KeyCard)
     ''' <summary>Each frame as received (control characters kept), in order.</summary>
     Public ReadOnly Received As New List(Of String)
-    Public CardsRead As Integer
     ''' <summary>The serial line the program opens: /dev/pts/N, and LinkName pointing at it when one was given.</summary>
     Public ReadOnly PortName As String
     Public ReadOnly LinkName As String
@@ -168,7 +167,6 @@ Public Class SerialDevice
             Case "CO"
                 Cards.RemoveAll(Function(k) k.Room = f(3))
             Case "LT"
-                CardsRead += 1
             Case Else
                 Return False
         End Select
