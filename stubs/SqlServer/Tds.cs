@@ -10,7 +10,6 @@ namespace SqlServerStandIn;
 sealed class Buf
 {
     public readonly MemoryStream S = new();
-    public long Pos => S.Position;
     public void U8(int v) => S.WriteByte((byte)v);
     public void U16(int v) { U8(v); U8(v >> 8); }
     public void I32(int v) => S.Write(BitConverter.GetBytes(v));
@@ -45,7 +44,6 @@ sealed class Rd
     public int U8() => B[P++];
     public int U16() { int v = B[P] | B[P + 1] << 8; P += 2; return v; }
     public uint U32() { uint v = BitConverter.ToUInt32(B, P); P += 4; return v; }
-    public int I32() { int v = BitConverter.ToInt32(B, P); P += 4; return v; }
     public long I64() { long v = BitConverter.ToInt64(B, P); P += 8; return v; }
     public byte[] Bytes(int n) { var r = B.AsSpan(P, n).ToArray(); P += n; return r; }
     public string Chars(int n) { var s = Encoding.Unicode.GetString(B, P, n * 2); P += n * 2; return s; }
