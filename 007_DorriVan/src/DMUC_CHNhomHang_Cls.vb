@@ -1,18 +1,14 @@
 Imports System.Data.SqlClient
 Imports System.Data.OleDb
 ''' <summary>
-''' One goods group (table DMUC_CHNhomHang by default). Count is this instance's own serial
-''' number, the key DMUC_CHNhomHang_Coll.Add and Remove use.
+''' One goods group (table DMUC_CHNhomHang by default): FentaNor's BLMaTenParent with the group's
+''' Guid, account code and outlet. Count is this instance's own serial number, the key
+''' DMUC_CHNhomHang_Coll.Add and Remove use.
 ''' </summary>
 Public Class DMUC_CHNhomHang_Cls
-    Inherits ZENLETECBaseDataClass
+    Inherits BLMaTenParent
     Private Shared mintCount As Integer
     Private mvarCount As Integer
-    Private mvarID As Integer
-    Private mvarParent As Integer
-    Private mvarMa As String = ""
-    Private mvarTen As String = ""
-    Private mvarGhiChu As String = ""
     Private mvarGuid As Guid = Guid.Empty
     Private mvarAccountCode As String = ""
     Private mvarOutlet As Integer
@@ -22,46 +18,6 @@ Public Class DMUC_CHNhomHang_Cls
         Get
             Return mvarCount
         End Get
-    End Property
-    Public Property ID() As Integer
-        Get
-            Return mvarID
-        End Get
-        Set(ByVal Value As Integer)
-            mvarID = Value
-        End Set
-    End Property
-    Public Property Parent() As Integer
-        Get
-            Return mvarParent
-        End Get
-        Set(ByVal Value As Integer)
-            mvarParent = Value
-        End Set
-    End Property
-    Public Property Ma() As String
-        Get
-            Return mvarMa
-        End Get
-        Set(ByVal Value As String)
-            mvarMa = Value
-        End Set
-    End Property
-    Public Property Ten() As String
-        Get
-            Return mvarTen
-        End Get
-        Set(ByVal Value As String)
-            mvarTen = Value
-        End Set
-    End Property
-    Public Property GhiChu() As String
-        Get
-            Return mvarGhiChu
-        End Get
-        Set(ByVal Value As String)
-            mvarGhiChu = Value
-        End Set
     End Property
     Public Property Guid() As Guid
         Get
@@ -99,7 +55,7 @@ Public Class DMUC_CHNhomHang_Cls
     ''' <summary>
     ''' Edits this group in DMUC_CHNhomHang_Frm. Nothing is saved; True on OK.
     ''' </summary>
-    Public Function Show(Optional ByVal frmCaption As String = "") As Boolean
+    Public Overloads Function Show(Optional ByVal frmCaption As String = "") As Boolean
         Dim frm As New DMUC_CHNhomHang_Frm
         Try
             If Trim(frmCaption) <> "" Then frm.Text = frmCaption
@@ -137,32 +93,32 @@ Public Class DMUC_CHNhomHang_Cls
     End Function
 
     Private Sub AddParameters(ByVal cmd As Object)
-        cmd.Parameters.AddWithValue("@mvarParent", mvarParent)
-        cmd.Parameters.AddWithValue("@mvarMa", mvarMa)
-        cmd.Parameters.AddWithValue("@mvarTen", mvarTen)
-        cmd.Parameters.AddWithValue("@mvarGhiChu", mvarGhiChu)
+        cmd.Parameters.AddWithValue("@mvarParent", Parent)
+        cmd.Parameters.AddWithValue("@mvarMa", Ma)
+        cmd.Parameters.AddWithValue("@mvarTen", Ten)
+        cmd.Parameters.AddWithValue("@mvarGhiChu", GhiChu)
         If mvarGuid = Guid.Empty Then mvarGuid = Guid.NewGuid
         cmd.Parameters.AddWithValue("@mvarGuid", mvarGuid)
         cmd.Parameters.AddWithValue("@mvarAccountCode", mvarAccountCode)
         cmd.Parameters.AddWithValue("@mvarOutlet", mvarOutlet)
     End Sub
 
-    Public Overrides Function Save() As Boolean
+    Public Overloads Function Save() As Boolean
         Dim cmd As New SqlCommand
-        If mvarID = 0 Then
+        If ID = 0 Then
             cmd.CommandText = TableName & "_Insert"
-            cmd.Parameters.AddWithValue("@mvarID", mvarID)
+            cmd.Parameters.AddWithValue("@mvarID", 0)
             cmd.Parameters("@mvarID").Direction = ParameterDirection.Output
         Else
             cmd.CommandText = TableName & "_Update"
-            cmd.Parameters.AddWithValue("@mvarID", mvarID)
+            cmd.Parameters.AddWithValue("@mvarID", ID)
         End If
         cmd.Connection = DBWork
         cmd.CommandType = CommandType.StoredProcedure
         AddParameters(cmd)
         Try
             cmd.ExecuteNonQuery()
-            If mvarID = 0 Then mvarID = CInt(cmd.Parameters("@mvarID").Value)
+            If ID = 0 Then ID = CInt(cmd.Parameters("@mvarID").Value)
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -170,22 +126,22 @@ Public Class DMUC_CHNhomHang_Cls
         End Try
     End Function
 
-    Public Overrides Function Save(ByRef IsAccess As Boolean) As Boolean
+    Public Overloads Function Save(ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDbCommand
-        If mvarID = 0 Then
+        If ID = 0 Then
             cmd.CommandText = TableName & "_Insert"
         Else
             cmd.CommandText = TableName & "_Update"
-            cmd.Parameters.AddWithValue("@mvarID", mvarID)
+            cmd.Parameters.AddWithValue("@mvarID", ID)
         End If
         cmd.Connection = ACCWork
         cmd.CommandType = CommandType.StoredProcedure
         AddParameters(cmd)
         Try
             cmd.ExecuteNonQuery()
-            If mvarID = 0 Then
+            If ID = 0 Then
                 Dim cmdID As New OleDbCommand("SELECT @@IDENTITY", ACCWork)
-                mvarID = CInt(cmdID.ExecuteScalar)
+                ID = CInt(cmdID.ExecuteScalar)
             End If
             Return True
         Catch ex As Exception
@@ -194,45 +150,12 @@ Public Class DMUC_CHNhomHang_Cls
         End Try
     End Function
 
-    Public Overrides Function Delete() As Boolean
-        If mvarID = 0 Then Return True
-        Dim cmd As New SqlCommand(TableName & "_Delete", DBWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", mvarID)
-        Try
-            cmd.ExecuteNonQuery()
-            Return True
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return False
-        End Try
-    End Function
-
-    Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
-        If mvarID = 0 Then Return True
-        Dim cmd As New OleDbCommand(TableName & "_Delete", ACCWork)
-        cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", mvarID)
-        Try
-            cmd.ExecuteNonQuery()
-            Return True
-        Catch ex As Exception
-            MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Return False
-        End Try
-    End Function
-
-    Public Overrides Function ToString() As String
-        Return mvarTen
-    End Function
-
     Public Sub New()
-        mintCount += 1
-        mvarCount = mintCount
-        TableName = "DMUC_CHNhomHang"
+        Me.New("DMUC_CHNhomHang")
     End Sub
     Public Sub New(ByVal Table As String)
-        Me.New()
-        TableName = Table
+        MyBase.New(Table)
+        mintCount += 1
+        mvarCount = mintCount
     End Sub
 End Class
