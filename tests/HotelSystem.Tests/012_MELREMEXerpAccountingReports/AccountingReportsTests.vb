@@ -73,7 +73,8 @@ Public Class AccountingReportsTests
         StockVoucher("PXKTP", New Date(2025, 1, 12), 4, 400000, "632", "156", 600000)
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
+    ''' <summary>The control of that name on a form (also used by 013's and 017's tests).</summary>
+    Friend Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
 

@@ -1,4 +1,5 @@
 Imports NHTransferAccount
+Imports HotelSystem.Tests.AccountingReportsTests
 
 ''' <summary>The transfer to accounting (013) as menu 013 drives it, against both databases.</summary>
 Public Class NHTransferAccountTests
@@ -51,10 +52,6 @@ Public Class NHTransferAccountTests
                              End Sub
         tmr.Start()
     End Sub
-
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Form, ByVal Name As String) As T
-        Return CType(f.Controls.Find(Name, True)(0), T)
-    End Function
 
     <Fact>
     Public Sub AccountMapping_ARowPickedInTheGridIsEditedAndSaved()

@@ -5,6 +5,7 @@ Imports MELREMEX.Coms
 Imports MELREMEX.Controls
 Imports MELREMEX.eInvoices
 Imports MELREMEX.erp.Accounting.Reports
+Imports HotelSystem.Tests.AccountingReportsTests
 
 ''' <summary>
 ''' E-invoices (012's list and shared entry points through 017) against the e-invoice stand-in: a VAT
@@ -46,10 +47,6 @@ Public Class EInvoicesTests
         Next
         cn.Dispose()
     End Sub
-
-    Private Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
 
     Private Sub Exec(ByVal sql As String, ByVal ParamArray v() As String)
         Using cmd As New SqlCommand(sql, cn)
