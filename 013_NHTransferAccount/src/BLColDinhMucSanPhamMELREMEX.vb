@@ -5,9 +5,6 @@ Public Class BLColDinhMucSanPhamMELREMEX
     Public Sub New()
         TableName = "DMUC_CHDinhMucSanPham"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
     ''' <summary>Appends the lines of the product Parent; each line loads itself with its material and users.</summary>
     Public Function LoadByParent(ByRef Parent As Integer, Optional ByRef prg As Object = Nothing) As Boolean
         Dim mRows = ReadRows(TableName & "_Load_ByParent", "@mvarParent", Parent)

@@ -4,7 +4,4 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Col
     Public Sub New()
         TableName = "DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
 End Class

@@ -4,9 +4,6 @@ Public Class DMUC_CHDoTieuHaoPhong_Col
     Public Sub New()
         TableName = "DMUC_CHDoTieuHaoPhong"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
     ''' <summary>Appends the norms of the room roomID.</summary>
     Public Function LoadByRoom(ByVal roomID As Integer) As Boolean
         Dim mRows = ReadRows(TableName & "_Load_ByRoom", "@mvarRoom", roomID)

@@ -4,7 +4,4 @@ Public Class MELREMEX_VIEW_DM_KHO_COLL
     Public Sub New()
         TableName = "MELREMEX_VIEW_DM_KHO"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
 End Class

@@ -4,9 +4,6 @@ Public Class MELREMEX_VIEW_DM_NVL_COLL
     Public Sub New()
         TableName = "MELREMEX_VIEW_DM_NVL"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
     ''' <summary>Appends every material of TableName &amp; "_Load_All", columns as its _Load.</summary>
     Public Function LoadAll(Optional ByRef prg As Object = Nothing) As Boolean
         Dim mRows = ReadRows(TableName & "_Load_All")

@@ -4,7 +4,4 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Coll
     Public Sub New()
         TableName = "PRIRELOR_MELREMEX_TransferRevenue"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
 End Class

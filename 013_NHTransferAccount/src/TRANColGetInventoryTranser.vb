@@ -4,7 +4,4 @@ Public Class TRANColGetInventoryTranser
     Public Sub New()
         TableName = "DATA_FOGetInventoryTranser"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
 End Class

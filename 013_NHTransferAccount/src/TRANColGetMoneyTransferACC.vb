@@ -4,7 +4,4 @@ Public Class TRANColGetMoneyTransferACC
     Public Sub New()
         TableName = "DATA_FOGetMoneyTransferACC"
     End Sub
-    Public Sub New(ByVal Table As String)
-        TableName = Table
-    End Sub
 End Class
