@@ -142,44 +142,9 @@ Namespace Coms
             Return MsgBox(text, style, caption)
         End Function
 
-        Private ReadOnly mDigits As String() = {"không", "một", "hai", "ba", "bốn", "năm", "sáu", "bảy", "tám", "chín"}
-
-        ''' <summary>An amount in Vietnamese words, e.g. 1500000 = "Một triệu năm trăm nghìn đồng".</summary>
+        ''' <summary>An amount in Vietnamese words (FentaNor's speller), e.g. 1500000 = "Một triệu năm trăm nghìn đồng".</summary>
         Public Function Num2String(ByVal amount As Double, ByVal withUnit As Boolean) As String
-            Dim n As Long = CLng(Math.Round(Math.Abs(amount)))
-            If n = 0 Then Return "Không" & If(withUnit, " đồng", "")
-            Dim units As String() = {"", " nghìn", " triệu", " tỷ", " nghìn tỷ", " triệu tỷ", " tỷ tỷ"}
-            Dim parts As New List(Of String)
-            Dim i As Integer = 0
-            While n > 0
-                Dim g As Integer = CInt(n Mod 1000)
-                n \= 1000
-                If g > 0 Then parts.Insert(0, Group3(g, n > 0) & units(i))
-                i += 1
-            End While
-            Dim s As String = String.Join(" ", parts)
-            Return Char.ToUpper(s(0)) & s.Substring(1) & If(withUnit, " đồng", "")
-        End Function
-
-        Private Function Group3(ByVal g As Integer, ByVal full As Boolean) As String
-            Dim h As Integer = g \ 100, t As Integer = (g \ 10) Mod 10, u As Integer = g Mod 10
-            Dim s As String = ""
-            If h > 0 OrElse full Then s = mDigits(h) & " trăm"
-            If t > 1 Then
-                s &= " " & mDigits(t) & " mươi"
-            ElseIf t = 1 Then
-                s &= " mười"
-            ElseIf u > 0 AndAlso s <> "" Then
-                s &= " lẻ"
-            End If
-            If u = 5 AndAlso t > 0 Then
-                s &= " lăm"
-            ElseIf u = 1 AndAlso t > 1 Then
-                s &= " mốt"
-            ElseIf u > 0 Then
-                s &= " " & mDigits(u)
-            End If
-            Return s.Trim()
+            Return New FentaNor.BLSpeller().ReadNum(Math.Abs(amount)) & If(withUnit, " đồng", "")
         End Function
 
         Public Function jSonToString(ByVal o As Object) As String
