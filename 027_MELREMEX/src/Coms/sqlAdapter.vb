@@ -5,7 +5,6 @@ Namespace Coms
     ''' </summary>
     Public Module sqlAdapter
         Private mConnection As SqlConnection
-        Private mLastError As Exception
 
         Public Function ConnectionState() As System.Data.ConnectionState
             If mConnection Is Nothing Then Return System.Data.ConnectionState.Closed
