@@ -1,41 +1,20 @@
 Imports FentaNor
 
 ''' <summary>
-''' One group of users (table BS_DMUC_Nhom) with the rights granted to the group.
+''' One group of users (table BS_DMUC_Nhom): FentaNor's BLIndex (ID, Ten) with a description and
+''' the rights granted to the group.
 ''' </summary>
 Public Class BSNhom
-    Inherits ZENLETECBaseDataClass
+    Inherits BLIndex
 
-    Private mvarID As Integer
-    Private mvarTen As String
     Private mvarDescription As String
     Private mvarRights As BSColPhanQuyenNguoiDung
 
     Public Sub New()
-        MyBase.New()
-        mvarTen = ""
+        MyBase.New("BS_DMUC_Nhom")
         mvarDescription = ""
         mvarRights = New BSColPhanQuyenNguoiDung
-        TableName = "BS_DMUC_Nhom"
     End Sub
-
-    Public Property ID() As Integer
-        Get
-            ID = mvarID
-        End Get
-        Set(ByVal Value As Integer)
-            mvarID = Value
-        End Set
-    End Property
-
-    Public Property Ten() As String
-        Get
-            Ten = mvarTen
-        End Get
-        Set(ByVal Value As String)
-            mvarTen = Value
-        End Set
-    End Property
 
     Public Property Description() As String
         Get
@@ -55,21 +34,17 @@ Public Class BSNhom
         End Set
     End Property
 
-    Public Overrides Function ToString() As String
-        Return mvarTen
-    End Function
-
     ''' <summary>
     ''' Reads the row of ID through TableName_Load: ID, Ten, Description.
     ''' </summary>
     Public Overrides Function Load() As Boolean
         Dim cmd As New SqlCommand(TableName & "_Load", DBWork)
         cmd.CommandType = CommandType.StoredProcedure
-        cmd.Parameters.AddWithValue("@mvarID", mvarID)
+        cmd.Parameters.AddWithValue("@mvarID", ID)
         Dim dr As SqlDataReader = cmd.ExecuteReader()
         If dr.Read() Then
-            mvarID = IIf(dr.IsDBNull(0), 0, dr.GetValue(0))
-            mvarTen = IIf(dr.IsDBNull(1), "", dr.GetValue(1))
+            ID = IIf(dr.IsDBNull(0), 0, dr.GetValue(0))
+            Ten = IIf(dr.IsDBNull(1), "", dr.GetValue(1))
             mvarDescription = IIf(dr.IsDBNull(2), "", dr.GetValue(2))
             Load = True
         End If
@@ -83,6 +58,6 @@ Public Class BSNhom
         mvarRights.DBWork = DBWork
         mvarRights.DataIOMethod = DataIOMethod
         mvarRights.TableName = "BS_DMUC_QuyenNhom"
-        Return mvarRights.LoadByParent(mvarID)
+        Return mvarRights.LoadByParent(ID)
     End Function
 End Class
