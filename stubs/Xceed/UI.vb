@@ -2,6 +2,5 @@
 Namespace Xceed.UI
     Public Enum UIStyle
         System = 0
-        WindowsClassic = 1
     End Enum
 End Namespace
