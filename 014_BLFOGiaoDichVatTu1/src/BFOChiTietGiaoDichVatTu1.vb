@@ -27,8 +27,6 @@ Public Class BFOChiTietGiaoDichVatTu1
     Private WithEvents txtThanhTien As TextBox
     Private txtStatus As TextBox
     Private cmdOk As Button
-    Private cmdCancel As Button
-    Private cmdNone As Button
     Private cmdPrint As Button
 
     Public Property ID() As Integer
@@ -126,8 +124,6 @@ Public Class BFOChiTietGiaoDichVatTu1
             txtThanhTien = frm.txtThanhTien
             txtStatus = frm.txtStatus
             cmdOk = frm.cmdOk
-            cmdCancel = frm.cmdCancel
-            cmdNone = frm.cmdNone
             cmdPrint = frm.cmdPrint
             SetControlToObject = True
         Catch ex As Exception
