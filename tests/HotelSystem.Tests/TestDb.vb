@@ -23,4 +23,14 @@ Public Module TestDb
         o.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
         Return o
     End Function
+
+    ''' <summary>Runs a statement whose parameters are @a, @b, ... in the order given.</summary>
+    Public Sub Exec(ByVal cn As SqlConnection, ByVal sql As String, ByVal ParamArray v() As String)
+        Using cmd As New SqlCommand(sql, cn)
+            For i As Integer = 0 To v.Length - 1
+                cmd.Parameters.AddWithValue("@" & ChrW(AscW("a"c) + i), v(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
 End Module

@@ -17,15 +17,15 @@ Public Class AccountingReportsTests
     Public Sub New()
         Assert.True(sqlAdapter.ConnectDatabase(TestDb.ErpConnectionString))
         GlobalParams.madvcs = U
-        Exec("INSERT INTO tblDM_DVCS (madvcs, tendvcs) VALUES (@a, @a)", U)
+        Exec(cn, "INSERT INTO tblDM_DVCS (madvcs, tendvcs) VALUES (@a, @a)", U)
         For Each tk As String() In {({"111", "", "1", "1", "0"}), ({"131", "", "1", "1", "1"}), ({"331", "", "1", "1", "1"}), ({"333", "", "1", "0", "0"}),
                                     ({"3331", "333", "2", "1", "0"}), ({"411", "", "1", "1", "0"}), ({"511", "", "1", "1", "0"}), ({"156", "", "1", "1", "0"}),
                                     ({"632", "", "1", "1", "0"}), ({"642", "", "1", "1", "0"}), ({"1288", "", "1", "1", "1"})}
-            Exec("INSERT INTO tblDM_TK (ma_tk, ten_tk, tk_me, bac_tk, hach_toan, tk_cn) VALUES (@a, @a, @b, CAST(@c AS int), CAST(@d AS int), CAST(@e AS int)) ON CONFLICT DO NOTHING", tk)
+            Exec(cn, "INSERT INTO tblDM_TK (ma_tk, ten_tk, tk_me, bac_tk, hach_toan, tk_cn) VALUES (@a, @a, @b, CAST(@c AS int), CAST(@d AS int), CAST(@e AS int)) ON CONFLICT DO NOTHING", tk)
         Next
-        Exec("INSERT INTO tblDM_KH (ma_kh, ten_kh) VALUES (@a, @a)", U & "KH")
-        Exec("INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@a, @a, 'c', '156')", U & "VT")
-        Exec("INSERT INTO tblDM_KHO (ma_kho, ten_kho) VALUES (@a, @a)", U & "K")
+        Exec(cn, "INSERT INTO tblDM_KH (ma_kh, ten_kh) VALUES (@a, @a)", U & "KH")
+        Exec(cn, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@a, @a, 'c', '156')", U & "VT")
+        Exec(cn, "INSERT INTO tblDM_KHO (ma_kho, ten_kho) VALUES (@a, @a)", U & "K")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -35,21 +35,12 @@ Public Class AccountingReportsTests
         cn.Dispose()
     End Sub
 
-    Private Sub Exec(ByVal sql As String, ByVal ParamArray v() As String)
-        Using cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To v.Length - 1
-                cmd.Parameters.AddWithValue("@" & ChrW(AscW("a"c) + i), v(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     ''' <summary>A general voucher with one posting line; returns its RecID.</summary>
     Private Function Voucher(ByVal ma_ct As String, ByVal d As Date, ByVal tk_no As String, ByVal tk_co As String, ByVal tien As Double, Optional ByVal ma_kh As String = "", Optional ByVal loan As String = "0,0,0,0", Optional ByVal ma_km As String = "") As Long
         Dim id As Long = funcs.RndID()
         Dim l As String() = loan.Split(","c)
-        Exec("INSERT INTO PH1100 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), @c, CAST(@d AS timestamp), @c, 1)", U, CStr(id), ma_ct, d.ToString("yyyy-MM-dd"))
-        Exec("INSERT INTO PH1101 (RecID, tk_no, tk_co, tien, tien_nt, ma_kh, TienLaiMoiTrieu, SoNgayVay, ThuTienGoc, RecIDRelation, ma_km) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), 0, @e, CAST(@f AS numeric), CAST(@g AS int), CAST(@h AS int), CAST(@i AS bigint), @j)",
+        Exec(cn, "INSERT INTO PH1100 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), @c, CAST(@d AS timestamp), @c, 1)", U, CStr(id), ma_ct, d.ToString("yyyy-MM-dd"))
+        Exec(cn, "INSERT INTO PH1101 (RecID, tk_no, tk_co, tien, tien_nt, ma_kh, TienLaiMoiTrieu, SoNgayVay, ThuTienGoc, RecIDRelation, ma_km) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), 0, @e, CAST(@f AS numeric), CAST(@g AS int), CAST(@h AS int), CAST(@i AS bigint), @j)",
              CStr(id), tk_no, tk_co, CStr(tien), ma_kh, l(0), l(1), l(2), l(3), ma_km)
         Return id
     End Function
@@ -57,8 +48,8 @@ Public Class AccountingReportsTests
     ''' <summary>A stock voucher (PN... receipt, PX... issue) with one line.</summary>
     Private Sub StockVoucher(ByVal ma_ct As String, ByVal d As Date, ByVal so_luong As Double, ByVal tien As Double, ByVal tk_no As String, ByVal tk_co As String, Optional ByVal tien_ban As Double = 0)
         Dim id As String = CStr(funcs.RndID())
-        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), @c, CAST(@d AS timestamp), @c, 1)", U, id, ma_ct, d.ToString("yyyy-MM-dd"))
-        Exec("INSERT INTO PH1501 (RecID, ma_vt, ma_kho, so_luong, tien, tk_no, tk_co, tien_ban) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), CAST(@e AS numeric), @f, @g, CAST(@h AS numeric))",
+        Exec(cn, "INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), @c, CAST(@d AS timestamp), @c, 1)", U, id, ma_ct, d.ToString("yyyy-MM-dd"))
+        Exec(cn, "INSERT INTO PH1501 (RecID, ma_vt, ma_kho, so_luong, tien, tk_no, tk_co, tien_ban) VALUES (CAST(@a AS bigint), @b, @c, CAST(@d AS numeric), CAST(@e AS numeric), @f, @g, CAST(@h AS numeric))",
              id, U & "VT", U & "K", CStr(so_luong), CStr(tien), tk_no, tk_co, CStr(tien_ban))
     End Sub
 
@@ -233,10 +224,10 @@ Public Class AccountingReportsTests
         Application.DoEvents()
         Assert.Equal(1, Ctl(Of lstListView)(f, "lst2").DataSource.Rows.Count)
         ' The stock tab, opened first: a voucher with no lines; a delivery request keeps its lines in PH1503.
-        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct) VALUES (@a, CAST(@b AS bigint), 'PXKTP', '2025-01-01', 'X')", U, CStr(funcs.RndID()))
+        Exec(cn, "INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct) VALUES (@a, CAST(@b AS bigint), 'PXKTP', '2025-01-01', 'X')", U, CStr(funcs.RndID()))
         Dim req As String = CStr(funcs.RndID())
-        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct) VALUES (@a, CAST(@b AS bigint), 'DENGHIXUATHANG', '2025-01-01', 'R')", U, req)
-        Exec("INSERT INTO PH1503 (RecID, ma_vt, so_luong_yeu_cau) VALUES (CAST(@a AS bigint), @b, 1)", req, U & "VT")
+        Exec(cn, "INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, so_ct) VALUES (@a, CAST(@b AS bigint), 'DENGHIXUATHANG', '2025-01-01', 'R')", U, req)
+        Exec(cn, "INSERT INTO PH1503 (RecID, ma_vt, so_luong_yeu_cau) VALUES (CAST(@a AS bigint), @b, 1)", req, U & "VT")
         f = New frmFailedPH
         f.Get_Set_Param("index") = "0"
         f.Show()
@@ -245,11 +236,11 @@ Public Class AccountingReportsTests
     End Sub
     ''' <summary>A VAT invoice of 5,000,000 at 10 %: output (template 01GTKT, 131/3331) or input (01GTKT_V, 1331/331).</summary>
     Private Sub Invoice(Optional ByVal input As Boolean = False)
-        Exec("INSERT INTO tblDM_THUE_MAU_GTGT (Mau_GTGT, dien_giai, is_in) VALUES ('01GTKT', 'out', 0), ('01GTKT_V', 'in', 1) ON CONFLICT DO NOTHING")
-        Exec("INSERT INTO tblDM_THUE (ma_thue, dien_giai) VALUES ('10', '10%') ON CONFLICT DO NOTHING")
+        Exec(cn, "INSERT INTO tblDM_THUE_MAU_GTGT (Mau_GTGT, dien_giai, is_in) VALUES ('01GTKT', 'out', 0), ('01GTKT_V', 'in', 1) ON CONFLICT DO NOTHING")
+        Exec(cn, "INSERT INTO tblDM_THUE (ma_thue, dien_giai) VALUES ('10', '10%') ON CONFLICT DO NOTHING")
         Dim tk As String() = If(input, {"01GTKT_V", "1331", "331"}, {"01GTKT", "131", "3331"})
         Dim id As Long = Voucher("PKT", New Date(2025, 1, 16), tk(1), tk(2), 500000, U & "KH")
-        Exec("INSERT INTO PH1300 (RecID, mau_so, so_serial, so_hd, ngay_hd, tien_dt, tien, pt_thue, tk_no, tk_co, ma_kh) VALUES (CAST(@a AS bigint), @d, 'AA', @b, '2025-01-16', 5000000, 500000, '10', @e, @f, @c)", CStr(id), U, U & "KH", tk(0), tk(1), tk(2))
+        Exec(cn, "INSERT INTO PH1300 (RecID, mau_so, so_serial, so_hd, ngay_hd, tien_dt, tien, pt_thue, tk_no, tk_co, ma_kh) VALUES (CAST(@a AS bigint), @d, 'AA', @b, '2025-01-16', 5000000, 500000, '10', @e, @f, @c)", CStr(id), U, U & "KH", tk(0), tk(1), tk(2))
     End Sub
 
     ''' <summary>Runs a VAT register form for January and gives the rows of the unit's invoice.</summary>
@@ -435,8 +426,8 @@ Public Class AccountingReportsTests
     <Fact>
     Public Sub DeliveryRequests_SumTheRequestedItemsPerVoucher()
         Dim id As String = CStr(funcs.RndID())
-        Exec("INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, ngay_hoa_don, so_ct, ma_kh) VALUES (@a, CAST(@b AS bigint), 'DENGHIXUATHANG', '2025-01-05', '2025-01-05', 'YC1', @c)", U, id, U & "KH")
-        Exec("INSERT INTO PH1503 (RecID, ma_vt, so_luong_yeu_cau, gia, tien) VALUES (CAST(@a AS bigint), @b, 3, 100000, 300000), (CAST(@a AS bigint), @b, 2, 100000, 200000)", id, U & "VT")
+        Exec(cn, "INSERT INTO PH1500 (madvcs, RecID, ma_ct, ngay_ct, ngay_hoa_don, so_ct, ma_kh) VALUES (@a, CAST(@b AS bigint), 'DENGHIXUATHANG', '2025-01-05', '2025-01-05', 'YC1', @c)", U, id, U & "KH")
+        Exec(cn, "INSERT INTO PH1503 (RecID, ma_vt, so_luong_yeu_cau, gia, tien) VALUES (CAST(@a AS bigint), @b, 3, 100000, 300000), (CAST(@a AS bigint), @b, 2, 100000, 200000)", id, U & "VT")
         Dim f = Run(Of frmX_BaoCaoTheoYeuCauXuatHang)()
         Dim r As DataRow = Rows(f, "lst", "")(0)
         Assert.Equal({5.0, 500000}, {r("so_luong_yeu_cau"), r("t_tien")}.Select(Function(o) funcs.CDouble(o, 0)).ToArray())

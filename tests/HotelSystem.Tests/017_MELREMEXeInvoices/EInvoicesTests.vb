@@ -37,7 +37,7 @@ Public Class EInvoicesTests
     Public Sub New()
         Assert.True(sqlAdapter.ConnectDatabase(TestDb.ErpConnectionString))
         GlobalParams.madvcs = U
-        Exec("INSERT INTO tblDM_DVCS (madvcs, tendvcs, ms_thue, dia_chi, eInvoice_UserName, eInvoice_Password, eInvoice_AccUserName, eInvoice_AccPassword) VALUES (@a, 'Khach san A', @a, 'Ha Noi', 'hotel', 'secret', 'hotel-admin', 'secret')", U)
+        Exec(cn, "INSERT INTO tblDM_DVCS (madvcs, tendvcs, ms_thue, dia_chi, eInvoice_UserName, eInvoice_Password, eInvoice_AccUserName, eInvoice_AccPassword) VALUES (@a, 'Khach san A', @a, 'Ha Noi', 'hotel', 'secret', 'hotel-admin', 'secret')", U)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -46,15 +46,6 @@ Public Class EInvoicesTests
             f.Dispose()
         Next
         cn.Dispose()
-    End Sub
-
-    Private Sub Exec(ByVal sql As String, ByVal ParamArray v() As String)
-        Using cmd As New SqlCommand(sql, cn)
-            For i As Integer = 0 To v.Length - 1
-                cmd.Parameters.AddWithValue("@" & ChrW(AscW("a"c) + i), v(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
     End Sub
 
     Private Function PH1300(ByVal RecID As Long) As DataRow
@@ -66,20 +57,20 @@ Public Class EInvoicesTests
     End Function
 
     Private Sub Provider(ByVal p As enumTVANProvider)
-        Exec("DELETE FROM tblSys_CtlText WHERE idf = 'common%TVANProvider'")
-        Exec("INSERT INTO tblSys_CtlText (idf, caption) VALUES ('common%TVANProvider', @a)", CStr(CInt(p)))
+        Exec(cn, "DELETE FROM tblSys_CtlText WHERE idf = 'common%TVANProvider'")
+        Exec(cn, "INSERT INTO tblSys_CtlText (idf, caption) VALUES ('common%TVANProvider', @a)", CStr(CInt(p)))
     End Sub
 
     ''' <summary>A posted sales voucher with its VAT invoice (10 %) and two lines; totalTax overrides the invoice's tax.</summary>
     Private Function InvoiceVoucher(Optional ByVal invoiceTax As Double = 150000) As Long
         Dim id As Long = funcs.RndID()
-        Exec("INSERT INTO PH1100 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), 'PTT', CAST(@c AS timestamp), 'PT01', 1)", U, CStr(id), Day.ToString("yyyy-MM-dd"))
-        Exec("INSERT INTO PH1101 (RecID, tk_no, tk_co, tien) VALUES (CAST(@a AS bigint), '111', '3331', 150000)", CStr(id))
-        Exec("INSERT INTO PH1300 (RecID, mau_so, so_serial, ngay_hd, tien_dt, tien, pt_thue, tk_no, tk_co, ten_kh1, ms_thue1, dia_chi1, hinh_thuc_thanh_toan, dien_giai) " &
+        Exec(cn, "INSERT INTO PH1100 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), 'PTT', CAST(@c AS timestamp), 'PT01', 1)", U, CStr(id), Day.ToString("yyyy-MM-dd"))
+        Exec(cn, "INSERT INTO PH1101 (RecID, tk_no, tk_co, tien) VALUES (CAST(@a AS bigint), '111', '3331', 150000)", CStr(id))
+        Exec(cn, "INSERT INTO PH1300 (RecID, mau_so, so_serial, ngay_hd, tien_dt, tien, pt_thue, tk_no, tk_co, ten_kh1, ms_thue1, dia_chi1, hinh_thuc_thanh_toan, dien_giai) " &
              "VALUES (CAST(@a AS bigint), '01GTKT0/001', 'AA/20E', CAST(@b AS timestamp), 1500000, CAST(@c AS numeric), '10', '111', '3331', 'Cong ty B', '0102030405', 'Hai Phong', 'TM/CK', 'Tien phong')",
              CStr(id), Day.ToString("yyyy-MM-dd"), CStr(invoiceTax))
         For Each l As String() In {({"P101", "Phong 101", "dem", "2", "500000", "1000000", "100000"}), ({"AN", "An sang", "suat", "5", "100000", "500000", "50000"})}
-            Exec("INSERT INTO PH1301 (RecID, ma_vt, ten_vt, dvt, so_luong, don_gia, tien, tien_dt, tong_tien_truoc_thue, tien_thue) " &
+            Exec(cn, "INSERT INTO PH1301 (RecID, ma_vt, ten_vt, dvt, so_luong, don_gia, tien, tien_dt, tong_tien_truoc_thue, tien_thue) " &
                  "VALUES (CAST(@a AS bigint), @b, @c, @d, CAST(@e AS numeric), CAST(@f AS numeric), CAST(@g AS numeric), CAST(@g AS numeric), CAST(@g AS numeric), CAST(@h AS numeric))",
                  CStr(id), l(0), l(1), l(2), l(3), l(4), l(5), l(6))
         Next
