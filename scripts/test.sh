@@ -6,7 +6,6 @@ export MONO_IOMAP=all
 dotnet build HotelSystem.sln -nologo -v q -clp:ErrorsOnly
 bash scripts/db.sh start
 trap 'bash scripts/db.sh stop' EXIT
-mkdir -p .db
 set +e
 xvfb-run -a dotnet test tests/HotelSystem.Tests/HotelSystem.Tests.vbproj --no-build -nologo "$@" 2>&1 | tee .db/test.log
 rc=${PIPESTATUS[0]}
