@@ -1,6 +1,7 @@
 #!/usr/bin/env bash
 # The database stand-in: a private PostgreSQL 15 cluster in .db/pg (127.0.0.1:55432, trust) with the
-# databases hotel and melremex, and stubs/SqlServer (the SQL Server stand-in) on 127.0.0.1:14330.
+# databases hotel and melremex, and stubs/SqlServer (the SQL Server stand-in) on 127.0.0.1:14330
+# (DB_PGPORT and DB_TDSPORT choose other ports).
 #   db.sh start [--keep]   create/start both; recreate the databases and load db/hotel, db/erp
 #                          (--keep: keep existing databases, load only into missing ones)
 #   db.sh reload           drop, recreate and load the databases
@@ -10,8 +11,8 @@ ROOT=$(cd "$(dirname "$0")/.." && pwd)
 DB=$ROOT/.db
 PGDATA=$DB/pg
 PGBIN=/usr/lib/postgresql/15/bin
-PORT=55432
-TDSPORT=14330
+PORT=${DB_PGPORT:-55432}
+TDSPORT=${DB_TDSPORT:-14330}
 PIDFILE=$DB/sqlserver.pid
 export PGHOST=127.0.0.1 PGPORT=$PORT PGUSER=postgres
 
