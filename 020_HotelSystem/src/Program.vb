@@ -15,6 +15,8 @@ Module Program
         frm.NguoiDung.UserName = My.Settings.CurrentUser
         frm.NguoiDung.LoadByUserName()
         frm.BuildMenu()
+        ' An error that a window does not catch is shown, and the program goes on, as under the Windows host
+        AddHandler Application.ThreadException, Sub(sender, e) MessageBox.Show(e.Exception.Message, frm.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Application.Run(frm)
         DBWork.Close()
     End Sub
