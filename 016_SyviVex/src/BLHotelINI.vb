@@ -97,9 +97,8 @@ Public Class BLHotelINI
     ''' <summary>
     ''' Each getter below looks up the upper-case key in mCol. A missing key gives Nothing, and so
     ''' does a key written in another case in the file, because SortedList compares keys
-    ''' case-sensitively. The setter only writes the field, and the next Get overwrites that field
-    ''' from mCol. Save writes mCol alone, so a value set through the property is neither read back
-    ''' nor saved. The same holds for every property below that reads mCol.
+    ''' case-sensitively. The setter writes the same key into mCol, where the next Get and Save
+    ''' find it. The same holds for every property below that reads mCol.
     ''' </summary>
     Public Property SERVER_LINK_DB() As String
         Get
@@ -107,7 +106,7 @@ Public Class BLHotelINI
             SERVER_LINK_DB = mvarSERVER_LINK_DB
         End Get
         Set(ByVal Value As String)
-            Me.mvarSERVER_LINK_DB = Value
+            mCol(UCase("SERVER_LINK_DB")) = Value
         End Set
     End Property
 
@@ -117,7 +116,7 @@ Public Class BLHotelINI
             SERVER_LINK = mvarSERVER_LINK
         End Get
         Set(ByVal Value As String)
-            Me.mvarSERVER_LINK = Value
+            mCol(UCase("SERVER_LINK")) = Value
         End Set
     End Property
 
@@ -127,7 +126,7 @@ Public Class BLHotelINI
             PRIRELOR_PORT = mvarPRIRELOR_PORT
         End Get
         Set(ByVal Value As String)
-            Me.mvarPRIRELOR_PORT = Value
+            mCol(UCase("PRIRELOR_PORT")) = Value
         End Set
     End Property
 
@@ -137,7 +136,7 @@ Public Class BLHotelINI
             AUTO_SETTLED = mvarAUTO_SETTLED
         End Get
         Set(ByVal Value As String)
-            Me.mvarAUTO_SETTLED = Value
+            mCol(UCase("AUTO_SETTLED")) = Value
         End Set
     End Property
 
@@ -147,7 +146,7 @@ Public Class BLHotelINI
             MAY_IN_NHIET = mvarMAY_IN_NHIET
         End Get
         Set(ByVal Value As String)
-            Me.mvarMAY_IN_NHIET = Value
+            mCol(UCase("MAY_IN_NHIET")) = Value
         End Set
     End Property
 
@@ -157,7 +156,7 @@ Public Class BLHotelINI
             POS_INTERFACE = mvarPOS_INTERFACE
         End Get
         Set(ByVal Value As String)
-            Me.mvarPOS_INTERFACE = Value
+            mCol(UCase("POS_INTERFACE")) = Value
         End Set
     End Property
 
@@ -168,7 +167,7 @@ Public Class BLHotelINI
             PRINTER_CAPTAINORDER_MINS = mvarPRINTER_CAPTAINORDER_MINS
         End Get
         Set(ByVal Value As String)
-            Me.mvarTINH_DISCOUNT_SAU_THUE = Value
+            mCol(UCase("PRINTER_CAPTAINORDER_MINS")) = Value
         End Set
     End Property
 
@@ -178,7 +177,7 @@ Public Class BLHotelINI
             TINH_DISCOUNT_SAU_THUE = mvarTINH_DISCOUNT_SAU_THUE
         End Get
         Set(ByVal Value As String)
-            Me.mvarTINH_DISCOUNT_SAU_THUE = Value
+            mCol(UCase("TINH_DISCOUNT_SAU_THUE")) = Value
         End Set
     End Property
 
@@ -188,7 +187,7 @@ Public Class BLHotelINI
             KHONG_NHAP_VOUCHER_NO = mvarKHONG_NHAP_VOUCHER_NO
         End Get
         Set(ByVal Value As String)
-            Me.mvarKHONG_NHAP_VOUCHER_NO = Value
+            mCol(UCase("KHONG_NHAP_VOUCHER_NO")) = Value
         End Set
     End Property
 
@@ -198,7 +197,7 @@ Public Class BLHotelINI
             PRINTER_REPORTS = mvarPRINTER_REPORTS
         End Get
         Set(ByVal Value As String)
-            Me.mvarPRINTER_REPORTS = Value
+            mCol(UCase("PRINTER_REPORTS")) = Value
         End Set
     End Property
 
@@ -208,7 +207,7 @@ Public Class BLHotelINI
             PRINTER_CAPTAINORDER_WHAT = mvarPRINTER_CAPTAINORDER_WHAT
         End Get
         Set(ByVal Value As String)
-            Me.mvarPRINTER_CAPTAINORDER_WHAT = Value
+            mCol(UCase("PRINTER_CAPTAINORDER_WHAT")) = Value
         End Set
     End Property
 
@@ -218,7 +217,7 @@ Public Class BLHotelINI
             PRINTER_CAPTAINORDER_BAR = mvarPRINTER_CAPTAINORDER_BAR
         End Get
         Set(ByVal Value As String)
-            Me.mvarPRINTER_CAPTAINORDER_BAR = Value
+            mCol(UCase("PRINTER_CAPTAINORDER_BAR")) = Value
         End Set
     End Property
 
@@ -228,7 +227,7 @@ Public Class BLHotelINI
             PRINTER_CAPTAINORDER_KITCHEN = mvarPRINTER_CAPTAINORDER_KITCHEN
         End Get
         Set(ByVal Value As String)
-            Me.mvarPRINTER_CAPTAINORDER_KITCHEN = Value
+            mCol(UCase("PRINTER_CAPTAINORDER_KITCHEN")) = Value
         End Set
     End Property
 
@@ -239,7 +238,7 @@ Public Class BLHotelINI
             PRINTER_INVOICE = mvarPRINTER_INVOICE
         End Get
         Set(ByVal Value As String)
-            Me.mvarPRINTER_INVOICE = Value
+            mCol(UCase("PRINTER_INVOICE")) = Value
         End Set
     End Property
 
@@ -251,7 +250,7 @@ Public Class BLHotelINI
             ACCOUNT_CODE_VAT = mvarACCOUNT_CODE_VAT
         End Get
         Set(ByVal Value As String)
-            Me.mvarACCOUNT_CODE_VAT = Value
+            mCol(UCase("ACCOUNT_CODE_VAT")) = Value
         End Set
     End Property
 
@@ -261,7 +260,7 @@ Public Class BLHotelINI
             ACCOUNT_CODE_TTDB = mvarACCOUNT_CODE_TTDB
         End Get
         Set(ByVal Value As String)
-            Me.mvarACCOUNT_CODE_TTDB = Value
+            mCol(UCase("ACCOUNT_CODE_TTDB")) = Value
         End Set
     End Property
 
@@ -271,7 +270,7 @@ Public Class BLHotelINI
             ACCOUNT_CODE_SC = mvarACCOUNT_CODE_SC
         End Get
         Set(ByVal Value As String)
-            Me.mvarACCOUNT_CODE_SC = Value
+            mCol(UCase("ACCOUNT_CODE_SC")) = Value
         End Set
     End Property
 
@@ -281,7 +280,7 @@ Public Class BLHotelINI
             KHONG_TINH_VAT = mvarKHONG_TINH_VAT
         End Get
         Set(ByVal Value As String)
-            Me.mvarKHONG_TINH_VAT = Value
+            mCol(UCase("KHONG_TINH_VAT")) = Value
         End Set
     End Property
 
@@ -291,7 +290,7 @@ Public Class BLHotelINI
             KHONG_TINH_SC = mvarKHONG_TINH_SC
         End Get
         Set(ByVal Value As String)
-            Me.mvarKHONG_TINH_SC = Value
+            mCol(UCase("KHONG_TINH_SC")) = Value
         End Set
     End Property
 
@@ -301,7 +300,7 @@ Public Class BLHotelINI
             CURRENCY_CODE = mvarCURRENCY_CODE
         End Get
         Set(ByVal Value As String)
-            Me.mvarCURRENCY_CODE = Value
+            mCol(UCase("CURRENCY_CODE")) = Value
         End Set
     End Property
     Public Property ACCOUNT_CODE_FOOD() As String
@@ -310,7 +309,7 @@ Public Class BLHotelINI
             ACCOUNT_CODE_FOOD = mvarACCOUNT_CODE_FOOD
         End Get
         Set(ByVal Value As String)
-            Me.mvarACCOUNT_CODE_FOOD = Value
+            mCol(UCase("ACCOUNT_CODE_FOOD")) = Value
         End Set
     End Property
 
@@ -320,7 +319,7 @@ Public Class BLHotelINI
             ACCOUNT_CODE_BEV = mvarACCOUNT_CODE_BEV
         End Get
         Set(ByVal Value As String)
-            Me.mvarACCOUNT_CODE_BEV = Value
+            mCol(UCase("ACCOUNT_CODE_BEV")) = Value
         End Set
     End Property
 
@@ -330,7 +329,7 @@ Public Class BLHotelINI
             ACCOUNT_CODE_OTHER = mvarACCOUNT_CODE_OTHER
         End Get
         Set(ByVal Value As String)
-            Me.mvarACCOUNT_CODE_OTHER = Value
+            mCol(UCase("ACCOUNT_CODE_OTHER")) = Value
         End Set
     End Property
 
@@ -341,7 +340,7 @@ Public Class BLHotelINI
             ACCOUNT_CODE = mvarACCOUNT_CODE
         End Get
         Set(ByVal Value As String)
-            Me.mvarACCOUNT_CODE = Value
+            mCol(UCase("ACCOUNT_CODE")) = Value
         End Set
     End Property
 
@@ -365,7 +364,7 @@ Public Class BLHotelINI
             OUTLET_CODE = mvarOUTLET_CODE
         End Get
         Set(ByVal Value As String)
-            Me.mvarOUTLET_CODE = Value
+            mCol(UCase("OUTLET_CODE")) = Value
         End Set
     End Property
 
@@ -375,7 +374,7 @@ Public Class BLHotelINI
             PA18_CODE = mvarPA18_CODE
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_CODE = Value
+            mCol(UCase("PA18_CODE")) = Value
         End Set
     End Property
 
@@ -385,7 +384,7 @@ Public Class BLHotelINI
             PA18_UID = mvarPA18_UID
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_UID = Value
+            mCol(UCase("PA18_UID")) = Value
         End Set
     End Property
 
@@ -395,7 +394,7 @@ Public Class BLHotelINI
             PA18_TABLE_DATABASE_4 = mvarPA18_TABLE_DATABASE_4
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_TABLE_DATABASE_4 = Value
+            mCol(UCase("PA18_TABLE_DATABASE_4")) = Value
         End Set
     End Property
 
@@ -405,7 +404,7 @@ Public Class BLHotelINI
             PA18_TABLE_DATABASE_3 = mvarPA18_TABLE_DATABASE_3
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_TABLE_DATABASE_3 = Value
+            mCol(UCase("PA18_TABLE_DATABASE_3")) = Value
         End Set
     End Property
 
@@ -416,7 +415,7 @@ Public Class BLHotelINI
             PA18_TABLE_DATABASE_2 = mvarPA18_TABLE_DATABASE_2
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_TABLE_DATABASE_2 = Value
+            mCol(UCase("PA18_TABLE_DATABASE_2")) = Value
         End Set
     End Property
 
@@ -426,7 +425,7 @@ Public Class BLHotelINI
             PA18_TABLE_DATABASE = mvarPA18_TABLE_DATABASE
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_TABLE_DATABASE = Value
+            mCol(UCase("PA18_TABLE_DATABASE")) = Value
         End Set
     End Property
     Public Property PA18_PATH_DATABASE() As String
@@ -435,7 +434,7 @@ Public Class BLHotelINI
             PA18_PATH_DATABASE = mvarPA18_PATH_DATABASE
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_PATH_DATABASE = Value
+            mCol(UCase("PA18_PATH_DATABASE")) = Value
         End Set
     End Property
     Public Property PA18_TEN_KHACHSAN() As String
@@ -444,7 +443,7 @@ Public Class BLHotelINI
             PA18_TEN_KHACHSAN = mvarPA18_TEN_KHACHSAN
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_TEN_KHACHSAN = Value
+            mCol(UCase("PA18_TEN_KHACHSAN")) = Value
         End Set
     End Property
     Public Property PA18_DIACHI_KHACHSAN() As String
@@ -453,7 +452,7 @@ Public Class BLHotelINI
             PA18_DIACHI_KHACHSAN = mvarPA18_DIACHI_KHACHSAN
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_DIACHI_KHACHSAN = Value
+            mCol(UCase("PA18_DIACHI_KHACHSAN")) = Value
         End Set
     End Property
     Public Property PA18_MA_KS() As String
@@ -462,7 +461,7 @@ Public Class BLHotelINI
             PA18_MA_KS = mvarPA18_MA_KS
         End Get
         Set(ByVal Value As String)
-            Me.mvarPA18_MA_KS = Value
+            mCol(UCase("PA18_MA_KS")) = Value
         End Set
     End Property
 
@@ -472,7 +471,7 @@ Public Class BLHotelINI
             MELREMEX_MA_BO_PHAN = mvarMELREMEX_MA_BO_PHAN
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_BO_PHAN = Value
+            mCol(UCase("MELREMEX_MA_BO_PHAN")) = Value
         End Set
     End Property
 
@@ -482,7 +481,7 @@ Public Class BLHotelINI
             MELREMEX_DATABASE_NAME = mvarMELREMEX_DATABASE_NAME
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_DATABASE_NAME = Value
+            mCol(UCase("MELREMEX_DATABASE_NAME")) = Value
         End Set
     End Property
     Public Property MELREMEX_MA_MELREMEX5() As String
@@ -491,7 +490,7 @@ Public Class BLHotelINI
             MELREMEX_MA_MELREMEX5 = mvarMELREMEX_MA_MELREMEX5
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_MELREMEX5 = Value
+            mCol(UCase("MELREMEX_MA_MELREMEX5")) = Value
         End Set
     End Property
 
@@ -502,7 +501,7 @@ Public Class BLHotelINI
             MELREMEX_MA_MELREMEX4 = mvarMELREMEX_MA_MELREMEX4
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_MELREMEX4 = Value
+            mCol(UCase("MELREMEX_MA_MELREMEX4")) = Value
         End Set
     End Property
 
@@ -512,7 +511,7 @@ Public Class BLHotelINI
             MELREMEX_MA_MELREMEX3 = mvarMELREMEX_MA_MELREMEX3
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_MELREMEX3 = Value
+            mCol(UCase("MELREMEX_MA_MELREMEX3")) = Value
         End Set
     End Property
 
@@ -522,7 +521,7 @@ Public Class BLHotelINI
             MELREMEX_MA_MELREMEX2 = mvarMELREMEX_MA_MELREMEX2
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_MELREMEX2 = Value
+            mCol(UCase("MELREMEX_MA_MELREMEX2")) = Value
         End Set
     End Property
 
@@ -532,7 +531,7 @@ Public Class BLHotelINI
             MELREMEX_MA_MELREMEX1 = mvarMELREMEX_MA_MELREMEX1
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_MELREMEX1 = Value
+            mCol(UCase("MELREMEX_MA_MELREMEX1")) = Value
         End Set
     End Property
 
@@ -542,7 +541,7 @@ Public Class BLHotelINI
             MELREMEX_MA_KHOAN_MUC = mvarMELREMEX_MA_KHOAN_MUC
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_KHOAN_MUC = Value
+            mCol(UCase("MELREMEX_MA_KHOAN_MUC")) = Value
         End Set
     End Property
 
@@ -552,7 +551,7 @@ Public Class BLHotelINI
             MELREMEX_MA_VU_VIEC = mvarMELREMEX_MA_VU_VIEC
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_VU_VIEC = Value
+            mCol(UCase("MELREMEX_MA_VU_VIEC")) = Value
         End Set
     End Property
 
@@ -562,7 +561,7 @@ Public Class BLHotelINI
             MELREMEX_MA_TIEN_TE = mvarMELREMEX_MA_TIEN_TE
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_TIEN_TE = Value
+            mCol(UCase("MELREMEX_MA_TIEN_TE")) = Value
         End Set
     End Property
 
@@ -572,7 +571,7 @@ Public Class BLHotelINI
             MELREMEX_MA_OUTLET = mvarMELREMEX_MA_OUTLET
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_OUTLET = Value
+            mCol(UCase("MELREMEX_MA_OUTLET")) = Value
         End Set
     End Property
 
@@ -582,7 +581,7 @@ Public Class BLHotelINI
             MELREMEX_MA_LOCATION = mvarMELREMEX_MA_LOCATION
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_LOCATION = Value
+            mCol(UCase("MELREMEX_MA_LOCATION")) = Value
         End Set
     End Property
 
@@ -593,7 +592,7 @@ Public Class BLHotelINI
             MELREMEX_MA_TKVT_CO = mvarMELREMEX_MA_TKVT_CO
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_TKVT_CO = Value
+            mCol(UCase("MELREMEX_MA_TKVT_CO")) = Value
         End Set
     End Property
 
@@ -604,7 +603,7 @@ Public Class BLHotelINI
             MELREMEX_MA_TKVT_NO = mvarMELREMEX_MA_TKVT_NO
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_TKVT_NO = Value
+            mCol(UCase("MELREMEX_MA_TKVT_NO")) = Value
         End Set
     End Property
 
@@ -614,7 +613,7 @@ Public Class BLHotelINI
             MELREMEX_MA_DVCS = mvarMELREMEX_MA_DVCS
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_DVCS = Value
+            mCol(UCase("MELREMEX_MA_DVCS")) = Value
         End Set
     End Property
 
@@ -624,7 +623,7 @@ Public Class BLHotelINI
             MELREMEX_MA_KHO = mvarMELREMEX_MA_KHO
         End Get
         Set(ByVal Value As String)
-            Me.mvarMELREMEX_MA_KHO = Value
+            mCol(UCase("MELREMEX_MA_KHO")) = Value
         End Set
     End Property
 
@@ -634,7 +633,7 @@ Public Class BLHotelINI
             PrintPreview = mvarPrintPreview
         End Get
         Set(ByVal Value As String)
-            mvarPrintPreview = Value
+            mCol(UCase("PRINTPREVIEW")) = Value
         End Set
     End Property
 
@@ -644,7 +643,7 @@ Public Class BLHotelINI
             MiniBar = mvarMiniBar
         End Get
         Set(ByVal Value As String)
-            mvarMiniBar = Value
+            mCol(UCase("MINIBAR")) = Value
         End Set
     End Property
 
@@ -654,7 +653,7 @@ Public Class BLHotelINI
             Restaurant = mvarRestaurant
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant = Value
+            mCol(UCase("RESTAURANT")) = Value
         End Set
     End Property
 
@@ -665,7 +664,7 @@ Public Class BLHotelINI
             Restaurant1 = mvarRestaurant1
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant1 = Value
+            mCol(UCase("RESTAURANT1")) = Value
         End Set
     End Property
 
@@ -675,7 +674,7 @@ Public Class BLHotelINI
             Restaurant2 = mvarRestaurant2
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant2 = Value
+            mCol(UCase("RESTAURANT2")) = Value
         End Set
     End Property
 
@@ -685,7 +684,7 @@ Public Class BLHotelINI
             Restaurant3 = mvarRestaurant3
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant3 = Value
+            mCol(UCase("RESTAURANT3")) = Value
         End Set
     End Property
 
@@ -695,7 +694,7 @@ Public Class BLHotelINI
             Restaurant4 = mvarRestaurant4
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant4 = Value
+            mCol(UCase("RESTAURANT4")) = Value
         End Set
     End Property
 
@@ -705,7 +704,7 @@ Public Class BLHotelINI
             Restaurant5 = mvarRestaurant5
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant5 = Value
+            mCol(UCase("RESTAURANT5")) = Value
         End Set
     End Property
 
@@ -715,7 +714,7 @@ Public Class BLHotelINI
             Restaurant6 = mvarRestaurant6
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant6 = Value
+            mCol(UCase("RESTAURANT6")) = Value
         End Set
     End Property
 
@@ -725,7 +724,7 @@ Public Class BLHotelINI
             Restaurant7 = mvarRestaurant7
         End Get
         Set(ByVal Value As String)
-            mvarRestaurant7 = Value
+            mCol(UCase("RESTAURANT7")) = Value
         End Set
     End Property
 
@@ -742,7 +741,7 @@ Public Class BLHotelINI
             DEF_UserName = mvarDEF_UserName
         End Get
         Set(ByVal Value As String)
-            Me.mvarDEF_UserName = Value
+            mCol(UCase("DEF_USERNAME")) = Value
         End Set
     End Property
 
@@ -756,7 +755,7 @@ Public Class BLHotelINI
             DEF_PassWord = mvarDEF_PassWord
         End Get
         Set(ByVal Value As String)
-            Me.mvarDEF_PassWord = Value
+            mCol(UCase("DEF_PASSWORD")) = Value
         End Set
     End Property
 
@@ -783,7 +782,7 @@ Public Class BLHotelINI
             PathBMP = mvarPathBMP
         End Get
         Set(ByVal Value As String)
-            Me.mvarPathBMP = Value
+            mCol(UCase("PATHBMP")) = Value
         End Set
     End Property
 
@@ -797,7 +796,7 @@ Public Class BLHotelINI
             ServerName = mvarServerName
         End Get
         Set(ByVal Value As String)
-            Me.mvarServerName = Value
+            mCol(UCase("SERVER_NAME")) = Value
         End Set
     End Property
 
@@ -817,7 +816,7 @@ Public Class BLHotelINI
             PathReports = mVarPathReports
         End Get
         Set(ByVal Value As String)
-            Me.mVarPathReports = Value
+            mCol(UCase("PATH_REPORTS")) = Value
         End Set
     End Property
 
@@ -831,7 +830,7 @@ Public Class BLHotelINI
             DatabaseName = mvarDatabaseName
         End Get
         Set(ByVal Value As String)
-            Me.mvarDatabaseName = Value
+            mCol(UCase("DATABASE_NAME")) = Value
         End Set
     End Property
 #End Region

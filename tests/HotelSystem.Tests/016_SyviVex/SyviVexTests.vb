@@ -1,6 +1,6 @@
 Imports SyviVex
 
-''' <summary>Exchange rates (016) as menu 016 drives them.</summary>
+''' <summary>Exchange rates and hotel settings (016) as menu 016 drives them.</summary>
 Public Class SyviVexTests
     ''' <summary>Rates from currency A to B, inserted out of date order; returns A.</summary>
     Private Function NewRates(ByVal cn As SqlConnection, ByVal B As Integer) As Integer
@@ -29,5 +29,17 @@ Public Class SyviVexTests
             Assert.Equal(0.0, rate.GiaTri)
             Assert.Empty(msg.Texts)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub HotelSettings_ChangedSettingIsSavedToBHM05()
+        Dim ini As New BLHotelINI
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "bhm05-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        ini.PathApp = dir & IO.Path.DirectorySeparatorChar
+        ini.CURRENCY_CODE = "USD"
+        Assert.True(ini.Save())
+        Assert.Contains("CURRENCY_CODE=USD", IO.File.ReadAllLines(IO.Path.Combine(dir, "BHM05.INI")))
+        IO.Directory.Delete(dir, True)
     End Sub
 End Class
