@@ -27,7 +27,7 @@ Partial Class frmMain
         frm.Show()
     End Sub
 
-    ''' <summary>The settings BLHotelINI reads from BHM05.INI in the program's folder.</summary>
+    ''' <summary>The settings BLHotelINI reads from BHM05.INI in the program's folder; written back through Save when the window closes.</summary>
     Private Sub ShowHotelINI016()
         Dim ini As New BLHotelINI
         If Not ini.Load() Then
@@ -36,6 +36,7 @@ Partial Class frmMain
         End If
         Dim frm As New Form With {.Text = "Cấu hình khách sạn", .MdiParent = Me, .Size = New Drawing.Size(480, 520)}
         frm.Controls.Add(New PropertyGrid With {.Dock = DockStyle.Fill, .SelectedObject = ini, .ToolbarVisible = False})
+        AddHandler frm.FormClosed, Sub() ini.Save()
         frm.Show()
     End Sub
 End Class
