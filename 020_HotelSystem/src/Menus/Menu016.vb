@@ -21,7 +21,7 @@ Partial Class frmMain
                                                      If cboFrom.SelectedItem Is Nothing OrElse cboTo.SelectedItem Is Nothing Then Exit Sub
                                                      Dim rate As BLTheoDoiTyGia = WithDB(New BLTheoDoiTyGia)
                                                      rate.LoadLast(cboFrom.SelectedItem.ID, cboTo.SelectedItem.ID)
-                                                     lblGiaTri.Text = "1 " & cboFrom.Text & " = " & Format(rate.GiaTri, "#,##0.####") & " " & cboTo.Text
+                                                     lblGiaTri.Text = "1 " & cboFrom.Text & " = " & Format(rate.GiaTri, "#,##0.###################") & " " & cboTo.Text
                                                  End Sub
         Next
         frm.Show()
