@@ -1,10 +1,11 @@
 Namespace Coms
     Public Module Subs
-        ''' <summary>Logs an error that a job caught, with the text it was running.</summary>
-        Public Sub LogDefect(ByVal ex As Exception, Optional ByVal s As String = "")
+        ''' <summary>Logs an error that a job caught, with the text it was running, and shows its message to the user unless show is False.</summary>
+        Public Sub LogDefect(ByVal ex As Exception, Optional ByVal s As String = "", Optional ByVal show As Boolean = True)
             Dim text As String = Now.ToString("yyyy-MM-dd HH:mm:ss") & " " & ex.ToString() & If(s <> "", vbCrLf & "  " & s, "")
             Console.Error.WriteLine(text)
             Diagnostics.Trace.WriteLine(text)
+            If show Then MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Sub
 
         ''' <summary>

@@ -49,7 +49,7 @@ Namespace Coms
             Return dt
         End Function
 
-        ''' <summary>Runs a batch. Errors are logged and give False.</summary>
+        ''' <summary>Runs a batch. Errors are logged, shown where ShowError asks, and give False.</summary>
         Public Function sqlClientQuery(ByVal sql As String) As Boolean
             Return sqlClientQuery(sql, True, False)
         End Function
@@ -59,7 +59,7 @@ Namespace Coms
                 NewCommand(sql).ExecuteNonQuery()
                 Return True
             Catch ex As Exception
-                If Not IgnoreError Then LogDefect(ex, sql)
+                If Not IgnoreError Then LogDefect(ex, sql, ShowError)
                 Return False
             End Try
         End Function
@@ -72,7 +72,7 @@ Namespace Coms
                 End Using
                 Return True
             Catch ex As Exception
-                LogDefect(ex, sql)
+                LogDefect(ex, sql, ShowError)
                 Return False
             End Try
         End Function
@@ -98,7 +98,7 @@ Namespace Coms
                 If tran IsNot Nothing Then
                     Try : tran.Rollback() : Catch : End Try
                 End If
-                If Not IgnoreError Then LogDefect(ex, String.Join(vbCrLf, list))
+                If Not IgnoreError Then LogDefect(ex, String.Join(vbCrLf, list), ShowError)
                 Return False
             End Try
         End Function
@@ -113,7 +113,7 @@ Namespace Coms
             Try
                 Return NewCommand(sql).ExecuteScalar()
             Catch ex As Exception
-                LogDefect(ex, sql)
+                LogDefect(ex, sql, ShowError)
                 Return Nothing
             End Try
         End Function

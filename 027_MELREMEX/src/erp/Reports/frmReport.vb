@@ -16,7 +16,8 @@ Namespace erp.Reports
     ''' <summary>
     ''' A report: the tables handed in and the queries registered, in that order, with the
     ''' report parameters. Show runs the queries on the sqlAdapter connection, one after the
-    ''' other, before it returns, and shows the parameters and each table on its own tab.
+    ''' other, before it returns, and shows the parameters and each table on its own tab; a
+    ''' query that fails shows its error instead of the report.
     ''' </summary>
     Public Class frmReport
         Inherits frmReportParams
@@ -84,7 +85,7 @@ Namespace erp.Reports
                         t = sqlAdapter.QueryTable(q(0))
                     Catch ex As Exception
                         LogDefect(ex, q(0))
-                        t = New DataTable()
+                        Exit Sub
                     End Try
                     If q(1) <> "" Then t.TableName = q(1)
                 End If
