@@ -6,7 +6,7 @@ Public Class frmTH_FilterTax
         Dim mssql As String = "select ph1300.* from ph1300 where (1=1) "
         Dim mssql_filter As String
 
-        If Mau_GTGT.SelectedValue IsNot Nothing Then
+        If Mau_GTGT.Text <> "" AndAlso Mau_GTGT.SelectedValue IsNot Nothing Then
             mssql = mssql & " and (mau_so = N'" & funcs.CString(Mau_GTGT.SelectedValue, True) & "')"
         End If
         If ma_tk.Text <> "" Then mssql = mssql & " and ((tk_no like N'" & ma_tk.NText & "%') or (tk_co like N'" & ma_tk.NText & "%'))"
