@@ -304,13 +304,15 @@ Public Class AccountingReportsTests
     Public Sub VatInvoiceSearch_FindsTheInvoicesOfTheUnitsVouchers()
         JanuaryBook()
         Invoice()
+        Invoice(input:=True)
         Dim f = Run(Of frmTH_FilterTax)(Sub(x)
                                              Ctl(Of CheckBox)(x, "chkNgay_ctFilter").Checked = True
                                              Ctl(Of dtpBase)(x, "CTtu_ngay").Value = Jan1
                                              Ctl(Of dtpBase)(x, "CTden_ngay").Value = Jan31
                                          End Sub)
+        ' The template box is left empty as the form opens, so invoices of every template are found.
         Dim hits As DataRow() = Rows(f, "lstVAT", "")
-        Assert.Equal(1, hits.Length)
+        Assert.Equal({"01GTKT", "01GTKT_V"}, hits.Select(Function(r) CStr(r("mau_so"))).OrderBy(Function(m) m).ToArray())
         Assert.Equal("PKT", hits(0)("ma_ct"))
     End Sub
 
@@ -413,6 +415,24 @@ Public Class AccountingReportsTests
         Assert.Equal(12000000, scalar("select sum(case when tk_no = '111' then tien else -tien end) from MELREMEX_VIEW_TH00 where madvcs = @u and (tk_no = '111' or tk_co = '111')"))
         Assert.Equal(2000000, scalar("select sum(tien) from MELREMEX_VIEW_TH00 where madvcs = @u and tk_no = '131' and ma_kh = @u + 'KH'"))
         Assert.Equal(6, scalar("select sum(luong_nhap - luong_xuat) from MELREMEX_VIEW_TH_1500 where madvcs = @u"))
+    End Sub
+    <Fact>
+    Public Sub YearEndClose_AnUnknownOpeningAccountIsShownAndTheFormStaysOpen()
+        Using msgs As New MessageCloser
+            Dim f = Run(Of frmXoaDuLieu_ChuyenThanhSoDuDau)("ma_tk", "999")
+            Assert.Equal({"Tài khoản dư đầu kỳ: ""999"""}, msgs.Texts)
+            Assert.True(f.Visible)
+        End Using
+    End Sub
+    <Fact>
+    Public Sub Report_AFailedQueryShowsItsErrorAndNoEmptyReport()
+        Using msgs As New MessageCloser
+            Dim rpt As New MELREMEX.erp.Reports.frmReport
+            rpt.SetSQLQuery("select * from " & U)
+            rpt.Show("rpt" & U)
+            Assert.Contains(U.ToLower(), Assert.Single(msgs.Texts).ToLower())
+            Assert.False(rpt.Visible)
+        End Using
     End Sub
     <Fact>
     Public Sub CostsByItem_SplitTheCostItemsTurnoverFromThePreviousPeriod()
