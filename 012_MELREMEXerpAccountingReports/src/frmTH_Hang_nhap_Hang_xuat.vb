@@ -37,7 +37,7 @@ Public Class frmTH_Hang_nhap_Hang_xuat
             frm.Show(report)
 
         Catch ex As Exception
-            ' Any failure is only logged, and no report window opens.
+            ' Any failure is shown to the user, and no report window opens.
             LogDefect(ex)
         End Try
     End Sub

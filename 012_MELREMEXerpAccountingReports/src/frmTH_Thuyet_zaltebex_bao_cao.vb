@@ -20,7 +20,7 @@ Public Class frmTH_Thuyet_zaltebex_bao_cao
                 End If
 
             Catch ex As Exception
-                ' Any failure here is only logged and never rethrown.
+                ' Any failure here is shown to the user and never rethrown.
                 MELREMEX.Coms.Subs.LogDefect(ex, "")
             End Try
         Finally

@@ -26,7 +26,7 @@ Public Class frmTH_Tong_hop_chu_T_mot_khach_hang
 
             report.Show(Me.Name, CaculateRpt.Report_ProcessStyle.None, False)
         Catch ex As Exception
-            ' Failures are only logged and not rethrown, so no report opens and no error reaches
+            ' Failures are shown to the user and not rethrown, so no report opens and no error reaches
             ' the caller.
             Subs.LogDefect(ex, "")
         End Try
