@@ -435,6 +435,15 @@ Public Class AccountingReportsTests
         End Using
     End Sub
     <Fact>
+    Public Sub FailedQuery_IsShownOnlyWhereTheCallerAsks()
+        Using msgs As New MessageCloser
+            Assert.Null(sqlAdapter.sqlClientQueryDttbl("select * from " & U, False))
+            Assert.Empty(msgs.Texts)
+            Assert.Null(sqlAdapter.sqlClientQueryDttbl("select * from " & U, True))
+            Assert.Contains(U.ToLower(), Assert.Single(msgs.Texts).ToLower())
+        End Using
+    End Sub
+    <Fact>
     Public Sub CostsByItem_SplitTheCostItemsTurnoverFromThePreviousPeriod()
         Voucher("PCT", New Date(2024, 12, 20), "642", "111", 700000, ma_km:=U)
         Voucher("PCT", New Date(2025, 1, 10), "642", "111", 2000000, ma_km:=U)
