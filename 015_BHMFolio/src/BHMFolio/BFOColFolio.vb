@@ -976,14 +976,15 @@ Public Class BFOColFolio
         End Try
     End Function
     ''' <summary>
-    ''' Adds ThanhTien of every line whatever its FlagParent, payments included, so the result
-    ''' depends on the signs stored. For example, lines of 200, 50 and -150 give 100.
+    ''' Debits less credits of every line whatever its FlagParent: ThanhTien less ThanhTien1, where
+    ''' payments and corrections post their amount. For example, charges of 200 and 50 and a
+    ''' payment of 150 give 100.
     ''' </summary>
     Public Function Balance() As Double
         Try
             Dim obj As BFOFolio
             For Each obj In Me
-                Balance = Balance + obj.ThanhTien
+                Balance = Balance + obj.ThanhTien - obj.ThanhTien1
             Next
             Balance = Math.Round(Balance, 2)
         Catch ex As Exception

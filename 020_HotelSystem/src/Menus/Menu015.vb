@@ -65,10 +65,8 @@ Partial Class frmMain
     Private Sub ShowGroupLines()
         Dim g As BFOGroupFolio = AskGroupFolio()
         If g Is Nothing Then Exit Sub
-        Dim col As BFOColFolio = WithDB(New BFOColFolio)
-        col.LoadByParent(g.ID)
-        ShowList("Nhóm folio " & g.So & ": số dư " & col.Balance().ToString("#,##0.00"), {"Ngày", "Chứng từ", "Diễn giải", "Đơn giá", "Số lượng", "Thành tiền"}, 110,
-                 Sub(lv) col.ShowToListView(lv))
+        ShowList("Nhóm folio " & g.So & ": số dư " & g.Balance.ToString("#,##0.00"), {"Ngày", "Chứng từ", "Diễn giải", "Đơn giá", "Số lượng", "Thành tiền"}, 110,
+                 Sub(lv) g.ColFolios.ShowToListView(lv))
     End Sub
 
     ''' <summary>Takes a payment for a group folio and posts it to the folio as a credit line.</summary>
