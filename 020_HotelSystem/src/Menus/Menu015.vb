@@ -21,7 +21,8 @@ Partial Class frmMain
 
     Private Function FolioGroup(ByVal ID As Integer) As BFOGroupFolio
         Dim g As BFOGroupFolio = WithDB(New BFOGroupFolio)
-        g.NguoiDung = NguoiDung
+        ' Its own user object: loading a group folio writes the row's user into it.
+        g.NguoiDung = New BNH_SECURYTY05.BSNguoiDung With {.ID = NguoiDung.ID, .UserName = NguoiDung.UserName}
         g.ID = ID
         Return g
     End Function
@@ -91,7 +92,7 @@ Partial Class frmMain
     ''' <summary>A new VAT invoice (blank number) or the invoice with this number.</summary>
     Private Sub EditInvoice(ByVal So As String)
         Dim inv As BFOInvoiceVAT = WithDB(New BFOInvoiceVAT)
-        inv.NguoiDung = NguoiDung
+        inv.NguoiDung = New BNH_SECURYTY05.BSNguoiDung With {.ID = NguoiDung.ID, .UserName = NguoiDung.UserName}
         If So.Trim <> "" Then
             inv.So = So.Trim
             If Not inv.LoadBySo() OrElse inv.ID = 0 Then Exit Sub
