@@ -52,7 +52,12 @@ Partial Class frmMain
     Private Sub EditFolio(ByVal Correction As Boolean)
         Dim f As BFOFolio = WithDB(New BFOFolio)
         f.ID = CInt(Val(InputBox("Mã dòng folio", "Folio")))
-        If f.ID = 0 OrElse Not f.Load() OrElse f.ID = 0 Then Exit Sub
+        If f.ID = 0 OrElse Not f.Load() Then Exit Sub
+        ' Load keeps the typed ID when there is no such line; the date then stays "not set".
+        If f.NgayThang = #1/1/1900# Then
+            MessageBox.Show("Không tìm thấy dòng folio " & f.ID & ".", "Folio", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         If Correction Then f = f.Correction(f, NguoiDung)
         If f IsNot Nothing AndAlso f.Show(Correction, IIf(Correction, "Điều chỉnh", "Dòng folio")) Then f.Save()
     End Sub
