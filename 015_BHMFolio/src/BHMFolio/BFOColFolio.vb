@@ -822,11 +822,12 @@ Public Class BFOColFolio
     End Sub
 
     ''' <summary>
-    ''' The form gets this collection through Col and a blank line for this TableName. The return
+    ''' The form gets this collection through Col, a blank line for this TableName and the user
+    ''' each line is saved with; a line goes on the group folio in ObjectParent, if any. The return
     ''' value is whatever the form leaves in InputData. It is set True before the dialog, so it
     ''' stays True unless the form clears it.
     ''' </summary>
-    Public Overridable Function InputData(Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True) As Boolean
+    Public Overridable Function InputData(Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True, Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing) As Boolean
         Dim obj As New frmFolio
         Try
             With obj
@@ -834,6 +835,7 @@ Public Class BFOColFolio
                 .IsSaveInput = bIsSaveInput
                 .Col = Me
                 .mObject = New BFOFolio(Me.TableName)
+                .UserLogin = mObjLogin
                 If Trim(frmCaption) <> "" Then
                     .Text = frmCaption
                 End If

@@ -925,11 +925,11 @@ Public Class BFOColGroupFolio
     End Sub
 
     ''' <summary>
-    ''' Opens frmGroupFolio for a new BFOGroupFolio that uses this collection's table name. The
-    ''' result is the form's InputData flag after the dialog closes, and it is set to True when the
-    ''' dialog ends with OK.
+    ''' Opens frmGroupFolio for a new BFOGroupFolio that uses this collection's table name, saved
+    ''' with the user mObjLogin. The result is the form's InputData flag after the dialog closes,
+    ''' and it is set to True when the dialog ends with OK.
     ''' </summary>
-    Public Overridable Function InputData(Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True) As Boolean
+    Public Overridable Function InputData(Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True, Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing) As Boolean
         'Return True if edit & save success
         Dim frmInput As New frmGroupFolio
         Try
@@ -940,6 +940,7 @@ Public Class BFOColGroupFolio
                 ' The form gets a reference to this collection through .Col, so it can add the new
                 ' object to the collection.
                 .mObject = New BFOGroupFolio(Me.TableName)
+                .UserLogin = mObjLogin
                 .mObject.SetControlToObject(frmInput)
                 If (Trim(frmCaption) <> "") Then .Text = frmCaption
                 .PrepareControls()

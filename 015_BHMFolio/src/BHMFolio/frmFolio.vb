@@ -2,7 +2,8 @@ Imports FentaNor
 Namespace BHMFolio
 ''' <summary>
 ''' Edits one folio line (BFOFolio.Show) or, in input mode, takes new lines into Col one after the
-''' other (BFOColFolio.InputData), saving each when IsSaveInput is set.
+''' other (BFOColFolio.InputData), saving each when IsSaveInput is set, with UserLogin as its user
+''' and on Col's group folio (ObjectParent) when Col has one.
 ''' </summary>
 Public Class frmFolio
     Public Property mObject As BFOFolio
@@ -10,6 +11,7 @@ Public Class frmFolio
     Public Property InputData As Boolean
     Public Property IsSaveInput As Boolean
     Public Property Col As BFOColFolio
+    Public Property UserLogin As BNH_SECURYTY05.BSNguoiDung
 
     Public Function PrepareControls() As Boolean
         cmdNone.Visible = InputData
@@ -84,6 +86,11 @@ Public Class frmFolio
         mObject.ACCWork = Col.ACCWork
         mObject.DataIOMethod = Col.DataIOMethod
         mObject.Title = Col.Title
+        If UserLogin IsNot Nothing Then mObject.NguoiDung = UserLogin
+        If Col.ObjectParent IsNot Nothing Then
+            mObject.Parent = Col.ObjectParent.ID
+            mObject.InHouse = Col.ObjectParent.InHouse
+        End If
         If IsSaveInput AndAlso Not mObject.Save() Then Exit Sub
         Col.Add(mObject)
         mObject = New BFOFolio(Col.TableName)

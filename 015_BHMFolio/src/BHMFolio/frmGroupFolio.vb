@@ -2,13 +2,14 @@ Namespace BHMFolio
 ''' <summary>
 ''' The group folio screen. BFOGroupFolio binds the controls itself (SetControlToObject) and shows
 ''' its values; the form fills the lists, reads the values back on OK and, in input mode, adds each
-''' new group folio to Col, saving it when IsSaveInput is set.
+''' new group folio to Col, saving it when IsSaveInput is set, with UserLogin as its user.
 ''' </summary>
 Public Class frmGroupFolio
     Public Property mObject As BFOGroupFolio
     Public Property InputData As Boolean
     Public Property IsSaveInput As Boolean
     Public Property Col As BFOColGroupFolio
+    Public Property UserLogin As BNH_SECURYTY05.BSNguoiDung
 
     Public Function PrepareControls() As Boolean
         cmdNone.Visible = InputData
@@ -20,6 +21,7 @@ Public Class frmGroupFolio
                 lvColPayments.Columns.Add(s, 100)
             Next
         End If
+        If UserLogin IsNot Nothing Then mObject.NguoiDung = UserLogin
         cboNguoiDung.Items.Clear()
         If mObject.NguoiDung.UserName <> "" Then cboNguoiDung.Items.Add(mObject.NguoiDung.UserName)
         Return True
