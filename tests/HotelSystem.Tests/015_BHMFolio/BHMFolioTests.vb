@@ -121,6 +121,11 @@ Public Class BHMFolioTests
             Assert.Equal(TypeFlagTypePost._1_Cong_, fix.FlagType)
             Assert.True(fix.Save())
             Assert.Equal(0, BFOGroupFolio.GetTotalRevenueGroupFolio(cn, g.ID))
+            ' The group folio's balance is its charges less its credits: the correction and a payment of 30.
+            Line(cn, TypeFlagParent.Payment, 0, 30, Parent:=g.ID)
+            Dim again = Obj(cn, New BFOGroupFolio With {.So = Tag})
+            Assert.True(again.LoadBySo())
+            Assert.Equal(-30, again.Balance)
         End Using
     End Sub
 
@@ -199,6 +204,40 @@ Public Class BHMFolioTests
             Assert.True(again.LoadBySo())
             Assert.Equal({first, Stay}, {again.ID, again.InHouse})
             Assert.Equal(250, again.TongSoTien)
+        End Using
+    End Sub
+
+    ''' <summary>Clicks an item of the main window's Folio menu, answering its number box with So.</summary>
+    Private Sub Menu(ByVal cn As SqlConnection, ByVal Item As String, ByVal So As String)
+        Dim frm = CType(Activator.CreateInstance(Type.GetType("HotelSystem.frmMain, HotelSystem")), Form)
+        frm.GetType().GetField("DBWork").SetValue(frm, cn)
+        frm.GetType().GetField("NguoiDung").SetValue(frm, User)
+        frm.GetType().GetMethod("BuildMenu").Invoke(frm, Nothing)
+        DorriVanTests.WhenShown("", Sub(box)
+                                        box.Controls.OfType(Of TextBox).Single().Text = So
+                                        CType(box.AcceptButton, Button).PerformClick()
+                                    End Sub)
+        CType(frm.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).Single(Function(x) x.Text = "Folio").DropDownItems.Cast(Of ToolStripItem).Single(Function(x) x.Text = Item), ToolStripItem).PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub GroupFolioMenu_LoadingAGroupFolioKeepsTheLoggedInUserAndLinesEnteredGoOnIt()
+        Using cn = TestDb.Hotel()
+            ' A group folio saved with user 0.
+            Dim g = Obj(cn, New BFOGroupFolio With {.So = Tag, .NgayThang = Day, .DateCreate = Day, .InHouse = Stay, .IsSpyAction = False})
+            Assert.True(g.Save())
+            DorriVanTests.WhenShown("frmGroupFolio", Sub(frm) CType(frm.Controls("cmdCancel"), Button).PerformClick())
+            Menu(cn, "Sửa nhóm folio...", Tag)
+            Assert.Equal(1, User.ID)
+            DorriVanTests.WhenShown("frmFolio", Sub(frm)
+                                                    frm.Controls("txtThanhTien").Text = "70"
+                                                    CType(frm.Controls("cmdOK"), Button).PerformClick()
+                                                    CType(frm.Controls("cmdNone"), Button).PerformClick()
+                                                End Sub)
+            Menu(cn, "Nhập dòng folio...", Tag)
+            Dim lines = Obj(cn, New BFOColFolio)
+            Assert.True(lines.LoadByParent(g.ID))
+            Assert.Equal({"70", "1", Stay.ToString}, {lines.Item(0).ThanhTien.ToString, lines.Item(0).NguoiDung.ID.ToString, lines.Item(0).InHouse.ToString})
         End Using
     End Sub
 
