@@ -7,9 +7,9 @@ Partial Class frmMain
         AddMenu("Folio",
             "Sửa dòng folio...", Sub() EditFolio(False),
             "Điều chỉnh dòng folio...", Sub() EditFolio(True),
-            "Nhập dòng folio...", Sub() WithDB(New BFOColFolio).InputData("Dòng folio", True),
+            "Nhập dòng folio...", Sub() WithDB(New BFOColFolio With {.ObjectParent = AskGroupFolio()}).InputData("Dòng folio", True, NguoiDung),
             "Dòng folio của nhóm...", Sub() ShowGroupLines(),
-            "Nhập nhóm folio...", Sub() WithDB(New BFOColGroupFolio).InputData("Nhóm folio", True),
+            "Nhập nhóm folio...", Sub() WithDB(New BFOColGroupFolio).InputData("Nhóm folio", True, NguoiDung),
             "Sửa nhóm folio...", Sub() EditGroupFolio(),
             "Tạo nhóm folio cho lượt ở...", Sub() FolioGroup(0).CreateGroupFolio(CInt(Val(InputBox("Mã lượt ở", "Nhóm folio"))), 1),
             "Thanh toán nhóm folio...", Sub() PayGroupFolio(),
@@ -21,7 +21,8 @@ Partial Class frmMain
 
     Private Function FolioGroup(ByVal ID As Integer) As BFOGroupFolio
         Dim g As BFOGroupFolio = WithDB(New BFOGroupFolio)
-        g.NguoiDung = NguoiDung
+        ' Its own user object: loading a group folio writes the row's user into it.
+        g.NguoiDung = New BNH_SECURYTY05.BSNguoiDung With {.ID = NguoiDung.ID, .UserName = NguoiDung.UserName}
         g.ID = ID
         Return g
     End Function
@@ -51,7 +52,12 @@ Partial Class frmMain
     Private Sub EditFolio(ByVal Correction As Boolean)
         Dim f As BFOFolio = WithDB(New BFOFolio)
         f.ID = CInt(Val(InputBox("Mã dòng folio", "Folio")))
-        If f.ID = 0 OrElse Not f.Load() OrElse f.ID = 0 Then Exit Sub
+        If f.ID = 0 OrElse Not f.Load() Then Exit Sub
+        ' Load keeps the typed ID when there is no such line; the date then stays "not set".
+        If f.NgayThang = #1/1/1900# Then
+            MessageBox.Show("Không tìm thấy dòng folio " & f.ID & ".", "Folio", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         If Correction Then f = f.Correction(f, NguoiDung)
         If f IsNot Nothing AndAlso f.Show(Correction, IIf(Correction, "Điều chỉnh", "Dòng folio")) Then f.Save()
     End Sub
@@ -65,10 +71,8 @@ Partial Class frmMain
     Private Sub ShowGroupLines()
         Dim g As BFOGroupFolio = AskGroupFolio()
         If g Is Nothing Then Exit Sub
-        Dim col As BFOColFolio = WithDB(New BFOColFolio)
-        col.LoadByParent(g.ID)
-        ShowList("Nhóm folio " & g.So & ": số dư " & col.Balance().ToString("#,##0.00"), {"Ngày", "Chứng từ", "Diễn giải", "Đơn giá", "Số lượng", "Thành tiền"}, 110,
-                 Sub(lv) col.ShowToListView(lv))
+        ShowList("Nhóm folio " & g.So & ": số dư " & g.Balance.ToString("#,##0.00"), {"Ngày", "Chứng từ", "Diễn giải", "Đơn giá", "Số lượng", "Thành tiền"}, 110,
+                 Sub(lv) g.ColFolios.ShowToListView(lv))
     End Sub
 
     ''' <summary>Takes a payment for a group folio and posts it to the folio as a credit line.</summary>
@@ -93,7 +97,7 @@ Partial Class frmMain
     ''' <summary>A new VAT invoice (blank number) or the invoice with this number.</summary>
     Private Sub EditInvoice(ByVal So As String)
         Dim inv As BFOInvoiceVAT = WithDB(New BFOInvoiceVAT)
-        inv.NguoiDung = NguoiDung
+        inv.NguoiDung = New BNH_SECURYTY05.BSNguoiDung With {.ID = NguoiDung.ID, .UserName = NguoiDung.UserName}
         If So.Trim <> "" Then
             inv.So = So.Trim
             If Not inv.LoadBySo() OrElse inv.ID = 0 Then Exit Sub
