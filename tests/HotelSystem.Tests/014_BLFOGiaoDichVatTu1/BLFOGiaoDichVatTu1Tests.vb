@@ -215,8 +215,6 @@ Public Class BLFOGiaoDichVatTu1Tests
         Using cn = TestDb.Hotel()
             NewItem(cn, "Nuts", 40)
             Dim nFrom = Stay(cn, 1), nTo = Stay(cn, 2)
-            Dim target As New BFOGroupFolio With {.DBWork = cn, .DataIOMethod = SQL, .IsSpyAction = False}
-            Assert.True(target.CreateGroupFolio(nTo, 1))
             WhenEntryShown("R" & Tag & "1", "RT" & Tag, {{"Nuts", "1"}})
             Click(cn, "Nhập minibar...")
             Dim col = Slips(cn, TypeFlagParent.MiniBarCharge)
@@ -226,7 +224,9 @@ Public Class BLFOGiaoDichVatTu1Tests
             Dim moved = Slips(cn, TypeFlagParent.MiniBarCharge)
             Assert.True(moved.LoadByParent(nTo))
             Assert.Equal(slip.ID, moved.Item(0).ID)
+            ' The other stay had no group folio: routing makes it, as entry does, and puts the line on it.
             Dim f = FolioLine(cn, slip.ID, TypeFlagParent.MiniBarCharge)
+            Assert.NotEqual(0, f.Parent)
             Assert.Equal({nTo, BFOGroupFolio.GetFirstGroupFolio(cn, nTo)}, {f.InHouse, f.Parent})
             ' Only minibar and other-service slips can be routed; any other kind is refused.
             Assert.False(BFOGiaoDichVatTu1.RoutingFromFO(TypeFlagParent.LaundryCharge, cn, slip.ID, nFrom, User.ID))
