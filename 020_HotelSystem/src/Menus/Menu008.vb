@@ -56,7 +56,7 @@ Partial Class frmMain
         Dim sNow As String = BFBTable.GetStatus(b.Ma, DBWork).ToString
         Dim sNew As String = InputBox("Trạng thái của bàn " & b.Ma & ": " & sNow & vbCrLf & "Trạng thái mới (VC, VD, OCC)", "Bàn ăn", sNow).Trim.ToUpper
         Dim nNew As BFBTable.TypeStatus
-        If sNew <> "" AndAlso [Enum].TryParse(sNew, nNew) Then BFBTable.UpdateStatus(DBWork, nNew, b.ID)
+        If sNew <> "" AndAlso [Enum].TryParse(sNew, nNew) AndAlso [Enum].IsDefined(GetType(BFBTable.TypeStatus), nNew) Then BFBTable.UpdateStatus(DBWork, nNew, b.ID)
     End Sub
 
     ''' <summary>An MDI child with the tickets sold on the day the user types.</summary>
@@ -76,11 +76,12 @@ Partial Class frmMain
                  End Sub)
     End Sub
 
-    ''' <summary>Voids the ticket whose ID the user types.</summary>
+    ''' <summary>Voids the ticket whose ID the user types. Load is True even when no row was read; a read
+    ''' ticket carries the time of its last save (TGTN), which an unread one leaves at 1/1/1900.</summary>
     Private Sub VoidTicket()
         Dim t As BFOTicketSales = WithDB(New BFOTicketSales)
         t.ID = CInt(Val(InputBox("Mã vé", "Hủy vé")))
-        If t.ID = 0 OrElse Not t.Load() OrElse t.ID = 0 Then Exit Sub
+        If t.ID = 0 OrElse Not t.Load() OrElse t.TGTN = #1/1/1900# Then Exit Sub
         If MessageBox.Show("Hủy vé " & t.FullSeri & "?", "Hủy vé", MessageBoxButtons.YesNo) = DialogResult.Yes Then
             t.UpdateStatus(BFOTicketSales.TypeStatus.Deactive, NguoiDung.ID)
         End If
