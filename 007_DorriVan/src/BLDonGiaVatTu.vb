@@ -148,6 +148,8 @@ Public Class BLDonGiaVatTu
             mvarDonGiaNhap = If(txtDonGiaNhap.Text.Trim <> "", CDbl(txtDonGiaNhap.Text.Trim), 0)
             mvarDonGiaXuat = If(txtDonGiaXuat.Text.Trim <> "", CDbl(txtDonGiaXuat.Text.Trim), 0)
             mvarGhiChu = txtGhiChu.Text.Trim
+            ' The material box shows the material's name; a material ID typed in its place is taken.
+            If txtVatTu.Text.Trim <> mvarVatTu.Ten.Trim Then mvarVatTu.ID = Val(txtVatTu.Text)
             TakeObject = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)

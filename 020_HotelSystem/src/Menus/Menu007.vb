@@ -85,7 +85,7 @@ Partial Class frmMain
         col.ShowToListView(lv)
         AddHandler lv.DoubleClick, Sub()
                                        Dim obj As BLDonGiaVatTu = lv.SelectedItems(0).Tag
-                                       If obj.Show("Đơn giá vật tư") AndAlso obj.Save() Then obj.ShowToListView(lv.SelectedItems(0))
+                                       If obj.Show("Đơn giá vật tư") AndAlso obj.Save() AndAlso obj.VatTu.Load() Then obj.ShowToListView(lv.SelectedItems(0))
                                    End Sub
         AddHandler lv.KeyDown, Sub(s As Object, e As KeyEventArgs)
                                    If e.KeyCode = Keys.Delete AndAlso lv.SelectedItems.Count > 0 AndAlso CType(lv.SelectedItems(0).Tag, BLDonGiaVatTu).Delete() Then lv.SelectedItems(0).Remove()

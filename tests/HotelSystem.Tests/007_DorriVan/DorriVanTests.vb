@@ -129,12 +129,15 @@ Public Class DorriVanTests
     End Sub
 
     <Fact>
-    Public Sub PriceHistory_EntryDialogSavesEachDatedPrice()
+    Public Sub PriceHistory_EntryDialogSavesEachDatedPriceOfTheTypedMaterial()
         Using cn = TestDb.Hotel()
+            Dim m As New BLVatTu With {.DBWork = cn, .Ma = Tag & "Tea", .Ten = "Tea " & Tag, .NhomHang = NewGroup(cn, "Leaf")}
+            Assert.True(m.Save())
             Dim col As New BLColDonGiaVatTu With {.DBWork = cn, .TableName = "DMUC_CHDonGiaVatTu"}
             WhenShown("frmDonGiaVatTu", Sub(f)
                                             Dim ok = CType(f.Controls("cmdOk"), Button)
                                             Assert.False(ok.Enabled)
+                                            f.Controls("txtVatTu").Text = m.ID.ToString
                                             f.Controls("txtNgayThang").Text = "03/15/2020"
                                             f.Controls("txtDonGiaNhap").Text = "10"
                                             f.Controls("txtGhiChu").Text = Tag
@@ -149,6 +152,7 @@ Public Class DorriVanTests
             Assert.Equal(#3/15/2020#, row.NgayThang)
             Assert.Equal(10.0, row.DonGiaNhap)
             Assert.Equal(Tag, row.GhiChu)
+            Assert.Equal("Tea " & Tag, row.VatTu.Ten)
         End Using
     End Sub
 
