@@ -493,8 +493,10 @@ Friend Class View_DOANH_THU_FRM_COLL
         ' AndAlso makes TakeObject run only after CheckValid passes, so rejected input never
         ' reaches the object.
         If CheckValid() AndAlso TakeObject() Then
-            ' Save runs with the collection's data method, table name and title, copied onto the
-            ' object first.
+            ' Save runs with the collection's connection, data method, table name and title,
+            ' copied onto the object first; a line the list does not hold yet is a new one.
+            bolInsert = mvarCol.Item(mvarObjCurrent.Key) Is Nothing
+            mvarObjCurrent.DBWork = mvarCol.DBWork
             mvarObjCurrent.DataIOMethod = mvarCol.DataIOMethod
             mvarObjCurrent.TableName = mvarCol.TableName
             mvarObjCurrent.Title = mvarCol.Title

@@ -538,6 +538,8 @@ Friend Class View_TIEN_THU_DUOC_FRM_COLL
         If TakeObject() = False Then Exit Function
 
         '"-----------------------------------------
+        IsAddNew = mvarCol.Item(mvarObjCurrent.Key) Is Nothing
+        mvarObjCurrent.DBWork = mvarCol.DBWork
         mvarObjCurrent.DataIOMethod = mvarCol.DataIOMethod
         mvarObjCurrent.TableName = mvarCol.TableName
         mvarObjCurrent.Title = mvarCol.Title

@@ -94,9 +94,10 @@ CREATE OR REPLACE FUNCTION view_doanh_thu_load(mvarmatk3 text DEFAULT NULL) RETU
 CREATE OR REPLACE FUNCTION view_doanh_thu_insert(INOUT mvarmatk3 text, mvarghichu text, mvarsophong text, mvartongso float8) LANGUAGE sql AS
   $$ INSERT INTO view_doanh_thu VALUES (mvarmatk3, coalesce(mvarghichu, ''), coalesce(mvarsophong, ''), coalesce(mvartongso, 0))
      RETURNING matk3 $$;
+-- The form fills the key before Save, so a new line comes to _Update too: a key not yet held is inserted.
 CREATE OR REPLACE FUNCTION view_doanh_thu_update(mvarmatk3 text, mvarghichu text, mvarsophong text, mvartongso float8) RETURNS void LANGUAGE sql AS
-  $$ UPDATE view_doanh_thu SET ghichu = coalesce(mvarghichu, ''), sophong = coalesce(mvarsophong, ''), tongso = coalesce(mvartongso, 0)
-     WHERE matk3 = mvarmatk3 $$;
+  $$ INSERT INTO view_doanh_thu VALUES (mvarmatk3, coalesce(mvarghichu, ''), coalesce(mvarsophong, ''), coalesce(mvartongso, 0))
+     ON CONFLICT (matk3) DO UPDATE SET ghichu = EXCLUDED.ghichu, sophong = EXCLUDED.sophong, tongso = EXCLUDED.tongso $$;
 CREATE OR REPLACE FUNCTION view_doanh_thu_delete(mvarmatk3 text, mvarghichu text DEFAULT NULL, mvarsophong text DEFAULT NULL,
   mvartongso float8 DEFAULT NULL) RETURNS void LANGUAGE sql AS $$ DELETE FROM view_doanh_thu WHERE matk3 = mvarmatk3 $$;
 CREATE OR REPLACE FUNCTION view_doanh_thu_delete_byparent(mvarghichu text) RETURNS void LANGUAGE sql AS
@@ -109,10 +110,12 @@ CREATE OR REPLACE FUNCTION view_tien_thu_duoc_insert(INOUT mvarsophong text, mva
   mvartongso float8, mvarusername text) LANGUAGE sql AS
   $$ INSERT INTO view_tien_thu_duoc VALUES (mvarsophong, coalesce(mvarfullname, ''), coalesce(mvarmatk3, ''), coalesce(mvarghichu, ''),
      coalesce(mvartongso, 0), coalesce(mvarusername, '')) RETURNING sophong $$;
+-- Likewise a room not yet held is inserted.
 CREATE OR REPLACE FUNCTION view_tien_thu_duoc_update(mvarsophong text, mvarfullname text, mvarmatk3 text, mvarghichu text,
   mvartongso float8, mvarusername text) RETURNS void LANGUAGE sql AS
-  $$ UPDATE view_tien_thu_duoc SET fullname = coalesce(mvarfullname, ''), matk3 = coalesce(mvarmatk3, ''), ghichu = coalesce(mvarghichu, ''),
-     tongso = coalesce(mvartongso, 0), username = coalesce(mvarusername, '') WHERE sophong = mvarsophong $$;
+  $$ INSERT INTO view_tien_thu_duoc VALUES (mvarsophong, coalesce(mvarfullname, ''), coalesce(mvarmatk3, ''), coalesce(mvarghichu, ''),
+     coalesce(mvartongso, 0), coalesce(mvarusername, '')) ON CONFLICT (sophong) DO UPDATE SET fullname = EXCLUDED.fullname,
+     matk3 = EXCLUDED.matk3, ghichu = EXCLUDED.ghichu, tongso = EXCLUDED.tongso, username = EXCLUDED.username $$;
 CREATE OR REPLACE FUNCTION view_tien_thu_duoc_delete(mvarsophong text, mvarfullname text DEFAULT NULL, mvarmatk3 text DEFAULT NULL,
   mvarghichu text DEFAULT NULL, mvartongso float8 DEFAULT NULL, mvarusername text DEFAULT NULL) RETURNS void LANGUAGE sql AS
   $$ DELETE FROM view_tien_thu_duoc WHERE sophong = mvarsophong $$;

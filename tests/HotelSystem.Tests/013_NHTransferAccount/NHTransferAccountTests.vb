@@ -256,6 +256,31 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub RevenueView_ALineTypedIntoTheEmptyBoxesIsAddedAsANewRow()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            Dim col As New View_DOANH_THU_COLL With {.DBWork = cn}
+            col.LoadAll()
+            Dim rows As New List(Of Integer)
+            WhenShown("View_DOANH_THU_FRM_COLL",
+                      Sub(f)
+                          Dim grid = Ctl(Of Xceed.Grid.GridControl)(f, "Grid")
+                          rows.Add(grid.DataRows.Count)
+                          CType(Ctl(Of MenuStrip)(f, "MenuStrip").Items("mnuFile"), ToolStripMenuItem).DropDownItems("mnuFileInsertObject").PerformClick()
+                          For Each b In {({"txtMaTK3", "N" & Key}), ({"txtGhiChu", "Doanh thu phong"}), ({"txtSoPhong", "101"}), ({"txtTongSo", "1500000"})}
+                              Ctl(Of TextBox)(f, b(0)).Text = b(1)
+                          Next
+                          Ctl(Of Button)(f, "cmdOk").PerformClick()
+                          rows.Add(grid.DataRows.Count)
+                          Ctl(Of Button)(f, "cmdClose").PerformClick()
+                      End Sub)
+            View_DOANH_THU_CTRL.ShowCollection(col, New View_DOANH_THU_Cls, View_DOANH_THU_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Doanh thu")
+            Assert.Empty(msgs.Texts)
+            Assert.Equal(rows(0) + 1, rows(1))
+            Assert.Equal("Doanh thu phong 101 1500000", Scalar(cn, "SELECT GhiChu || ' ' || SoPhong || ' ' || TongSo FROM View_DOANH_THU WHERE MaTK3 = @k", "@k", "N" & Key))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CollectedMoneyView_ARowPickedInTheGridIsUpdated()
         Using cn = TestDb.Hotel()
             Scalar(cn, "INSERT INTO View_TIEN_THU_DUOC (SoPhong, FullName, MaTK3, GhiChu, TongSo, UserName) VALUES (@k, 'Ann Lee', '1111', 'Cash', 800000, 'admin')", "@k", "S" & Key)
