@@ -79,6 +79,17 @@ DROP FUNCTION data_fogetinventorytranser_load(integer);
 CREATE OR REPLACE FUNCTION data_fogetinventorytranser_load(mvarid integer)
   RETURNS TABLE(MaVT text, TenVT text, SoLuong float8, IDVatTu integer) LANGUAGE sql AS
   $$ SELECT mavt, tenvt, soluong, idvattu FROM data_fogetinventorytranser WHERE id = mvarid $$;
+-- An edit writes those four as sent. The class never read the others, so it sends them as 0 or '' unless
+-- the user typed them: those keep the row's value.
+CREATE OR REPLACE FUNCTION data_fogetinventorytranser_update(mvarid integer, mvarparent integer DEFAULT NULL,
+  mvaridvattu integer DEFAULT NULL, mvarmavt text DEFAULT NULL, mvartenvt text DEFAULT NULL, mvarsoluong float8 DEFAULT NULL,
+  mvardongia float8 DEFAULT NULL, mvarthanhtien float8 DEFAULT NULL, mvarmatk text DEFAULT NULL, mvarusername text DEFAULT NULL)
+  RETURNS void LANGUAGE sql AS
+  $$ UPDATE data_fogetinventorytranser x SET mavt = coalesce(mvarmavt, x.mavt), tenvt = coalesce(mvartenvt, x.tenvt),
+       soluong = coalesce(mvarsoluong, x.soluong), idvattu = coalesce(mvaridvattu, x.idvattu),
+       parent = coalesce(nullif(mvarparent, 0), x.parent), dongia = coalesce(nullif(mvardongia, 0), x.dongia),
+       thanhtien = coalesce(nullif(mvarthanhtien, 0), x.thanhtien), matk = coalesce(nullif(mvarmatk, ''), x.matk),
+       username = coalesce(nullif(mvarusername, ''), x.username) WHERE x.id = mvarid $$;
 SELECT nh_family('DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo', 'Parent integer, NgayThang timestamp, LoaiChungTu text,
   RecID bigint, TGTN timestamp, NguoiDung integer');
 CREATE OR REPLACE FUNCTION data_prirelor_melremex_phieuchuyencongno_load_byngaythang_1(mvarngaythang timestamp)

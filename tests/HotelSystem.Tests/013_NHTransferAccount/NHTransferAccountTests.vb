@@ -334,14 +334,15 @@ Public Class NHTransferAccountTests
     Public Sub InventoryTransferLine_ShownEditedAndSaved()
         Using cn = TestDb.Hotel()
             Dim l As New TRANGetInventoryTranser With {.DBWork = cn}
-            l.ID = CInt(Scalar(cn, "INSERT INTO DATA_FOGetInventoryTranser (MaVT, TenVT, SoLuong, IDVatTu) VALUES (@m, 'Rice', 5, 7) RETURNING ID", "@m", "I" & Key))
+            l.ID = CInt(Scalar(cn, "INSERT INTO DATA_FOGetInventoryTranser (MaVT, TenVT, SoLuong, IDVatTu, DonGia, ThanhTien, MaTK, UserName) VALUES (@m, 'Rice', 5, 7, 20000, 100000, 'NH2', 'admin') RETURNING ID", "@m", "I" & Key))
             WhenShown("frmTRANGetInventoryTranser",
                       Sub(f)
                           Ctl(Of TextBox)(f, "txtSoLuong").Text = "7.5"
                           Ctl(Of Button)(f, "cmdOk").PerformClick()
                       End Sub)
             Assert.True(l.Load() AndAlso TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho") AndAlso l.Save())
-            Assert.Equal("I" & Key & " Rice 7.5", Scalar(cn, "SELECT MaVT || ' ' || TenVT || ' ' || SoLuong::text FROM DATA_FOGetInventoryTranser WHERE ID = @i", "@i", l.ID))
+            ' Only the quantity changes: price, amount, account and user, which the line never loaded, stay.
+            Assert.Equal("I" & Key & " Rice 7.5 20000 100000 NH2 admin", Scalar(cn, "SELECT concat_ws(' ', MaVT, TenVT, SoLuong, DonGia, ThanhTien, MaTK, UserName) FROM DATA_FOGetInventoryTranser WHERE ID = @i", "@i", l.ID))
         End Using
     End Sub
 
