@@ -72,7 +72,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             ' Indexes follow the column order of the procedure's result; column 2 is not read.
             ' DBNull becomes "" for text and 0 for the amount.
             mObj.SoPhong = IIf(Not IsDBNull(mRow(0)), mRow(0), "")
-            mObj.Ten = IIf(Not IsDBNull(mRow(1)), mRow(1), "")
+            mObj.FullName = IIf(Not IsDBNull(mRow(1)), mRow(1), "")
             mObj.DienGiai = IIf(Not IsDBNull(mRow(3)), mRow(3), "")
             mObj.TongSo = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
             mObj.UserName = IIf(Not IsDBNull(mRow(5)), mRow(5), "")

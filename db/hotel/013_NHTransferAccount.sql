@@ -135,13 +135,18 @@ CREATE OR REPLACE FUNCTION view_tien_thu_duoc_delete_byparent(mvarfullname text)
 
 -- ============================================================ payments taken on the folios (transfer list)
 -- Payment lines (FlagParent 9, not invalid) of the days NgayDau..NgayCuoi on accounts starting with MaTK3,
--- of one user (user name, '' = all) and one location (0 = all): room, account name, account, text, amount, user.
+-- of one user (user name, '' = all) and one location (0 = all): room, guest, account, text, amount, user.
+-- The guest is the line's own, else the guest of its stay (the line's or its group folio's), else the
+-- name on the group folio.
+DROP FUNCTION IF EXISTS data_fofolio_getpayments(timestamp, timestamp, text, text, integer);
 CREATE OR REPLACE FUNCTION data_fofolio_getpayments(mvarngaydau timestamp, mvarngaycuoi timestamp, mvarnguoidung text DEFAULT '',
   mvarmatk3 text DEFAULT '', mvarlocation integer DEFAULT 0)
-  RETURNS TABLE(SoPhong text, Ten text, MaTK text, DienGiai text, TongSo float8, UserName text) LANGUAGE sql AS
-  $$ SELECT f.sophong, coalesce(t.ten, f.matk), f.matk, f.diengiai, f.thanhtien1, coalesce(u.username, '')
+  RETURNS TABLE(SoPhong text, FullName text, MaTK text, DienGiai text, TongSo float8, UserName text) LANGUAGE sql AS
+  $$ SELECT f.sophong, coalesce(g.fullname, gf.tenkhach, ''), f.matk, f.diengiai, f.thanhtien1, coalesce(u.username, '')
      FROM data_fofolio f LEFT JOIN bs_dmuc_nguoidung u ON u.id = f.nguoidung
-       LEFT JOIN LATERAL (SELECT ten FROM dmuc_chtaikhoanthongke k WHERE k.ma = f.matk ORDER BY k.id LIMIT 1) t ON true
+       LEFT JOIN data_fogroupfolio gf ON gf.id = f.parent
+       LEFT JOIN data_fotransactrooms s ON s.id = coalesce(nullif(f.inhouse, 0), gf.inhouse)
+       LEFT JOIN data_foguest g ON g.id = coalesce(nullif(f.guest, 0), s.guest)
      WHERE f.flagparent = 9 AND f.status <> 1 AND f.ngaythang::date BETWEEN mvarngaydau::date AND mvarngaycuoi::date
        AND f.matk LIKE coalesce(mvarmatk3, '') || '%' AND (coalesce(mvarnguoidung, '') = '' OR u.username = mvarnguoidung)
        AND (coalesce(mvarlocation, 0) = 0 OR f.location = mvarlocation)

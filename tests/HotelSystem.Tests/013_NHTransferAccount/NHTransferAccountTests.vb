@@ -77,14 +77,24 @@ Public Class NHTransferAccountTests
     <Fact>
     Public Sub PaymentList_TheFolioPaymentsOfTheAccountBetweenTwoDates()
         Using cn = TestDb.Hotel()
+            ' 101 is paid by its guest, 102 on the group folio of Bo Tran's stay.
+            Dim ann = CInt(Scalar(cn, "INSERT INTO DATA_FOGuest (FullName) VALUES ('Ann Lee') RETURNING ID"))
+            Dim bo = CInt(Scalar(cn, "INSERT INTO DATA_FOGuest (FullName) VALUES ('Bo Tran') RETURNING ID"))
+            Dim stay = CInt(Scalar(cn, "INSERT INTO DATA_FOTransactRooms (So, Guest) VALUES ('102', @g) RETURNING ID", "@g", bo))
+            Dim grp = CInt(Scalar(cn, "INSERT INTO DATA_FOGroupFolio (InHouse) VALUES (@s) RETURNING ID", "@s", stay))
             For Each p In {({"2031-05-01 09:00", "101", "9"}), ({"2031-05-02 18:00", "102", "9"}), ({"2031-05-03 08:00", "103", "9"}), ({"2031-05-02 10:00", "104", "0"})}
-                Scalar(cn, "INSERT INTO DATA_FOFolio (NgayThang, FlagParent, MaTK, SoPhong, ThanhTien1, DienGiai) VALUES (@d, @f, @t, @r, 500000, 'Cash')",
-                       "@d", CDate(p(0)), "@f", CInt(p(2)), "@t", "P" & Key & "1", "@r", p(1))
+                Scalar(cn, "INSERT INTO DATA_FOFolio (NgayThang, FlagParent, MaTK, SoPhong, ThanhTien1, DienGiai, Guest, Parent) VALUES (@d, @f, @t, @r, 500000, 'Cash', @g, @p)",
+                       "@d", CDate(p(0)), "@f", CInt(p(2)), "@t", "P" & Key & "1", "@r", p(1), "@g", If(p(1) = "101", ann, 0), "@p", If(p(1) = "102", grp, 0))
             Next
             Dim col As New PRIRELOR_MELREMEX_TransferPayments_Coll With {.DBWork = cn}
             Assert.True(col.LoadAllBy_User(New BFOTaiKhoanThongKe With {.MaTK3 = "P" & Key}, #5/1/2031#, #5/2/2031#))
             Assert.Equal({"101", "102"}, col.Cast(Of PRIRELOR_MELREMEX_TransferPayments_Cls).Select(Function(x) x.SoPhong).OrderBy(Function(x) x).ToArray())
             Assert.Equal(1000000.0, col.Cast(Of PRIRELOR_MELREMEX_TransferPayments_Cls).Sum(Function(x) x.TongSo))
+            ' The list as the menu shows it: room, guest, amount.
+            Dim lv As New ListView
+            lv.Columns.AddRange({New ColumnHeader, New ColumnHeader, New ColumnHeader})
+            PRIRELOR_MELREMEX_TransferPayments_Ctrl.ShowToListView(col, lv)
+            Assert.Equal({"101 Ann Lee", "102 Bo Tran"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(1).Text).OrderBy(Function(x) x).ToArray())
         End Using
     End Sub
 
