@@ -79,6 +79,17 @@ DROP FUNCTION data_fogetinventorytranser_load(integer);
 CREATE OR REPLACE FUNCTION data_fogetinventorytranser_load(mvarid integer)
   RETURNS TABLE(MaVT text, TenVT text, SoLuong float8, IDVatTu integer) LANGUAGE sql AS
   $$ SELECT mavt, tenvt, soluong, idvattu FROM data_fogetinventorytranser WHERE id = mvarid $$;
+-- An edit writes those four as sent. The class never read the others, so it sends them as 0 or '' unless
+-- the user typed them: those keep the row's value.
+CREATE OR REPLACE FUNCTION data_fogetinventorytranser_update(mvarid integer, mvarparent integer DEFAULT NULL,
+  mvaridvattu integer DEFAULT NULL, mvarmavt text DEFAULT NULL, mvartenvt text DEFAULT NULL, mvarsoluong float8 DEFAULT NULL,
+  mvardongia float8 DEFAULT NULL, mvarthanhtien float8 DEFAULT NULL, mvarmatk text DEFAULT NULL, mvarusername text DEFAULT NULL)
+  RETURNS void LANGUAGE sql AS
+  $$ UPDATE data_fogetinventorytranser x SET mavt = coalesce(mvarmavt, x.mavt), tenvt = coalesce(mvartenvt, x.tenvt),
+       soluong = coalesce(mvarsoluong, x.soluong), idvattu = coalesce(mvaridvattu, x.idvattu),
+       parent = coalesce(nullif(mvarparent, 0), x.parent), dongia = coalesce(nullif(mvardongia, 0), x.dongia),
+       thanhtien = coalesce(nullif(mvarthanhtien, 0), x.thanhtien), matk = coalesce(nullif(mvarmatk, ''), x.matk),
+       username = coalesce(nullif(mvarusername, ''), x.username) WHERE x.id = mvarid $$;
 SELECT nh_family('DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo', 'Parent integer, NgayThang timestamp, LoaiChungTu text,
   RecID bigint, TGTN timestamp, NguoiDung integer');
 CREATE OR REPLACE FUNCTION data_prirelor_melremex_phieuchuyencongno_load_byngaythang_1(mvarngaythang timestamp)
@@ -94,9 +105,10 @@ CREATE OR REPLACE FUNCTION view_doanh_thu_load(mvarmatk3 text DEFAULT NULL) RETU
 CREATE OR REPLACE FUNCTION view_doanh_thu_insert(INOUT mvarmatk3 text, mvarghichu text, mvarsophong text, mvartongso float8) LANGUAGE sql AS
   $$ INSERT INTO view_doanh_thu VALUES (mvarmatk3, coalesce(mvarghichu, ''), coalesce(mvarsophong, ''), coalesce(mvartongso, 0))
      RETURNING matk3 $$;
+-- The form fills the key before Save, so a new line comes to _Update too: a key not yet held is inserted.
 CREATE OR REPLACE FUNCTION view_doanh_thu_update(mvarmatk3 text, mvarghichu text, mvarsophong text, mvartongso float8) RETURNS void LANGUAGE sql AS
-  $$ UPDATE view_doanh_thu SET ghichu = coalesce(mvarghichu, ''), sophong = coalesce(mvarsophong, ''), tongso = coalesce(mvartongso, 0)
-     WHERE matk3 = mvarmatk3 $$;
+  $$ INSERT INTO view_doanh_thu VALUES (mvarmatk3, coalesce(mvarghichu, ''), coalesce(mvarsophong, ''), coalesce(mvartongso, 0))
+     ON CONFLICT (matk3) DO UPDATE SET ghichu = EXCLUDED.ghichu, sophong = EXCLUDED.sophong, tongso = EXCLUDED.tongso $$;
 CREATE OR REPLACE FUNCTION view_doanh_thu_delete(mvarmatk3 text, mvarghichu text DEFAULT NULL, mvarsophong text DEFAULT NULL,
   mvartongso float8 DEFAULT NULL) RETURNS void LANGUAGE sql AS $$ DELETE FROM view_doanh_thu WHERE matk3 = mvarmatk3 $$;
 CREATE OR REPLACE FUNCTION view_doanh_thu_delete_byparent(mvarghichu text) RETURNS void LANGUAGE sql AS
@@ -109,10 +121,12 @@ CREATE OR REPLACE FUNCTION view_tien_thu_duoc_insert(INOUT mvarsophong text, mva
   mvartongso float8, mvarusername text) LANGUAGE sql AS
   $$ INSERT INTO view_tien_thu_duoc VALUES (mvarsophong, coalesce(mvarfullname, ''), coalesce(mvarmatk3, ''), coalesce(mvarghichu, ''),
      coalesce(mvartongso, 0), coalesce(mvarusername, '')) RETURNING sophong $$;
+-- Likewise a room not yet held is inserted.
 CREATE OR REPLACE FUNCTION view_tien_thu_duoc_update(mvarsophong text, mvarfullname text, mvarmatk3 text, mvarghichu text,
   mvartongso float8, mvarusername text) RETURNS void LANGUAGE sql AS
-  $$ UPDATE view_tien_thu_duoc SET fullname = coalesce(mvarfullname, ''), matk3 = coalesce(mvarmatk3, ''), ghichu = coalesce(mvarghichu, ''),
-     tongso = coalesce(mvartongso, 0), username = coalesce(mvarusername, '') WHERE sophong = mvarsophong $$;
+  $$ INSERT INTO view_tien_thu_duoc VALUES (mvarsophong, coalesce(mvarfullname, ''), coalesce(mvarmatk3, ''), coalesce(mvarghichu, ''),
+     coalesce(mvartongso, 0), coalesce(mvarusername, '')) ON CONFLICT (sophong) DO UPDATE SET fullname = EXCLUDED.fullname,
+     matk3 = EXCLUDED.matk3, ghichu = EXCLUDED.ghichu, tongso = EXCLUDED.tongso, username = EXCLUDED.username $$;
 CREATE OR REPLACE FUNCTION view_tien_thu_duoc_delete(mvarsophong text, mvarfullname text DEFAULT NULL, mvarmatk3 text DEFAULT NULL,
   mvarghichu text DEFAULT NULL, mvartongso float8 DEFAULT NULL, mvarusername text DEFAULT NULL) RETURNS void LANGUAGE sql AS
   $$ DELETE FROM view_tien_thu_duoc WHERE sophong = mvarsophong $$;
@@ -121,13 +135,18 @@ CREATE OR REPLACE FUNCTION view_tien_thu_duoc_delete_byparent(mvarfullname text)
 
 -- ============================================================ payments taken on the folios (transfer list)
 -- Payment lines (FlagParent 9, not invalid) of the days NgayDau..NgayCuoi on accounts starting with MaTK3,
--- of one user (user name, '' = all) and one location (0 = all): room, account name, account, text, amount, user.
+-- of one user (user name, '' = all) and one location (0 = all): room, guest, account, text, amount, user.
+-- The guest is the line's own, else the guest of its stay (the line's or its group folio's), else the
+-- name on the group folio.
+DROP FUNCTION IF EXISTS data_fofolio_getpayments(timestamp, timestamp, text, text, integer);
 CREATE OR REPLACE FUNCTION data_fofolio_getpayments(mvarngaydau timestamp, mvarngaycuoi timestamp, mvarnguoidung text DEFAULT '',
   mvarmatk3 text DEFAULT '', mvarlocation integer DEFAULT 0)
-  RETURNS TABLE(SoPhong text, Ten text, MaTK text, DienGiai text, TongSo float8, UserName text) LANGUAGE sql AS
-  $$ SELECT f.sophong, coalesce(t.ten, f.matk), f.matk, f.diengiai, f.thanhtien1, coalesce(u.username, '')
+  RETURNS TABLE(SoPhong text, FullName text, MaTK text, DienGiai text, TongSo float8, UserName text) LANGUAGE sql AS
+  $$ SELECT f.sophong, coalesce(g.fullname, gf.tenkhach, ''), f.matk, f.diengiai, f.thanhtien1, coalesce(u.username, '')
      FROM data_fofolio f LEFT JOIN bs_dmuc_nguoidung u ON u.id = f.nguoidung
-       LEFT JOIN LATERAL (SELECT ten FROM dmuc_chtaikhoanthongke k WHERE k.ma = f.matk ORDER BY k.id LIMIT 1) t ON true
+       LEFT JOIN data_fogroupfolio gf ON gf.id = f.parent
+       LEFT JOIN data_fotransactrooms s ON s.id = coalesce(nullif(f.inhouse, 0), gf.inhouse)
+       LEFT JOIN data_foguest g ON g.id = coalesce(nullif(f.guest, 0), s.guest)
      WHERE f.flagparent = 9 AND f.status <> 1 AND f.ngaythang::date BETWEEN mvarngaydau::date AND mvarngaycuoi::date
        AND f.matk LIKE coalesce(mvarmatk3, '') || '%' AND (coalesce(mvarnguoidung, '') = '' OR u.username = mvarnguoidung)
        AND (coalesce(mvarlocation, 0) = 0 OR f.location = mvarlocation)

@@ -77,14 +77,24 @@ Public Class NHTransferAccountTests
     <Fact>
     Public Sub PaymentList_TheFolioPaymentsOfTheAccountBetweenTwoDates()
         Using cn = TestDb.Hotel()
+            ' 101 is paid by its guest, 102 on the group folio of Bo Tran's stay.
+            Dim ann = CInt(Scalar(cn, "INSERT INTO DATA_FOGuest (FullName) VALUES ('Ann Lee') RETURNING ID"))
+            Dim bo = CInt(Scalar(cn, "INSERT INTO DATA_FOGuest (FullName) VALUES ('Bo Tran') RETURNING ID"))
+            Dim stay = CInt(Scalar(cn, "INSERT INTO DATA_FOTransactRooms (So, Guest) VALUES ('102', @g) RETURNING ID", "@g", bo))
+            Dim grp = CInt(Scalar(cn, "INSERT INTO DATA_FOGroupFolio (InHouse) VALUES (@s) RETURNING ID", "@s", stay))
             For Each p In {({"2031-05-01 09:00", "101", "9"}), ({"2031-05-02 18:00", "102", "9"}), ({"2031-05-03 08:00", "103", "9"}), ({"2031-05-02 10:00", "104", "0"})}
-                Scalar(cn, "INSERT INTO DATA_FOFolio (NgayThang, FlagParent, MaTK, SoPhong, ThanhTien1, DienGiai) VALUES (@d, @f, @t, @r, 500000, 'Cash')",
-                       "@d", CDate(p(0)), "@f", CInt(p(2)), "@t", "P" & Key & "1", "@r", p(1))
+                Scalar(cn, "INSERT INTO DATA_FOFolio (NgayThang, FlagParent, MaTK, SoPhong, ThanhTien1, DienGiai, Guest, Parent) VALUES (@d, @f, @t, @r, 500000, 'Cash', @g, @p)",
+                       "@d", CDate(p(0)), "@f", CInt(p(2)), "@t", "P" & Key & "1", "@r", p(1), "@g", If(p(1) = "101", ann, 0), "@p", If(p(1) = "102", grp, 0))
             Next
             Dim col As New PRIRELOR_MELREMEX_TransferPayments_Coll With {.DBWork = cn}
             Assert.True(col.LoadAllBy_User(New BFOTaiKhoanThongKe With {.MaTK3 = "P" & Key}, #5/1/2031#, #5/2/2031#))
             Assert.Equal({"101", "102"}, col.Cast(Of PRIRELOR_MELREMEX_TransferPayments_Cls).Select(Function(x) x.SoPhong).OrderBy(Function(x) x).ToArray())
             Assert.Equal(1000000.0, col.Cast(Of PRIRELOR_MELREMEX_TransferPayments_Cls).Sum(Function(x) x.TongSo))
+            ' The list as the menu shows it: room, guest, amount.
+            Dim lv As New ListView
+            lv.Columns.AddRange({New ColumnHeader, New ColumnHeader, New ColumnHeader})
+            PRIRELOR_MELREMEX_TransferPayments_Ctrl.ShowToListView(col, lv)
+            Assert.Equal({"101 Ann Lee", "102 Bo Tran"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(1).Text).OrderBy(Function(x) x).ToArray())
         End Using
     End Sub
 
@@ -256,6 +266,31 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub RevenueView_ALineTypedIntoTheEmptyBoxesIsAddedAsANewRow()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            Dim col As New View_DOANH_THU_COLL With {.DBWork = cn}
+            col.LoadAll()
+            Dim rows As New List(Of Integer)
+            WhenShown("View_DOANH_THU_FRM_COLL",
+                      Sub(f)
+                          Dim grid = Ctl(Of Xceed.Grid.GridControl)(f, "Grid")
+                          rows.Add(grid.DataRows.Count)
+                          CType(Ctl(Of MenuStrip)(f, "MenuStrip").Items("mnuFile"), ToolStripMenuItem).DropDownItems("mnuFileInsertObject").PerformClick()
+                          For Each b In {({"txtMaTK3", "N" & Key}), ({"txtGhiChu", "Doanh thu phong"}), ({"txtSoPhong", "101"}), ({"txtTongSo", "1500000"})}
+                              Ctl(Of TextBox)(f, b(0)).Text = b(1)
+                          Next
+                          Ctl(Of Button)(f, "cmdOk").PerformClick()
+                          rows.Add(grid.DataRows.Count)
+                          Ctl(Of Button)(f, "cmdClose").PerformClick()
+                      End Sub)
+            View_DOANH_THU_CTRL.ShowCollection(col, New View_DOANH_THU_Cls, View_DOANH_THU_CTRL.COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update, "Doanh thu")
+            Assert.Empty(msgs.Texts)
+            Assert.Equal(rows(0) + 1, rows(1))
+            Assert.Equal("Doanh thu phong 101 1500000", Scalar(cn, "SELECT GhiChu || ' ' || SoPhong || ' ' || TongSo FROM View_DOANH_THU WHERE MaTK3 = @k", "@k", "N" & Key))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CollectedMoneyView_ARowPickedInTheGridIsUpdated()
         Using cn = TestDb.Hotel()
             Scalar(cn, "INSERT INTO View_TIEN_THU_DUOC (SoPhong, FullName, MaTK3, GhiChu, TongSo, UserName) VALUES (@k, 'Ann Lee', '1111', 'Cash', 800000, 'admin')", "@k", "S" & Key)
@@ -309,14 +344,15 @@ Public Class NHTransferAccountTests
     Public Sub InventoryTransferLine_ShownEditedAndSaved()
         Using cn = TestDb.Hotel()
             Dim l As New TRANGetInventoryTranser With {.DBWork = cn}
-            l.ID = CInt(Scalar(cn, "INSERT INTO DATA_FOGetInventoryTranser (MaVT, TenVT, SoLuong, IDVatTu) VALUES (@m, 'Rice', 5, 7) RETURNING ID", "@m", "I" & Key))
+            l.ID = CInt(Scalar(cn, "INSERT INTO DATA_FOGetInventoryTranser (MaVT, TenVT, SoLuong, IDVatTu, DonGia, ThanhTien, MaTK, UserName) VALUES (@m, 'Rice', 5, 7, 20000, 100000, 'NH2', 'admin') RETURNING ID", "@m", "I" & Key))
             WhenShown("frmTRANGetInventoryTranser",
                       Sub(f)
                           Ctl(Of TextBox)(f, "txtSoLuong").Text = "7.5"
                           Ctl(Of Button)(f, "cmdOk").PerformClick()
                       End Sub)
             Assert.True(l.Load() AndAlso TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho") AndAlso l.Save())
-            Assert.Equal("I" & Key & " Rice 7.5", Scalar(cn, "SELECT MaVT || ' ' || TenVT || ' ' || SoLuong::text FROM DATA_FOGetInventoryTranser WHERE ID = @i", "@i", l.ID))
+            ' Only the quantity changes: price, amount, account and user, which the line never loaded, stay.
+            Assert.Equal("I" & Key & " Rice 7.5 20000 100000 NH2 admin", Scalar(cn, "SELECT concat_ws(' ', MaVT, TenVT, SoLuong, DonGia, ThanhTien, MaTK, UserName) FROM DATA_FOGetInventoryTranser WHERE ID = @i", "@i", l.ID))
         End Using
     End Sub
 
