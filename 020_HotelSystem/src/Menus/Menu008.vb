@@ -81,7 +81,11 @@ Partial Class frmMain
     Private Sub VoidTicket()
         Dim t As BFOTicketSales = WithDB(New BFOTicketSales)
         t.ID = CInt(Val(InputBox("Mã vé", "Hủy vé")))
-        If t.ID = 0 OrElse Not t.Load() OrElse t.TGTN = #1/1/1900# Then Exit Sub
+        If t.ID = 0 OrElse Not t.Load() Then Exit Sub
+        If t.TGTN = #1/1/1900# Then
+            MessageBox.Show("Không tìm thấy vé " & t.ID & ".", "Hủy vé", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         If MessageBox.Show("Hủy vé " & t.FullSeri & "?", "Hủy vé", MessageBoxButtons.YesNo) = DialogResult.Yes Then
             t.UpdateStatus(BFOTicketSales.TypeStatus.Deactive, NguoiDung.ID)
         End If
