@@ -96,22 +96,21 @@ SELECT chitietgiaodichvattu1_table('DATA_FOChiTietGiaoDichHangHoaDichVuKhac');
 -- Routing from the front office: the slip moves to the stay mvarParent, and so does its folio line
 -- (FlagParent 2 minibar, 5 other services), onto that stay's first group folio. As in entry, a stay
 -- without group folios first gets its six when there is a folio line to put on them.
+CREATE OR REPLACE FUNCTION giaodichvattu1_routefolio(mvarid integer, mvarparent integer, mvarnguoidung integer, mvarflagparent integer)
+  RETURNS void LANGUAGE sql AS
+  $$ INSERT INTO data_fogroupfolio (inhouse, nguoidung, guid) SELECT mvarparent, mvarnguoidung, gen_random_uuid()
+       FROM generate_series(1, 6) WHERE NOT EXISTS (SELECT 1 FROM data_fogroupfolio WHERE inhouse = mvarparent)
+       AND EXISTS (SELECT 1 FROM data_fofolio WHERE parentroot = mvarid AND flagparent = mvarflagparent);
+     UPDATE data_fofolio SET inhouse = mvarparent, parent = data_fogroupfolio_firstfolio(mvarparent), nguoidung = mvarnguoidung,
+       tgtn = now() WHERE parentroot = mvarid AND flagparent = mvarflagparent $$;
 CREATE OR REPLACE FUNCTION data_giaodichhanghoaminibar_routingfromfo(mvarid integer, mvarparent integer, mvarnguoidung integer)
   RETURNS void LANGUAGE sql AS
   $$ UPDATE data_fogiaodichhanghoaminibar SET parent = mvarparent, nguoidung = mvarnguoidung, tgtn = now() WHERE id = mvarid;
-     INSERT INTO data_fogroupfolio (inhouse, nguoidung, guid) SELECT mvarparent, mvarnguoidung, gen_random_uuid()
-       FROM generate_series(1, 6) WHERE NOT EXISTS (SELECT 1 FROM data_fogroupfolio WHERE inhouse = mvarparent)
-       AND EXISTS (SELECT 1 FROM data_fofolio WHERE parentroot = mvarid AND flagparent = 2);
-     UPDATE data_fofolio SET inhouse = mvarparent, parent = data_fogroupfolio_firstfolio(mvarparent), nguoidung = mvarnguoidung,
-       tgtn = now() WHERE parentroot = mvarid AND flagparent = 2 $$;
+     SELECT giaodichvattu1_routefolio(mvarid, mvarparent, mvarnguoidung, 2) $$;
 CREATE OR REPLACE FUNCTION data_giaodichhanghoadichvukhac_routingfromfo(mvarid integer, mvarparent integer, mvarnguoidung integer)
   RETURNS void LANGUAGE sql AS
   $$ UPDATE data_giaodichhanghoadichvukhac SET parent = mvarparent, nguoidung = mvarnguoidung, tgtn = now() WHERE id = mvarid;
-     INSERT INTO data_fogroupfolio (inhouse, nguoidung, guid) SELECT mvarparent, mvarnguoidung, gen_random_uuid()
-       FROM generate_series(1, 6) WHERE NOT EXISTS (SELECT 1 FROM data_fogroupfolio WHERE inhouse = mvarparent)
-       AND EXISTS (SELECT 1 FROM data_fofolio WHERE parentroot = mvarid AND flagparent = 5);
-     UPDATE data_fofolio SET inhouse = mvarparent, parent = data_fogroupfolio_firstfolio(mvarparent), nguoidung = mvarnguoidung,
-       tgtn = now() WHERE parentroot = mvarid AND flagparent = 5 $$;
+     SELECT giaodichvattu1_routefolio(mvarid, mvarparent, mvarnguoidung, 5) $$;
 
 -- BLHDiscountComAgent.LoadLastDiscountMiniBar: the discount rate of the company's last minibar slip.
 CREATE OR REPLACE FUNCTION data_fogiaodichhanghoaminibar_lastdiscount_bycompany(mvarcompany integer)
