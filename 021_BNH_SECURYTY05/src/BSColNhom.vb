@@ -1,24 +1,17 @@
 ''' <summary>
-''' All groups of users, read through TableName_Load_All (ID, Ten, Description).
+''' All groups of users, read through TableName_Load_All (ID, Ten, Description): FentaNor's ID/name
+''' list, whose items are BSNhom.
 ''' </summary>
 Public Class BSColNhom
-    Inherits FentaNor.ZENLETECBaseDataClass
-    Implements IEnumerable
-
-    Private mCol As New ArrayList
+    Inherits FentaNor.BLColIndex
 
     Public Sub New()
-        MyBase.New()
-        TableName = "BS_DMUC_Nhom"
+        MyBase.New("BS_DMUC_Nhom")
     End Sub
 
-    Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-        Return mCol.GetEnumerator()
-    End Function
-
-    Public Function LoadAll() As Boolean
+    Public Overrides Function LoadAll() As Boolean
         Try
-            mCol.Clear()
+            RemoveAll()
             Dim cmd As New SqlCommand(TableName & "_Load_All", DBWork)
             cmd.CommandType = CommandType.StoredProcedure
             Dim dr As SqlDataReader = cmd.ExecuteReader()
@@ -29,20 +22,12 @@ Public Class BSColNhom
                 o.ID = dr.GetValue(0)
                 o.Ten = IIf(dr.IsDBNull(1), "", dr.GetValue(1))
                 o.Description = IIf(dr.IsDBNull(2), "", dr.GetValue(2))
-                mCol.Add(o)
+                Add(o)
             End While
             dr.Close()
             LoadAll = True
         Catch ex As Exception
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-    End Function
-
-    Public Function ShowToComboBox(ByRef cbo As ComboBox) As Boolean
-        cbo.Items.Clear()
-        For Each o As BSNhom In mCol
-            cbo.Items.Add(o)
-        Next
-        Return True
     End Function
 End Class
