@@ -71,11 +71,14 @@ Namespace Coms
         End Function
 
         ''' <summary>
-        ''' The next voucher number: the last value of field in table (filter, order), its trailing
-        ''' digits raised by n, after prefix.
+        ''' The next voucher number of one kind: field is the column of the kind (Ma_CT), which filter
+        ''' picks; the last voucher of table (by orderBy) numbered prefix and digits (so_ct) gives the
+        ''' number, raised by n, after prefix: CT1, CT2, ...
         ''' </summary>
         Public Function AutoGenVoucherID(ByVal table As String, ByVal field As String, ByVal filter As String, ByVal prefix As String, ByVal orderBy As String, ByVal n As Integer) As String
-            Dim last As String = CString(sqlClientExecScalar("select top 1 " & field & " from " & table & " where (1=1) " & filter & " order by " & orderBy, True))
+            Dim cmd As SqlCommand = NewCommand("select top 1 so_ct from " & table & " where so_ct like @prefix " & filter & " order by " & orderBy)
+            cmd.Parameters.AddWithValue("@prefix", prefix & "%")
+            Dim last As String = CString(cmd.ExecuteScalar())
             Dim digits As String = System.Text.RegularExpressions.Regex.Match(last, "\d+$").Value
             Dim number As Long = If(digits = "", 0, CLng(digits)) + n
             Return prefix & number.ToString().PadLeft(Math.Max(digits.Length, 1), "0"c)
