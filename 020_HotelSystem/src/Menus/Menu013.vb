@@ -78,6 +78,11 @@ Partial Class frmMain
         Dim b As GiaoDichNhaHang.BFOGiaoDichNhaHang = WithDB(New GiaoDichNhaHang.BFOGiaoDichNhaHang)
         b.So = InputBox("Số hóa đơn", "Chuyển hóa đơn").Trim
         If b.So = "" OrElse Not b.LoadBySo() OrElse b.ID = 0 Then Exit Sub
+        ' A transferred bill carries the RecIDs of its vouchers; the day's stock issue leaves it out too.
+        If b.RecID_PH11 <> 0 OrElse b.RecID_PH15 <> 0 Then
+            MessageBox.Show("Hóa đơn " & b.So & " đã chuyển kế toán.", "Chuyển hóa đơn", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         Dim tk As BFOTaiKhoanThongKe = Accounts013().FilterByMa(b.MaTK)
         If tk Is Nothing Then Exit Sub
         Dim t = Transfer013()
@@ -103,10 +108,16 @@ Partial Class frmMain
         If m IsNot Nothing Then MELREMEX_VIEW_DM_NVL_CTRL.Show(m, "Vật tư " & m.ma_vt)
     End Sub
 
-    ''' <summary>One inventory transfer line, by its number.</summary>
+    ''' <summary>One inventory transfer line, by its number. Load is True even when no row was read;
+    ''' a read line has its material (MaVT, IDVatTu), which an unread one leaves blank.</summary>
     Private Sub ShowInventoryLine013()
         Dim l As TRANGetInventoryTranser = WithDB(New TRANGetInventoryTranser)
         l.ID = Val(InputBox("Số dòng", "Dòng chuyển kho"))
-        If l.ID <> 0 AndAlso l.Load() AndAlso TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho") Then l.Save()
+        If l.ID = 0 OrElse Not l.Load() Then Exit Sub
+        If l.MaVT = "" AndAlso l.IDVatTu = 0 Then
+            MessageBox.Show("Không tìm thấy dòng chuyển kho " & l.ID & ".", "Dòng chuyển kho", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        If TRANGetInventoryTranser_Ctrl.Show(l, "Dòng chuyển kho") Then l.Save()
     End Sub
 End Class
