@@ -136,13 +136,13 @@ CREATE OR REPLACE FUNCTION view_tien_thu_duoc_delete_byparent(mvarfullname text)
 -- ============================================================ payments taken on the folios (transfer list)
 -- Payment lines (FlagParent 9, not invalid) of the days NgayDau..NgayCuoi on accounts starting with MaTK3,
 -- of one user (user name, '' = all) and one location (0 = all): room, guest, account, text, amount, user.
--- The guest is the line's own, else the guest of its stay (the line's or its group folio's), else the
--- name on the group folio.
+-- The room and the guest are the line's own, else those of its stay (the line's or its group folio's); the
+-- guest else the name on the group folio.
 DROP FUNCTION IF EXISTS data_fofolio_getpayments(timestamp, timestamp, text, text, integer);
 CREATE OR REPLACE FUNCTION data_fofolio_getpayments(mvarngaydau timestamp, mvarngaycuoi timestamp, mvarnguoidung text DEFAULT '',
   mvarmatk3 text DEFAULT '', mvarlocation integer DEFAULT 0)
   RETURNS TABLE(SoPhong text, FullName text, MaTK text, DienGiai text, TongSo float8, UserName text) LANGUAGE sql AS
-  $$ SELECT f.sophong, coalesce(g.fullname, gf.tenkhach, ''), f.matk, f.diengiai, f.thanhtien1, coalesce(u.username, '')
+  $$ SELECT coalesce(nullif(f.sophong, ''), s.so, ''), coalesce(g.fullname, gf.tenkhach, ''), f.matk, f.diengiai, f.thanhtien1, coalesce(u.username, '')
      FROM data_fofolio f LEFT JOIN bs_dmuc_nguoidung u ON u.id = f.nguoidung
        LEFT JOIN data_fogroupfolio gf ON gf.id = f.parent
        LEFT JOIN data_fotransactrooms s ON s.id = coalesce(nullif(f.inhouse, 0), gf.inhouse)
