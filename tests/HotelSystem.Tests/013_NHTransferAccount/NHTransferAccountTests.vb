@@ -77,14 +77,14 @@ Public Class NHTransferAccountTests
     <Fact>
     Public Sub PaymentList_TheFolioPaymentsOfTheAccountBetweenTwoDates()
         Using cn = TestDb.Hotel()
-            ' 101 is paid by its guest, 102 on the group folio of Bo Tran's stay.
+            ' 101 is paid by its guest, 102 on the group folio of Bo Tran's stay (the line has no room).
             Dim ann = CInt(Scalar(cn, "INSERT INTO DATA_FOGuest (FullName) VALUES ('Ann Lee') RETURNING ID"))
             Dim bo = CInt(Scalar(cn, "INSERT INTO DATA_FOGuest (FullName) VALUES ('Bo Tran') RETURNING ID"))
             Dim stay = CInt(Scalar(cn, "INSERT INTO DATA_FOTransactRooms (So, Guest) VALUES ('102', @g) RETURNING ID", "@g", bo))
             Dim grp = CInt(Scalar(cn, "INSERT INTO DATA_FOGroupFolio (InHouse) VALUES (@s) RETURNING ID", "@s", stay))
             For Each p In {({"2031-05-01 09:00", "101", "9"}), ({"2031-05-02 18:00", "102", "9"}), ({"2031-05-03 08:00", "103", "9"}), ({"2031-05-02 10:00", "104", "0"})}
                 Scalar(cn, "INSERT INTO DATA_FOFolio (NgayThang, FlagParent, MaTK, SoPhong, ThanhTien1, DienGiai, Guest, Parent) VALUES (@d, @f, @t, @r, 500000, 'Cash', @g, @p)",
-                       "@d", CDate(p(0)), "@f", CInt(p(2)), "@t", "P" & Key & "1", "@r", p(1), "@g", If(p(1) = "101", ann, 0), "@p", If(p(1) = "102", grp, 0))
+                       "@d", CDate(p(0)), "@f", CInt(p(2)), "@t", "P" & Key & "1", "@r", If(p(1) = "102", "", p(1)), "@g", If(p(1) = "101", ann, 0), "@p", If(p(1) = "102", grp, 0))
             Next
             Dim col As New PRIRELOR_MELREMEX_TransferPayments_Coll With {.DBWork = cn}
             Assert.True(col.LoadAllBy_User(New BFOTaiKhoanThongKe With {.MaTK3 = "P" & Key}, #5/1/2031#, #5/2/2031#))
@@ -418,6 +418,52 @@ Public Class NHTransferAccountTests
             Dim n = CInt(Scalar(erp, "SELECT count(*) FROM PH1500"))
             Transfer().CreatePhieuXuatKho_POS_MELREMEX(cn, Account(), d, d.AddDays(1).AddSeconds(-1), "", "", "admin", d)
             Assert.Equal(n, CInt(Scalar(erp, "SELECT count(*) FROM PH1500")))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NightlyStockIssue_EachVoucherTakesTheNextNumber()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            Dim d As New Date(2031, 8, 1 + CInt(Key) Mod 27)
+            ' Bills on two accounts, then one on the first account the next day.
+            Dim bills = {NewBill(cn, erp, d, "a"), NewBill(cn, erp, d, "b"), NewBill(cn, erp, d.AddDays(1), "c")}
+            Scalar(cn, "UPDATE DATA_FOGiaoDichNhaHang SET MaTK = MaTK || 'b' WHERE ID = @b", "@b", bills(1))
+            Dim second = Account()
+            second.Ma &= "b"
+            For Each run In {({Account(), d}), ({second, d}), ({Account(), d.AddDays(1)})}
+                Transfer().CreatePhieuXuatKho_POS_MELREMEX(cn, run(0), run(1), run(1).AddDays(1).AddSeconds(-1), "", "", "admin", run(1))
+            Next
+            Dim so = bills.Select(Function(b) CStr(Scalar(erp, "SELECT so_ct FROM PH1500 WHERE RecID = @r", "@r",
+                                  Scalar(cn, "SELECT RecID_PH15 FROM DATA_FOGiaoDichNhaHang WHERE ID = @b", "@b", b)))).ToArray()
+            Dim n = CInt(so(0).Substring(2))
+            Assert.Equal({"CT" & n, "CT" & (n + 1), "CT" & (n + 2)}, so)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub BillTransferMenu_ABillTransferredOnceIsRefusedTheSecondTime()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp(), msgs As New MessageCloser
+            NewBill(cn, erp, New Date(2031, 4, 3))
+            Scalar(cn, "INSERT INTO DMUC_CHTaiKhoanThongKe (Ma, Ten, MaTK5, MaTK6, MaTK7, MaTK8, MaTK9) VALUES (@m, 'Cafe', '1111', '5113', '6211', '1522', 'K1')", "@m", "R" & Key)
+            Dim counts = Function() CStr(Scalar(erp, "SELECT (SELECT count(*) FROM PH1100) || ' ' || (SELECT count(*) FROM PH1500 WHERE dien_giai = @d)", "@d", "Xuất kho cho hoá đơn số B" & Key))
+            Dim frm = CType(Activator.CreateInstance(Type.GetType("HotelSystem.frmMain, HotelSystem")), Form)
+            For Each v In {({"DBWork", cn}), ({"ErpConnectionString", TestDb.ErpConnectionString}), ({"NguoiDung", New BNH_SECURYTY05.BSNguoiDung With {.ID = 1, .UserName = "admin"}})}
+                frm.GetType().GetField(CStr(v(0))).SetValue(frm, v(1))
+            Next
+            frm.GetType().GetMethod("BuildMenu").Invoke(frm, Nothing)
+            Dim item = frm.MainMenuStrip.Items.Cast(Of ToolStripMenuItem).Single(Function(x) x.Text = "Chuyển kế toán").DropDownItems.Cast(Of ToolStripItem).Single(Function(x) x.Text = "Chuyển một hóa đơn nhà hàng...")
+            Dim seen As New List(Of String)
+            For i As Integer = 1 To 2
+                DorriVanTests.WhenShown("", Sub(box)
+                                                box.Controls.OfType(Of TextBox).Single().Text = "B" & Key
+                                                CType(box.AcceptButton, Button).PerformClick()
+                                            End Sub)
+                item.PerformClick()
+                seen.Add(counts())
+            Next
+            Assert.Equal(CInt(seen(0).Split(" "c)(0)), CInt(seen(1).Split(" "c)(0)))
+            Assert.EndsWith(" 1", seen(1))
+            Assert.Equal({"Hóa đơn B" & Key & " đã chuyển kế toán."}, msgs.Texts)
         End Using
     End Sub
 
