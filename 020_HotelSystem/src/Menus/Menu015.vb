@@ -21,8 +21,8 @@ Partial Class frmMain
 
     Private Function FolioGroup(ByVal ID As Integer) As BFOGroupFolio
         Dim g As BFOGroupFolio = WithDB(New BFOGroupFolio)
-        ' Its own user object: loading a group folio writes the row's user into it.
-        g.NguoiDung = New BNH_SECURYTY05.BSNguoiDung With {.ID = NguoiDung.ID, .UserName = NguoiDung.UserName}
+        ' Its own user object, with no name: loading a group folio writes the row's user into it, and keeps the name when no such user is found.
+        g.NguoiDung = New BNH_SECURYTY05.BSNguoiDung With {.ID = NguoiDung.ID}
         g.ID = ID
         Return g
     End Function

@@ -226,9 +226,15 @@ Public Class BHMFolioTests
             ' A group folio saved with user 0.
             Dim g = Obj(cn, New BFOGroupFolio With {.So = Tag, .NgayThang = Day, .DateCreate = Day, .InHouse = Stay, .IsSpyAction = False})
             Assert.True(g.Save())
-            DorriVanTests.WhenShown("frmGroupFolio", Sub(frm) CType(frm.Controls("cmdCancel"), Button).PerformClick())
+            Dim box As String = Nothing
+            DorriVanTests.WhenShown("frmGroupFolio", Sub(frm)
+                                                         box = frm.Controls("cboNguoiDung").Text
+                                                         CType(frm.Controls("cmdCancel"), Button).PerformClick()
+                                                     End Sub)
+            User.UserName = "admin"
             Menu(cn, "Sửa nhóm folio...", Tag)
-            Assert.Equal(1, User.ID)
+            ' The box shows the group folio's own user (none), not the logged-in one.
+            Assert.Equal({"1", ""}, {User.ID.ToString, box})
             DorriVanTests.WhenShown("frmFolio", Sub(frm)
                                                     frm.Controls("txtThanhTien").Text = "70"
                                                     CType(frm.Controls("cmdOK"), Button).PerformClick()
