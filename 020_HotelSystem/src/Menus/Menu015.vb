@@ -7,11 +7,11 @@ Partial Class frmMain
         AddMenu("Folio",
             "Sửa dòng folio...", Sub() EditFolio(False),
             "Điều chỉnh dòng folio...", Sub() EditFolio(True),
-            "Nhập dòng folio...", Sub() WithDB(New BFOColFolio With {.ObjectParent = AskGroupFolio()}).InputData("Dòng folio", True, NguoiDung),
+            "Nhập dòng folio...", Sub() EnterFolioLines(),
             "Dòng folio của nhóm...", Sub() ShowGroupLines(),
             "Nhập nhóm folio...", Sub() WithDB(New BFOColGroupFolio).InputData("Nhóm folio", True, NguoiDung),
             "Sửa nhóm folio...", Sub() EditGroupFolio(),
-            "Tạo nhóm folio cho lượt ở...", Sub() FolioGroup(0).CreateGroupFolio(CInt(Val(InputBox("Mã lượt ở", "Nhóm folio"))), 1),
+            "Tạo nhóm folio cho lượt ở...", Sub() CreateGroupFolioForStay(),
             "Thanh toán nhóm folio...", Sub() PayGroupFolio(),
             "Nhập thanh toán...", Sub() FolioPayments().InputData(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True),
                                                                    NewColIndex("DMUC_CHDonViTienTe", True), "Thanh toán", True, NguoiDung, DefaultCurrency()),
@@ -40,13 +40,37 @@ Partial Class frmMain
         Return c
     End Function
 
-    ''' <summary>The group folio whose number the user types, or Nothing.</summary>
-    Private Function AskGroupFolio() As BFOGroupFolio
+    ''' <summary>Says that the number the user typed is not found; returns False.</summary>
+    Private Function NotFound(ByVal What As String) As Boolean
+        MessageBox.Show("Không tìm thấy " & What & ".", "Folio", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Return False
+    End Function
+
+    ''' <summary>The group folio whose number the user types; Nothing for a blank number, or for one not found (said so, and Found False).</summary>
+    Private Function AskGroupFolio(Optional ByRef Found As Boolean = True) As BFOGroupFolio
         Dim g As BFOGroupFolio = FolioGroup(0)
         g.So = InputBox("Số nhóm folio", "Nhóm folio").Trim
-        If g.So = "" OrElse Not g.LoadBySo() OrElse g.ID = 0 Then Return Nothing
-        Return g
+        If g.So = "" Then Return Nothing
+        If g.LoadBySo() AndAlso g.ID <> 0 Then Return g
+        Found = NotFound("nhóm folio " & g.So)
+        Return Nothing
     End Function
+
+    ''' <summary>Folio lines onto the group folio whose number the user types (blank for none).</summary>
+    Private Sub EnterFolioLines()
+        Dim Found As Boolean = True, g As BFOGroupFolio = AskGroupFolio(Found)
+        If Found Then WithDB(New BFOColFolio With {.ObjectParent = g}).InputData("Dòng folio", True, NguoiDung)
+    End Sub
+
+    ''' <summary>A group folio for the stay whose ID the user types.</summary>
+    Private Sub CreateGroupFolioForStay()
+        Dim stay As New BFOInHouseRoom05.BFOInHouseRoom With {.DBWork = DBWork, .ID = CInt(Val(InputBox("Mã lượt ở", "Nhóm folio")))}
+        If stay.Load() Then
+            FolioGroup(0).CreateGroupFolio(stay.ID, 1)
+        ElseIf stay.ID <> 0 Then
+            NotFound("lượt ở " & stay.ID)
+        End If
+    End Sub
 
     ''' <summary>Edits a folio line by its ID, or posts a correction line that reverses it.</summary>
     Private Sub EditFolio(ByVal Correction As Boolean)
@@ -100,7 +124,7 @@ Partial Class frmMain
         inv.NguoiDung = New BNH_SECURYTY05.BSNguoiDung With {.ID = NguoiDung.ID, .UserName = NguoiDung.UserName}
         If So.Trim <> "" Then
             inv.So = So.Trim
-            If Not inv.LoadBySo() OrElse inv.ID = 0 Then Exit Sub
+            If Not inv.LoadBySo() OrElse inv.ID = 0 Then NotFound("hóa đơn VAT " & inv.So) : Exit Sub
         Else
             inv.Seri = BFOInvoiceVAT.Get_LastSeri_FO(DBWork)
         End If

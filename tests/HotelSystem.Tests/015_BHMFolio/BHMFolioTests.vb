@@ -248,6 +248,17 @@ Public Class BHMFolioTests
     End Sub
 
     <Fact>
+    Public Sub FolioMenu_UnknownGroupFolioOrStayIsRefusedAndWritesNothing()
+        Using cn = TestDb.Hotel()
+            Menu(cn, "Nhập dòng folio...", "GF" & Tag)
+            Menu(cn, "Tạo nhóm folio cho lượt ở...", Stay.ToString)
+            Assert.Equal({"Không tìm thấy nhóm folio GF" & Tag & ".", "Không tìm thấy lượt ở " & Stay & "."}, Msg.Texts)
+            Msg.Texts.Clear()
+            Assert.Equal(0, BFOGroupFolio.GetFirstGroupFolio(cn, Stay))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub GroupFolioList_BatchEntryAndRevenueByPaymentMethod()
         Using cn = TestDb.Hotel()
             Dim col = Obj(cn, New BFOColGroupFolio)
