@@ -462,9 +462,9 @@ Public Class BFOColPayment
     ''' <summary>
     ''' The dialog gets this collection as .Col and a new BFOPayment for the same table. The result
     ''' is whatever the form leaves in its InputData flag after closing. The function returns False
-    ''' only when an exception is caught.
+    ''' only when an exception is caught. Each payment takes dExchangeRate, the rate the caller hands in.
     ''' </summary>
-    Public Overridable Function InputData(ByRef mColPaymentMethod As FentaNor.BLColIndex, ByRef mColCCMadeBy As FentaNor.BLColIndex, ByRef mColDonViTienTe As FentaNor.BLColIndex, Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True, Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing, Optional ByRef TienTeNgamDinh As FentaNor.BLIndex = Nothing) As Boolean
+    Public Overridable Function InputData(ByRef mColPaymentMethod As FentaNor.BLColIndex, ByRef mColCCMadeBy As FentaNor.BLColIndex, ByRef mColDonViTienTe As FentaNor.BLColIndex, Optional ByRef frmCaption As String = "", Optional ByRef bIsSaveInput As Boolean = True, Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing, Optional ByRef TienTeNgamDinh As FentaNor.BLIndex = Nothing, Optional ByVal dExchangeRate As Double = 0) As Boolean
         Dim frm As frmPayment
 
         frm = New frmPayment
@@ -480,6 +480,7 @@ Public Class BFOColPayment
                 .ColPaymentMethod = mColPaymentMethod
                 .ColDonViTienTe = mColDonViTienTe
                 .mObject = New BFOPayment(Me.TableName)
+                .mObject.ExchangeRate = dExchangeRate
 
                 If TienTeNgamDinh Is Nothing = False Then .TienTeNgamDinh = TienTeNgamDinh
                 If mObjLogin Is Nothing = False Then .UserLogin = mObjLogin

@@ -237,6 +237,7 @@ Friend Class frmPayment
                 mvarObjCurrent.Save()
             End If
             mvarCol.Add(mvarObjCurrent)
+            Dim dExchangeRate As Double = mvarObjCurrent.ExchangeRate
 
             mvarObjCurrent = New BFOPayment(mvarCol.TableName)
             mvarObjCurrent.DBWork = mvarCol.DBWork
@@ -244,8 +245,9 @@ Friend Class frmPayment
             mvarObjCurrent.DataIOMethod = mvarCol.DataIOMethod
             mvarObjCurrent.Title = mvarCol.Title
             mvarObjCurrent.TableName = mvarCol.TableName
-            ' The new object keeps the chosen method so the next entry starts with it.
+            ' The new object keeps the chosen method and the rate so the next entry starts with them.
             mvarObjCurrent.PaymentBy = cboPaymentBy.SelectedItem
+            mvarObjCurrent.ExchangeRate = dExchangeRate
 
             ShowObject()
             cmdOk.Enabled = False

@@ -14,7 +14,7 @@ Partial Class frmMain
             "Tạo nhóm folio cho lượt ở...", Sub() CreateGroupFolioForStay(),
             "Thanh toán nhóm folio...", Sub() PayGroupFolio(),
             "Nhập thanh toán...", Sub() FolioPayments().InputData(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True),
-                                                                   NewColIndex("DMUC_CHDonViTienTe", True), "Thanh toán", True, NguoiDung, DefaultCurrency()),
+                                                                   NewColIndex("DMUC_CHDonViTienTe", True), "Thanh toán", True, NguoiDung, DefaultCurrency(), ExchangeRate()),
             "Hóa đơn VAT mới...", Sub() EditInvoice(""),
             "Sửa hóa đơn VAT...", Sub() EditInvoice(InputBox("Số hóa đơn", "Hóa đơn VAT")))
     End Sub
@@ -38,6 +38,13 @@ Partial Class frmMain
         c.ID = 1
         c.Load()
         Return c
+    End Function
+
+    ''' <summary>The latest rate kept (Tùy chọn → Tỷ giá) from the default currency to VND (ID 1), as 008 and 013 take it.</summary>
+    Private Function ExchangeRate() As Double
+        Dim rate As SyviVex.BLTheoDoiTyGia = WithDB(New SyviVex.BLTheoDoiTyGia)
+        rate.LoadLast(DefaultCurrency().ID, 1)
+        Return rate.GiaTri
     End Function
 
     ''' <summary>Says that the number the user typed is not found; returns False.</summary>
@@ -105,6 +112,7 @@ Partial Class frmMain
         If g Is Nothing Then Exit Sub
         Dim p As BFOPayment = WithDB(New BFOPayment)
         p.NguoiDung = NguoiDung
+        p.ExchangeRate = ExchangeRate()
         p.Parent = g.ID
         p.NgayThang = Now
         Dim dLocal As Double, sCC As String = ""
