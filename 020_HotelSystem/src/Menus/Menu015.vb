@@ -13,8 +13,7 @@ Partial Class frmMain
             "Sửa nhóm folio...", Sub() EditGroupFolio(),
             "Tạo nhóm folio cho lượt ở...", Sub() CreateGroupFolioForStay(),
             "Thanh toán nhóm folio...", Sub() PayGroupFolio(),
-            "Nhập thanh toán...", Sub() FolioPayments().InputData(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True),
-                                                                   NewColIndex("DMUC_CHDonViTienTe", True), "Thanh toán", True, NguoiDung, DefaultCurrency(), ExchangeRate()),
+            "Nhập thanh toán...", Sub() EnterPayments(),
             "Hóa đơn VAT mới...", Sub() EditInvoice(""),
             "Sửa hóa đơn VAT...", Sub() EditInvoice(InputBox("Số hóa đơn", "Hóa đơn VAT")))
     End Sub
@@ -113,11 +112,28 @@ Partial Class frmMain
         Dim p As BFOPayment = WithDB(New BFOPayment)
         p.NguoiDung = NguoiDung
         p.ExchangeRate = ExchangeRate()
+        Dim dLocal As Double, sCC As String = ""
+        If p.Show(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True), NewColIndex("DMUC_CHDonViTienTe", True),
+                  "Thanh toán " & g.So, NguoiDung, DefaultCurrency(), dLocal, sCC) Then PostPayment(g, p, dLocal, sCC)
+    End Sub
+
+    ''' <summary>Takes payments for a group folio one after another, each posted as Thanh toán nhóm folio posts one.</summary>
+    Private Sub EnterPayments()
+        Dim g As BFOGroupFolio = AskGroupFolio()
+        If g Is Nothing Then Exit Sub
+        Dim col As BFOColPayment = FolioPayments()
+        col.InputData(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True), NewColIndex("DMUC_CHDonViTienTe", True),
+                      "Thanh toán " & g.So, False, NguoiDung, DefaultCurrency(), ExchangeRate())
+        For Each p As BFOPayment In col
+            PostPayment(g, p, 0, "")
+        Next
+    End Sub
+
+    ''' <summary>Saves a payment on the group folio, dated now, and posts it to the folio as a credit line.</summary>
+    Private Sub PostPayment(ByVal g As BFOGroupFolio, ByVal p As BFOPayment, ByVal dLocal As Double, ByVal sCC As String)
         p.Parent = g.ID
         p.NgayThang = Now
-        Dim dLocal As Double, sCC As String = ""
-        If Not p.Show(NewColIndex("DMUC_CHPaymentMethod", True), NewColIndex("DMUC_CHCreditCardMadeBy", True), NewColIndex("DMUC_CHDonViTienTe", True),
-                      "Thanh toán " & g.So, NguoiDung, DefaultCurrency(), dLocal, sCC) OrElse Not p.Save() Then Exit Sub
+        If Not p.Save() Then Exit Sub
         Dim f As BFOFolio = WithDB(New BFOFolio)
         p.Cast(f, g.ID, dLocal, sCC)
         f.NguoiDung = NguoiDung

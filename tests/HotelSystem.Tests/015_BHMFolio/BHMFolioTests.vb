@@ -248,6 +248,37 @@ Public Class BHMFolioTests
     End Sub
 
     <Fact>
+    Public Sub PaymentsMenu_EachPaymentIsPostedOnTheGroupFolioAtTheKeptRate()
+        Using cn = TestDb.Hotel()
+            Dim g = Group(cn)
+            User.DBWork = cn
+            ' The latest kept rate from the default currency (VND) to VND.
+            Exec(cn, "INSERT INTO DATA_CHTheoDoiTyGia (TienTe1, TienTe2, GiaTri) VALUES (1, 1, 2)")
+            DorriVanTests.WhenShown("frmPayment", Sub(frm)
+                                                      Dim Pick = Sub(cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
+                                                      Pick("cboPaymentBy", "Cash")
+                                                      frm.Controls("txtLocalCurrency").Text = "300"
+                                                      CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                      Pick("cboPaymentBy", "Credit Card")
+                                                      Pick("cboCCMadeBy", "AMEX")
+                                                      frm.Controls("txtSoTien").Text = "80"
+                                                      CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                      CType(frm.Controls("cmdNone"), Button).PerformClick()
+                                                  End Sub)
+            Menu(cn, "Nhập thanh toán...", Tag)
+            Dim paid = Obj(cn, New BFOColPayment)
+            Assert.True(paid.LoadByParent(g.ID))
+            Assert.Equal({"150 2 " & Today, "80 2 " & Today}, paid.Cast(Of BFOPayment).Select(Function(p) p.SoTien & " " & p.ExchangeRate & " " & p.NgayThang.Date))
+            Dim lines = Obj(cn, New BFOColFolio)
+            Assert.True(lines.LoadByParent(g.ID))
+            Assert.Equal(paid.Cast(Of BFOPayment).Select(Function(p) p.ID & " " & p.SoTien), lines.Cast(Of BFOFolio).Select(Function(f) f.ParentRoot & " " & f.ThanhTien1).OrderBy(Function(x) x))
+            Dim again = Obj(cn, New BFOGroupFolio With {.So = Tag})
+            Assert.True(again.LoadBySo())
+            Assert.Equal(-230, again.Balance)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FolioMenu_UnknownGroupFolioOrStayIsRefusedAndWritesNothing()
         Using cn = TestDb.Hotel()
             Menu(cn, "Nhập dòng folio...", "GF" & Tag)
