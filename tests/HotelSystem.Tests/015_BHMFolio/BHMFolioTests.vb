@@ -226,9 +226,15 @@ Public Class BHMFolioTests
             ' A group folio saved with user 0.
             Dim g = Obj(cn, New BFOGroupFolio With {.So = Tag, .NgayThang = Day, .DateCreate = Day, .InHouse = Stay, .IsSpyAction = False})
             Assert.True(g.Save())
-            DorriVanTests.WhenShown("frmGroupFolio", Sub(frm) CType(frm.Controls("cmdCancel"), Button).PerformClick())
+            Dim box As String = Nothing
+            DorriVanTests.WhenShown("frmGroupFolio", Sub(frm)
+                                                         box = frm.Controls("cboNguoiDung").Text
+                                                         CType(frm.Controls("cmdCancel"), Button).PerformClick()
+                                                     End Sub)
+            User.UserName = "admin"
             Menu(cn, "Sửa nhóm folio...", Tag)
-            Assert.Equal(1, User.ID)
+            ' The box shows the group folio's own user (none), not the logged-in one.
+            Assert.Equal({"1", ""}, {User.ID.ToString, box})
             DorriVanTests.WhenShown("frmFolio", Sub(frm)
                                                     frm.Controls("txtThanhTien").Text = "70"
                                                     CType(frm.Controls("cmdOK"), Button).PerformClick()
@@ -238,6 +244,48 @@ Public Class BHMFolioTests
             Dim lines = Obj(cn, New BFOColFolio)
             Assert.True(lines.LoadByParent(g.ID))
             Assert.Equal({"70", "1", Stay.ToString}, {lines.Item(0).ThanhTien.ToString, lines.Item(0).NguoiDung.ID.ToString, lines.Item(0).InHouse.ToString})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PaymentsMenu_EachPaymentIsPostedOnTheGroupFolioAtTheKeptRate()
+        Using cn = TestDb.Hotel()
+            Dim g = Group(cn)
+            User.DBWork = cn
+            ' The latest kept rate from the default currency (VND) to VND.
+            Exec(cn, "INSERT INTO DATA_CHTheoDoiTyGia (TienTe1, TienTe2, GiaTri) VALUES (1, 1, 2)")
+            DorriVanTests.WhenShown("frmPayment", Sub(frm)
+                                                      Dim Pick = Sub(cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
+                                                      Pick("cboPaymentBy", "Cash")
+                                                      frm.Controls("txtLocalCurrency").Text = "300"
+                                                      CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                      Pick("cboPaymentBy", "Credit Card")
+                                                      Pick("cboCCMadeBy", "AMEX")
+                                                      frm.Controls("txtSoTien").Text = "80"
+                                                      CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                      CType(frm.Controls("cmdNone"), Button).PerformClick()
+                                                  End Sub)
+            Menu(cn, "Nhập thanh toán...", Tag)
+            Dim paid = Obj(cn, New BFOColPayment)
+            Assert.True(paid.LoadByParent(g.ID))
+            Assert.Equal({"150 2 " & Today, "80 2 " & Today}, paid.Cast(Of BFOPayment).Select(Function(p) p.SoTien & " " & p.ExchangeRate & " " & p.NgayThang.Date))
+            Dim lines = Obj(cn, New BFOColFolio)
+            Assert.True(lines.LoadByParent(g.ID))
+            Assert.Equal(paid.Cast(Of BFOPayment).Select(Function(p) p.ID & " " & p.SoTien), lines.Cast(Of BFOFolio).Select(Function(f) f.ParentRoot & " " & f.ThanhTien1).OrderBy(Function(x) x))
+            Dim again = Obj(cn, New BFOGroupFolio With {.So = Tag})
+            Assert.True(again.LoadBySo())
+            Assert.Equal(-230, again.Balance)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FolioMenu_UnknownGroupFolioOrStayIsRefusedAndWritesNothing()
+        Using cn = TestDb.Hotel()
+            Menu(cn, "Nhập dòng folio...", "GF" & Tag)
+            Menu(cn, "Tạo nhóm folio cho lượt ở...", Stay.ToString)
+            Assert.Equal({"Không tìm thấy nhóm folio GF" & Tag & ".", "Không tìm thấy lượt ở " & Stay & "."}, Msg.Texts)
+            Msg.Texts.Clear()
+            Assert.Equal(0, BFOGroupFolio.GetFirstGroupFolio(cn, Stay))
         End Using
     End Sub
 
