@@ -84,10 +84,7 @@ Partial Class frmMain
         f.ID = CInt(Val(InputBox("Mã dòng folio", "Folio")))
         If f.ID = 0 OrElse Not f.Load() Then Exit Sub
         ' Load keeps the typed ID when there is no such line; the date then stays "not set".
-        If f.NgayThang = #1/1/1900# Then
-            MessageBox.Show("Không tìm thấy dòng folio " & f.ID & ".", "Folio", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Exit Sub
-        End If
+        If f.NgayThang = #1/1/1900# Then NotFound("dòng folio " & f.ID) : Exit Sub
         If Correction Then f = f.Correction(f, NguoiDung)
         If f IsNot Nothing AndAlso f.Show(Correction, IIf(Correction, "Điều chỉnh", "Dòng folio")) Then f.Save()
     End Sub
