@@ -874,7 +874,7 @@ TIEP:
                 Dim nIDHoaDonBanHang As Double
                 nIDHoaDonBanHang = funcs.RndID
                 Dim arrPhieuThu As New List(Of String)
-                sDienGiai = "Thu tiền theo bill số "
+                sDienGiai = "Thu tiền theo bill số " & mObjGiaoDichNhaHang.So
                 sSo_ct = "PTT"
                 Dim sMaKhoanMuc As String = ""
                 sMaKhoanMuc = mOBjTKTK.MaTK6.Trim

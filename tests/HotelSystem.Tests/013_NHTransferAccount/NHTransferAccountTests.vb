@@ -463,6 +463,7 @@ Public Class NHTransferAccountTests
             Next
             Assert.Equal(CInt(seen(0).Split(" "c)(0)), CInt(seen(1).Split(" "c)(0)))
             Assert.EndsWith(" 1", seen(1))
+            Assert.Equal(1, CInt(Scalar(erp, "SELECT count(*) FROM PH1100 h JOIN PH1101 l ON l.RecID = h.RecID WHERE h.dien_giai = @t AND l.dien_giai = @t", "@t", "Thu tiền theo bill số B" & Key)))
             Assert.Equal({"Hóa đơn B" & Key & " đã chuyển kế toán."}, msgs.Texts)
         End Using
     End Sub
