@@ -217,10 +217,10 @@ Public Class BFOPayment
                 End If
                 Try
                     ' The text is converted with the current culture and rounded, so "1234.567"
-                    ' becomes 1234.57. If conversion fails, the error is swallowed and the earlier
-                    ' ByRef values stay.
-                    dGiaTriLocal = Math.Round(CDbl(.txtLocalCurrency.Text), 2)
+                    ' becomes 1234.57. The card number is read first; if conversion fails, the error
+                    ' is swallowed and the earlier local amount stays.
                     sCCNumber = .txtCCNumber.Text.Trim
+                    dGiaTriLocal = Math.Round(CDbl(.txtLocalCurrency.Text), 2)
                 Catch ex As Exception
                 End Try
                 .Dispose()

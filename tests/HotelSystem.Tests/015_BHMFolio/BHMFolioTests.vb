@@ -279,6 +279,26 @@ Public Class BHMFolioTests
     End Sub
 
     <Fact>
+    Public Sub PayGroupFolioMenu_ACardPaymentIsPostedWithItsCardNumber()
+        Using cn = TestDb.Hotel()
+            Dim g = Group(cn)
+            User.DBWork = cn
+            DorriVanTests.WhenShown("frmPayment", Sub(frm)
+                                                      Dim Pick = Sub(cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
+                                                      Pick("cboPaymentBy", "Credit Card")
+                                                      Pick("cboCCMadeBy", "VISA")
+                                                      frm.Controls("txtSoTien").Text = "80"
+                                                      frm.Controls("txtCCNumber").Text = "4111111111111111"
+                                                      CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                  End Sub)
+            Menu(cn, "Thanh toán nhóm folio...", Tag)
+            Dim lines = Obj(cn, New BFOColFolio)
+            Assert.True(lines.LoadByParent(g.ID))
+            Assert.Equal({"80", "Credit Card - VISA(No: 4111111111111111)"}, {lines.Item(0).ThanhTien1.ToString, lines.Item(0).DienGiai})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub FolioMenu_UnknownGroupFolioOrStayIsRefusedAndWritesNothing()
         Using cn = TestDb.Hotel()
             Menu(cn, "Nhập dòng folio...", "GF" & Tag)
