@@ -1117,7 +1117,7 @@ Public Class BFOColPhong
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
 
         Try
-            For Each mFOPhong As BFOPhong In Me
+            For Each mFOPhong As BFOPhong In New ArrayList(mCol.Values)
                 mFOPhong.Delete(IsAccess)
                 Me.Remove(mFOPhong)
             Next
@@ -1446,6 +1446,7 @@ Public Class BFOColPhong
             If mObj.TrangThai = BFOPhong.TypeTrangThaiCoKhongKhach.CoKhach Then
                 Return False
             End If
+            Return True
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
