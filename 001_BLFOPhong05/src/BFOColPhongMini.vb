@@ -149,13 +149,16 @@ Public Class BFOColPhongMini
             Dim ArrObj As New ArrayList()
             ' Rows are buffered and the reader closed before any objects are built. While a reader
             ' is open, its connection cannot run another command.
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
@@ -905,6 +908,7 @@ Public Class BFOColPhongMini
             If mObj.TrangThai = BFOPhongMini.TypeTrangThaiCoKhongKhach.CoKhach Then
                 Return False
             End If
+            Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
