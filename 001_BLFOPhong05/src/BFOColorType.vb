@@ -300,7 +300,7 @@ Public Class BFOColorType
             ' Load returns True whether or not a row matched. It returns False only after an
             ' exception, once the message has been shown.
             Dim myReader As SqlDataReader = cmd.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             cmd = Nothing
             Return True
@@ -318,7 +318,7 @@ Public Class BFOColorType
             cmd.Parameters.AddWithValue("@mvarID", mvarID)
             cmd.CommandType = CommandType.StoredProcedure
             Dim myReader As System.Data.OleDb.OleDbDataReader = cmd.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             cmd = Nothing
             Return True
@@ -412,7 +412,7 @@ Public Class BFOColorType
         Catch ex As Exception
             ' The transaction covers only this one command. Rolling back discards the insert or
             ' update before the message is shown.
-            Tran.Rollback()
+            If Tran IsNot Nothing Then Tran.Rollback()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -495,7 +495,8 @@ Public Class BFOColorType
         Try
             Copy = New BFOColorType
 
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BFOColorType)
+            Copy.mvarCountMe = mvarCount
 
             ' With ID 0, the Save below takes the insert path and receives a fresh ID.
             Copy.ID = 0
