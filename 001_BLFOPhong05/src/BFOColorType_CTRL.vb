@@ -134,6 +134,7 @@ Public Class BFOColorType_CTRL
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        ShowToListView = True
     End Function
 #End Region
 
