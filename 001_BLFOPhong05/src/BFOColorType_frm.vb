@@ -262,14 +262,14 @@ ErrorHandler:
             mvarObjCurrent.Ma = txtMa.Text.Trim()
             ' CInt and CLng throw on text that is not a number or is out of range. The Catch shows
             ' the message and the function returns False, so cmdOk_Click stops.
-            mvarObjCurrent.Nhom = IIf(txtNhom.Text.Trim <> "", CInt(txtNhom.Text.Trim), 0)
+            mvarObjCurrent.Nhom = If(txtNhom.Text.Trim <> "", CInt(txtNhom.Text.Trim), 0)
             mvarObjCurrent.Code = txtCode.Text.Trim()
-            mvarObjCurrent.Color = IIf(txtColor.Text.Trim <> "", CLng(txtColor.Text.Trim), 0)
+            mvarObjCurrent.Color = If(txtColor.Text.Trim <> "", CLng(txtColor.Text.Trim), 0)
             mvarObjCurrent.ColorName = txtColorName.Text.Trim()
-            mvarObjCurrent.ColorConstant = IIf(txtColorConstant.Text.Trim <> "", CLng(txtColorConstant.Text.Trim), 0)
-            mvarObjCurrent.Status = IIf(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
-            mvarObjCurrent.FlagType = IIf(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
-            mvarObjCurrent.CapDo = IIf(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
+            mvarObjCurrent.ColorConstant = If(txtColorConstant.Text.Trim <> "", CLng(txtColorConstant.Text.Trim), 0)
+            mvarObjCurrent.Status = If(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
+            mvarObjCurrent.FlagType = If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
+            mvarObjCurrent.CapDo = If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
             ' TGTN is always set to the current time, whatever the box shows.
             mvarObjCurrent.TGTN = Date.Now()
             If txtTGTN2.Text.Trim <> "" Then
