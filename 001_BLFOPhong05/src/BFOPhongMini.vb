@@ -296,7 +296,7 @@ Public Class BFOPhongMini
                 Load = True
             Catch e As Exception
                 ' Đóng reader 
-                myReader.Close()
+                If myReader IsNot Nothing Then myReader.Close()
                 ' Thông báo lỗi 
                 MessageBox.Show(e.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
