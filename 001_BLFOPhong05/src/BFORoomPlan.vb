@@ -254,6 +254,7 @@ Public Class BFORoomPlan
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -288,6 +289,7 @@ Public Class BFORoomPlan
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -306,7 +308,7 @@ Public Class BFORoomPlan
             mySQLCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = mySQLCommand.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             mySQLCommand = Nothing
             Return True
@@ -329,7 +331,7 @@ Public Class BFORoomPlan
             oleCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As System.Data.OleDb.OleDbDataReader
             myReader = oleCommand.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             oleCommand = Nothing
             Return True
@@ -394,7 +396,7 @@ Public Class BFORoomPlan
             'Spy table==========================================
             Save = True
         Catch ex As Exception
-            mySQLTransaction.Rollback()
+            If mySQLTransaction IsNot Nothing Then mySQLTransaction.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -483,7 +485,8 @@ Public Class BFORoomPlan
                          Optional ByVal IsSave As Boolean = False) As BFORoomPlan
         Try
             Copy = New BFORoomPlan
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BFORoomPlan)
+            Copy.mvarCountMe = mvarCount
             Copy.ID = 0
             If IsSave = True Then
                 If IsAccess = False Then
