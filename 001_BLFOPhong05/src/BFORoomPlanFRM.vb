@@ -248,16 +248,16 @@ Friend Class BFORoomPlanFRM
                 .FloorName = txtFloorName.Text.Trim
                 ' Text that CInt cannot convert, or that is outside the Int32 range, throws. The
                 ' catch below reports it and returns False, so cmdOk_Click stops without saving.
-                .Floor = IIf(txtFloor.Text.Trim <> "", CInt(txtFloor.Text.Trim), 0)
-                .X = IIf(txtX.Text.Trim <> "", CInt(txtX.Text.Trim), 0)
-                .Y = IIf(txtY.Text.Trim <> "", CInt(txtY.Text.Trim), 0)
-                .L = IIf(txtL.Text.Trim <> "", CInt(txtL.Text.Trim), 0)
-                .R = IIf(txtR.Text.Trim <> "", CInt(txtR.Text.Trim), 0)
-                .U = IIf(txtU.Text.Trim <> "", CInt(txtU.Text.Trim), 0)
-                .D = IIf(txtD.Text.Trim <> "", CInt(txtD.Text.Trim), 0)
-                .FlagType = IIf(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
-                .Status = IIf(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
-                .RoomType = IIf(txtRoomType.Text.Trim <> "", CInt(txtRoomType.Text.Trim), 0)
+                .Floor = If(txtFloor.Text.Trim <> "", CInt(txtFloor.Text.Trim), 0)
+                .X = If(txtX.Text.Trim <> "", CInt(txtX.Text.Trim), 0)
+                .Y = If(txtY.Text.Trim <> "", CInt(txtY.Text.Trim), 0)
+                .L = If(txtL.Text.Trim <> "", CInt(txtL.Text.Trim), 0)
+                .R = If(txtR.Text.Trim <> "", CInt(txtR.Text.Trim), 0)
+                .U = If(txtU.Text.Trim <> "", CInt(txtU.Text.Trim), 0)
+                .D = If(txtD.Text.Trim <> "", CInt(txtD.Text.Trim), 0)
+                .FlagType = If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
+                .Status = If(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
+                .RoomType = If(txtRoomType.Text.Trim <> "", CInt(txtRoomType.Text.Trim), 0)
             End With
             Return True
         Catch exp As Exception
