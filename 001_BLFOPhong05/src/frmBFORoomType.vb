@@ -227,7 +227,7 @@ Friend Class frmBFORoomType
             mvarObjCurrent.GhiChu = Me.txtGhiChu.Text.Trim
             ' If CDbl cannot read the text, the error is shown and TakeObject returns its default
             ' False, so cmdOk_Click stops before anything is saved or added.
-            mvarObjCurrent.DonGia = IIf(txtDonGia.Text.Trim <> "", CDbl(txtDonGia.Text.Trim), 0)
+            mvarObjCurrent.DonGia = If(txtDonGia.Text.Trim <> "", CDbl(txtDonGia.Text.Trim), 0)
             TakeObject = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, mvarObjCurrent.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
