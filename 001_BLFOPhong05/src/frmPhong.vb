@@ -346,6 +346,7 @@ PROC_ERR:
             Else
                 cboTinhTrang.Enabled = False
             End If
+            SetStatusControls = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, mObject.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
