@@ -4,7 +4,7 @@ Imports System.Data.SqlClient
 
 Module mLib
     Public Const ADD_NEW_ITEM As String = "ZENLETEC_ADDNEW"
-    Public Const FORMAT_DATE As String = "dd/mm/yyyy"
+    Public Const FORMAT_DATE As String = "dd/MM/yyyy"
     Public Const FORMAT_DATE_TIME As String = "ddMMMyyyy hh:mm"
     Public Const FORMAT_NUMBER As String = "##################"
     Public Const FORMAT_CURRENTCY As String = "######.00"
