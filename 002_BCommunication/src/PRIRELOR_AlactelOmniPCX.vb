@@ -47,6 +47,7 @@ Public Class PRIRELOR_AlactelOmniPCX
             mvarPort.PortName = "COM" & PortName
             mvarPort.BaudRate = BaudRate
             mvarPort.Open()
+            Return True
         Catch ex As Exception
 
         End Try
@@ -251,6 +252,7 @@ Public Class PRIRELOR_AlactelOmniPCX
                 Next
                 If mvarIsOwner = "H5ZacPxkC1Vs+4vlYyeY8A==" Then
                     mvarPort.Write(bData, 0, bData.Length)
+                    Return True
                 End If
             End If
 
@@ -286,6 +288,7 @@ Public Class PRIRELOR_AlactelOmniPCX
                 Next
                 If mvarIsOwner = "H5ZacPxkC1Vs+4vlYyeY8A==" Then
                     mvarPort.Write(bData, 0, bData.Length)
+                    Return True
                 End If
             End If
 
