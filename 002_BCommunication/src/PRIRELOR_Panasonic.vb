@@ -45,6 +45,7 @@ Public Class PRIRELOR_Panasonic
             mvarPort.PortName = "COM" & PortName
             mvarPort.BaudRate = BaudRate
             mvarPort.Open()
+            Return True
         Catch ex As Exception
 
         End Try
@@ -408,6 +409,7 @@ Public Class PRIRELOR_Panasonic
                 s1 = s1 & vbCr
                 mvarPort.Write(s1)
                 s1 = "FOSCOS " & "1222" & "  " & 7
+                s1 = s1 & vbCr
                 mvarPort.Write(s1)
                 s1 = s1 & Chr(3)
                 Return True
@@ -467,7 +469,7 @@ Public Class PRIRELOR_Panasonic
                 If sNewRoom.Length < 5 Then
                     sNewRoom = " " & sNewRoom
                 End If
-                s1 = "H" & sOldRoom * sNewRoom
+                s1 = "H" & sOldRoom & sNewRoom
                 s2 = NHCalculateCRC.Calulation_CRC(s1)
                 s3 = s1 & s2
                 ' The message and its checksum are built before this check, but they are written

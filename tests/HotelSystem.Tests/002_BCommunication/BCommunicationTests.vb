@@ -34,6 +34,8 @@ Public Class BCommunicationTests
             Assert.False(dev.Rooms("1222").CheckedIn)
             Assert.Equal("11:03", dev.Rooms("1222").WakeUp)
             Assert.True(dev.Rooms("1183").MessageLamp)
+            Assert.True(dev.WaitFor(6))
+            Assert.Equal("7", dev.Rooms("1222").ClassOfService)
         End Using
     End Sub
 
