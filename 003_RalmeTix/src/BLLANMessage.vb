@@ -55,7 +55,9 @@ Public Class BLLANMessage
                                 Case ("Computer")
                                     DomainNode.Nodes.Add(NewNode)
                             End Select
+                            myDEChild.Dispose()
                         Next
+                        myDEComp.Dispose()
 
                 End Select
             Next
@@ -63,6 +65,7 @@ Public Class BLLANMessage
             ' Any failure stops the whole listing. Nodes added before the error stay in the tree.
             MsgBox("Error While Reading Directories")
         Finally
+            If Not myDEComp Is Nothing Then myDEComp.Dispose()
             myDE = Nothing
         End Try
     End Sub

@@ -4,6 +4,7 @@
 ' itself and the names in its hosts file. Only the members RalmeTix calls.
 Namespace System.DirectoryServices
     Public Class DirectoryEntry
+        Implements IDisposable
         Private mvarPath As String = ""
         Private mvarName As String = ""
         Private mvarSchemaClassName As String = ""
@@ -73,5 +74,9 @@ Namespace System.DirectoryServices
             End If
             Return names
         End Function
+
+        ' Holds no directory handle, so there is nothing to free.
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
     End Class
 End Namespace
