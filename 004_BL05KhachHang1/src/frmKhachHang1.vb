@@ -234,9 +234,9 @@ Friend Class frmKhachHang1
                 txtStore1.Text = .Store1
                 txtStore2.Text = .Store2
                 txtStore3.Text = IIf(.Store3 <> 0, .Store3.ToString("###,###"), 0)
-                ' Store4 is read back with CDbl but shown without decimals, e.g. 2.75 is displayed
-                ' as "3".
-                txtStore4.Text = IIf(.Store4 <> 0, .Store4.ToString("###,###"), 0)
+                ' Store4 is read back with CDbl, so it is shown with its decimals, e.g. 2.75 is
+                ' displayed as "2.75".
+                txtStore4.Text = .Store4.ToString()
 
                 ' If the name is missing from the list, FindStringExact returns -1 and the
                 ' selection is cleared. If that changes the index, Combo_SelectedIndexChanged
@@ -245,7 +245,9 @@ Friend Class frmKhachHang1
                 cboFlagType.SelectedIndex = cboFlagType.FindStringExact(.FlagType.Ten)
                 cboNguoiDung.SelectedIndex = cboNguoiDung.FindStringExact(.NguoiDung.UserName)
                 ' Lookup failures are ignored so the remaining fields still fill. On failure the
-                ' rate combos keep their previous selection.
+                ' rate combos are left with no selection.
+                cboRateCode.SelectedIndex = -1
+                cboRateCode2.SelectedIndex = -1
                 Try
                     If (mvarObjCurrent.RateCode > 0) Then
                         Dim aBF As New BFORateCode_A
@@ -288,7 +290,7 @@ Friend Class frmKhachHang1
                 ' Non-numeric text makes CInt throw. The catch then ends the function without
                 ' Return, so it yields False, and fields assigned before the failure are already
                 ' changed. CInt rounds halves to even, e.g. "12.5" gives 12 and "13.5" gives 14.
-                .GeoCode = IIf(txtGeoCode.Text.Trim <> "", CInt(txtGeoCode.Text.Trim), 0)
+                .GeoCode = If(txtGeoCode.Text.Trim <> "", CInt(txtGeoCode.Text.Trim), 0)
                 .Ma = txtMa.Text.Trim
                 .Ten = txtTen.Text.Trim
                 .DiaChiText = txtDiaChiText.Text.Trim
@@ -305,9 +307,9 @@ Friend Class frmKhachHang1
 
                 .Store1 = txtStore1.Text.Trim
                 .Store2 = txtStore2.Text.Trim
-                .Store3 = IIf(txtStore3.Text.Trim <> "", CInt(txtStore3.Text.Trim), 0)
-                .Store4 = IIf(txtStore4.Text.Trim <> "", CDbl(txtStore4.Text.Trim), 0)
-                .CapDo = IIf(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
+                .Store3 = If(txtStore3.Text.Trim <> "", CInt(txtStore3.Text.Trim), 0)
+                .Store4 = If(txtStore4.Text.Trim <> "", CDbl(txtStore4.Text.Trim), 0)
+                .CapDo = If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
                 .TGTN = Now
                 .AccCode = txtAccCode.Text.Trim
             End With
