@@ -184,6 +184,7 @@ Public Class BFOCheckBreakfast
             mvarNguoiDung2.Load(True)
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -216,13 +217,14 @@ Public Class BFOCheckBreakfast
             mvarNguoiDung2.Load()
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
     ''' <summary>
-    ''' Load returns True once the command has run. Errors raised while reading rows are shown and
-    ''' handled inside GetObject.
+    ''' Load returns True once the command has run and GetObject has succeeded. Errors raised while
+    ''' reading rows are shown inside GetObject.
     ''' </summary>
     Public Overrides Function Load() As Boolean
         Dim aCm As New SqlCommand
@@ -235,10 +237,9 @@ Public Class BFOCheckBreakfast
             aCm.Parameters.AddWithValue("@mvarID", mvarID)
             aCm.CommandType = CommandType.StoredProcedure
             myReader = aCm.ExecuteReader()
-            GetObject(myReader)
+            Load = GetObject(myReader)
             myReader = Nothing
             aCm = Nothing
-            Load = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -351,7 +352,7 @@ Public Class BFOCheckBreakfast
             mySqlTrans.Commit()
             Save = True
         Catch ex As Exception
-            mySqlTrans.Rollback()
+            If mySqlTrans IsNot Nothing Then mySqlTrans.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error) : Save = False
         End Try
         aCm = Nothing
@@ -447,14 +448,14 @@ Public Class BFOCheckBreakfast
     End Sub
 
     ''' <summary>
-    ''' Copy = Me replaces the new instance, so the object returned is this same instance. Setting
-    ''' its ID to 0 also clears this object's ID. With IsSave, the next Save takes the insert path
-    ''' and writes the new ID back into this object.
+    ''' The object returned is a shallow copy of this instance, sharing its user objects, with its
+    ''' ID set to 0, so this object keeps its ID. With IsSave, the copy's Save takes the insert path
+    ''' and the copy gets its own new ID.
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFOCheckBreakfast
         Try
             Copy = New BFOCheckBreakfast
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BFOCheckBreakfast)
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then
