@@ -871,7 +871,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
     Overrides Overloads Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim mObj As BFOCheckBreakfast
-            For Each mObj In Me
+            For Each mObj In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
                 Call Remove(mObj)
             Next
