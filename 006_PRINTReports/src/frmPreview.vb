@@ -84,6 +84,7 @@ Public Class frmPreview
                 oRpt = New CrystalDecisions.CrystalReports.Engine.ReportDocument()
                 oRpt.Load(FileName)
             End If
+            NewReport = True
         Catch ex As System.Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -141,6 +142,7 @@ Public Class frmPreview
             ' ReportSource is assigned last, so the viewer receives the report with data and
             ' parameters already applied.
             CR_VIEW.ReportSource = oRpt
+            ViewReport = True
             myDS.Clear()
             myDS = Nothing
         Catch ex As Exception
@@ -174,6 +176,7 @@ Public Class frmPreview
             oRpt.Refresh()
             ' Copies are collated. A start page and end page of 0 print every page.
             oRpt.PrintToPrinter(nCopies, True, 0, 0)
+            ViewReport = True
             myDS.Clear()
             myDS = Nothing
         Catch ex As System.Exception
@@ -252,6 +255,7 @@ Public Class frmPreview
             End With
             Try
                 oRpt.Export()
+                ExportReportPDF = True
             Catch ex As System.Exception
 
             End Try
@@ -308,6 +312,7 @@ Public Class frmPreview
             End With
             Try
                 FileReturn = oRpt.ExportToStream(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat)
+                ExportReportPDFToStream = True
             Catch ex As System.Exception
             End Try
             myDS.Clear()

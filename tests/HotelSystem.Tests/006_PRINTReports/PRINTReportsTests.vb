@@ -17,7 +17,7 @@ Public Class PRINTReportsTests
             Dim para = NewPara(cn)
             frm.mObjPara = para
             Dim pdf As String = Path.ChangeExtension(para.ReportFileName, "pdf")
-            frm.ExportReportPDF(pdf)
+            Assert.True(frm.ExportReportPDF(pdf))
             Dim text As String = File.ReadAllText(pdf, System.Text.Encoding.ASCII)
             Assert.StartsWith("%PDF-", text)
             Assert.Matches("\(P101 +\| 2 *\)", text)
