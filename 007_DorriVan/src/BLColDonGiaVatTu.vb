@@ -150,6 +150,7 @@ Public Class BLColDonGiaVatTu
         For Each mItem In mCol.Values
             mItem.ShowToListView(Lv)
         Next
+        Return True
     End Function
 
     ''' <summary>
