@@ -20,10 +20,14 @@ Public Class BLColVatTu
     'Thêm một đối tượng vào collections
     Public Sub Add(ByRef mObj As BLVatTu)
         Try
-            ' The key is the current Count, so entries keep insertion order. If an ID-keyed or
-            ' custom-keyed Add has already used that number, SortedList throws on the duplicate
-            ' key. The message box shows it and the item is not added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key held, or 0 when empty, so entries keep insertion
+            ' order and a key left free by Remove is not reused. A duplicate key still makes
+            ' SortedList throw. The message box shows it and the item is not added.
+            If mCol.Count = 0 Then
+                mCol.Add(0, mObj)
+            Else
+                mCol.Add(CInt(mCol.GetKey(mCol.Count - 1)) + 1, mObj)
+            End If
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -82,9 +86,10 @@ Public Class BLColVatTu
     End Function
     'Bỏ phần tử khỏi collections 
     Public Sub Remove(ByRef mObj As BLVatTu)
-        ' Looks up by the object's ID. It only removes an entry whose key equals that ID, such as
-        ' one added with the KeyID overload.
-        mCol.Remove(mObj.ID)
+        ' Removes the entry holding this object, whatever its key. If the object is not held, it
+        ' removes an entry whose key equals its ID, such as one added with the KeyID overload.
+        Dim idx As Integer = mCol.IndexOfValue(mObj)
+        If idx >= 0 Then mCol.RemoveAt(idx) Else mCol.Remove(mObj.ID)
     End Sub
 #End Region
 
@@ -513,6 +518,7 @@ Public Class BLColVatTu
                 ReturnValue = True
             Else : ReturnValue = False
             End If
+            frm.Dispose()
             frm = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -548,6 +554,7 @@ Public Class BLColVatTu
             obj.ShowToListView(_lv)
             Lv = _lv
         Next
+        Return True
     End Function
     ''' <summary>
     ''' Shows every item in a pick list and returns the chosen one. Returns Nothing when the dialog
@@ -565,11 +572,13 @@ Public Class BLColVatTu
                 obj.ShowToListView(frm.lvListview)
             Next
             frm.ShowDialog()
-            ' Only on OK is the selection read and the form disposed.
+            ' Only on OK is the selection read; the form is disposed either way.
             If frm.DialogResult = DialogResult.OK Then
                 Dim m As BLVatTu = frm.mObjSelected
                 frm.Dispose()
                 Return m
+            Else
+                frm.Dispose()
             End If
         Catch ex As Exception
             Dim str As String = ex.ToString & vbCrLf
