@@ -16,11 +16,14 @@ Public Class BLColVatTu1
 #Region "Add and load all"
     Public Sub Add(ByRef mObj As BLVatTu1)
         Try
-            ' The key is the current count, so on an untouched collection keys run 0, 1, 2 in
-            ' insertion order. After a Remove the count can equal a key still held. For
-            ' example, with keys 0, 1, 2 and key 1 removed, the next Add tries key 2 again,
-            ' the SortedList throws, and the object is not added; only a message box shows it.
-            mCol.Add(mCol.Count, mObj)
+            ' The key starts at the current count, so on an untouched collection keys run 0, 1, 2 in
+            ' insertion order. After a Remove the count can equal a key still held, so the next
+            ' free key above it is taken instead.
+            Dim nKey As Integer = mCol.Count
+            While mCol.ContainsKey(nKey)
+                nKey += 1
+            End While
+            mCol.Add(nKey, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -85,9 +88,9 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                ' The Boolean from GetObject is not checked. If it fails after creating the
-                ' object, the partly filled object is still added.
-                Me.GetObject(mObj, aRow)
+                ' If GetObject fails, its error has already been shown; the partly filled
+                ' object is not added and the load returns False.
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -401,10 +404,14 @@ Public Class BLColVatTu1
     End Function
     'Remove object
     Public Sub Remove(ByRef mObj As BLVatTu1)
-        ' Removes by key, so it matches only an entry whose key equals mObj.ID, as stored by
-        ' the KeyID overload. If a position key happens to equal mObj.ID, that entry is the
-        ' one removed. A key not present is ignored.
-        mCol.Remove(mObj.ID)
+        ' Removes the first entry whose ID equals mObj.ID, whatever key it was stored under.
+        ' If no entry matches, nothing is removed.
+        For i As Integer = 0 To mCol.Count - 1
+            If CType(mCol.GetByIndex(i), BLVatTu1).ID = mObj.ID Then
+                mCol.RemoveAt(i)
+                Exit Sub
+            End If
+        Next
     End Sub
     'Construction
     Public Sub New()
@@ -464,6 +471,8 @@ Public Class BLColVatTu1
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return False
+        Finally
+            f.Dispose()
         End Try
     End Function
     'Create new object and add object to collection
@@ -506,6 +515,8 @@ Public Class BLColVatTu1
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Return False
+        Finally
+            f.Dispose()
         End Try
     End Function
     'Show all object and list view
@@ -544,6 +555,7 @@ Public Class BLColVatTu1
         For Each mObj As BLVatTu1 In mCol.Values
             mObj.ShowToListView(Lv)
         Next
+        Return True
     End Function
     'choise a object frome listview
     Public Function ChoiseItemFromList(Optional ByRef frmCaption As String = "") As BLVatTu1
@@ -571,6 +583,7 @@ Public Class BLColVatTu1
                 frm.Dispose()
                 Return mObjReturn
             End If
+            frm.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
