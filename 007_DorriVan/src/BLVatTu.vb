@@ -205,10 +205,12 @@ Public Class BLVatTu
             Else
                 Show = False
             End If
+            frm.Dispose()
             frm = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Show = False
+            If frm IsNot Nothing Then frm.Dispose()
         End Try
 
     End Function
@@ -497,11 +499,11 @@ Public Class BLVatTu
             End If
             ' Components are saved after the parent, because each one needs the parent's ID as
             ' its Parent value. On a new record that ID exists only after the insert above.
+            Save = True
             For Each VatTuCT As BLVatTu In mvarCacVatTuCauThanh
                 VatTuCT.Parent = mvarID
-                VatTuCT.Save()
+                If Not VatTuCT.Save() Then Save = False
             Next
-            Save = True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Save = False
@@ -553,7 +555,7 @@ Public Class BLVatTu
 
             For Each VatTuCT As BLVatTu In mvarCacVatTuCauThanh
                 VatTuCT.Parent = mvarID
-                VatTuCT.Save()
+                VatTuCT.Save(True)
             Next
             Save = True
         Catch ex As Exception
