@@ -291,9 +291,10 @@ Public Class BLVatTu1
 
     Private Function GetObject(ByRef myReader As SqlDataReader) As Boolean
         Try
-            ' If no row comes back, the fields keep their earlier values, and the group still
-            ' loads with its current ID.
-            If myReader.Read Then
+            ' If no row comes back, the fields keep their earlier values, the group still
+            ' loads with its current ID, and the function returns False.
+            Dim bFound As Boolean = myReader.Read
+            If bFound Then
                 ' Columns are read by position 0 to 17, so the procedure's result set must keep
                 ' this order. A NULL becomes 0, "", or Guid.Empty.
                 mvarID = CInt(IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0)))
@@ -322,7 +323,7 @@ Public Class BLVatTu1
             mvarNhomHang.DBWork = Me.DBWork
             mvarNhomHang.Load()
 
-            Return True
+            Return bFound
         Catch ex As System.Exception
             MessageBox.Show(ex.Message.ToString, _
                 Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -343,11 +344,10 @@ Public Class BLVatTu1
             myCMD.Parameters.AddWithValue("@mvarID", mvarID)
             myCMD.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = myCMD.ExecuteReader
-            ' The result of GetObject is ignored, so this returns True even when no row matched
-            ' mvarID.
-            GetObject(myReader)
+            ' Returns False when no row matched mvarID or GetObject failed.
+            Dim bLoaded As Boolean = GetObject(myReader)
             myReader = Nothing
-            Return True
+            Return bLoaded
         Catch ex As System.Exception
             Load = False
             MessageBox.Show(ex.Message.ToString, _
@@ -446,10 +446,10 @@ Public Class BLVatTu1
             ' as its Parent.
             If mvarID = 0 Then mvarID = CInt(mySQL.Parameters("@mvarID").Value)
             ' Components are saved only after this item. A component that fails shows its own
-            ' message, but its result is not checked, so this item's Save still returns True.
+            ' message, and this item's Save then returns False.
             For Each tmpVatTu As BLVatTu1 In mvarCacVatTuCauThanh
                 tmpVatTu.Parent = mvarID
-                tmpVatTu.Save()
+                If Not tmpVatTu.Save() Then Return False
             Next
             Return True
         Catch ex As System.Exception
@@ -507,7 +507,7 @@ Public Class BLVatTu1
             End If
             For Each tmpVatTu As BLVatTu1 In mvarCacVatTuCauThanh
                 tmpVatTu.Parent = mvarID
-                tmpVatTu.Save()
+                tmpVatTu.Save(IsAccess)
             Next
             Return True
         Catch ex As System.Exception
