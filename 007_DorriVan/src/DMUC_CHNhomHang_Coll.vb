@@ -657,7 +657,7 @@ Public Class DMUC_CHNhomHang_Coll
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim mObj As DMUC_CHNhomHang_Cls
-            For Each mObj In Me
+            For Each mObj In New ArrayList(mCol.Values)
                 ' Each item is deleted with the caller's flag, whatever its own DataIOMethod.
                 mObj.Delete(IsAccess)
                 Remove(mObj)
@@ -764,7 +764,9 @@ Public Class DMUC_CHNhomHang_Coll
             Dim mObj As DMUC_CHNhomHang_Cls
             For Each mObj In mColFind
                 If mObj.Parent = mObjFind.ID Then
-                    FindAllChildOfObject(mObj, mColFind)
+                    For Each mChild As DMUC_CHNhomHang_Cls In FindAllChildOfObject(mObj, mColFind)
+                        FindAllChildOfObject.Add(mChild)
+                    Next
                     FindAllChildOfObject.Add(mObj)
                 End If
             Next
@@ -782,7 +784,9 @@ Public Class DMUC_CHNhomHang_Coll
             Dim mObj As DMUC_CHNhomHang_Cls
             For Each mObj In mCol.Values
                 If mObj.Parent = mObjFind.ID Then
-                    FindAllChildOfObject(mObj)
+                    For Each mChild As DMUC_CHNhomHang_Cls In FindAllChildOfObject(mObj)
+                        FindAllChildOfObject.Add(mChild)
+                    Next
                     FindAllChildOfObject.Add(mObj)
                 End If
             Next
