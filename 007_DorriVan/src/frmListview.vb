@@ -37,6 +37,7 @@ Friend Class frmListview
             ' list gives 100 and 290.
             Me.lvListview.Columns.Add("Mã", CType(((2.5 * (mWidth / 10))), Int32), HorizontalAlignment.Left)
             Me.lvListview.Columns.Add("Tên", CType(((7.5 * (mWidth / 10))), Int32) - 10, HorizontalAlignment.Left)
+            Return True
            
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), "Error ", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -195,7 +196,7 @@ Friend Class frmListview
     End Sub
     Private Sub txtMa_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtMa.KeyPress
 
-        sender.text.toupper()
+        e.KeyChar = Char.ToUpper(e.KeyChar)
     End Sub
 #End Region
 
