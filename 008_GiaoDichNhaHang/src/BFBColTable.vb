@@ -816,7 +816,7 @@ Public Class BFBColTable
 
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
-            For Each obj As BFBTable In Me
+            For Each obj As BFBTable In New ArrayList(mCol.Values)
                 obj.Delete(IsAccess)
                 Me.Remove(obj)
             Next
