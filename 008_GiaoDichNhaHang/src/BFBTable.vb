@@ -701,9 +701,11 @@ Public Class BFBTable
         Dim myObj As BFBTable
         Try
             myObj = New BFBTable
-            ' For a class this assigns the reference, so myObj is this same instance. The ID reset
-            ' and any save apply to this object, and a save gives it the newly inserted ID.
-            myObj = Me
+            ' A shallow copy of this instance, so the ID reset and any save apply only to the
+            ' copy, and a save gives the copy the newly inserted ID.
+            myObj = CType(Me.MemberwiseClone(), BFBTable)
+            ' The copy takes the creation number of the instance made above, so its Count key differs.
+            myObj.mvarCountMe = mvarCount
             myObj.ID = 0
             If IsSave Then
                 If IsAccess = False Then
@@ -758,9 +760,8 @@ Public Class BFBTable
     End Function
     Public Function DeleteByParent() As Boolean
         Dim myCommand As New SqlCommand
-        ' The guard tests mvarID, not mvarParent. An unsaved object deletes nothing here even when
-        ' Parent is set.
-        If mvarID = 0 Then
+        ' The guard tests mvarParent. With no Parent set there is nothing to delete.
+        If mvarParent = 0 Then
             Return True
         End If
         myCommand = New SqlCommand
@@ -779,7 +780,7 @@ Public Class BFBTable
     End Function
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim myCommand As New OleDbCommand
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             Return True
         End If
         myCommand = New OleDbCommand
