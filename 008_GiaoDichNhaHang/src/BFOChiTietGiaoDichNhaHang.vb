@@ -68,6 +68,7 @@ Public Class BFOChiTietGiaoDichNhaHang
     Private mvarThanhTien As Double
     Private mvarStatus As TypeStatusChiTietGGNH
     Private mvarIsLoadParent As Boolean
+    Private mvarParentObject As BFOGiaoDichNhaHang
     Private mvarFlagType As TypeFlagTypeChiTietGGNH
     Private mvarPos As String = ""
     Private mvarGhiChu As String = ""
@@ -263,11 +264,12 @@ Public Class BFOChiTietGiaoDichNhaHang
     Public ReadOnly Property ParentObejct() As BFOGiaoDichNhaHang
         Get
             If Not mvarIsLoadParent Then
-                ParentObejct = New BFOGiaoDichNhaHang
-                ParentObejct.ID = mvarParent
-                ParentObejct.Load()
+                mvarParentObject = New BFOGiaoDichNhaHang
+                mvarParentObject.ID = mvarParent
+                mvarParentObject.Load()
                 mvarIsLoadParent = True
             End If
+            Return mvarParentObject
         End Get
     End Property
     Public Property Status() As TypeStatusChiTietGGNH
@@ -487,10 +489,10 @@ Public Class BFOChiTietGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            Dim bLoaded As Boolean = GetObject(myReader)
             myReader = Nothing
             myCommand = Nothing
-            Return True
+            Return bLoaded
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -948,6 +950,13 @@ Public Class BFOChiTietGiaoDichNhaHang
                 .SoLanIn = 0
                 .Discount = mvarDiscount
                 .DiscountValue = mvarDiscountValue
+                .StaftCode = mvarStaftCode
+                .ProCode = mvarProCode
+                .ProCode2 = mvarProCode2
+                .OrderNo = mvarOrderNo
+                .BanSo = mvarBanSo
+                .DiscountCode = mvarDiscountCode
+                .DiscountCode2 = mvarDiscountCode2
                 .Title = Me.Title
                 If IsSave Then
                     .Save()
@@ -1022,7 +1031,7 @@ Public Class BFOChiTietGiaoDichNhaHang
 #Region "Access Database"
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim myCommand As New Data.OleDb.OleDbCommand
-        If mvarID = 0 Then Return True
+        If mvarParent = 0 Then Return True
         myCommand = New Data.OleDb.OleDbCommand
         myCommand.CommandText = TableName & "_Delete_ByParent"
         myCommand.Connection = ACCWork
@@ -1105,7 +1114,7 @@ Public Class BFOChiTietGiaoDichNhaHang
             ' count.
             myCaptainLog.Ten = sUserName & "\" & sServerDate.ToString & "\Lần in: " & mvarSoLanIn
             myCaptainLog.GhiChu = mvarGhiChu
-            myCaptainLog.Save()
+            Update_PrintCaptainOrder = myCaptainLog.Save()
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "Update Print Captain Order", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
