@@ -206,7 +206,7 @@ Public Class BFOColChiTietGiaoDichNhaHang
             mReader.Close()
 
             For Each mRow In al
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -323,7 +323,7 @@ Public Class BFOColChiTietGiaoDichNhaHang
             Loop
             mReader.Close()
             For Each mRow In al
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
