@@ -137,7 +137,7 @@ Public Class BFOColGiaoDichNH_Monitoring
     Public Function LoadByNgayThang(ByRef NgayDau As DateTime, ByRef NgayCuoi As DateTime, ByVal nIDNhaHang As Integer) As Boolean
         Dim SQL As String
         Dim mCmd As New SqlCommand
-        Dim mRd As SqlDataReader
+        Dim mRd As SqlDataReader = Nothing
         Dim mObj As BFOGiaoDichNH_Monitoring
 
         Try
@@ -171,7 +171,7 @@ Public Class BFOColGiaoDichNH_Monitoring
             'create a new collection of objects
             For Each vntItems In RowList
                 'create a new instance of an object and
-                GetObject(mObj, vntItems)
+                If Not GetObject(mObj, vntItems) Then Return False
                 ' Records are added to whatever the list already holds. A record whose key is
                 ' already present is reported and skipped, and the load still returns True.
                 Add(mObj)
@@ -181,6 +181,7 @@ Public Class BFOColGiaoDichNH_Monitoring
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If mRd IsNot Nothing AndAlso Not mRd.IsClosed Then mRd.Close()
         End Try
     End Function
 
