@@ -94,17 +94,20 @@ Public Class BFOColNhaHang
             cmd.Connection = Me.DBWork
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ' Each row gets a fresh array, because the buffered rows must not share one array
-                ' that the next GetValues would overwrite.
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            ' Every row is buffered before the reader is closed. This leaves the connection handed
-            ' to each new object with no open reader.
-            dr.Close()
+            Try
+                While dr.Read
+                    ' Each row gets a fresh array, because the buffered rows must not share one array
+                    ' that the next GetValues would overwrite.
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                ' Every row is buffered before the reader is closed. This leaves the connection handed
+                ' to each new object with no open reader.
+                dr.Close()
+            End Try
             ' Rows are appended to whatever the collection already holds, so call RemoveAll first
             ' for a fresh list.
             For Each resObj In ResultArrayList
@@ -156,13 +159,16 @@ Public Class BFOColNhaHang
             cmd.Connection = Me.ACCWork
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            dr.Close()
+            Try
+                While dr.Read
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each resObj In ResultArrayList
                 mObj = New BFONhaHang
 
@@ -223,13 +229,16 @@ Public Class BFOColNhaHang
             cmd.Parameters.AddWithValue("@mvarParent", Parent)
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            dr.Close()
+            Try
+                While dr.Read
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each resObj In ResultArrayList
                 mObj = New BFONhaHang
                 mObj.DBWork = Me.DBWork
@@ -322,13 +331,16 @@ Public Class BFOColNhaHang
             cmd.Parameters.AddWithValue("@mvarMa", Ma)
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            dr.Close()
+            Try
+                While dr.Read
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each resObj In ResultArrayList
                 mObj = New BFONhaHang
                 mObj.DBWork = Me.DBWork
@@ -581,7 +593,8 @@ Public Class BFOColNhaHang
         GetEnumerator = mCol.Values.GetEnumerator
     End Function
     Public Sub Remove(ByRef mObj As BFONhaHang)
-        mCol.Remove(mObj.ID)
+        Dim nIndex As Integer = mCol.IndexOfValue(mObj)
+        If nIndex >= 0 Then mCol.RemoveAt(nIndex)
     End Sub
 
     Public Sub Remove(ByRef Key As Object)
@@ -654,6 +667,7 @@ Public Class BFOColNhaHang
         For Each MObj In mCol.Values
             MObj.ShowToListView(Lv)
         Next
+        ShowToListView = True
     End Function
 
     Public Function ShowToComboBox(ByRef cbShow As ComboBox) As Boolean
