@@ -268,12 +268,12 @@ Public Class BFOColTicketSales
     ''' </summary>
     Public Function LoadAll(Optional ByRef prg As Object = Nothing) As Boolean
         Dim mCommand As New SqlClient.SqlCommand
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim strSQL As String = TableName & "_Load_All"
             mCommand.CommandText = strSQL
             mCommand.Connection = DBWork
             mCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader
             myReader = mCommand.ExecuteReader
             Dim MyArray As ArrayList
             MyArray = New ArrayList
@@ -297,7 +297,7 @@ Public Class BFOColTicketSales
             Dim mObj As BFOTicketSales
             Dim objRow As Object
             For Each objRow In MyArray
-                GetObject(mObj, objRow)
+                If Not GetObject(mObj, objRow) Then Exit Function
                 Add(mObj)
                 If prg IsNot Nothing Then
                     prg.Value += 1
@@ -311,6 +311,9 @@ Public Class BFOColTicketSales
             LoadAll = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
+            mCommand.Dispose()
         End Try
     End Function
 
@@ -336,7 +339,7 @@ Public Class BFOColTicketSales
             Dim mObj As BFOTicketSales
             Dim objRow As Object
             For Each objRow In MyArray
-                GetObject(mObj, objRow, True)
+                If Not GetObject(mObj, objRow, True) Then Exit Function
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -368,6 +371,7 @@ Public Class BFOColTicketSales
 
     Public Overloads Function LoadByParent(ByRef Parent As Integer, Optional ByRef prg As Object = Nothing) As Boolean
         Dim mCommand As New SqlClient.SqlCommand
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim strSQL As String = TableName & "_Load_ByParent"
             mCommand.CommandText = strSQL
@@ -375,7 +379,6 @@ Public Class BFOColTicketSales
 
             mCommand.Parameters.AddWithValue("@mvarParent", Parent)
             mCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader
             myReader = mCommand.ExecuteReader
             Dim MyArray As ArrayList
             MyArray = New ArrayList
@@ -407,6 +410,9 @@ Public Class BFOColTicketSales
             LoadByParent = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
+            mCommand.Dispose()
         End Try
     End Function
 
@@ -739,7 +745,7 @@ Public Class BFOColTicketSales
 #Region "Delete Method"
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
-            For Each mObj As BFOTicketSales In Me
+            For Each mObj As BFOTicketSales In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
                 Remove(mObj)
             Next
