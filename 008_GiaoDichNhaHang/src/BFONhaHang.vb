@@ -139,8 +139,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
                 ShowObject()
                 .ShowDialog()
                 If .DialogResult = Windows.Forms.DialogResult.OK Then
-                    TakeObject()
-                    Show = True
+                    Show = TakeObject()
                 Else
                     Show = False
                 End If
@@ -224,8 +223,8 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
             mvarTen = txtTen.Text.Trim
             ' CInt throws on text it cannot convert. The Catch shows the message, and the function
             ' returns its default value of False.
-            mvarSoBan = IIf(txtSoBan.Text.Trim <> "", CInt(txtSoBan.Text.Trim), 0)
-            mvarSoNguoi = IIf(txtSoNguoi.Text.Trim <> "", CInt(txtSoNguoi.Text.Trim), 0)
+            mvarSoBan = If(txtSoBan.Text.Trim <> "", CInt(txtSoBan.Text.Trim), 0)
+            mvarSoNguoi = If(txtSoNguoi.Text.Trim <> "", CInt(txtSoNguoi.Text.Trim), 0)
             mvarDacDiem = txtDacDiem.Text.Trim
             mvarGhiChu = txtGhiChu.Text.Trim
 
@@ -637,14 +636,25 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
     End Function
 
     ''' <summary>
-    ''' Copy is first given a new instance and then replaced by Me, so the returned object is this
-    ''' same instance. Setting its ID to 0 therefore clears this object's ID as well. With IsSave,
-    ''' Save then takes the insert branch and the record is stored under a fresh ID.
+    ''' Copy returns a new instance holding this object's field values, with its ID set to 0. This
+    ''' object's ID is left as it was. With IsSave, Save then takes the insert branch and the copy
+    ''' is stored under a fresh ID.
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFONhaHang
         Try
-            Copy = New BFONhaHang
-            Copy = Me
+            Copy = New BFONhaHang(TableName)
+            Copy.DBWork = DBWork
+            Copy.ACCWork = ACCWork
+            Copy.DataIOMethod = DataIOMethod
+            Copy.Title = Title
+            Copy.Parent = mvarParent
+            Copy.Ma = mvarMa
+            Copy.Ten = mvarTen
+            Copy.SoBan = mvarSoBan
+            Copy.SoNguoi = mvarSoNguoi
+            Copy.DacDiem = mvarDacDiem
+            Copy.GhiChu = mvarGhiChu
+            Copy.ReportFileName = mvarReportFileName
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then
@@ -713,13 +723,13 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
     End Function
 
     ''' <summary>
-    ''' The guard tests ID, but the procedure receives only Parent. Every row that the procedure
+    ''' The guard tests Parent, the only value the procedure receives. Every row that the procedure
     ''' matches on that Parent is removed, not just this record.
     ''' </summary>
     Public Function DeleteByParent() As Boolean
         Dim cmd As New SqlCommand
 
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             Return True
         End If
 
@@ -743,7 +753,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDb.OleDbCommand
 
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             Return True
         End If
 
