@@ -440,10 +440,10 @@ Public Class BFOTicketSales
                 mvarNguoiPhucVu = IIf(myReader.IsDBNull(21), "", myReader.GetValue(21))
                 mvarGhiChu = IIf(myReader.IsDBNull(22), "", myReader.GetValue(22))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(23), 0, myReader.GetValue(23))
-                mvarTGTN = IIf(myReader.IsDBNull(24), 0, myReader.GetValue(24))
+                mvarTGTN = IIf(myReader.IsDBNull(24), #1/1/1900#, myReader.GetValue(24))
                 mvarCapDo = IIf(myReader.IsDBNull(25), 0, myReader.GetValue(25))
                 mvarNguoiDung2.ID = IIf(myReader.IsDBNull(26), 0, myReader.GetValue(26))
-                mvarTGTN2 = IIf(myReader.IsDBNull(27), 0, myReader.GetValue(27))
+                mvarTGTN2 = IIf(myReader.IsDBNull(27), #1/1/1900#, myReader.GetValue(27))
                 mvarStatus = IIf(myReader.IsDBNull(28), 0, myReader.GetValue(28))
                 mvarStatusRecord = IIf(myReader.IsDBNull(29), 0, myReader.GetValue(29))
                 mvarFlagType = IIf(myReader.IsDBNull(30), 0, myReader.GetValue(30))
@@ -488,7 +488,7 @@ Public Class BFOTicketSales
             If myReader.Read Then
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
-                mvarNgayThang = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
+                mvarNgayThang = IIf(myReader.IsDBNull(2), #1/1/1900#, myReader.GetValue(2))
                 mvarSeri = IIf(myReader.IsDBNull(3), "", myReader.GetValue(3))
                 mvarSeriNumber = IIf(myReader.IsDBNull(4), "", myReader.GetValue(4))
                 mvarLocation = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
@@ -511,10 +511,10 @@ Public Class BFOTicketSales
                 mvarNguoiPhucVu = IIf(myReader.IsDBNull(21), "", myReader.GetValue(21))
                 mvarGhiChu = IIf(myReader.IsDBNull(22), "", myReader.GetValue(22))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(23), 0, myReader.GetValue(23))
-                mvarTGTN = IIf(myReader.IsDBNull(24), 0, myReader.GetValue(24))
+                mvarTGTN = IIf(myReader.IsDBNull(24), #1/1/1900#, myReader.GetValue(24))
                 mvarCapDo = IIf(myReader.IsDBNull(25), 0, myReader.GetValue(25))
                 mvarNguoiDung2.ID = IIf(myReader.IsDBNull(26), 0, myReader.GetValue(26))
-                mvarTGTN2 = IIf(myReader.IsDBNull(27), 0, myReader.GetValue(27))
+                mvarTGTN2 = IIf(myReader.IsDBNull(27), #1/1/1900#, myReader.GetValue(27))
                 mvarStatus = IIf(myReader.IsDBNull(28), 0, myReader.GetValue(28))
                 mvarStatusRecord = IIf(myReader.IsDBNull(29), 0, myReader.GetValue(29))
                 mvarFlagType = IIf(myReader.IsDBNull(30), 0, myReader.GetValue(30))
@@ -543,13 +543,14 @@ Public Class BFOTicketSales
 
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
     ''' <summary>
-    ''' Loads by the current ID, so ID must be set first. GetObject's result is not checked, so True
-    ''' here only means the command was sent.
+    ''' Loads by the current ID, so ID must be set first. True means a row was found and read
+    ''' without error.
     ''' </summary>
     Public Overrides Function Load() As Boolean
         Dim Comm As New SqlCommand
@@ -565,11 +566,12 @@ Public Class BFOTicketSales
             Comm.Parameters.AddWithValue("@mvarID", mvarID)
             Comm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = Comm.ExecuteReader
-            GetObject(myReader)
+            Dim IsFound As Boolean = myReader.HasRows
+            IsFound = GetObject(myReader) AndAlso IsFound
             myReader = Nothing
 
             Comm = Nothing
-            Return True
+            Return IsFound
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -717,7 +719,7 @@ Public Class BFOTicketSales
 
             Return True
         Catch ex As Exception
-            Trans.Rollback()
+            If Trans IsNot Nothing AndAlso Trans.Connection IsNot Nothing Then Trans.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -792,10 +794,11 @@ Public Class BFOTicketSales
                     Comm1 = Nothing
                 Catch ex As Exception
                     Comm1 = Nothing
-                    ' When reading the key fails, a message is shown, but Save still returns True
+                    ' When reading the key fails, a message is shown and Save returns False
                     ' with mvarID left at 0.
                     MessageBox.Show(ex.Message.ToString & "Can't get object's ID after inserted to database", _
                                     Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Return False
                 End Try
             End If
             Return True
@@ -812,7 +815,9 @@ Public Class BFOTicketSales
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFOTicketSales
         Try
             Copy = New BFOTicketSales
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BFOTicketSales)
+            ' The copy takes the creation number of the instance made above, so its Count key differs.
+            Copy.mvarCountMe = mvarCount
             ' ID is set to 0 so that the Save below takes the insert path and gets a new key.
             Copy.ID = 0
 
@@ -879,7 +884,7 @@ Public Class BFOTicketSales
     ''' </summary>
     Public Function DeleteByParent() As Boolean
         Dim Comm As New SqlCommand
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             DeleteByParent = True
             Exit Function
         End If
@@ -903,7 +908,7 @@ Public Class BFOTicketSales
     ''' </summary>
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim Comm As New OleDb.OleDbCommand
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             DeleteByParent = True
             Exit Function
         End If

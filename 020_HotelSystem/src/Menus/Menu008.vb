@@ -76,13 +76,12 @@ Partial Class frmMain
                  End Sub)
     End Sub
 
-    ''' <summary>Voids the ticket whose ID the user types. Load is True even when no row was read; a read
-    ''' ticket carries the time of its last save (TGTN), which an unread one leaves at 1/1/1900.</summary>
+    ''' <summary>Voids the ticket whose ID the user types. Load is False when no ticket has that ID.</summary>
     Private Sub VoidTicket()
         Dim t As BFOTicketSales = WithDB(New BFOTicketSales)
         t.ID = CInt(Val(InputBox("Mã vé", "Hủy vé")))
-        If t.ID = 0 OrElse Not t.Load() Then Exit Sub
-        If t.TGTN = #1/1/1900# Then
+        If t.ID = 0 Then Exit Sub
+        If Not t.Load() Then
             MessageBox.Show("Không tìm thấy vé " & t.ID & ".", "Hủy vé", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
