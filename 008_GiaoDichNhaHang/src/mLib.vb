@@ -3,7 +3,7 @@ Option Strict On
 Module mLib
 #Region "Constant"
     Public Const ADD_NEW_ITEM As String = "BNH_ADDNEW"
-    Public Const FORMAT_DATE As String = "mm/dd/yyyy"
+    Public Const FORMAT_DATE As String = "MM/dd/yyyy"
     Public Const FORMAT_DATE_TIME As String = "ddMMMyyyy hh:mm"
     ''' <summary>
     ''' Always two decimals, e.g. 1234567.5 gives "1,234,567.50" and zero gives "0.00".
