@@ -861,12 +861,12 @@ Public Class BSTheoDoiHanhDong
     '**************************************************************************
     Friend Function TakeObject() As Boolean
         Try
-            ' IIf evaluates both branches, so CInt runs even when the box is empty. Any text CInt
+            ' If evaluates only the chosen branch, so an empty box gives 0. Any other text CInt
             ' cannot convert throws, the error is shown, and TakeObject returns False. Fields
             ' assigned before the failing one keep their new values.
-            mvarTableID = IIf(txtTableID.Text.Trim <> "", CInt(txtTableID.Text.Trim), 0)
-            mvarActionID = IIf(txtActionID.Text.Trim <> "", CInt(txtActionID.Text.Trim), 0)
-            mvarObjectID = IIf(txtObjectID.Text.Trim <> "", CInt(txtObjectID.Text.Trim), 0)
+            mvarTableID = If(txtTableID.Text.Trim <> "", CInt(txtTableID.Text.Trim), 0)
+            mvarActionID = If(txtActionID.Text.Trim <> "", CInt(txtActionID.Text.Trim), 0)
+            mvarObjectID = If(txtObjectID.Text.Trim <> "", CInt(txtObjectID.Text.Trim), 0)
 
             TakeObject = True
         Catch e As Exception
@@ -1173,8 +1173,15 @@ Public Class BSTheoDoiHanhDong
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BSTheoDoiHanhDong
         Try
-            Copy = New BSTheoDoiHanhDong
-            Copy = Me
+            Copy = New BSTheoDoiHanhDong(MyBase.TableName)
+            Copy.Parent = mvarParent
+            Copy.TableID = mvarTableID
+            Copy.ActionID = mvarActionID
+            Copy.ObjectID = mvarObjectID
+            Copy.NgayThang = mvarNgayThang
+            Copy.DBWork = MyBase.DBWork
+            Copy.ACCWork = MyBase.ACCWork
+            Copy.DataIOMethod = MyBase.DataIOMethod
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then
