@@ -163,13 +163,19 @@ Public Class frmPhanQuyenNguoiDung
             ' ActionID 50 and TableID 43 identify this action in the log. They are fixed values,
             ' not derived from the data.
             Dim objAction As New BSTheoDoiHanhDong
-            objAction.DBWork = mvarUserCurrent.DBWork
-            objAction.DataIOMethod = mvarUserCurrent.DataIOMethod
+            Dim objOwner As BSNguoiDung = mvarUserCurrent
+            If mvarIsNhom Then objOwner = mvarUserLogin
+            objAction.DBWork = objOwner.DBWork
+            objAction.DataIOMethod = objOwner.DataIOMethod
             objAction.Parent = mvarUserLogin
             objAction.ActionID = 50
             objAction.TableID = 43
             objAction.NgayThang = Now
-            objAction.ObjectID = mvarUserCurrent.ID
+            If mvarIsNhom Then
+                objAction.ObjectID = mvarGroupCurrent.ID
+            Else
+                objAction.ObjectID = mvarUserCurrent.ID
+            End If
             objAction.Save()
 
             ' Ok is disabled only after a full success, so a failed save leaves it enabled for a
@@ -285,11 +291,17 @@ Public Class frmPhanQuyenNguoiDung
                 If CheckRightExist(objQuyen.ID) = False Then
                     Dim objNewRight As New BSPhanQuyenNguoiDung
 
-                    objNewRight.DBWork = mvarUserCurrent.DBWork
-                    objNewRight.DataIOMethod = mvarUserCurrent.DataIOMethod
+                    If mvarIsNhom Then
+                        objNewRight.TableName = "BS_DMUC_QuyenNhom"
+                        objNewRight.DBWork = mvarUserLogin.DBWork
+                        objNewRight.DataIOMethod = mvarUserLogin.DataIOMethod
+                    Else
+                        objNewRight.DBWork = mvarUserCurrent.DBWork
+                        objNewRight.DataIOMethod = mvarUserCurrent.DataIOMethod
+                    End If
                     objNewRight.Quyen = objQuyen
                     If mvarIsNhom Then
-                        objNewRight.Parent = mvarUserCurrent
+                        objNewRight.Parent.ID = mvarGroupCurrent.ID
                         mvarGroupCurrent.Rights.Add(objNewRight)
                     Else
                         objNewRight.Parent = mvarUserCurrent
@@ -312,6 +324,12 @@ Public Class frmPhanQuyenNguoiDung
     ''' </summary>
     Private Function CheckRightExist(ByRef mRightID As Integer) As Boolean
         Try
+            If mvarIsNhom Then
+                For Each objRight As BSPhanQuyenNguoiDung In mvarGroupCurrent.Rights
+                    If objRight.Quyen.ID = mRightID Then Return True
+                Next
+                Return False
+            End If
             For Each objRight As BSPhanQuyenNguoiDung In mvarUserCurrent.Rights
                 If objRight.Quyen.ID = mRightID Then Return True
             Next
@@ -401,9 +419,16 @@ Public Class frmPhanQuyenNguoiDung
                 If CheckRightExist(objQuyen.ID) = False Then
                     Dim objNewRight As New BSPhanQuyenNguoiDung
 
-                    objNewRight.DBWork = mvarUserCurrent.DBWork
-                    objNewRight.DataIOMethod = mvarUserCurrent.DataIOMethod
-                    objNewRight.Parent = mvarUserCurrent
+                    If mvarIsNhom Then
+                        objNewRight.TableName = "BS_DMUC_QuyenNhom"
+                        objNewRight.DBWork = mvarUserLogin.DBWork
+                        objNewRight.DataIOMethod = mvarUserLogin.DataIOMethod
+                        objNewRight.Parent.ID = mvarGroupCurrent.ID
+                    Else
+                        objNewRight.DBWork = mvarUserCurrent.DBWork
+                        objNewRight.DataIOMethod = mvarUserCurrent.DataIOMethod
+                        objNewRight.Parent = mvarUserCurrent
+                    End If
                     objNewRight.Quyen = objQuyen
                     If mvarIsNhom Then
                         mvarGroupCurrent.Rights.Add(objNewRight)
@@ -502,8 +527,12 @@ Public Class frmPhanQuyenNguoiDung
                 objForm.PrepareData()
                 objForm.ShowDialog()
                 ' Closing the picker without OK leaves the user's rights unchanged.
-                If objForm.DialogResult <> Windows.Forms.DialogResult.OK Then Exit Sub
+                If objForm.DialogResult <> Windows.Forms.DialogResult.OK Then
+                    objForm.Dispose()
+                    Exit Sub
+                End If
                 mvarUserCurrent.Nhom.ID = objForm.cboCombo1.SelectedItem.id
+                objForm.Dispose()
                 objForm = Nothing
             Else
                 ' Button2 makes Cancel the default, so pressing Enter does not copy the rights.
