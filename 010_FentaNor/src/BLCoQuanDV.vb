@@ -481,7 +481,7 @@ Partial Public Class BLCoQuan
             End If
             DataReader.Close()
 
-            mvarDiaChi.Load()
+            mvarDiaChi.Load(True)
 
         Catch ex As Exception
             ' A failure in the query or in the address load is reported here, and Load returns
