@@ -357,9 +357,14 @@ Public Class BLColCoQuan
         GetEnumerator = mCol.Values.GetEnumerator
     End Function
     Public Sub Remove(ByRef mObj As BLCoQuan)
-        ' Looks the entry up by ID, so only entries stored with their ID as key are found this
-        ' way. SortedList ignores a key that is not present.
-        mCol.Remove(mObj.ID)
+        ' Looks the entry up by the stored object first, whatever its key; if it is not found,
+        ' falls back to the ID as key. SortedList ignores a key that is not present.
+        Dim idx As Integer = mCol.IndexOfValue(mObj)
+        If idx >= 0 Then
+            mCol.RemoveAt(idx)
+        Else
+            mCol.Remove(mObj.ID)
+        End If
     End Sub
     Public Sub New()
         MyBase.New()
@@ -433,6 +438,8 @@ Public Class BLColCoQuan
             ChoiseItemInListview = frmLV.mObjSelected
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            frmLV.Dispose()
         End Try
     End Function
     Public Overridable Function ChoiseItemInListview(ByRef AddNew As Boolean, Optional ByVal frmCaption As String = "") As BLCoQuan
@@ -449,6 +456,8 @@ Public Class BLColCoQuan
             ChoiseItemInListview = frmLV.mObjSelected
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            frmLV.Dispose()
         End Try
     End Function
     Public Overridable Function ShowToComboBox(ByRef cbShow As ComboBox) As Boolean
