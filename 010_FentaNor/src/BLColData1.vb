@@ -6,9 +6,11 @@ Public Class BLColData1
 
     Public Sub Add(ByRef mObj As BLData1)
         Try
-            ' The key is the current count, so items added this way sort in insertion order: the
-            ' first gets 0, the third gets 2.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, so items added this way sort in insertion order:
+            ' in an empty list the first gets 0, the third gets 2.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -272,8 +274,13 @@ Public Class BLColData1
     End Function
 
     Public Sub Remove(ByRef mObj As BLData1)
-        ' Removal goes by ID as key, so it finds only entries whose key equals their ID.
-        mCol.Remove(mObj.ID)
+        ' Removal finds the entry holding this object whatever its key; otherwise it goes by ID as key.
+        Dim nIndex As Integer = mCol.IndexOfValue(mObj)
+        If nIndex >= 0 Then
+            mCol.RemoveAt(nIndex)
+        Else
+            mCol.Remove(mObj.ID)
+        End If
     End Sub
 
     Sub New()
