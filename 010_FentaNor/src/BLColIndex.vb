@@ -51,6 +51,7 @@ Public Class BLColIndex
             cmd.CommandType = CommandType.StoredProcedure
 
             rdat = cmd.ExecuteReader
+            Try
             Dim mDat As BLIndex
             ' Items are added while the reader is still open, so an error midway leaves the rows
             ' read so far in the collection.
@@ -70,7 +71,9 @@ Public Class BLColIndex
                 mDat = Nothing
             Loop
             LoadAll = True
-            rdat.Close()
+            Finally
+                rdat.Close()
+            End Try
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
@@ -93,6 +96,7 @@ Public Class BLColIndex
             cmd.CommandType = CommandType.StoredProcedure
 
             rdat = cmd.ExecuteReader
+            Try
             Dim mDat As BLIndex
             Do While rdat.Read
                 mDat = New BLIndex
@@ -107,7 +111,9 @@ Public Class BLColIndex
                 mDat = Nothing
             Loop
             LoadAll = True
-            rdat.Close()
+            Finally
+                rdat.Close()
+            End Try
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
