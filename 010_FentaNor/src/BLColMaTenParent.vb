@@ -53,6 +53,7 @@ Public Class BLColMaTenParent
             Dim dr As SqlDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ' A fresh array is allocated for every row because arrData keeps a reference to
                 ' it; reusing one array would leave every buffered entry holding the last row's
@@ -64,7 +65,9 @@ Public Class BLColMaTenParent
             End While
             ' All rows are buffered and the reader closed before any entry is built, so the
             ' connection has no open reader while the entries are created.
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -102,13 +105,16 @@ Public Class BLColMaTenParent
             Dim dr As SqlDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -144,13 +150,16 @@ Public Class BLColMaTenParent
             Dim dr As OleDbDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -186,13 +195,16 @@ Public Class BLColMaTenParent
             Dim dr As SqlDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -228,13 +240,16 @@ Public Class BLColMaTenParent
             Dim dr As SqlDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -269,13 +284,16 @@ Public Class BLColMaTenParent
             Dim dr As SqlDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -309,13 +327,16 @@ Public Class BLColMaTenParent
             Dim dr As OleDbDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -349,13 +370,16 @@ Public Class BLColMaTenParent
             Dim dr As SqlDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -388,13 +412,16 @@ Public Class BLColMaTenParent
             Dim dr As OleDbDataReader = cm.ExecuteReader()
             Dim arrData As New ArrayList()
             Dim vals() As Object
+            Try
             While dr.Read
                 ReDim vals(dr.FieldCount - 1)
                 dr.GetValues(vals)
                 arrData.Add(vals)
                 vals = Nothing
             End While
-            dr.Close()
+            Finally
+                dr.Close()
+            End Try
             Dim obj As Object
             Dim mObj As BLMaTenParent
             For Each obj In arrData
@@ -500,6 +527,8 @@ Public Class BLColMaTenParent
             ChoiseItemInListview = CType(frm.mObjSelected, BLMaTenParent)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            frm.Dispose()
         End Try
     End Function
 
@@ -756,6 +785,7 @@ Public Class BLColMaTenParent
                     ShowAndChoiseFromTreeList = .ColSelected
                 End If
             End With
+            frm.Dispose()
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
