@@ -13,10 +13,13 @@ Public Class BLColQuaTrinh1
     Dim mCol As New SortedList()
     Public Sub Add(ByRef mObj As BLQuaTrinh1)
         Try
-            ' The key is the current count, so after a Remove the next key can equal one still in
-            ' use. SortedList then raises on the duplicate, the message is shown and the object is
-            ' not added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key starts at the current count and moves up past any key still in use, so a
+            ' Remove does not make the next key a duplicate.
+            Dim nextKey As Integer = mCol.Count
+            While mCol.ContainsKey(nextKey)
+                nextKey += 1
+            End While
+            mCol.Add(nextKey, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -279,9 +282,14 @@ Public Class BLColQuaTrinh1
     End Function
 
     Public Sub Remove(ByRef mObj As BLQuaTrinh1)
-        ' This looks the entry up by ID. Entries added by the load methods are keyed 0, 1, 2… by
-        ' position, so their key need not equal their ID.
-        mCol.Remove(mObj.ID)
+        ' This looks the entry up by value first. Entries added by the load methods are keyed by
+        ' position, so their key need not equal their ID; the ID is used only when no value matches.
+        Dim idx As Integer = mCol.IndexOfValue(mObj)
+        If idx >= 0 Then
+            mCol.RemoveAt(idx)
+        Else
+            mCol.Remove(mObj.ID)
+        End If
     End Sub
 
     Public Sub Remove(ByRef Key As Object)
