@@ -101,10 +101,9 @@ Public Class BLData1
             ShowObject()
             fForm.ShowDialog()
             ' Values are copied back only on OK, so Cancel leaves the object unchanged. The result
-            ' follows the dialog button, not whether TakeObject converted the text.
+            ' is True only when the button is OK and TakeObject converted the text.
             If fForm.DialogResult = DialogResult.OK Then
-                TakeObject()
-                Show = True
+                Show = TakeObject()
             Else
                 Show = False
             End If
@@ -149,8 +148,8 @@ Public Class BLData1
             ' Show object's values to controls
             txtParent.Text = IIf(mvarParent <> 0, mvarParent.ToString("###,###"), 0)
             txtSo1.Text = IIf(mvarSo1 <> 0, mvarSo1.ToString("###,###"), 0)
-            ' The format has no decimal places, so a So2 of 12.4 shows as "12".
-            txtSo2.Text = IIf(mvarSo2 <> 0, mvarSo2.ToString("###,###"), 0)
+            ' So2 is shown with its full fractional part, so a So2 of 12.4 shows as "12.4".
+            txtSo2.Text = IIf(mvarSo2 <> 0, mvarSo2.ToString("R"), 0)
             txtTen.Text = mvarTen
             txtGhiChu.Text = mvarGhiChu
             Return True
@@ -164,9 +163,9 @@ Public Class BLData1
         Try
             ' Blank text becomes 0. A failed conversion shows a message and returns False, but
             ' fields assigned above it keep their new values.
-            mvarParent = IIf(txtParent.Text.Trim <> "", CType(txtParent.Text.Trim, Long), 0)
-            mvarSo1 = IIf(txtSo1.Text.Trim <> "", CType(txtSo1.Text.Trim, Long), 0)
-            mvarSo2 = IIf(txtSo2.Text.Trim <> "", CType(txtSo2.Text.Trim, Double), 0)
+            mvarParent = If(txtParent.Text.Trim <> "", CType(txtParent.Text.Trim, Long), 0)
+            mvarSo1 = If(txtSo1.Text.Trim <> "", CType(txtSo1.Text.Trim, Long), 0)
+            mvarSo2 = If(txtSo2.Text.Trim <> "", CType(txtSo2.Text.Trim, Double), 0)
             mvarTen = txtTen.Text.Trim
             mvarGhiChu = txtGhiChu.Text.Trim
             Return True
