@@ -303,6 +303,7 @@ Inherits ZENLETECBaseDataClass
             Lvw = lvTmp.Items(nPos)
         Else
             Lvw = Lv
+            lvTmp = Lvw.ListView
         End If
         With Lvw
             .Tag = Me
