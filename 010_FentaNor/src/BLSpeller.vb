@@ -41,7 +41,7 @@ Public Class BLSpeller
         Next
         ' Digit table used after "mươi": 4 becomes "tư", 5 becomes "lăm" and 0 is silent, so 24
         ' gives "hai mươi tư".
-        a_sTmp3(1) = "một"
+        a_sTmp3(1) = "mốt"
         a_sTmp3(4) = "tư"
         a_sTmp3(5) = "lăm"
         a_sTmp3(0) = ""
@@ -337,7 +337,7 @@ Public Class BLSpeller
         Dim sTemp2 As String
         Dim iIndex As Integer = InStr(sTemp, ".")
 
-        If (iIndex <> 1) And (iIndex <> Len(sTemp)) Then
+        If iIndex <> Len(sTemp) Then
             If iIndex Then
                 Select Case Mid(sTemp, iIndex + 1, 1)
                     Case "0" To "4"

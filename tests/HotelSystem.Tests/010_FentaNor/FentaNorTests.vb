@@ -6,6 +6,7 @@ Public Class FentaNorTests
     <InlineData(1000000000, "Một tỷ")>
     <InlineData(15, "Mười lăm")>
     <InlineData(105, "Một trăm linh năm")>
+    <InlineData(21, "Hai mươi mốt")>
     <InlineData(0, "Không")>
     <InlineData("129.6", "Một trăm ba mươi")>
     <InlineData("12a", "")>
