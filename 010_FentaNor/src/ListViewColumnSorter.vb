@@ -4,11 +4,11 @@ Public Class ListViewColumnSorter
     Implements System.Collections.IComparer
 
     ''' <summary>
-    ''' Shared, so every sorter instance uses the same column and order. Constructing a new sorter
-    ''' resets them for all instances.
+    ''' Each sorter instance keeps its own column and order. Constructing a new sorter
+    ''' initializes only that instance.
     ''' </summary>
-    Private Shared ColumnToSort As Integer
-    Private Shared OrderOfSort As SortOrder
+    Private ColumnToSort As Integer
+    Private OrderOfSort As SortOrder
     Private ObjectCompare As System.Collections.CaseInsensitiveComparer
 
     '/*
