@@ -40,7 +40,7 @@ Public Class ZENLETECDataLibrary
         ds.Tables.Add(tbl)
 
         ' The first Read consumes a row, which the inner loop copies before reading again. With no
-        ' rows the body never runs and the function returns Nothing, not the empty DataSet.
+        ' rows the body never runs and the empty DataSet is returned.
         While reader.Read()
             ' create new row for each record, starting with the one just read
             Do
@@ -53,6 +53,7 @@ Public Class ZENLETECDataLibrary
             Loop While reader.Read()
             Return ds
         End While
+        Return ds
     End Function
 
     '/*
