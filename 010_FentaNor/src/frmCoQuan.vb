@@ -109,9 +109,7 @@ Friend Class frmCoQuan
     Private Sub txtMa_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtMa.TextChanged, txtTen.TextChanged, txtDiaChiText.TextChanged, txtGiamDoc.TextChanged, txtDienThoai.TextChanged, txtFax.TextChanged, txtTaiKhoan.TextChanged, txtMaSoThue.TextChanged, txtKeToanTruong.TextChanged, txtNguoiGiaoDich.TextChanged, txtWebSite.TextChanged, txtEmail.TextChanged, txtGhiChu.TextChanged
         ' OK is enabled only once the name holds non-blank text. Edits to other fields alone leave
         ' it disabled.
-        If txtTen.Text.ToString().Trim() <> "" Then
-            cmdOk.Enabled = True
-        End If
+        cmdOk.Enabled = (txtTen.Text.ToString().Trim() <> "")
     End Sub
 
 End Class
