@@ -133,7 +133,7 @@ Friend Class frmListview
         Dim Wth As Integer
 
         ' Widths are fractions of the grid width. For example, with a width of 500, ClassData1
-        ' gets columns of 100, 240 and 375.
+        ' gets columns of 100, 240 and 150.
         Wth = lvList.Width
         lvList.View = View.Details
         Try
@@ -153,7 +153,7 @@ Friend Class frmListview
                 Case mvarTypeShow = TypeClassShowInForm.ClassData1
                     lvList.Columns.Add("Số", CInt((2 * Wth) / 10), HorizontalAlignment.Left)
                     lvList.Columns.Add("Tên", CInt((5 * Wth) / 10) - 10, HorizontalAlignment.Left)
-                    lvList.Columns.Add("Ghi chú", CInt((3 * Wth) / 4), HorizontalAlignment.Left)
+                    lvList.Columns.Add("Ghi chú", CInt((3 * Wth) / 10), HorizontalAlignment.Left)
 
             End Select
             res = True
