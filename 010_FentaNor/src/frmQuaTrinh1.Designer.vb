@@ -56,7 +56,7 @@ Partial Class frmQuaTrinh1
         '
         'cmdOk
         '
-        Me.cmdOk.DialogResult = System.Windows.Forms.DialogResult.OK
+        Me.cmdOk.DialogResult = System.Windows.Forms.DialogResult.None
         Me.cmdOk.Location = New System.Drawing.Point(212, 126)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
