@@ -43,6 +43,7 @@ Public Class DNetComboBox
     Public Property ItemData(ByVal idx As Short) As String
         Get
             If idx > Items.Count Then idx = Items.Count
+            If idx > m_ItemData.GetUpperBound(0) Then Return ""
             If m_ItemData(idx) Is Nothing Then Return "" Else Return m_ItemData(idx)
         End Get
         Set(ByVal Value As String)
@@ -116,20 +117,25 @@ Public Class DNetComboBox
             ' Keep the typed text, because setting SelectedIndex replaces Text with the matched
             ' item.
             Dim Tempstr As String = Me.Text
-            Me.SelectedIndex = Me.FindString(Me.Text)
-            ' Select only the completed tail, so the next keystroke overwrites it. Typing "ab"
-            ' with item "abc" selects from 2 with length 1.
-            Me.Select(Tempstr.Length, Me.Text.Length - Tempstr.Length)
+            Dim iFound As Integer = Me.FindString(Me.Text)
+            If iFound >= 0 Then
+                Me.SelectedIndex = iFound
+                ' Select only the completed tail, so the next keystroke overwrites it. Typing "ab"
+                ' with item "abc" selects from 2 with length 1.
+                Me.Select(Tempstr.Length, Me.Text.Length - Tempstr.Length)
+            End If
         End If
 
     End Sub
 
     Private Sub DNetComboBox_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         On Error Resume Next
-        ' Every key press is marked handled. In styles other than DropDownList, a Tab is sent so
+        ' An Enter key press is marked handled. In styles other than DropDownList, a Tab is sent so
         ' focus moves on. Errors are ignored.
-        If Me.DropDownStyle <> ComboBoxStyle.DropDownList Then SendKeys.Send("{TAB}")
-        e.Handled = True
+        If e.KeyChar = ChrW(13) Then
+            If Me.DropDownStyle <> ComboBoxStyle.DropDownList Then SendKeys.Send("{TAB}")
+            e.Handled = True
+        End If
     End Sub
 
 #End Region
