@@ -40,6 +40,7 @@ Public Class DNetListBox
     Public Property ItemData(ByVal idx As Short) As String
         Get
             If idx > Items.Count Then idx = Items.Count
+            If m_ItemData Is Nothing OrElse idx >= m_ItemData.Length Then Return ""
             If m_ItemData(idx) Is Nothing Then Return "" Else Return m_ItemData(idx)
         End Get
         Set(ByVal Value As String)
@@ -54,7 +55,7 @@ Public Class DNetListBox
         Dim idx As Short
         ' Only indexes below Items.Count are searched, so extra slots are never matched.
         For idx = 0 To Items.Count - 1
-            If m_ItemData(idx) = sItemData Then Return True
+            If m_ItemData IsNot Nothing AndAlso idx < m_ItemData.Length AndAlso m_ItemData(idx) = sItemData Then Return True
         Next
         Return False
     End Function
