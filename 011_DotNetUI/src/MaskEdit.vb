@@ -152,6 +152,7 @@ Public Class MaskEdit
     Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
         Dim idx, k As Integer
         Dim s As String
+        MyBase.OnKeyDown(e)
         idx = Me.SelectionStart
         On Error Resume Next
         Select Case e.KeyCode
@@ -187,12 +188,14 @@ Public Class MaskEdit
     End Sub
 
     Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
+        MyBase.OnKeyUp(e)
         e.Handled = True
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
         Dim idx, k As Integer
         Dim s As String
+        MyBase.OnKeyPress(e)
 
         idx = Me.SelectionStart
         k = Me.SelectionLength
@@ -268,9 +271,9 @@ Public Class MaskEdit
         Dim t, n As Integer
 
         On Error Resume Next
-        s = Me.Text.Replace("_", "")
-        t = Len(Mid(s, Me.aMskMask.Length - 3))
-        n = CInt(Val(Mid(s, Me.aMskMask.Length - 3)))
+        s = Mid(Me.Text, Me.aMskMask.Length - 3).Replace("_", "")
+        t = Len(s)
+        n = CInt(Val(s))
         ' An empty or four-digit year leaves the text untouched.
         If t = 4 Or t = 0 Then
             Exit Sub
@@ -342,7 +345,7 @@ Public Class MaskEdit
     Public Sub SetValue(ByVal dValue As DateTime)
         Dim s As String
         On Error Resume Next
-        s = Format(dValue, "dd/MM/yyyy")
+        s = Format(dValue, "ddMMyyyy")
         s = s.Replace("/", "")
         ' The digits are regrouped with this control's separator at positions 2 and 5.
         s = s.Insert(2, _Seperator)
