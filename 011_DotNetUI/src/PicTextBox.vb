@@ -155,7 +155,10 @@ Public Class PicTextBox
         On Error Resume Next
         If Asc(e.KeyChar) = 8 Then
             'for Backspace key
-            If iIdx = 0 Then Return
+            If iIdx = 0 Then
+                e.Handled = True
+                Return
+            End If
 
             sMyIdx = aMskMask.GetValue(iIdx - 1)
 
@@ -182,6 +185,8 @@ Public Class PicTextBox
             SelectionStart = iIdx + 1
         ElseIf Char.IsControl(e.KeyChar) Then
             'for control keys
+            ' Ctrl+V and Ctrl+X would change the text outside the mask, so they are dropped.
+            If e.KeyChar = ChrW(22) Or e.KeyChar = ChrW(24) Then e.Handled = True
         Else
             ' The caret is past the last position, so nothing more fits.
             If iIdx = aMskMask.Length Then
@@ -192,8 +197,11 @@ Public Class PicTextBox
             ' Set before the checks so rejected keys are dropped and accepted keys are written
             ' through aMask rather than by the TextBox.
             e.Handled = True
-            ' On a separator position no case matches, so the key is not checked here.
-            Select Case aMskMask.GetValue(iIdx).ToString()
+            ' On a separator position the key is checked against the slot after it, where it
+            ' is written.
+            Dim iSlot As Integer = iIdx
+            If iIdx + 1 < aMskMask.Length AndAlso IsSeperatorKey(aMskMask.GetValue(iIdx).ToString()) Then iSlot = iIdx + 1
+            Select Case aMskMask.GetValue(iSlot).ToString()
                 Case "9"
                     If e.KeyChar >= "0"c And e.KeyChar <= "9"c Then
                     Else
@@ -239,7 +247,7 @@ Public Class PicTextBox
             sTmpText = Text
             TmpKeyChar = e.KeyChar
             ' A ! slot accepts the same characters as @ but stores them upper-cased.
-            If aMskMask.GetValue(iIdx) = "!" Then
+            If aMskMask.GetValue(iSlot) = "!" Then
                 TmpKeyChar = CStr(e.KeyChar).ToUpper
             End If
 
@@ -314,6 +322,21 @@ Public Class PicTextBox
         Next
         Return False
     End Function
+    Private Function IsSlotChar(ByVal c As Char, ByVal sCode As String) As Boolean
+        Select Case sCode
+            Case "9"
+                Return c >= "0"c And c <= "9"c
+            Case "A"
+                Return c >= "A"c And c <= "Z"c
+            Case "a"
+                Return c >= "a"c And c <= "z"c
+            Case "@", "!"
+                Return c >= "A"c And c <= "Z"c Or c >= "a"c And c <= "z"c Or c >= "0"c And c <= "9"c
+            Case "&"
+                Return c >= "A"c And c <= "Z"c Or c >= "a"c And c <= "z"c
+        End Select
+        Return True
+    End Function
     Private Function IsMaskKey(ByVal str As String) As Boolean
         Dim iCnt As Integer
         For iCnt = 0 To MaskItems.Length - 1
@@ -350,6 +373,11 @@ Public Class PicTextBox
         Else
             aMask.SetValue(CChar(sKey), idx)
         End If
+
+        ' A moved entry that does not suit its new slot is blanked.
+        For iIdx = idx + 1 To aMask.Length - 1
+            If Not IsSlotChar(CChar(aMask.GetValue(iIdx)), aMskMask.GetValue(iIdx).ToString) Then aMask.SetValue("_"c, iIdx)
+        Next
 
         str = ""
         For iIdx = 0 To aMask.Length - 1
