@@ -65,12 +65,16 @@ Public Class CtlExportHTKK
             ' depth named by the tax code is used. If there is none, the file goes into the chosen
             ' folder.
             If Not DataFilesLocation.EndsWith(MaSoThue) Then
-                For Each s In IO.Directory.GetDirectories(DataFilesLocation, MaSoThue, IO.SearchOption.AllDirectories)
-                    If s.EndsWith(MaSoThue) Then
-                        DataFilesLocation = s
-                        Exit For
-                    End If
-                Next
+                Try
+                    For Each s In IO.Directory.GetDirectories(DataFilesLocation, MaSoThue, IO.SearchOption.AllDirectories)
+                        If s.EndsWith(MaSoThue) Then
+                            DataFilesLocation = s
+                            Exit For
+                        End If
+                    Next
+                Catch ex As UnauthorizedAccessException
+                    ' A subfolder that cannot be read stops the search, and the chosen folder is used.
+                End Try
             End If
         Else
             Exit Sub
