@@ -156,8 +156,8 @@ Public Class frmTH_Bang_can_doi_tk
 
     Public Shared Function CreateQ(ByVal Fromdate_ As Date, ByVal toDate_ As Date, ByVal IncludeTaiKhoanNgoaiBang As Boolean) As String
         Dim strSql As String
-        strSql = "select tk_no,tk_co,ma_kh,tien,tien_nt from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToShortDateString & _
-                "' and '" & toDate_.ToShortDateString & "')"
+        strSql = "select tk_no,tk_co,ma_kh,tien,tien_nt from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & _
+                "' and '" & toDate_.ToString("yyyyMMdd", Globalization.CultureInfo.InvariantCulture) & "')"
         strSql = "select sum(tien) as tien, sum(tien_nt) as tien_nt, tk_no, tk_co,ma_kh  from (" & strSql & ") as a group by tk_no,tk_co,ma_kh"
 
         Dim str1 As String = IIf(IncludeTaiKhoanNgoaiBang, "", " and (tbldm_tk.tk_nb=0) ")
@@ -181,7 +181,7 @@ Public Class frmTH_Bang_can_doi_tk
             strSql = " select ma_tk,ma_kh,sum(du_no_dau - du_co_dau) as du, sum(du_no_dau_nt - du_co_dau_nt) as du_nt from (" & strSql & ") as a group by ma_tk,ma_kh "
 
             ' Lưu số dư ngày bắt đầu
-            Dim strSoDuDau2 As String = "select c.* from (" & strSql & ") as c,tbldm_tk where (c.ma_tk=tbldm_tk.ma_tk) and (tbldm_tk.hach_toan=1) and (tbldm_tk.tk_nb=0)"
+            Dim strSoDuDau2 As String = "select c.* from (" & strSql & ") as c,tbldm_tk where (c.ma_tk=tbldm_tk.ma_tk) and (tbldm_tk.hach_toan=1)" & CStr(IIf(IncludeTaiKhoanNgoaiBang, "", " and (tbldm_tk.tk_nb=0)"))
 
             strSoDuDau2 = "select case when e.du>0 then e.du else 0 end as du_no_dau, case when e.du <0 then -e.du else 0 end as du_co_dau,case when e.du_nt>0 then e.du_nt else 0 end as du_no_dau_nt, case when e.du_nt <0 then -e.du_nt else 0 end as du_co_dau_nt, ma_tk,ma_kh into #SoDuDau from (" & strSoDuDau2 & ") as e"
 

@@ -126,6 +126,32 @@ Public Class AccountingReportsTests
     End Sub
 
     <Fact>
+    Public Sub TrialBalance_RunsOnADayFirstWorkstation()
+        JanuaryBook()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("vi-VN")
+        Try
+            Using msgs As New MessageCloser
+                Dim t As DataTable = Ctl(Of lstListView)(Run(Of frmTH_Bang_can_doi_tk)(), "lst").DataSource
+                Assert.Empty(msgs.Texts)
+                Assert.Equal(12000000, funcs.CDouble(t.Select("ma_tk = '111'")(0)("du_no_cuoi"), 0))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TrialBalance_AnOffBalanceAccountKeepsItsOpeningBalance()
+        Exec(cn, "INSERT INTO tblDM_TK (ma_tk, ten_tk, tk_me, bac_tk, hach_toan, tk_cn, tk_nb) VALUES ('004', '004', '', 1, 1, 0, 1) ON CONFLICT DO NOTHING")
+        Voucher("PKT", New Date(2024, 12, 20), "004", "", 300000)
+        Voucher("PKT", New Date(2025, 1, 10), "004", "", 200000)
+        ' Off-balance accounts are included, as the notes to the financial statements ask.
+        Dim r As DataRow = frmTH_Bang_can_doi_tk.Dttbl_Bang_can_doi_ps_tk(Jan1, Jan31, U, "", "", "", "", "", False, "").Select("ma_tk = '004'")(0)
+        Assert.Equal({300000.0, 200000, 500000}, {"du_no_dau", "ps_no", "du_no_cuoi"}.Select(Function(c) funcs.CDouble(r(c), -1)).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub StockInOutBalance_GivesClosingQuantityAndValuePerItemAndWarehouse()
         JanuaryBook()
         StockVoucher("PNKTP", New Date(2024, 12, 20), 2, 180000, "156", "331")
