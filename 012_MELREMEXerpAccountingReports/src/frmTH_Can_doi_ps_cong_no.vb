@@ -146,7 +146,7 @@ Public Class frmTH_Can_doi_ps_cong_no
         For Each dr As DataRow In lst.Data_Source.Rows
             cnd_kh += "N'" & SqlText(funcs.CString(dr("ma_kh"), True)) & "',"
         Next
-        cnd_kh = " and ma_kh in (" & cnd_kh.TrimEnd(","c) & ") "
+        cnd_kh = " and ma_kh in (" & If(cnd_kh = String.Empty, "NULL", cnd_kh.TrimEnd(","c)) & ") "
         Dim tmp1 As String
 
         tmp1 = MELREMEX.Controls.mdlAccounting.GenTH00(Me.den_ngay.Value, Me.madvcs.Text, Me.ma_km.Text, _
@@ -200,7 +200,7 @@ Public Class frmTH_Can_doi_ps_cong_no
         For Each dr As DataRow In lst.Data_Source.Rows
             cnd_kh += "N'" & SqlText(funcs.CString(dr("ma_kh"), True)) & "',"
         Next
-        cnd_kh = " and ma_kh in (" & cnd_kh.TrimEnd(","c) & ") "
+        cnd_kh = " and ma_kh in (" & If(cnd_kh = String.Empty, "NULL", cnd_kh.TrimEnd(","c)) & ") "
         Dim tmp1 As String
 
         tmp1 = MELREMEX.Controls.mdlAccounting.GenTH00(Me.den_ngay.Value, Me.madvcs.Text, Me.ma_km.Text, _
