@@ -32,7 +32,7 @@ Public Class frmTH_Can_doi_ps_theo_ngay
                                                          ByVal ma_nt_ As String) As String
         Dim sSql_ As String
         Dim ma_tk_sql_ As String = Replace(ma_tk_, "'", "''")
-        sSql_ = "  select * from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToShortDateString & "' and '" & toDate_.ToShortDateString & "')"
+        sSql_ = "  select * from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
 
         sSql_ = "select sum(a.tien) as tien, sum(a.tien_nt) as tien_nt, a.tk_no, a.tk_co, a.ngay_ct " & _
                 " from (" & sSql_ & ") as a " & _
