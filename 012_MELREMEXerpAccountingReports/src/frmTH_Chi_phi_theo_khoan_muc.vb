@@ -72,7 +72,7 @@ Public Class frmTH_Chi_phi_theo_khoan_muc
             rpt.addParam("ma_tk") = matk
             rpt.addParam("ten_tk") = tentk
             rpt.Show(Me.Name & "." & CType(sender, Controls.lstListView).Name)
-        ElseIf e.KeyCode = Keys.Enter Or e.KeyCode = Keys.F2 Then
+        ElseIf (e.KeyCode = Keys.Enter Or e.KeyCode = Keys.F2) AndAlso sender Is lst Then
             DrillDown(CString(lst.DatarowFocused(True)("ma_km")))
             tbc.SelectedIndex = 2
         End If
