@@ -343,7 +343,7 @@ Public Class frmTH_DanhSachHoaDonDienTu
             iteminfoaitem.unitName = If(CString(dtrPH1300("dvt")) = "", CString(dtrPH1300("dvt1")), CString(dtrPH1300("dvt")))
             iteminfoaitem.quantity = CDouble(dtrPH1300("so_luong"), 0)
             iteminfoaitem.unitPrice = CDouble(dtrPH1300("don_gia"), 0)
-            iteminfoaitem.itemTotalAmountWithoutTax = CInt(CDouble(dtrPH1300("tien_dt"), 0))
+            iteminfoaitem.itemTotalAmountWithoutTax = CDouble(dtrPH1300("tien_dt"), 0)
             iteminfoaitem.taxPercentage = CDouble(dtrPH1300("pt_thue"), 0)
             iteminfoaitem.taxAmount = CDouble(dtrPH1300("tien"), 0)
             thongtinhoadon.itemInfo.Add(iteminfoaitem)
@@ -418,8 +418,8 @@ Public Class frmTH_DanhSachHoaDonDienTu
                             selectedPH1300Row("eInvoice_transactionID") = res.result.transactionID.ToString()
                             Return True
                         Else
-                            MsgBox("Hóa đơn điện tử đã được tạo thành công với mã số điện tử là: " + res.result.reservationCode)
-                            Return True
+                            MsgBox("Hóa đơn điện tử đã được tạo thành công với mã số điện tử là: " + res.result.reservationCode + " Nhưng bị lỗi khi lưu lại thông tin")
+                            Return False
                         End If
                     End If
                 Else
