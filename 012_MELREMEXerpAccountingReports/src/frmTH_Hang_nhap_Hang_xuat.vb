@@ -55,7 +55,7 @@ Public Class frmTH_Hang_nhap_Hang_xuat
         Dim ret As String
         Dim View_TH As String
         If (NHAP_XUAT = True) Then
-            View_TH = " select ma_vt,ma_kho,luong_nhap as so_luong,tien_nhap as tien,tien_nhap_nt as tien_nt from #MELREMEX_VIEW_TH15  where (ngay_ct between '" & Fromdate_.ToShortDateString() & "' and '" & toDate_.ToShortDateString() & "')" & _
+            View_TH = " select ma_vt,ma_kho,luong_nhap as so_luong,tien_nhap as tien,tien_nhap_nt as tien_nt from #MELREMEX_VIEW_TH15  where (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')" & _
               IIf(ma_kho_ = "", "", " and (ma_kho=N'" & Replace(ma_kho_, "'", "''") & "')") & _
             IIf(madvcs_ = "", "", " and (madvcs=N'" & Replace(madvcs_, "'", "''") & "')") & _
               IIf(ma_vt_ = "", "", " and (ma_vt=N'" & Replace(ma_vt_, "'", "''") & "')")
@@ -63,7 +63,7 @@ Public Class frmTH_Hang_nhap_Hang_xuat
         Else
             ' The issue columns take the same aliases as the receipt columns so the outer query
             ' serves both directions.
-            View_TH = " select ma_vt,ma_kho,luong_xuat as so_luong,tien_xuat as tien ,tien_xuat_nt as tien_nt from #MELREMEX_VIEW_TH15  where (ngay_ct between '" & Fromdate_.ToShortDateString() & "' and '" & toDate_.ToShortDateString() & "')" & _
+            View_TH = " select ma_vt,ma_kho,luong_xuat as so_luong,tien_xuat as tien ,tien_xuat_nt as tien_nt from #MELREMEX_VIEW_TH15  where (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')" & _
               IIf(ma_kho_ = "", "", " and (ma_kho=N'" & Replace(ma_kho_, "'", "''") & "')") & _
                 IIf(madvcs_ = "", "", " and (madvcs=N'" & Replace(madvcs_, "'", "''") & "')") & _
               IIf(ma_vt_ = "", "", " and (ma_vt=N'" & Replace(ma_vt_, "'", "''") & "')")
