@@ -46,16 +46,15 @@ Public Class frmTH_Nhap_xuat_ton
                                ByVal OnlyLoadTH15 As Boolean) As String
 
         ' Opening balance is every movement dated before tu_ngay. The date goes in as a literal in
-        ' the current culture's short date format, so the server must read that format the same
-        ' way.
-        Dim nhapxuatdaunam As String = " select ma_vt,ma_kho, luong_nhap-luong_xuat as ton_dau, tien_nhap-tien_xuat as du_dau, tien_nhap_nt-tien_xuat_nt as du_dau_nt from #MELREMEX_VIEW_TH15 where (ngay_ct < '" & tu_ngay.ToShortDateString & "')"
+        ' the yyyyMMdd form, which the server reads the same way whatever its date settings.
+        Dim nhapxuatdaunam As String = " select ma_vt,ma_kho, luong_nhap-luong_xuat as ton_dau, tien_nhap-tien_xuat as du_dau, tien_nhap_nt-tien_xuat_nt as du_dau_nt from #MELREMEX_VIEW_TH15 where (ngay_ct < '" & tu_ngay.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         nhapxuatdaunam = " select ma_vt,ma_kho, sum(ton_dau) as ton_dau, sum(du_dau) as du_dau, sum(du_dau_nt) as du_dau_nt from (" & nhapxuatdaunam & ") as a group by ma_vt,ma_kho"
         ' A sum over nothing is null, so nulls become 0.00 here; otherwise the closing figures
         ' added further down would also come out null.
         nhapxuatdaunam = " select ma_vt,ma_kho, case when ton_dau is null then 0.00 else ton_dau end as ton_dau, case when du_dau is null then 0.00 else du_dau end as du_dau, case when du_dau_nt is null then 0.00 else du_dau_nt end as du_dau_nt from (" & nhapxuatdaunam & ") as b"
 
         Dim phatsinh As String
-        phatsinh = " select ma_vt, ma_kho, 0.00 as ton_dau,0.00 as du_dau, 0.00 as du_dau_nt, sum(luong_nhap) as luong_nhap,sum(tien_nhap) as tien_nhap,sum(tien_nhap_nt) as tien_nhap_nt,sum(luong_xuat) as luong_xuat,sum(tien_xuat) as tien_xuat,sum(tien_xuat_nt) as tien_xuat_nt from #MELREMEX_VIEW_TH15 where  (ngay_ct between '" & tu_ngay.ToShortDateString & "' and '" & den_ngay.ToShortDateString & "') group by ma_vt,ma_kho"
+        phatsinh = " select ma_vt, ma_kho, 0.00 as ton_dau,0.00 as du_dau, 0.00 as du_dau_nt, sum(luong_nhap) as luong_nhap,sum(tien_nhap) as tien_nhap,sum(tien_nhap_nt) as tien_nhap_nt,sum(luong_xuat) as luong_xuat,sum(tien_xuat) as tien_xuat,sum(tien_xuat_nt) as tien_xuat_nt from #MELREMEX_VIEW_TH15 where  (ngay_ct between '" & tu_ngay.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & den_ngay.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "') group by ma_vt,ma_kho"
         ' Opening rows carry zero movement, so an item with only an opening balance, or only
         ' movement in the period, still gets a row after the regrouping below.
         phatsinh &= " union all  select z.*,0 as luong_nhap,0 as tien_nhap,0 as tien_nhap_nt, 0 as luong_xuat,0 as tien_xuat, 0 as tien_xuat_nt from (" & nhapxuatdaunam & ") as z"
@@ -78,8 +77,8 @@ Public Class frmTH_Nhap_xuat_ton
                                             ByVal ExcludeMa_VT As Boolean) As String
         ' A row is booked to tk_no when it has a received quantity, otherwise to tk_co. Before
         ' tu_ngay, receipts count as debit (no_dk) and issues as credit (co_dk).
-        Dim Nam_dau As String = "select ma_vt,ma_kho, case when luong_nhap <>0 then tk_no else tk_co end ma_tk, tien_nhap as no_dk, tien_xuat as co_dk,luong_nhap as luongnhap_dk, luong_xuat as luongxuat_dk,0.00 luong_nhap,0.00 luong_xuat,0.00 tien_nhap,0.00 tien_xuat from #MELREMEX_VIEW_TH15 where (ngay_ct < '" & tu_ngay.ToShortDateString & "')"
-        Dim phat_sinh As String = "select ma_vt,ma_kho, case when luong_nhap <>0 then tk_no else tk_co end ma_tk, 0.00 no_dk,0.00 co_dk, 0.00 luongnhap_dk, 0.00 luongxuat_dk, luong_nhap, luong_xuat, tien_nhap,tien_xuat from #MELREMEX_VIEW_TH15 where (ngay_ct between '" & tu_ngay.ToShortDateString & "' and '" & den_ngay.ToShortDateString & "')"
+        Dim Nam_dau As String = "select ma_vt,ma_kho, case when luong_nhap <>0 then tk_no else tk_co end ma_tk, tien_nhap as no_dk, tien_xuat as co_dk,luong_nhap as luongnhap_dk, luong_xuat as luongxuat_dk,0.00 luong_nhap,0.00 luong_xuat,0.00 tien_nhap,0.00 tien_xuat from #MELREMEX_VIEW_TH15 where (ngay_ct < '" & tu_ngay.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
+        Dim phat_sinh As String = "select ma_vt,ma_kho, case when luong_nhap <>0 then tk_no else tk_co end ma_tk, 0.00 no_dk,0.00 co_dk, 0.00 luongnhap_dk, 0.00 luongxuat_dk, luong_nhap, luong_xuat, tien_nhap,tien_xuat from #MELREMEX_VIEW_TH15 where (ngay_ct between '" & tu_ngay.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & den_ngay.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
 
         If ExcludeMa_VT = True Then
             ' With ExcludeMa_VT the totals are per warehouse and account only, with no item
