@@ -37,7 +37,7 @@ Public Class frmTH_So_chi_tiet_cong_no
                         " case when tk_no like N'" & tk_like & "%' then tien_nt else 0.00 end as ps_no_nt, " & _
                         " case when tk_co like N'" & tk_like & "%' then tien_nt else 0.00 end as ps_co_nt" & _
                        " from #MELREMEX_VIEW_TH00 b" & _
-                       " where (b.ngay_ct between '" & Fromdate & "' and '" & toDate & "')")
+                       " where (b.ngay_ct between '" & Fromdate.ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate.ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "')")
         ' Left joins keep every ledger row, even when it has no item, account or customer match.
         strsql = "select z.*, zz.ma_vt,so_luong,gia,zz.tien tien_von ,gia_ban,tien_ban from (" & strsql & ") z left outer join PH1501 zz on " _
                 & "z.recid= zz.recid and z.id_ex= zz.id"
