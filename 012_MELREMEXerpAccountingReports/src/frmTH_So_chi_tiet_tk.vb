@@ -9,14 +9,16 @@ Imports MELREMEX.erp.Reports.CaculateRpt
 Public Class frmTH_So_chi_tiet_tk
     ''' <summary>
     ''' Filled as a side effect of each Init call and shared by every instance of this form. The
-    ''' by-day F7 report prints it, so it reflects the last OK press, not edits made afterwards.
+    ''' by-day F7 report prints this form's copy of it, taken at its last OK press, not edits made afterwards.
     ''' </summary>
     Public Shared tblDuDau As DataTable
+    Private tblDuDauForm As DataTable
     Private Sub BtnOK_Cancel1_btnClick() Handles BtnOK_Cancel1.btnOKClick
         Try
             If chkGroupbyDay.Checked Then
                 ' Layout codes passed to Init: 0 groups by day, 1 by voucher, 3 lists entries.
                 lst.refreshLst(Init(tu_ngay.Value, den_ngay.Value, madvcs.NText, ma_km.NText, ma_vv.NText, ma_kh.NText, ma_tk.NText, nhom_khach_hang.NText, 0, Release.Value, ma_nt.NText), "", Nothing)
+                tblDuDauForm = tblDuDau
                 tbc.SelectedIndex = 1
             ElseIf chkGroupbyPH.Checked Then
                 lstPH.refreshLst(Init(tu_ngay.Value, den_ngay.Value, madvcs.NText, ma_km.NText, ma_vv.NText, ma_kh.NText, ma_tk.NText, nhom_khach_hang.NText, 1, Release.Value, ma_nt.NText), "", Nothing)
@@ -96,23 +98,23 @@ Public Class frmTH_So_chi_tiet_tk
             strtmp = " select recid,dien_giai into #tmp from (" & strtmp & ") as cc "
             Dim str_tong_ps As String
             ' t_ps is the voucher's total over all its lines in the view, not just the side on
-            ' this account. SELECT INTO fails if ##tong_ps already exists, which is why the batch
+            ' this account. SELECT INTO fails if #tong_ps already exists, which is why the batch
             ' drops it at the end.
             str_tong_ps = " select RecID, sum(tien) as t_ps, sum(tien_nt) as t_ps_nt" _
-            & " into ##tong_ps from #MELREMEX_VIEW_TH00 group by recID "
-            strSql = " select aa.*,##tong_ps.t_ps,##tong_ps.t_ps_nt from (" & strSql & ") as aa" _
-            & " left outer join ##tong_ps on aa.recid =  ##tong_ps.recid "
+            & " into #tong_ps from #MELREMEX_VIEW_TH00 group by recID "
+            strSql = " select aa.*,#tong_ps.t_ps,#tong_ps.t_ps_nt from (" & strSql & ") as aa" _
+            & " left outer join #tong_ps on aa.recid =  #tong_ps.recid "
             ' Within a day, sorts by voucher type descending, then by number.
             strSql = strtmp & str_tong_ps & " select bb.* from (" & strSql & ") as bb order by ngay_ct,ma_ct desc,so_ct " _
-            & " drop table ##tong_ps drop table #tmp "
+            & " drop table #tong_ps drop table #tmp "
         Else
             Dim str_tong_ps As String
             str_tong_ps = " select RecID, sum(tien) as t_ps, sum(tien_nt) as t_ps_nt" _
-            & " into ##tong_ps from #MELREMEX_VIEW_TH00 group by recID "
-            strSql = "select aa.*,##tong_ps.t_ps,##tong_ps.t_ps_nt from (" & strSql & ") as aa" _
-            & " left outer join ##tong_ps on aa.recid =  ##tong_ps.recid "
+            & " into #tong_ps from #MELREMEX_VIEW_TH00 group by recID "
+            strSql = "select aa.*,#tong_ps.t_ps,#tong_ps.t_ps_nt from (" & strSql & ") as aa" _
+            & " left outer join #tong_ps on aa.recid =  #tong_ps.recid "
             strSql = str_tong_ps & " select bb.* from (" & strSql & ") as bb order by ngay_ct,ma_ct desc,so_ct " _
-            & " drop table ##tong_ps "
+            & " drop table #tong_ps "
         End If
         Dim strView0 As String = mdlAccounting.GenTH00(toDate_, madvcs_, ma_km_, ma_vv_, ma_kh_, ma_nhom_kh_, ma_tk_, "", ma_nt_, Nothing, False, ReleaseFilter, "", "")
         ' The view runs up to toDate_, and SoDuDK_TK takes the balance as of Fromdate_.
@@ -150,13 +152,13 @@ Public Class frmTH_So_chi_tiet_tk
         If recID = 0 Then
             Dim str_tong_ps As String
             str_tong_ps = " select RecID, sum(tien) as t_ps, sum(tien_nt) as t_ps_nt" _
-            & " into ##tong_ps from #MELREMEX_VIEW_TH00  group by recID "
-            strSql = "select aa.*,##tong_ps.t_ps,##tong_ps.t_ps_nt from (" & strSql & ") as aa" _
-            & " left outer join ##tong_ps on aa.recid =  ##tong_ps.recid "
+            & " into #tong_ps from #MELREMEX_VIEW_TH00  group by recID "
+            strSql = "select aa.*,#tong_ps.t_ps,#tong_ps.t_ps_nt from (" & strSql & ") as aa" _
+            & " left outer join #tong_ps on aa.recid =  #tong_ps.recid "
             strSql = " select c.*, tbldm_tk.ten_tk as ten_tk_du from (" & strSql & ") as c" _
                     & " left outer join tbldm_tk on c.tk_du = tbldm_tk.ma_tk " _
                     & " order by c.ngay_ct,c.ma_ct desc,c.so_ct "
-            Return strView & str_tong_ps & strSql & " drop table ##tong_ps drop table #MELREMEX_VIEW_TH00 "
+            Return strView & str_tong_ps & strSql & " drop table #tong_ps drop table #MELREMEX_VIEW_TH00 "
         Else
             ' For a single voucher, t_ps is the line's own amount, not the voucher total.
             strSql = " select c.*,c.tien_tmp as t_ps,c.tien_tmp_nt as t_ps_nt, tbldm_tk.ten_tk as ten_tk_du from (" & strSql & ") as c" _
@@ -170,7 +172,7 @@ Public Class frmTH_So_chi_tiet_tk
         If e.KeyCode = Keys.F7 Then
             Dim Rpt As New MELREMEX.erp.Reports.frmReport
             Rpt.AddTable(lst.DataSource, Coms.GlobalParams.DefaultFixedRowsOnEmptyReport)
-            Rpt.AddTable(tblDuDau, -1)
+            Rpt.AddTable(tblDuDauForm, -1)
             Rpt.InitParamsControl(Me.TabPage1)
             Rpt.addParam("ReleaseInt") = Release.ValueInt
             Rpt.addParam("ReleaseText") = Release.ValueText
