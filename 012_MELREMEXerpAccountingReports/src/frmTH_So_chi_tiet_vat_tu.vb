@@ -45,15 +45,15 @@ Public Class frmTH_So_chi_tiet_vat_tu
     Private Shared Function init(ByVal tu_ngay_ As DateTime, ByVal den_ngay_ As DateTime, ByVal madvcs_ As String, ByVal ma_kh_ As String, ByVal ma_nhom_kh_ As String, ByVal ma_vt_ As String, ByVal ma_nhom_vt_ As String, ByVal tk_no As String, ByVal tk_co As String, ByVal ma_kho_ As String, ByVal ma_nhom_kho_ As String, ByVal ReleaseFilter As String, ByVal ma_km_ As String, ByVal ma_vv_ As String, ByVal LoHangCode As String) As String
         Dim strSql As String
         strSql = " select  ngay_ct,case ma_ct when 'PXDC' then 'D' when 'PNHTL' then 'C' when 'PNKTP' then 'A' when 'PN_KHAU' then 'B' else ma_ct end as ma_ct,so_ct,dien_giai, ma_vt,ma_kho,gia,luong_nhap,tien_nhap,tien_nhap_nt ,luong_xuat ,tien_xuat ,tien_xuat_nt from #MELREMEX_VIEW_TH15  where (ma_vt <> '') and (ngay_ct between '" & _
-                  tu_ngay_.ToShortDateString & "' and '" & _
-                  den_ngay_.ToShortDateString & "')"
+                  tu_ngay_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & _
+                  den_ngay_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         strSql = "select a.*, b.ten_vt,b.tk_vt,b.cach_tinh_gia, c.ten_kho from (" & strSql & ") a inner join tblDM_VT b on a.ma_vt = b.ma_vt inner join tblDM_KHO c on a.ma_kho = c.ma_kho  order by a.ma_vt, a.ngay_ct,a.ma_ct,a.so_ct,a.luong_nhap desc"
         Return GenTH15(den_ngay_, madvcs_, ma_kh_, ma_nhom_kh_, ma_kho_, ma_nhom_kho_, ma_vt_, ma_nhom_vt_, tk_no, tk_co, Nothing, ma_km_, ma_vv_, "", "", ReleaseFilter, LoHangCode) & strSql
     End Function
 
     Private Shared Function initTon(ByVal tu_ngay_ As DateTime, ByVal ReleaseFilter As String) As String
         Dim strSql As String = " select ma_vt,ma_kho, luong_nhap-luong_xuat as ton_dau, tien_nhap-tien_xuat as du_dau, tien_nhap_nt-tien_xuat_nt as du_dau_nt from #MELREMEX_VIEW_TH15 where (ngay_ct < '" & _
-                    tu_ngay_.ToShortDateString & "')" & ReleaseFilter
+                    tu_ngay_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')" & ReleaseFilter
 
         strSql = " select ma_vt,ma_kho, sum(ton_dau) as ton_dau, sum(du_dau) as du_dau, sum(du_dau_nt) as du_dau_nt from (" & strSql & ") as a group by ma_vt,ma_kho"
         strSql = " select ma_vt,ma_kho, case when ton_dau is null then 0.00 else ton_dau end as ton_dau, case when du_dau is null then 0.00 else du_dau end as du_dau, case when du_dau_nt is null then 0.00 else du_dau_nt end as du_dau_nt from (" & strSql & ") as b"
