@@ -58,7 +58,7 @@ Public Class frmTH_So_quy
         Dim safeMa_tk As String = Replace(ma_tk_, "'", "''")
         If emptyMa_tk Then
             ' Lines where both tien and tien_nt are zero are left out.
-            sQuery = "select * from #MELREMEX_VIEW_TH00 a where (a.ngay_ct between '" + CStr(Fromdate_) + "' and '" + CStr(toDate_) + "') and (tien <> 0 or tien_nt <> 0)"
+            sQuery = "select * from #MELREMEX_VIEW_TH00 a where (a.ngay_ct between '" + Fromdate_.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "' and '" + toDate_.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "') and (tien <> 0 or tien_nt <> 0)"
         Else
             ' Prefix match, e.g. ma_tk "111" also matches "1111". A line whose debit and credit
             ' accounts both match shows its amount in both ps_no and ps_co.
@@ -67,7 +67,7 @@ Public Class frmTH_So_quy
                         + "case when tk_co like N'" + safeMa_tk + "%' then tien else 0.00 end as ps_co," _
                         + "case when tk_no like N'" + safeMa_tk + "%' then tien_nt else  0.00 end as ps_no_nt," _
                         + "case when tk_co like N'" + safeMa_tk + "%' then tien_nt else 0.00 end as ps_co_nt " _
-                        + "from #MELREMEX_VIEW_TH00 a where (a.ngay_ct between '" + CStr(Fromdate_) + "' and '" + CStr(toDate_) + "') " _
+                        + "from #MELREMEX_VIEW_TH00 a where (a.ngay_ct between '" + Fromdate_.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "' and '" + toDate_.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) + "') " _
                         + " and (tien <> 0 or tien_nt <> 0)"
         End If
 
