@@ -11,7 +11,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
             ' up to den_ngay with no lower bound, so opening balances can be summed.
             sTotal = "select a.ma_nt,a.ngay_ct,a.so_ct, b.ma_kh, b.tien_nt, b.tien,b.KyThanhToan,b.TienLaiMoiTrieu,b.SoNgayVay,b.ThuTienGoc,case " & _
                     " when (ma_ct='PTT' or ma_ct='GBC') then 1 else 0 end as IsThuTien" & _
-                    " into #total from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.ngay_ct<='" & den_ngay.Value & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
+                    " into #total from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and a.ngay_ct<='" & den_ngay.Value & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
                     madvcs.sQueryFilterMadvcs(False, " and ", "a") & _
                     ma_kh.sQueryFilterMa_So("", "", " and ") & _
                     ma_tk.sQueryFilterMa_So("", "", " and ") & _
@@ -88,7 +88,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
     Private Function sQueryDetail(ByVal customerCode As String) As String
         Dim sQuery As String = "select a.*, b.ma_kh, b.tien_nt,b.tien,b.KyThanhToan,b.TienLaiMoiTrieu,b.SoNgayVay,b.ThuTienGoc,case " & _
                                 " when (ma_ct='PTT' or ma_ct='GBC') then 1 else 0 end as IsThuTien" & _
-                                " from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.ngay_ct<='" & den_ngay.Value & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
+                                " from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and a.ngay_ct<='" & den_ngay.Value & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
                                 madvcs.sQueryFilterMadvcs(False, " and ", "a") & _
                                 ma_kh.sQueryFilterMa_So("", "", " and ") & _
                                 ma_tk.sQueryFilterMa_So("", "", " and ") & _
@@ -102,6 +102,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
         ' Sorting by IsThuTien puts payouts before receipts on the same date.
         sQuery = "select c.*,yy.ten_kh,yy.dia_chi,yy.dien_thoai,case when IsThuTien=0 then tien_nt else 0 end as vay_goc_nt, case when IsThuTien=0 then tien else 0 end as vay_goc, case when ThuTienGoc=1 and IsThuTien=1 then tien_nt else 0 end as tra_goc_nt, case when ThuTienGoc=1 and IsThuTien=1 then tien else 0 end as tra_goc, case when ThuTienGoc=0 and IsThuTien=1 then tien_nt else 0 end as tra_lai_nt, case when ThuTienGoc=0 and IsThuTien=1 then tien else 0 end as tra_lai from (" & sQuery & ") c left outer join tblDM_KH yy on c.ma_kh=yy.ma_kh order by c.ma_kh, c.ngay_ct, c.IsThuTien"
 
+        If nhom_khach_hang.Text <> "" Then sQuery = sqlAdapter.GenGroup(sQuery, nhom_khach_hang.Text)
         Return sQuery
     End Function
 
