@@ -36,13 +36,8 @@ Public Class frmTH_To_khai_thue
             frr.SetSQLQuery(mSql, "Bang_tong_hop_so_du_dau_cuoi", -1)
 
             frr.InitParamsControl(Me)
-            ' Release reports either a number or a text value, and only the matching parameter is
-            ' passed.
-            If Release.AutoSize = True Then
-                frr.set_addParam("ReleaseInt", Release.ValueInt)
-            Else
-                frr.set_addParam("ReleaseText", Release.ValueText)
-            End If
+            frr.set_addParam("ReleaseInt", Release.ValueInt)
+            frr.set_addParam("ReleaseText", Release.ValueText)
             frr.set_addParam("mau_thue", "01/GTKT")
             frr.Show(Me.Name)
 
