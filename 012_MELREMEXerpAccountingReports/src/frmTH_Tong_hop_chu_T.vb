@@ -70,7 +70,7 @@ Public Class frmTH_Tong_hop_chu_T
         Dim s As String
         ' Doubling single quotes keeps the account code inside the N'...' literals.
         Dim ma_tk_sql As String = Replace(ma_tk_, "'", "''")
-        s = " select * from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToShortDateString() & "' and '" & toDate_.ToShortDateString() & "')"
+        s = " select * from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         s = "select sum(a.tien) as tien, sum(a.tien_nt) as tien_nt, a.tk_no, a.tk_co " & _
                 " from (" & s & ") as a " & _
                 "    group by a.tk_no,a.tk_co"
