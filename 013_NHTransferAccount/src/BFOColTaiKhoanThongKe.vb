@@ -234,16 +234,19 @@ Public Class BFOColTaiKhoanThongKe
             Dim ArrList As New ArrayList ' Khai báo mảng để chứa dữ liệu
             ' A new array is made for every row because ArrList keeps the reference; reusing one
             ' array would leave every entry holding the last row.
-            While dr.Read
-                Dim values(dr.FieldCount - 1) As Object
-                dr.GetValues(values)
-                ArrList.Add(values)
-                values = Nothing
-            End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
-            ' All rows are buffered first so the count is known for the progress maximum, and the
-            ' reader is closed before any item is built. Items are appended; the collection is not
-            ' cleared first.
-            dr.Close() 'Đóng đối tượng DataReader
+            Try
+                While dr.Read
+                    Dim values(dr.FieldCount - 1) As Object
+                    dr.GetValues(values)
+                    ArrList.Add(values)
+                    values = Nothing
+                End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
+            Finally
+                ' All rows are buffered first so the count is known for the progress maximum, and the
+                ' reader is closed before any item is built. Items are appended; the collection is not
+                ' cleared first.
+                dr.Close() 'Đóng đối tượng DataReader
+            End Try
             ' prg is late bound and must expose Maximum and Value, as a ProgressBar does. Value
             ' ends at ArrList.Count, which equals Maximum, and is then reset to 0.
             If prg IsNot Nothing Then
@@ -297,13 +300,16 @@ Public Class BFOColTaiKhoanThongKe
             cmd.CommandType = System.Data.CommandType.StoredProcedure ' Gán kiểu lệnh là store
             Dim dr As SqlDataReader = cmd.ExecuteReader ' Tạo đối tượng DataReader bằng cách gọi phương thức thực hiện store của đối tượng command
             Dim ArrList As New ArrayList ' Khai báo mảng để chứa dữ liệu
-            While dr.Read
-                Dim values(dr.FieldCount - 1) As Object
-                dr.GetValues(values)
-                ArrList.Add(values)
-                values = Nothing
-            End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
-            dr.Close() 'Đóng đối tượng DataReader
+            Try
+                While dr.Read
+                    Dim values(dr.FieldCount - 1) As Object
+                    dr.GetValues(values)
+                    ArrList.Add(values)
+                    values = Nothing
+                End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
+            Finally
+                dr.Close() 'Đóng đối tượng DataReader
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = ArrList.Count
                 prg.Value = 0
@@ -335,13 +341,16 @@ Public Class BFOColTaiKhoanThongKe
             cmd.CommandType = System.Data.CommandType.StoredProcedure ' Gán kiểu lệnh là store
             Dim dr As SqlDataReader = cmd.ExecuteReader ' Tạo đối tượng DataReader bằng cách gọi phương thức thực hiện store của đối tượng command
             Dim ArrList As New ArrayList ' Khai báo mảng để chứa dữ liệu
-            While dr.Read
-                Dim values(dr.FieldCount - 1) As Object
-                dr.GetValues(values)
-                ArrList.Add(values)
-                values = Nothing
-            End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
-            dr.Close() 'Đóng đối tượng DataReader
+            Try
+                While dr.Read
+                    Dim values(dr.FieldCount - 1) As Object
+                    dr.GetValues(values)
+                    ArrList.Add(values)
+                    values = Nothing
+                End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
+            Finally
+                dr.Close() 'Đóng đối tượng DataReader
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = ArrList.Count
                 prg.Value = 0
@@ -373,13 +382,16 @@ Public Class BFOColTaiKhoanThongKe
             cmd.CommandType = System.Data.CommandType.StoredProcedure ' Gán kiểu lệnh là store
             Dim dr As SqlDataReader = cmd.ExecuteReader ' Tạo đối tượng DataReader bằng cách gọi phương thức thực hiện store của đối tượng command
             Dim ArrList As New ArrayList ' Khai báo mảng để chứa dữ liệu
-            While dr.Read
-                Dim values(dr.FieldCount - 1) As Object
-                dr.GetValues(values)
-                ArrList.Add(values)
-                values = Nothing
-            End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
-            dr.Close() 'Đóng đối tượng DataReader
+            Try
+                While dr.Read
+                    Dim values(dr.FieldCount - 1) As Object
+                    dr.GetValues(values)
+                    ArrList.Add(values)
+                    values = Nothing
+                End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
+            Finally
+                dr.Close() 'Đóng đối tượng DataReader
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = ArrList.Count
                 prg.Value = 0
@@ -412,13 +424,16 @@ Public Class BFOColTaiKhoanThongKe
             cmd.CommandType = System.Data.CommandType.StoredProcedure ' Gán kiểu lệnh là store
             Dim dr As SqlDataReader = cmd.ExecuteReader ' Tạo đối tượng DataReader bằng cách gọi phương thức thực hiện store của đối tượng command
             Dim ArrList As New ArrayList ' Khai báo mảng để chứa dữ liệu
-            While dr.Read
-                Dim values(dr.FieldCount - 1) As Object
-                dr.GetValues(values)
-                ArrList.Add(values)
-                values = Nothing
-            End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
-            dr.Close() 'Đóng đối tượng DataReader
+            Try
+                While dr.Read
+                    Dim values(dr.FieldCount - 1) As Object
+                    dr.GetValues(values)
+                    ArrList.Add(values)
+                    values = Nothing
+                End While 'Đưa dữ liệu từ đối tượng DataReader vào mảng 
+            Finally
+                dr.Close() 'Đóng đối tượng DataReader
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = ArrList.Count
                 prg.Value = 0
@@ -622,6 +637,7 @@ Public Class BFOColTaiKhoanThongKe
         For Each mObj As NHTransferAccount.BFOTaiKhoanThongKe In mCol.Values
             mObj.ShowToListView(Lv)
         Next
+        ShowToListView = True
     End Function
 
     ''' <summary>
@@ -767,7 +783,7 @@ Public Class BFOColTaiKhoanThongKe
     Public Overloads Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim mObj As BFOTaiKhoanThongKe
-            For Each mObj In Me
+            For Each mObj In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
                 Remove(mObj)
             Next
