@@ -630,6 +630,7 @@ Public Class BFOTaiKhoanThongKe
 
             GetObject = True
         Catch Ex As Exception
+            If Not myReader Is Nothing Then myReader.Close()
             MessageBox.Show(Ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -649,7 +650,7 @@ Public Class BFOTaiKhoanThongKe
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader
             myReader = myCommand.ExecuteReader
-            Me.GetObject(myReader)
+            If Not Me.GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
@@ -673,7 +674,7 @@ Public Class BFOTaiKhoanThongKe
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader
             myReader = myCommand.ExecuteReader
-            Me.GetObject(myReader)
+            If Not Me.GetObject(myReader) Then Return False
 
             myCommand = Nothing
             LoadByMa = True
@@ -695,6 +696,19 @@ Public Class BFOTaiKhoanThongKe
         myCommand.Connection = MyBase.DBWork
         myCommand.CommandType = CommandType.StoredProcedure
 
+        myCommand.Parameters.AddWithValue("@mvarParent", mvarParent)
+        myCommand.Parameters.AddWithValue("@mvarMa", mvarMa)
+        myCommand.Parameters.AddWithValue("@mvarTen", mvarTen)
+        myCommand.Parameters.AddWithValue("@mvarGhiChu", mvarGhiChu)
+        myCommand.Parameters.AddWithValue("@mvarMaTK1", mvarMaTK1)
+        myCommand.Parameters.AddWithValue("@mvarMaTK2", mvarMaTK2)
+        myCommand.Parameters.AddWithValue("@mvarMaTK3", mvarMaTK3)
+        myCommand.Parameters.AddWithValue("@mvarMaTk4", mvarMaTk4)
+        myCommand.Parameters.AddWithValue("@mvarSoTK1", mvarSoTK1)
+        myCommand.Parameters.AddWithValue("@mvarSoTK2", mvarSoTK2)
+        myCommand.Parameters.AddWithValue("@mvarFlagType", mvarFlagType)
+        myCommand.Parameters.AddWithValue("@mvarStatus", mvarStatus)
+        myCommand.Parameters.AddWithValue("@mvarTinhChat", mvarTinhChat)
         myCommand.Parameters.AddWithValue("@mvarMaTK5", mvarMaTK5)
         myCommand.Parameters.AddWithValue("@mvarMaTK6", mvarMaTK6)
         myCommand.Parameters.AddWithValue("@mvarMaTK7", mvarMaTK7)
@@ -941,13 +955,13 @@ Public Class BFOTaiKhoanThongKe
     End Function
 
     ''' <summary>
-    ''' Copy is assigned Me, so the object returned is this same instance with its ID set to 0. With
+    ''' Copy is a shallow clone of this instance, returned with its ID set to 0. With
     ''' IsSave it is then inserted as a new row.
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFOTaiKhoanThongKe
         Try
             Copy = New BFOTaiKhoanThongKe
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BFOTaiKhoanThongKe)
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then
