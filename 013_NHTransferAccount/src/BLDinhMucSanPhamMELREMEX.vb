@@ -285,7 +285,7 @@ Public Class BLDinhMucSanPhamMELREMEX
 
     ''' <summary>
     ''' Columns are read by position, 0 to 14, so the _Load procedure's select list must keep this
-    ''' order. NULL columns become 0 or "". If no row comes back, the fields keep their previous
+    ''' order. NULL columns become 0, "" or 1/1/1900. If no row comes back, the fields keep their previous
     ''' values and the method still returns True.
     ''' </summary>
     Private Function GetObject(ByRef myReader As System.Data.OleDb.OleDbDataReader, ByRef IsAccess As Boolean) As Boolean
@@ -300,9 +300,9 @@ Public Class BLDinhMucSanPhamMELREMEX
                 mvarStatus = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
                 mvarFlagType = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
-                mvarTGTN = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
+                mvarTGTN = IIf(myReader.IsDBNull(9), #1/1/1900#, myReader.GetValue(9))
                 mvarNguoiDung2.ID = IIf(myReader.IsDBNull(10), 0, myReader.GetValue(10))
-                mvarTGTN2 = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
+                mvarTGTN2 = IIf(myReader.IsDBNull(11), #1/1/1900#, myReader.GetValue(11))
                 mvarCapDo = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 mvarGhiChu = IIf(myReader.IsDBNull(13), "", myReader.GetValue(13))
                 mvarMaVT = IIf(myReader.IsDBNull(14), "", myReader.GetValue(14))
@@ -323,6 +323,7 @@ Public Class BLDinhMucSanPhamMELREMEX
             mvarNguoiDung2.Load(True)
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -342,9 +343,9 @@ Public Class BLDinhMucSanPhamMELREMEX
                 mvarStatus = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
                 mvarFlagType = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
-                mvarTGTN = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
+                mvarTGTN = IIf(myReader.IsDBNull(9), #1/1/1900#, myReader.GetValue(9))
                 mvarNguoiDung2.ID = IIf(myReader.IsDBNull(10), 0, myReader.GetValue(10))
-                mvarTGTN2 = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
+                mvarTGTN2 = IIf(myReader.IsDBNull(11), #1/1/1900#, myReader.GetValue(11))
                 mvarCapDo = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 mvarGhiChu = IIf(myReader.IsDBNull(13), "", myReader.GetValue(13))
                 mvarMaVT = IIf(myReader.IsDBNull(14), "", myReader.GetValue(14))
@@ -371,14 +372,15 @@ Public Class BLDinhMucSanPhamMELREMEX
             mvarNguoiDung2.Load()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
     ''' <summary>
     ''' The procedure name is built as TableName &amp; "_Load", so the constructor's table name
-    ''' decides which procedures run. GetObject's result is ignored; Load returns True once the
-    ''' reader has opened.
+    ''' decides which procedures run. Load returns False when GetObject fails, otherwise True
+    ''' once the reader has opened.
     ''' </summary>
     Public Overrides Function Load() As Boolean
         Dim cmd As New SqlClient.SqlCommand
@@ -392,7 +394,7 @@ Public Class BLDinhMucSanPhamMELREMEX
 
             Dim myReader As SqlClient.SqlDataReader
             myReader = cmd.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             cmd = Nothing
 
@@ -418,7 +420,7 @@ Public Class BLDinhMucSanPhamMELREMEX
 
             Dim myReader As OleDb.OleDbDataReader
             myReader = cmd.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             cmd = Nothing
 
@@ -783,7 +785,7 @@ Public Class BLDinhMucSanPhamMELREMEX
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BLDinhMucSanPhamMELREMEX
         Try
             Copy = New BLDinhMucSanPhamMELREMEX
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BLDinhMucSanPhamMELREMEX)
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then
