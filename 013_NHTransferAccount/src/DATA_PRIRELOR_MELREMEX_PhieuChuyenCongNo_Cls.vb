@@ -131,10 +131,10 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
                 If myReader.Read Then
                     .mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                     .mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
-                    .mvarNgayThang = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
+                    .mvarNgayThang = IIf(myReader.IsDBNull(2), New Date(1900, 1, 1), myReader.GetValue(2))
                     .mvarLoaiChungTu = IIf(myReader.IsDBNull(3), "", myReader.GetValue(3))
                     .mvarRecID = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
-                    .mvarTGTN = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
+                    .mvarTGTN = IIf(myReader.IsDBNull(5), New Date(1900, 1, 1), myReader.GetValue(5))
                     .mvarNguoiDung.ID = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
                 End If
                 ' The reader is closed before the user is loaded, because the connection cannot
@@ -146,6 +146,7 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
                 Return True
             End With
         Catch ex As System.Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -159,16 +160,17 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
                 If myReader.Read Then
                     .mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                     .mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
-                    .mvarNgayThang = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
+                    .mvarNgayThang = IIf(myReader.IsDBNull(2), New Date(1900, 1, 1), myReader.GetValue(2))
                     .mvarLoaiChungTu = IIf(myReader.IsDBNull(3), "", myReader.GetValue(3))
                     .mvarRecID = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
-                    .mvarTGTN = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
+                    .mvarTGTN = IIf(myReader.IsDBNull(5), New Date(1900, 1, 1), myReader.GetValue(5))
                     .mvarNguoiDung.ID = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
                 End If
                 myReader.Close()
                 Return True
             End With
         Catch ex As System.Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -189,7 +191,7 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
             Dim myReader As SqlClient.SqlDataReader
 
             myReader = cmd.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             cmd = Nothing
             Return True
@@ -215,7 +217,7 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
             Dim myReader As SqlClient.SqlDataReader
 
             myReader = cmd.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             cmd = Nothing
             Return True
@@ -236,7 +238,7 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
 
             Dim myReader As OleDbDataReader
             myReader = cmd.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             cmd = Nothing
             Return True
@@ -288,7 +290,7 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
             trans.Commit()
             Save = True
         Catch ex As System.Exception
-            trans.Rollback()
+            If trans IsNot Nothing Then trans.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
