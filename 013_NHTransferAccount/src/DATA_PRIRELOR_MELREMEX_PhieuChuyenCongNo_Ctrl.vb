@@ -104,6 +104,7 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Ctrl
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next mObj
+        ShowToListView = True
     End Function
 
     Public Shared Function Show(ByRef mObj As DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls, Optional ByRef frmCaption As String = "", Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing) As Boolean
