@@ -124,9 +124,10 @@ Public Class DMUC_CHDoTieuHaoPhong_Ctrl
             Next S
             x.Font = New System.Drawing.Font(x.Font, x.Font.Style Or Drawing.FontStyle.Bold)
         End If
+        ShowToListView = True
         For Each mObj In mCol
             ' Each object is appended after the optional "Add New..." row.
-            ShowToListView(mObj, Lv)
+            If Not ShowToListView(mObj, Lv) Then ShowToListView = False
             mObj = Nothing
         Next mObj
     End Function
