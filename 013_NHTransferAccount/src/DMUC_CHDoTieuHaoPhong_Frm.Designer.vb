@@ -92,7 +92,7 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 147)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
@@ -105,10 +105,10 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&Print"
         Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(200, 147)
-        Me.cmdPrint.Name = "cmdHelp"
+        Me.cmdPrint.Location = New System.Drawing.Point(100, 147)
+        Me.cmdPrint.Name = "cmdPrint"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
-        Me.cmdPrint.Text = "&Help"
+        Me.cmdPrint.Text = "&Print"
         '
         'lblID
         '
