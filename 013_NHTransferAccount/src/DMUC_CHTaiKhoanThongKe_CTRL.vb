@@ -41,6 +41,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
                 Next
             Else
                 mItem = CType(Lv, ListViewItem)
+                mCol = mItem.ListView
             End If
             With mItem
                 ' The entry object rides on the Tag, so selection handlers can recover it from the
@@ -108,6 +109,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
                 mItem = mCol.Items(nPos)
             Else
                 mItem = CType(Lv, ListViewItem)
+                mCol = mItem.ListView
             End If
             With mItem
                 .Tag = mObj
@@ -184,6 +186,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        Return True
     End Function
 
     ''' <summary>
