@@ -813,6 +813,7 @@ Public Class DMUC_CHTaiKhoanThongKe_Cls
         myCom.CommandText = Me.TableName & "_Delete"
         myCom.Connection = Me.DBWork
         myCom.CommandType = CommandType.StoredProcedure
+        myCom.Parameters.AddWithValue("@mvarID", mvarID)
         Try
             myCom.ExecuteNonQuery()
             Return True
