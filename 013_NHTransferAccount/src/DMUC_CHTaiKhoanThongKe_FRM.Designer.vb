@@ -92,7 +92,7 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 147)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
