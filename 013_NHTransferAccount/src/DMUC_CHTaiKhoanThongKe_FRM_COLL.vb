@@ -88,6 +88,7 @@ Xceed.Grid.Licenser.LicenseKey = "<XCEED_GRID_LICENSE_KEY>"
         ' silent.
         If Me.Grid.DataRows.Count > 0 Then
             Me.Grid.SelectedRows.Add(Me.Grid.DataRows(0))
+            Me.Grid.CurrentRow = Me.Grid.DataRows(0)
         Else
             ' An empty list leaves no record to show. ShowObject then creates a blank one, so the
             ' fields are cleared instead of keeping the values of a record that was deleted.
@@ -677,10 +678,10 @@ Xceed.Grid.Licenser.LicenseKey = "<XCEED_GRID_LICENSE_KEY>"
                 .MaTk4 = Me.txtMaTk4.Text.Trim()
                 ' Each numeric field is converted with the type of its grid column. SoTK1-4 and
                 ' SoTK6 use CInt, which rounds halves to even, so 2.5 becomes 2 and 3.5 becomes 4.
-                .SoTK1 = IIf(Me.txtSoTK1.Text.Trim() <> "", CInt(Me.txtSoTK1.Text.Trim()), 0)
-                .SoTK2 = IIf(Me.txtSoTK2.Text.Trim() <> "", CInt(Me.txtSoTK2.Text.Trim()), 0)
-                .FlagType = IIf(Me.txtFlagType.Text.Trim() <> "", CInt(Me.txtFlagType.Text.Trim()), 0)
-                .Status = IIf(Me.txtStatus.Text.Trim() <> "", CInt(Me.txtStatus.Text.Trim()), 0)
+                .SoTK1 = If(Me.txtSoTK1.Text.Trim() <> "", CInt(Me.txtSoTK1.Text.Trim()), 0)
+                .SoTK2 = If(Me.txtSoTK2.Text.Trim() <> "", CInt(Me.txtSoTK2.Text.Trim()), 0)
+                .FlagType = If(Me.txtFlagType.Text.Trim() <> "", CInt(Me.txtFlagType.Text.Trim()), 0)
+                .Status = If(Me.txtStatus.Text.Trim() <> "", CInt(Me.txtStatus.Text.Trim()), 0)
                 .TinhChat = Me.txtTinhChat.Text.Trim()
                 .MaTK5 = Me.txtMaTK5.Text.Trim()
                 .MaTK6 = Me.txtMaTK6.Text.Trim()
@@ -690,15 +691,15 @@ Xceed.Grid.Licenser.LicenseKey = "<XCEED_GRID_LICENSE_KEY>"
                 .MaTK10 = Me.txtMaTK10.Text.Trim()
                 .MaTK11 = Me.txtMaTK11.Text.Trim()
                 .MaTK12 = Me.txtMaTK12.Text.Trim()
-                .SoTK3 = IIf(Me.txtSoTK3.Text.Trim() <> "", CInt(Me.txtSoTK3.Text.Trim()), 0)
-                .SoTK4 = IIf(Me.txtSoTK4.Text.Trim() <> "", CInt(Me.txtSoTK4.Text.Trim()), 0)
+                .SoTK3 = If(Me.txtSoTK3.Text.Trim() <> "", CInt(Me.txtSoTK3.Text.Trim()), 0)
+                .SoTK4 = If(Me.txtSoTK4.Text.Trim() <> "", CInt(Me.txtSoTK4.Text.Trim()), 0)
                 ' SoTK5 and SoTK7-10 are Double columns, so CDbl keeps their fractions.
-                .SoTK5 = IIf(Me.txtSoTK5.Text.Trim() <> "", CDbl(Me.txtSoTK5.Text.Trim()), 0)
-                .SoTK6 = IIf(Me.txtSoTK6.Text.Trim() <> "", CInt(Me.txtSoTK6.Text.Trim()), 0)
-                .SoTK7 = IIf(Me.txtSoTK7.Text.Trim() <> "", CDbl(Me.txtSoTK7.Text.Trim()), 0)
-                .SoTK8 = IIf(Me.txtSoTK8.Text.Trim() <> "", CDbl(Me.txtSoTK8.Text.Trim()), 0)
-                .SoTK9 = IIf(Me.txtSoTK9.Text.Trim() <> "", CDbl(Me.txtSoTK9.Text.Trim()), 0)
-                .SoTK10 = IIf(Me.txtSoTK10.Text.Trim() <> "", CDbl(Me.txtSoTK10.Text.Trim()), 0)
+                .SoTK5 = If(Me.txtSoTK5.Text.Trim() <> "", CDbl(Me.txtSoTK5.Text.Trim()), 0)
+                .SoTK6 = If(Me.txtSoTK6.Text.Trim() <> "", CInt(Me.txtSoTK6.Text.Trim()), 0)
+                .SoTK7 = If(Me.txtSoTK7.Text.Trim() <> "", CDbl(Me.txtSoTK7.Text.Trim()), 0)
+                .SoTK8 = If(Me.txtSoTK8.Text.Trim() <> "", CDbl(Me.txtSoTK8.Text.Trim()), 0)
+                .SoTK9 = If(Me.txtSoTK9.Text.Trim() <> "", CDbl(Me.txtSoTK9.Text.Trim()), 0)
+                .SoTK10 = If(Me.txtSoTK10.Text.Trim() <> "", CDbl(Me.txtSoTK10.Text.Trim()), 0)
             End With
             TakeObject = True
         Catch ex As Exception

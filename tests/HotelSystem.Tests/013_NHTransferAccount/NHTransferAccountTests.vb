@@ -75,6 +75,26 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub AccountMapping_ANumberClearedInTheGridFormIsSavedAsZero()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            Dim acc As New DMUC_CHTaiKhoanThongKe_Cls With {.DBWork = cn, .Ma = "Z" & Key, .Ten = "Spa", .MaTK7 = "6211", .SoTK6 = 1}
+            Assert.True(acc.Save())
+            WhenShown("DMUC_CHTaiKhoanThongKe_FRM_COLL",
+                      Sub(f)
+                          Dim grid = Ctl(Of Xceed.Grid.GridControl)(f, "Grid")
+                          grid.CurrentRow = grid.DataRows.First(Function(r) CType(r.Tag, DMUC_CHTaiKhoanThongKe_Cls).Ma = "Z" & Key)
+                          Ctl(Of TextBox)(f, "txtSoTK6").Text = ""
+                          Ctl(Of TextBox)(f, "txtMaTK7").Text = "6212"
+                          Ctl(Of Button)(f, "cmdOk").PerformClick()
+                          Ctl(Of Button)(f, "cmdClose").PerformClick()
+                      End Sub)
+            Transfer().DinhNghiaTaiKhoanChuyenDoi(cn)
+            Assert.Equal("6212 0", Scalar(cn, "SELECT MaTK7 || ' ' || SoTK6 FROM DMUC_CHTaiKhoanThongKe WHERE ID = @i", "@i", acc.ID))
+            Assert.Empty(msgs.Texts)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PaymentList_TheFolioPaymentsOfTheAccountBetweenTwoDates()
         Using cn = TestDb.Hotel()
             ' 101 is paid by its guest, 102 on the group folio of Bo Tran's stay (the line has no room).
