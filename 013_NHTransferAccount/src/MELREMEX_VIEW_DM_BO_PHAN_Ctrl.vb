@@ -124,6 +124,7 @@ Public Class MELREMEX_VIEW_DM_BO_PHAN_Ctrl
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        Return True
 
     End Function
     Public Shared Function Show(ByRef mObj As MELREMEX_VIEW_DM_BO_PHAN_Cls, Optional ByRef frmCaption As String = "", Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing) As Boolean
