@@ -93,6 +93,8 @@ Public Class MELREMEX_VIEW_DM_KHO_Cls
             GetObject = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            myReader.Close()
         End Try
     End Function
     '*******************************
@@ -109,7 +111,7 @@ Public Class MELREMEX_VIEW_DM_KHO_Cls
             cmdLoad.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = cmdLoad.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Exit Function
             myReader = Nothing
             cmdLoad = Nothing
             Load = True
@@ -181,7 +183,7 @@ Public Class MELREMEX_VIEW_DM_KHO_Cls
             tran.Commit()
             Save = True
         Catch ex As Exception
-            tran.Rollback()
+            If tran IsNot Nothing Then tran.Rollback()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -324,7 +326,7 @@ Public Class MELREMEX_VIEW_DM_KHO_Cls
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As MELREMEX_VIEW_DM_KHO_Cls
         Try
             Copy = New MELREMEX_VIEW_DM_KHO_Cls
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), MELREMEX_VIEW_DM_KHO_Cls)
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then
