@@ -133,6 +133,7 @@ Public Class MELREMEX_VIEW_DM_KHO_Ctrl
             Call ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        ShowToListView = True
     End Function
 
     Public Shared Function Show(ByRef mObj As MELREMEX_VIEW_DM_KHO_Cls, Optional ByRef frmCaption As String = "", Optional ByRef mObjLogin As BSNguoiDung = Nothing) As Boolean
