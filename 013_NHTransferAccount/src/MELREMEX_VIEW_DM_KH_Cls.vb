@@ -264,7 +264,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
                 mvarcusType = IIf(myReader.IsDBNull(13), 0, myReader.GetValue(13))
                 mvarIn_Lookup = IIf(myReader.IsDBNull(14), False, myReader.GetValue(14))
                 mvarAutogenID = IIf(myReader.IsDBNull(15), False, myReader.GetValue(15))
-                mvarCreateDate = IIf(myReader.IsDBNull(16), 0, myReader.GetValue(16))
+                mvarCreateDate = IIf(myReader.IsDBNull(16), #1/1/1900#, myReader.GetValue(16))
 
             End If
             ' The reader is closed here on both the row and no-row paths. The connection cannot
@@ -272,6 +272,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -303,12 +304,13 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
                 mvarcusType = IIf(myReader.IsDBNull(13), 0, myReader.GetValue(13))
                 mvarIn_Lookup = IIf(myReader.IsDBNull(14), False, myReader.GetValue(14))
                 mvarAutogenID = IIf(myReader.IsDBNull(15), False, myReader.GetValue(15))
-                mvarCreateDate = IIf(myReader.IsDBNull(16), 0, myReader.GetValue(16))
+                mvarCreateDate = IIf(myReader.IsDBNull(16), #1/1/1900#, myReader.GetValue(16))
 
             End If
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -366,6 +368,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
             myCommand.CommandText = TableName & "_Insert"
             myCommand.Parameters.AddWithValue("@mvarmadvcs", mvarmadvcs)
             myCommand.Parameters("@mvarmadvcs").Direction = ParameterDirection.Output
+            myCommand.Parameters("@mvarmadvcs").Size = -1
         Else
             myCommand.Parameters.AddWithValue("@mvarmadvcs", mvarmadvcs)
             myCommand.CommandText = TableName & "_Update"
@@ -399,13 +402,13 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
             myTransaction = DBWork.BeginTransaction
             myCommand.Transaction = myTransaction
             myCommand.ExecuteNonQuery()
-            If mvarmadvcs = 0 Then
-                mvarmadvcs = CType(myCommand.Parameters("@mvarID").Value, String)
+            If mvarID = 0 Then
+                mvarmadvcs = CType(myCommand.Parameters("@mvarmadvcs").Value, String)
             End If
             myTransaction.Commit()
             Save = True
         Catch ex As Exception
-            myTransaction.Rollback()
+            If myTransaction IsNot Nothing Then myTransaction.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -417,7 +420,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
     ''' </summary>
     Public Overloads Overrides Function Save(ByRef IsAccess As Boolean) As Boolean
         Dim myCommand As New OleDbCommand
-        If mvarmadvcs = 0 Then
+        If mvarmadvcs = "" OrElse mvarmadvcs = "0" Then
             myCommand.CommandText = TableName & "_Insert"
         Else
             ' OleDb passes stored-procedure parameters by position, not by name. On update,
@@ -452,7 +455,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
         Try
             ' ACCWork must be open. Nothing here opens or closes it.
             myCommand.ExecuteNonQuery()
-            If mvarmadvcs = 0 Then
+            If mvarmadvcs = "" OrElse mvarmadvcs = "0" Then
                 Dim myGetIdentity As New OleDbCommand()
                 myGetIdentity.Connection = ACCWork
                 ' @@IDENTITY returns the last autonumber created on this connection. It has to run
@@ -461,6 +464,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
                 myGetIdentity.CommandText = "SELECT @@IDENTITY "
                 Try
                     mvarID = CType(myGetIdentity.ExecuteScalar(), Integer)
+                    mvarmadvcs = CStr(mvarID)
                     myGetIdentity = Nothing
                 Catch ex As Exception
                     myGetIdentity = Nothing
@@ -500,7 +504,9 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As MELREMEX_VIEW_DM_KH_Cls
         Try
             Copy = New MELREMEX_VIEW_DM_KH_Cls
-            Copy = Me
+            Dim myCountMe As Integer = Copy.mvarCountMe
+            Copy = CType(Me.MemberwiseClone(), MELREMEX_VIEW_DM_KH_Cls)
+            Copy.mvarCountMe = myCountMe
             Copy.ID = 0
             If IsSave Then
                 If IsAccess = False Then
@@ -521,7 +527,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
     ''' </summary>
     Public Overrides Function Delete() As Boolean
         Dim myCommand As New SqlClient.SqlCommand
-        If mvarmadvcs = 0 Then
+        If mvarmadvcs = "" OrElse mvarmadvcs = "0" Then
             Delete = True
             Exit Function
         End If
@@ -545,7 +551,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
     ''' </summary>
     Public Overloads Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Dim myCommand As New OleDbCommand
-        If mvarmadvcs = 0 Then
+        If mvarmadvcs = "" OrElse mvarmadvcs = "0" Then
             Delete = True
             Exit Function
         End If
@@ -572,7 +578,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
     ''' </summary>
     Public Overloads Function DeleteByParent() As Boolean
         Dim myCommand As New SqlClient.SqlCommand
-        If mvarmadvcs = 0 Then
+        If mvarmadvcs = "" OrElse mvarmadvcs = "0" Then
             DeleteByParent = True
             Exit Function
         End If
@@ -595,7 +601,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
 
     Public Overloads Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim myCommand As New OleDbCommand
-        If mvarmadvcs = 0 Then
+        If mvarmadvcs = "" OrElse mvarmadvcs = "0" Then
             DeleteByParent = True
             Exit Function
         End If
