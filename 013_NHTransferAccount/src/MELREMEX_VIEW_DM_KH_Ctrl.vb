@@ -183,6 +183,7 @@ Public Class MELREMEX_VIEW_DM_KH_Ctrl
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        ShowToListView = True
     End Function
 
     Public Shared Function Show(ByRef mObj As MELREMEX_VIEW_DM_KH_Cls, Optional ByRef frmCaption As String = "", Optional ByRef mObjLogin As BSNguoiDung = Nothing) As Boolean
