@@ -709,17 +709,17 @@ Public Class BFOPhong
             ' CDbl and CInt follow the current culture and throw on text such as "12a". The catch
             ' shows the message and the function returns False, but fields assigned earlier in
             ' this method stay changed.
-            mvarDonGia = IIf(Me.txtDonGia.Text.Trim <> "", CDbl(Me.txtDonGia.Text.Trim), 0)
-            mvarDienTich = IIf(Me.txtDienTich.Text.Trim <> "", CDbl(Me.txtDienTich.Text.Trim), 0)
+            mvarDonGia = If(Me.txtDonGia.Text.Trim <> "", CDbl(Me.txtDonGia.Text.Trim), 0)
+            mvarDienTich = If(Me.txtDienTich.Text.Trim <> "", CDbl(Me.txtDienTich.Text.Trim), 0)
             mvarDacDiem = Me.txtDacDiem.Text.Trim
             mvarGhiChu = Me.txtGhiChu.Text.Trim
-            mvarCapDo = IIf(Me.txtCapDo.Text.Trim <> "", CInt(Me.txtCapDo.Text.Trim), 0)
+            mvarCapDo = If(Me.txtCapDo.Text.Trim <> "", CInt(Me.txtCapDo.Text.Trim), 0)
             ' TGTN is always replaced with the current time on OK, whatever the text box holds.
             mvarTGTN = System.DateTime.Now
             mvarBackView = Me.chkBackView.Checked
             mvarSizeView = Me.chkSizeView.Checked
             mvarFrontView = Me.chkFrontView.Checked
-            mvarFloor = IIf(Me.txtFloor.Text.Trim <> "", CInt(Me.txtFloor.Text.Trim), 0)
+            mvarFloor = If(Me.txtFloor.Text.Trim <> "", CInt(Me.txtFloor.Text.Trim), 0)
             mvarBlock = Me.txtBlock.Text.Trim
             ' Sections are stored trimmed and in upper case, for example " b2 " becomes "B2".
             mvarSections = Me.txtSections.Text.Trim.ToUpper
