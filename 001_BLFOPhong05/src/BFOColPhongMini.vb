@@ -186,13 +186,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
@@ -220,13 +223,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
@@ -257,13 +263,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
@@ -292,13 +301,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
@@ -328,13 +340,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
@@ -381,13 +396,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
 
             Dim mRow As Object
             For Each mRow In ArrObj
@@ -419,13 +437,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
 
             Dim mRow As Object
             For Each mRow In ArrObj
@@ -458,13 +479,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
 
             Dim mRow As Object
             For Each mRow In ArrObj
@@ -493,13 +517,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
 
             Dim mRow As Object
             For Each mRow In ArrObj
@@ -794,13 +821,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
 
             Dim mRow As Object
             For Each mRow In ArrObj
@@ -831,13 +861,16 @@ Public Class BFOColPhongMini
 
             Dim mRdr As SqlDataReader = cmd.ExecuteReader
             Dim ArrObj As New ArrayList()
-            While (mRdr.Read)
-                Dim Item(mRdr.FieldCount - 1) As Object
-                mRdr.GetValues(Item)
-                ArrObj.Add(Item)
-                Item = Nothing
-            End While
-            mRdr.Close()
+            Try
+                While (mRdr.Read)
+                    Dim Item(mRdr.FieldCount - 1) As Object
+                    mRdr.GetValues(Item)
+                    ArrObj.Add(Item)
+                    Item = Nothing
+                End While
+            Finally
+                mRdr.Close()
+            End Try
 
             Dim mRow As Object
             For Each mRow In ArrObj
