@@ -371,13 +371,16 @@ Public Class BFOColPhong
             ' a reader is still open.
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -422,13 +425,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -493,13 +499,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -542,13 +551,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -589,13 +601,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -636,13 +651,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -687,13 +705,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -734,13 +755,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -1204,13 +1228,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
@@ -1316,13 +1343,16 @@ Public Class BFOColPhong
             mDBCmd.CommandType = CommandType.StoredProcedure
             mDR = mDBCmd.ExecuteReader
             mList = New ArrayList
-            Do While mDR.Read
-                Dim mKey(mDR.FieldCount - 1) As Object
-                mDR.GetValues(mKey)
-                mList.Add(mKey)
-                mKey = Nothing
-            Loop
-            mDR.Close()
+            Try
+                Do While mDR.Read
+                    Dim mKey(mDR.FieldCount - 1) As Object
+                    mDR.GetValues(mKey)
+                    mList.Add(mKey)
+                    mKey = Nothing
+                Loop
+            Finally
+                mDR.Close()
+            End Try
 
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
