@@ -55,7 +55,7 @@ Public Class BL05KhachHang1Tests
     Public Sub Customers_EditChangesTheCustomerAndKeepsItsOtherFields()
         Using cn = TestDb.Hotel()
             Dim flags = NewColIndex(cn, "DMUC_CHFlagType", "Corp " & Tag)
-            Dim c As New BLKhachHang1 With {.DBWork = cn, .Ma = Tag, .Ten = "Old", .RateCode = 7, .SalesID = "S1"}
+            Dim c As New BLKhachHang1 With {.DBWork = cn, .Ma = Tag, .Ten = "Old", .RateCode = 7, .SalesID = "S1", .Store4 = 2.75}
             Assert.True(c.Save())
             Dim company As New BLKhachHang1("DMUC_CHKhachHang") With {.DBWork = cn, .ID = c.ID}
             Assert.True(company.Load())
@@ -73,6 +73,7 @@ Public Class BL05KhachHang1Tests
             Assert.Equal("Corp " & Tag, again.FlagType.Ten)
             Assert.Equal(7, again.RateCode)
             Assert.Equal("S1", again.SalesID)
+            Assert.Equal(2.75, again.Store4)
             Assert.True(again.Delete())
         End Using
     End Sub
