@@ -255,10 +255,9 @@ Public Class BFOCheckBreakfast
             aCm.CommandType = CommandType.StoredProcedure
             Dim myReader As OleDbDataReader
             myReader = aCm.ExecuteReader()
-            GetObject(myReader, True)
+            Load = GetObject(myReader, True)
             myReader = Nothing
             aCm = Nothing
-            Load = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -274,9 +273,8 @@ Public Class BFOCheckBreakfast
             aCm.Parameters.AddWithValue("@mvarSo", mvarSo)
             aCm.CommandType = CommandType.StoredProcedure
             myReader = aCm.ExecuteReader()
-            GetObject(myReader)
+            LoadBySo = GetObject(myReader)
             aCm = Nothing
-            LoadBySo = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -296,9 +294,8 @@ Public Class BFOCheckBreakfast
             aCm.Parameters.AddWithValue("@mvarSo", mvarSo)
             aCm.CommandType = CommandType.StoredProcedure
             myReader = aCm.ExecuteReader()
-            GetObject(myReader, True)
+            LoadByMa = GetObject(myReader, True)
             aCm = Nothing
-            LoadByMa = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
