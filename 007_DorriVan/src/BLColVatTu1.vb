@@ -200,7 +200,7 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -303,7 +303,7 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -641,7 +641,7 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -682,7 +682,7 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -815,7 +815,7 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -854,7 +854,7 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -894,7 +894,7 @@ Public Class BLColVatTu1
             myReader.Close()
             'Add to collection
             For Each aRow In alList
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
@@ -987,7 +987,7 @@ Public Class BLColVatTu1
             For Each aRow In alList
                 ' Unlike the other OleDb loaders, this one builds rows through GetObject, so
                 ' the Access procedure must return all 18 columns that GetObject reads.
-                Me.GetObject(mObj, aRow)
+                If Not Me.GetObject(mObj, aRow) Then Return False
                 Me.Add(mObj)
                 mObj = Nothing
             Next
