@@ -553,11 +553,11 @@ Public Class BLVatTu
                 OLECmd = Nothing
             End If
 
+            Save = True
             For Each VatTuCT As BLVatTu In mvarCacVatTuCauThanh
                 VatTuCT.Parent = mvarID
-                VatTuCT.Save(True)
+                If Not VatTuCT.Save(True) Then Save = False
             Next
-            Save = True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             Save = False

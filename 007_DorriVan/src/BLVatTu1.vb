@@ -507,7 +507,7 @@ Public Class BLVatTu1
             End If
             For Each tmpVatTu As BLVatTu1 In mvarCacVatTuCauThanh
                 tmpVatTu.Parent = mvarID
-                tmpVatTu.Save(IsAccess)
+                If Not tmpVatTu.Save(IsAccess) Then Return False
             Next
             Return True
         Catch ex As System.Exception
