@@ -186,6 +186,7 @@ Public Property Mask() As String
         Dim iLenInt As Integer = Me.Text.Length - NumOfDec - 1
         Dim bAdd As Boolean = False
         Dim bSeperator As Boolean = False
+        MyBase.OnKeyDown(e)
 
         On Error Resume Next
         Select Case e.KeyCode
@@ -281,6 +282,7 @@ Public Property Mask() As String
     ''' <param name="e"></param>
     ''' <remarks></remarks>
     Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
+        MyBase.OnKeyUp(e)
         e.Handled = True
     End Sub
     ''' <summary>
@@ -297,6 +299,7 @@ Public Property Mask() As String
         Dim iLenSelect As Integer
         Dim bAdd As Boolean = False         ' add new item or not
         Dim bSeperator As Boolean = False   ' is key pressed seperator ?
+        MyBase.OnKeyPress(e)
 
         dSelectionStart = SelectionStart
         iLenInt = Me.Text.Length - NumOfDec - 1

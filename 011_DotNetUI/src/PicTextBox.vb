@@ -97,13 +97,10 @@ Public Class PicTextBox
 #End Region
 
 #Region " Function and argument of custom event keydown is different of system "
-    ''' <summary>
-    ''' MyBase.OnKeyDown is not called, so KeyDown handlers attached to this control are not
-    ''' raised.
-    ''' </summary>
     Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
         Dim iIdx As Integer = SelectionStart
         Dim iSelLen As Integer
+        MyBase.OnKeyDown(e)
 
         On Error Resume Next
         Select Case e.KeyCode
@@ -133,15 +130,12 @@ Public Class PicTextBox
     End Sub
 
     Protected Overrides Sub OnKeyUp(ByVal e As KeyEventArgs)
+        MyBase.OnKeyUp(e)
         e.Handled = True
     End Sub
 #End Region
 
 #Region " Function implemnets of mask and custom event keypress "
-    ''' <summary>
-    ''' MyBase.OnKeyPress is not called, so KeyPress handlers attached to this control are not
-    ''' raised.
-    ''' </summary>
     Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
         Dim iIdx As Integer = SelectionStart
         Dim iCnt As Integer
@@ -149,6 +143,7 @@ Public Class PicTextBox
         Dim sMyIdx As String
         Dim bFound As Boolean
         bFound = False
+        MyBase.OnKeyPress(e)
 
         ' Any runtime error in this handler is ignored and execution continues with the next
         ' statement.
