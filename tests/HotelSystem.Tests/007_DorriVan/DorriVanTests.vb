@@ -165,6 +165,7 @@ Public Class DorriVanTests
             col.Add(g)
         Next
         Assert.Equal({2}, col.FindChildOfObject(root).Cast(Of DMUC_CHNhomHang_Cls).Select(Function(x) x.ID).ToArray())
+        Assert.Equal({2, 3}, col.FindAllChildOfObject(root).Cast(Of DMUC_CHNhomHang_Cls).Select(Function(x) x.ID).ToArray())
         Assert.Equal({1}, col.FindAllChildrent(0).Cast(Of DMUC_CHNhomHang_Cls).Select(Function(x) x.ID).ToArray())
     End Sub
 
