@@ -60,6 +60,13 @@ Public Class DotNetUITests
         Type(box, "050325")
         LeaveFocus(box)
         Assert.Equal("05/03/2025", box.Text)
+        box.SelectAll()
+        Type(box, "5")
+        box.SelectionStart = 3
+        Type(box, "0387")
+        LeaveFocus(box)
+        Assert.Equal("5_/03/1987", box.Text)
+        box.SetValue(New Date(2025, 3, 5))
         Dim culture As CultureInfo = Thread.CurrentThread.CurrentCulture
         Thread.CurrentThread.CurrentCulture = New CultureInfo("vi-VN")
         Try
@@ -90,5 +97,20 @@ Public Class DotNetUITests
         Assert.Equal(2S, cbo.GetIndex("3"))
         Assert.Equal(-1S, cbo.GetIndex("9"))
         Assert.Equal("2", cbo.ItemData(1))
+        Dim fresh As New DNetComboBox
+        fresh.Items.Add("VND")
+        Assert.Equal(-1S, fresh.GetIndex("1"))
+    End Sub
+
+    <Fact>
+    Public Sub DNetComboBox_LetsTheUserTypeButTakesEnter()
+        Dim cbo As New DNetComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}
+        Dim onKeyPress As MethodInfo = GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim key As New KeyPressEventArgs("v"c)
+        onKeyPress.Invoke(cbo, New Object() {key})
+        Assert.False(key.Handled)
+        Dim enter As New KeyPressEventArgs(ChrW(13))
+        onKeyPress.Invoke(cbo, New Object() {enter})
+        Assert.True(enter.Handled)
     End Sub
 End Class
