@@ -145,7 +145,12 @@ Public Class BLColIndex
     End Function
 
     Public Sub Remove(ByRef mObj As BLIndex)
-        mCol.Remove(mObj.ID)
+        Dim idx As Integer = mCol.IndexOfValue(mObj)
+        If idx >= 0 Then
+            mCol.RemoveAt(idx)
+        Else
+            mCol.Remove(mObj.ID)
+        End If
     End Sub
 
     Public Sub New()
