@@ -471,11 +471,16 @@ Public Class BLColMaTenParent
     End Function
 
     ''' <summary>
-    ''' Looks up by ID, so it only finds entries whose key equals their ID, as added through
-    ''' Add(mObj, True). A key of another type or value removes nothing.
+    ''' Finds the entry holding this object whatever its key; otherwise looks up by ID, which finds
+    ''' entries added through Add(mObj, True). A key of another type or value removes nothing.
     ''' </summary>
     Sub Remove(ByRef mObj As BLMaTenParent)
-        mCol.Remove(mObj.ID)
+        Dim idx As Integer = mCol.IndexOfValue(mObj)
+        If idx >= 0 Then
+            mCol.RemoveAt(idx)
+        Else
+            mCol.Remove(mObj.ID)
+        End If
     End Sub
 
     Sub New()
