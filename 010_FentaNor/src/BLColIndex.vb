@@ -6,9 +6,11 @@ Public Class BLColIndex
 
     Public Sub Add(ByRef mObj As BLIndex)
         Try
-            ' The key is the current count, so items added this way sort in insertion order: the
-            ' first gets 0, the third gets 2.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, so items added this way sort in insertion order:
+            ' in an empty list the first gets 0, the third gets 2.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As System.Exception
             System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
