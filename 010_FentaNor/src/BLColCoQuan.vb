@@ -22,10 +22,11 @@ Public Class BLColCoQuan
     End Property
     Public Sub Add(ByRef mObj As BLCoQuan)
         Try
-            ' The key is the count before adding, so a fresh load gives keys 0, 1, 2 and
-            ' enumeration follows load order. On a duplicate key SortedList throws, the message is
-            ' shown and the object is not added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, so a fresh load gives keys 0, 1, 2 and
+            ' enumeration follows load order, also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
