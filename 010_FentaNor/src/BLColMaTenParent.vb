@@ -10,13 +10,14 @@ Public Class BLColMaTenParent
 #Region "Collection Members"
     Private mCol As SortedList
     ''' <summary>
-    ''' Keys the entry by the current Count, so entries loaded into an empty collection get keys 0,
-    ''' 1, 2... and enumerate in load order. If that key is already taken, SortedList throws, the
-    ''' message is shown and the entry is not added.
+    ''' Keys the entry one past the highest key, so entries loaded into an empty collection get keys
+    ''' 0, 1, 2... and enumerate in load order, also after a Remove.
     ''' </summary>
     Sub Add(ByRef mObj As BLMaTenParent)
         Try
-            mCol.Add(mCol.Count, mObj)
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
