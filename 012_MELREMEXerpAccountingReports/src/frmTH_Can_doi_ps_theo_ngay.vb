@@ -20,8 +20,8 @@ Public Class frmTH_Can_doi_ps_theo_ngay
             Subs.LogDefect(ex, "")
         End Try
     End Sub
-    Shared tblDuDau As DataTable
-    Private Shared Function Bang_can_doi_ps_tk_theo_ngay(ByVal Fromdate_ As Date, ByVal toDate_ As Date, _
+    Private tblDuDau As DataTable
+    Private Function Bang_can_doi_ps_tk_theo_ngay(ByVal Fromdate_ As Date, ByVal toDate_ As Date, _
                                                          ByVal madvcs_ As String, _
                                                          ByVal ma_km_ As String, _
                                                          ByVal ma_vv_ As String, _
