@@ -56,8 +56,8 @@ Public Class frmTH_Bang_ke_thue_dau_ra
             strSQL = _
                 "select b.*,c.ma_ct, c.so_ct, c.ngay_ct,c.madvcs,c.Release,c.ModuleName from (" & strSQL & ") as b " & _
                 "inner join (select distinct RecID, ma_ct, so_ct, ngay_ct, madvcs, Release, ModuleName from MELREMEX_VIEW_TH00 " & _
-                "where madvcs=N'" & SqlText(Me.madvcs.NText) & "'" & strRelease & " and (ngay_ct between '" & CStr(CTtu_ngay.Value) & _
-                "' and '" & CStr(CTden_ngay.Value) & "') ) c on b.recid = c.recid"
+                "where madvcs=N'" & SqlText(Me.madvcs.NText) & "'" & strRelease & " and (ngay_ct between '" & CTtu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & _
+                "' and '" & CTden_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "') ) c on b.recid = c.recid"
             ' The full outer join keeps every tax code, so rates with no invoices still show as
             ' rows with empty invoice columns.
             strSQL = "select d.*, e.ma_thue, e.dien_giai as ten_ma_thue from (" & strSQL & ") d full outer join tblDM_THUE e " & _
