@@ -51,7 +51,7 @@ Public Class frmTH_Bang_ke_thue_dau_vao
         StrSQL = "select c.*,tbldm_kh.ten_kh,tbldm_kh.ms_thue from (" & StrSQL & ") as c left outer join tbldm_kh on c.ma_kh=tbldm_kh.ma_kh"
         StrSQL = "select cc.*,dd.ten_vt,dd.dvt from (" & StrSQL & ") as cc left outer join tblDM_VT dd on cc.ma_vt=dd.ma_vt"
         StrSQL = "select b.*,c.ma_ct, c.so_ct, c.ngay_ct,c.madvcs,c.Release,c.ModuleName from (" & StrSQL & _
-                    ") as b inner join (select distinct RecID, ma_ct, so_ct, ngay_ct, madvcs, Release,ModuleName from MELREMEX_VIEW_TH00 where madvcs=N'" & SqlText(madvcs.NText) & "'" & Release.Value & " and (ngay_ct between '" & CTtu_ngay.Value & "' and '" & CTden_ngay.Value & _
+                    ") as b inner join (select distinct RecID, ma_ct, so_ct, ngay_ct, madvcs, Release,ModuleName from MELREMEX_VIEW_TH00 where madvcs=N'" & SqlText(madvcs.NText) & "'" & Release.Value & " and (ngay_ct between '" & CTtu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & CTden_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & _
                     "') ) c on b.recid = c.recid"
         StrSQL = "select d.*, e.ma_thue, e.dien_giai as ten_ma_thue from (" & StrSQL & ") d full outer join tblDM_THUE e on d.pt_thue = e.ma_thue"
         StrSQL = "select * from (" & StrSQL & ") f  ORDER BY ISNUMERIC(f.ma_thue), LEN(f.ma_thue),f.ma_thue,f.ngay_hd"
