@@ -48,10 +48,10 @@ Public Class frmTH_Bao_cao_luu_chuyen_tien_TT
     End Sub
 
     Public Shared Function CreateQTrongKy(ByVal Fromdate_ As Date, ByVal toDate_ As Date, Optional ByVal OtherFilter As String = "") As String
-        ' BETWEEN includes both end dates. Dates are inserted as short-date strings in the current
-        ' culture. OtherFilter is appended after the closing parenthesis, so it must begin with
+        ' BETWEEN includes both end dates. Dates are inserted as yyyyMMdd strings.
+        ' OtherFilter is appended after the closing parenthesis, so it must begin with
         ' its own connector.
-        Dim mSQL As String = "select tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where  (ngay_ct between '" & Fromdate_.ToShortDateString & "' and '" & toDate_.ToShortDateString & "') " & OtherFilter
+        Dim mSQL As String = "select tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where  (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "') " & OtherFilter
         mSQL = "select sum(tien) as tien, sum(tien_nt) as tien_nt, tk_no, tk_co " & _
         " from (" & mSQL & ") as a group by tk_no,tk_co"
 
@@ -65,7 +65,7 @@ Public Class frmTH_Bao_cao_luu_chuyen_tien_TT
     End Function
     Public Shared Function CreateQDauKy(ByVal Fromdate_ As Date) As String
         ' Strictly before the start date, so that day's entries are excluded.
-        Dim mSQL As String = "select tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where  (ngay_ct < '" & Fromdate_.ToShortDateString & "')"
+        Dim mSQL As String = "select tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where  (ngay_ct < '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         mSQL = "select sum(tien) as tien, sum(tien_nt) as tien_nt, tk_no, tk_co " & _
           " from (" & mSQL & ") as a group by tk_no,tk_co"
 
