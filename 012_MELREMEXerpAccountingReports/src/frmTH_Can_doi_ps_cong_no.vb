@@ -20,7 +20,7 @@ Public Class frmTH_Can_doi_ps_cong_no
         ' Reads #MELREMEX_VIEW_TH00, so this text only works after the GenTH00 script that
         ' Bang_can_doi_ps_cong_no puts in front of it. The date filter keeps only movements inside
         ' the chosen range.
-        q = "select ma_kh, tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToShortDateString & "' and '" & toDate_.ToShortDateString & "')"
+        q = "select ma_kh, tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         q = "select ma_kh, tk_no, tk_co, sum(tien) as tien, sum(tien_nt) as tien_nt from (" & q & ") as b " & _
             " group by ma_kh, tk_no, tk_co"
 
@@ -101,7 +101,7 @@ Public Class frmTH_Can_doi_ps_cong_no
     Private Function BaoCaoCongNo131TheoKy() As String
         Dim q As String
         q = "select a.*,isnull(b.KyThanhToan,'1-1-2000') KyThanhToan from #MELREMEX_VIEW_TH00 a left outer join PH1101 b on a.ID_Ex=b.ID and a.RecID=b.RecID" & _
-             " where (a.ngay_ct between '" & Me.tu_ngay.Value.ToShortDateString() & "' and '" & Me.den_ngay.Value.ToShortDateString() & "')"
+             " where (a.ngay_ct between '" & Me.tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & Me.den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         q = "select c.ma_kh,c.KyThanhToan,case when tk_no like N'" & SqlText(Me.ma_tk.Text) & "%' then tien else 0.00 end as ps_no, " & _
             "case when tk_co like N'" & SqlText(Me.ma_tk.Text) & "%' then tien else 0.00 end as ps_co , " & _
             "case when tk_co like N'" & SqlText(Me.ma_tk.Text) & "%' then tien else 0.00 end ps_cuoi" & _
@@ -115,7 +115,7 @@ Public Class frmTH_Can_doi_ps_cong_no
         ' The due part of the closing balance is the opening net plus all debits, less the credits
         ' whose period falls on or before den_ngay.
         qdu_cuoi0 = "select ma_kh,   (0-ps_co) du_cuoi from (" & q & " ) x " & _
-                           " where KyThanhToan <='" & Me.den_ngay.Value.ToShortDateString() & "'" & _
+                           " where KyThanhToan <='" & Me.den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
           " union all select ma_kh, ps_no du_cuoi from (" & q & " ) x" & _
           " UNION ALL select ma_kh, ( du_no_dau-du_co_dau) du_cuoi from (" & dudk & ") xx"
         qdu_cuoi0 = "select ma_kh, sum (du_cuoi) du_cuoi from (" & qdu_cuoi0 & ") xxx group by ma_kh"
@@ -123,7 +123,7 @@ Public Class frmTH_Can_doi_ps_cong_no
         Dim qdu_cuoi1 As String
         ' Credits whose period falls after den_ngay are summed apart as the not-yet-due part.
         qdu_cuoi1 = "select ma_kh, ps_co du_cuoi from (" & q & " ) x" & _
-                           " where KyThanhToan >'" & Me.den_ngay.Value.ToShortDateString() & "'"
+                           " where KyThanhToan >'" & Me.den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'"
         qdu_cuoi1 = "select ma_kh,sum(du_cuoi) du_cuoi from (" & qdu_cuoi1 & ") xxx group by ma_kh"
 
 
@@ -162,7 +162,7 @@ Public Class frmTH_Can_doi_ps_cong_no
     Private Function BaoCaoCongNo331TheoKy() As String
         Dim q As String
         q = "select a.*,isnull(b.KyThanhToan,'1-1-2000') KyThanhToan from #MELREMEX_VIEW_TH00 a left outer join PH1101 b on a.ID_Ex=b.ID and a.RecID=b.RecID" & _
-             " where (a.ngay_ct between '" & Me.tu_ngay.Value.ToShortDateString() & "' and '" & Me.den_ngay.Value.ToShortDateString() & "')"
+             " where (a.ngay_ct between '" & Me.tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & Me.den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         q = "select c.ma_kh,c.KyThanhToan,case when tk_no like N'" & SqlText(Me.ma_tk.Text) & "%' then tien else 0.00 end as ps_no, " & _
             "case when tk_co like N'" & SqlText(Me.ma_tk.Text) & "%' then tien else 0.00 end as ps_co , " & _
             "case when tk_co like N'" & SqlText(Me.ma_tk.Text) & "%' then tien else 0.00 end ps_cuoi" & _
@@ -174,14 +174,14 @@ Public Class frmTH_Can_doi_ps_cong_no
 
         Dim qdu_cuoi0 As String
         qdu_cuoi0 = "select ma_kh,   (0-ps_no) du_cuoi from (" & q & " ) x " & _
-                           " where KyThanhToan <='" & Me.den_ngay.Value.ToShortDateString() & "'" & _
+                           " where KyThanhToan <='" & Me.den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
           " union all select ma_kh, ps_co du_cuoi from (" & q & " ) x" & _
           " UNION ALL select ma_kh, ( du_co_dau-du_no_dau) du_cuoi from (" & dudk & ") xx"
         qdu_cuoi0 = "select ma_kh, sum (du_cuoi) du_cuoi from (" & qdu_cuoi0 & ") xxx group by ma_kh"
 
         Dim qdu_cuoi1 As String
         qdu_cuoi1 = "select ma_kh, ps_no du_cuoi from (" & q & " ) x" & _
-                           " where KyThanhToan >'" & Me.den_ngay.Value.ToShortDateString() & "'"
+                           " where KyThanhToan >'" & Me.den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'"
         qdu_cuoi1 = "select ma_kh,sum(du_cuoi) du_cuoi from (" & qdu_cuoi1 & ") xxx group by ma_kh"
 
 
