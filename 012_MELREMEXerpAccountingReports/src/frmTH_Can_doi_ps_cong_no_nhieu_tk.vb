@@ -10,8 +10,8 @@ Public Class frmTH_Can_doi_ps_cong_no_nhieu_tk
 
         Q = "select ma_kh, tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where  " & _
         "(ngay_ct between '" & _
-        Fromdate_.ToShortDateString & "' and '" & _
-        toDate_.ToShortDateString & "')"
+        Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & _
+        toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
 
         Q = "select ma_kh, tk_no, tk_co, sum(tien) as tien, sum(tien_nt) as tien_nt from (" & Q & ") as b group by ma_kh, tk_no, tk_co"
 
