@@ -18,12 +18,12 @@ Public Class frmTH_Chi_phi_theo_khoan_muc
             sQuery = strQuery
 
             strQuery = "select ma_km,tk_no,tk_co,sum(tien_nt) tien_nt,sum(tien) tien from (" + strQuery + ") a " + _
-            " where a.ngay_ct >='" & tu_ngay.Value & "' group by ma_km,tk_no,tk_co"
+            " where a.ngay_ct >='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' group by ma_km,tk_no,tk_co"
             strQuery = "select d.*,e.ten_km from (" + strQuery + ") d left outer join tbldm_km e on d.ma_km = e.ma_km"
 
             '----
             Dim strDetail As String = sQuery
-            strDetail = "Select * from (" + strDetail + ") x where x.ngay_ct >='" & tu_ngay.Value & "'" + _
+            strDetail = "Select * from (" + strDetail + ") x where x.ngay_ct >='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" + _
             " order by ma_km,ma_ct desc, ngay_ct, so_ct, tk_no"
             lstDetail.refreshLst(TH00Query + " " + strDetail, "")
             '------
@@ -45,8 +45,8 @@ Public Class frmTH_Chi_phi_theo_khoan_muc
             Dim _Query As String = "select ma_km,tk_no,tk_co, sum(tien_nt) tien_nt,sum(tien) tien from (" + sQuery + ") a {0} group by ma_km,tk_no,tk_co"
 
             Dim sqlKyNay As String, sqlKyTruoc As String
-            sqlKyNay = String.Format(_Query, " where a.ngay_ct >='" & tu_ngay.Value & "'")
-            sqlKyTruoc = String.Format(_Query, " where a.ngay_ct <'" & tu_ngay.Value & "'")
+            sqlKyNay = String.Format(_Query, " where a.ngay_ct >='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'")
+            sqlKyTruoc = String.Format(_Query, " where a.ngay_ct <'" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'")
 
             dtbKyNay = MELREMEX.Coms.sqlAdapter.sqlClientQueryDttbl(sqlKyNay, True)
             dtbKyNay.TableName = "Chi_phi_ky_nay"
