@@ -42,7 +42,7 @@ Public Class frmTH_DanhSachHoaDonDienTu
     End Sub
     Private Sub BtnOK_Cancel1_btnClick() Handles BtnOK_Cancel1.btnOKClick
         Try
-            Dim tr$ = "select * from [dbo].[MELREMEX_VIEW_PH1300] where ((tk_no like N'{0}%') or (tk_co like N'{0}%')) and ngay_hd >='" + CTtu_ngay.Value + "' and ngay_hd <='" + CTden_ngay.Value + "'"
+            Dim tr$ = "select * from [dbo].[MELREMEX_VIEW_PH1300] where ((tk_no like N'{0}%') or (tk_co like N'{0}%')) and ngay_hd >='" + CTtu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) + "' and ngay_hd <='" + CTden_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) + "'"
             If ma_tk.Text <> "" Then
                 tr &= " and ((tk_no like N'" & ma_tk.NText & "%') or (tk_co like N'" & ma_tk.NText & "%'))"
             End If
