@@ -46,9 +46,8 @@ Public Class frmTH_So_chi_tiet_tk
 
         'B1: tạo bảng view chứa các giao dịch làm phát sinh TK theo tham số truyền vào
         Dim strSql As String
-        ' The dates go out in the client's short date format, so the server must read that same
-        ' format.
-        strSql = "select * from #MELREMEX_VIEW_TH00 where  (ngay_ct between '" & Fromdate_.ToShortDateString & "' and '" & toDate_.ToShortDateString & "')"
+        ' The dates go out as yyyyMMdd, which the server reads the same way whatever its date settings.
+        strSql = "select * from #MELREMEX_VIEW_TH00 where  (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
 
         'B2: tạo view hiển thị dưới dạng: mỗi dòng thể hiện psn, psc và các tk đối ứng thể hiện trên 1 cột
         strSql = "select *, case when tk_no like N'" & ma_tk_sql & "%' then tk_co else tk_no end as tk_du " & _
@@ -132,7 +131,7 @@ Public Class frmTH_So_chi_tiet_tk
         Dim strView As String = mdlAccounting.GenTH00(ngay_ct_, madvcs_, ma_km_, ma_vv_, ma_kh_, ma_nhom_kh_, ma_tk_, "", ma_nt_, ngay_ct_, False, ReleaseFilter, "", "") _
             & CStr(IIf(recID = 0, " and ((tk_no like N'" & ma_tk_sql & "%') or (tk_co like N'" & ma_tk_sql & "%'))", " and (recID=" & recID & ")"))
         Dim strSql As String = " select recID, ngay_ct,MA_CT, so_ct, nguoi_tt,ma_nt,ty_gia,ma_kh,dien_giai,tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00" _
-                & " where ngay_ct = '" & ngay_ct_ & "'"
+                & " where ngay_ct = '" & ngay_ct_.ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "'"
 
         strSql = " select recID, ngay_ct,MA_CT, so_ct, nguoi_tt,ma_nt,ty_gia,ma_kh,dien_giai" _
                     & ", case when tk_no like N'" & ma_tk_sql & "%' then tk_co" _
