@@ -11,7 +11,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
             ' up to den_ngay with no lower bound, so opening balances can be summed.
             sTotal = "select a.ma_nt,a.ngay_ct,a.so_ct, b.ma_kh, b.tien_nt, b.tien,b.KyThanhToan,b.TienLaiMoiTrieu,b.SoNgayVay,b.ThuTienGoc,case " & _
                     " when (ma_ct='PTT' or ma_ct='GBC') then 1 else 0 end as IsThuTien" & _
-                    " into #total from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and a.ngay_ct<='" & den_ngay.Value & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
+                    " into #total from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and a.ngay_ct<='" & den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
                     madvcs.sQueryFilterMadvcs(False, " and ", "a") & _
                     ma_kh.sQueryFilterMa_So("", "", " and ") & _
                     ma_tk.sQueryFilterMa_So("", "", " and ") & _
@@ -22,14 +22,14 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
 
             ' Before tu_ngay, amounts are split into payouts, principal receipts (ThuTienGoc=1)
             ' and interest receipts (ThuTienGoc=0).
-            Dim sQueryCurrBeforeStart As String = "select ma_nt,ma_kh,(tien_nt) tien_nt_chi_dk,(tien) tien_chi_dk,0.0 tien_nt_thu_goc_dk,0.0 tien_thu_goc_dk,0.0 tien_nt_thu_lai_dk,0.0 tien_thu_lai_dk from #total a where a.IsThuTien=0 and a.ngay_ct<'" & tu_ngay.Value & "'" & _
-                                                  " union all select ma_nt,ma_kh,0.0 tien_nt_chi_dk,0.0 tien_chi_dk,(tien_nt) tien_nt_thu_goc_dk,(tien) tien_thu_goc_dk,0.0 tien_nt_thu_lai_dk,0.0 tien_thu_lai_dk from #total a where IsThuTien=1 and thutiengoc=1 and a.ngay_ct<'" & tu_ngay.Value & "'" & _
-                                                  " union all select ma_nt,ma_kh,0.0 tien_nt_chi_dk,0.0 tien_chi_dk,0.0 tien_nt_thu_goc_dk,0.0 tien_thu_goc_dk,(tien_nt) tien_nt_thu_lai_dk,(tien) tien_thu_lai_dk from #total a where IsThuTien=1 and thutiengoc=0 and a.ngay_ct<'" & tu_ngay.Value & "'"
+            Dim sQueryCurrBeforeStart As String = "select ma_nt,ma_kh,(tien_nt) tien_nt_chi_dk,(tien) tien_chi_dk,0.0 tien_nt_thu_goc_dk,0.0 tien_thu_goc_dk,0.0 tien_nt_thu_lai_dk,0.0 tien_thu_lai_dk from #total a where a.IsThuTien=0 and a.ngay_ct<'" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
+                                                  " union all select ma_nt,ma_kh,0.0 tien_nt_chi_dk,0.0 tien_chi_dk,(tien_nt) tien_nt_thu_goc_dk,(tien) tien_thu_goc_dk,0.0 tien_nt_thu_lai_dk,0.0 tien_thu_lai_dk from #total a where IsThuTien=1 and thutiengoc=1 and a.ngay_ct<'" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
+                                                  " union all select ma_nt,ma_kh,0.0 tien_nt_chi_dk,0.0 tien_chi_dk,0.0 tien_nt_thu_goc_dk,0.0 tien_thu_goc_dk,(tien_nt) tien_nt_thu_lai_dk,(tien) tien_thu_lai_dk from #total a where IsThuTien=1 and thutiengoc=0 and a.ngay_ct<'" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'"
 
             ' The same split is made for amounts within the period.
-            Dim sQueryCurrAfterStart As String = "select ma_nt,ma_kh,(tien_nt) tien_nt_chi_tk,(tien) tien_chi_tk,0.0 tien_nt_thu_goc_tk,0.0 tien_thu_goc_tk,0.0 tien_nt_thu_lai_tk,0.0 tien_thu_lai_tk from #total a where IsThuTien=0 and a.ngay_ct>='" & tu_ngay.Value & "'" & _
-                                                 " union all select ma_nt,ma_kh,0.0 tien_nt_chi_tk,0.0 tien_chi_tk,(tien_nt) tien_nt_thu_goc_tk,(tien) tien_thu_goc_tk,0.0 tien_nt_thu_lai_tk,0.0 tien_thu_lai_tk from #total a where IsThuTien=1 and thutiengoc=1 and a.ngay_ct>='" & tu_ngay.Value & "'" & _
-                                                 " union all select ma_nt,ma_kh,0.0 tien_nt_chi_tk,0.0 tien_chi_tk,0.0 tien_nt_thu_goc_tk,0.0 tien_thu_goc_tk,(tien_nt) tien_nt_thu_lai_tk,(tien) tien_thu_lai_tk from #total a where IsThuTien=1 and thutiengoc=0 and a.ngay_ct>='" & tu_ngay.Value & "'"
+            Dim sQueryCurrAfterStart As String = "select ma_nt,ma_kh,(tien_nt) tien_nt_chi_tk,(tien) tien_chi_tk,0.0 tien_nt_thu_goc_tk,0.0 tien_thu_goc_tk,0.0 tien_nt_thu_lai_tk,0.0 tien_thu_lai_tk from #total a where IsThuTien=0 and a.ngay_ct>='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
+                                                 " union all select ma_nt,ma_kh,0.0 tien_nt_chi_tk,0.0 tien_chi_tk,(tien_nt) tien_nt_thu_goc_tk,(tien) tien_thu_goc_tk,0.0 tien_nt_thu_lai_tk,0.0 tien_thu_lai_tk from #total a where IsThuTien=1 and thutiengoc=1 and a.ngay_ct>='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
+                                                 " union all select ma_nt,ma_kh,0.0 tien_nt_chi_tk,0.0 tien_chi_tk,0.0 tien_nt_thu_goc_tk,0.0 tien_thu_goc_tk,(tien_nt) tien_nt_thu_lai_tk,(tien) tien_thu_lai_tk from #total a where IsThuTien=1 and thutiengoc=0 and a.ngay_ct>='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'"
 
             ' Each half is padded with zero columns because union all matches columns by position.
             Dim sQueryAllCurrencyBeforeStart_I As String = "select x.*,0.0 tien_nt_chi_tk,0.0 tien_chi_tk,0.0 tien_nt_thu_goc_tk,0.0 tien_thu_goc_tk,0.0 tien_nt_thu_lai_tk,0.0 tien_thu_lai_tk from (" & sQueryCurrBeforeStart & ") x" & _
@@ -88,7 +88,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
     Private Function sQueryDetail(ByVal customerCode As String) As String
         Dim sQuery As String = "select a.*, b.ma_kh, b.tien_nt,b.tien,b.KyThanhToan,b.TienLaiMoiTrieu,b.SoNgayVay,b.ThuTienGoc,case " & _
                                 " when (ma_ct='PTT' or ma_ct='GBC') then 1 else 0 end as IsThuTien" & _
-                                " from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and a.ngay_ct<='" & den_ngay.Value & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
+                                " from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and a.ngay_ct<='" & den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') " & _
                                 madvcs.sQueryFilterMadvcs(False, " and ", "a") & _
                                 ma_kh.sQueryFilterMa_So("", "", " and ") & _
                                 ma_tk.sQueryFilterMa_So("", "", " and ") & _
@@ -96,7 +96,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
                                 ma_vv.sQueryFilterMa_So("", "", " and ") & _
                                 ma_bo_phan.sQueryFilterMa_So("", "", " and ") & _
                                 IIf(nhom_khach_hang.Text <> "", " and (ma_kh in (select ma_so from ##Gen_Groups))", "") & _
-                                " and ngay_ct >='" & tu_ngay.Value & "'" & _
+                                " and ngay_ct >='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'" & _
                                 IIf(customerCode <> "", " and (ma_kh =N'" & funcs.CString(customerCode, True) & "')", "")
 
         ' Sorting by IsThuTien puts payouts before receipts on the same date.
@@ -125,7 +125,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
         sSQL &= " 0.0 Tien_Goc_Con_Lai, 0.0 Tien_Lai_Con_Lai,[dbo].[DefaultDate1] () ngay_tinh_lai_vay_moi, a.RecID,a.ma_ct,a.ma_nt,a.ngay_ct,a.so_ct,b.RecIDRelation, b.ma_kh, b.tien_nt, b.tien,b.KyThanhToan,b.TienLaiMoiTrieu,b.SoNgayVay,b.ThuTienGoc,case when b.Cong_Ngay_Khi_Gop_Lai=1 then 1 else 0 end Cong_Ngay_Khi_Gop_Lai ,case  when (ma_ct='PTT' or ma_ct='GBC') then 1 else 0 end as IsThuTien"
         ' Only payouts that have a term and receipts that are linked to a loan take part. Deleted
         ' vouchers are excluded.
-        sSQL &= " from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and (((ma_ct='PCT' or ma_ct='GBN') and SoNgayVay<>0) or ((ma_ct='PTT' or ma_ct='GBC') and (RecIDRelation<>0))) and a.ngay_ct<='" & den_ngay.Value & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') "
+        sSQL &= " from [PH1100] a left outer join [PH1101] b on (a.RecID = b.RecID) where a.del=0 and (((ma_ct='PCT' or ma_ct='GBN') and SoNgayVay<>0) or ((ma_ct='PTT' or ma_ct='GBC') and (RecIDRelation<>0))) and a.ngay_ct<='" & den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and a.ma_ct in ('PTT','GBC','PCT','GBN') "
         sSQL &= madvcs.sQueryFilterMadvcs(False, " and ", "a")
         sSQL &= ma_kh.sQueryFilterMa_So("", "", " and ") & _
                 ma_tk.sQueryFilterMa_So("", "", " and ") & _
