@@ -58,7 +58,7 @@ Public Class frmTH_To_khai_thue
     Private Shared Function PS_00_Trong_ky(ByVal Fromdate_ As Date, ByVal toDate_ As Date, ByVal madvcs_ As String) As String
         Dim mSql As String
         mSql = "select tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where " & _
-                " (ngay_ct between '" & Fromdate_.ToShortDateString & "' and '" & toDate_.ToShortDateString & "')"
+                " (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         mSql = "select sum(tien) as tien, sum(tien_nt) as tien_nt, tk_no, tk_co  from (" + mSql + ") as a group by tk_no,tk_co"
 
         PS_00_Trong_ky = mSql
@@ -72,7 +72,7 @@ Public Class frmTH_To_khai_thue
     Private Shared Function PS_13_Trong_ky(ByVal Fromdate_ As Date, ByVal toDate_ As Date, ByVal madvcs_ As String) As String
         Dim mSql As String
         mSql = "select a.tk_no, a.tk_co, a.tien_dt, a.tien_dt_nt, case when isnumeric(a.pt_thue) = 1 then a.pt_thue else 'X' end as pt_thue,a.tien,a.tien_nt from ph1300 a" & _
-               " inner join (select distinct recid from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToShortDateString & "' and '" & toDate_.ToShortDateString & "')) b on a.recID = b.recID "
+               " inner join (select distinct recid from #MELREMEX_VIEW_TH00 where (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')) b on a.recID = b.recID "
         mSql = "select sum(tien_dt) as tien_dt, sum(tien_dt_nt) as tien_dt_nt,sum(tien) as tien, sum(tien_nt) as tien_nt, tk_no, tk_co,pt_thue  from (" + mSql + ") as a group by tk_no,tk_co,pt_thue"
         PS_13_Trong_ky = mSql
     End Function
@@ -86,7 +86,7 @@ Public Class frmTH_To_khai_thue
         Dim mSql As String
         'Lay nhung chung tu phat sinh trong ky
         mSql = "select tk_no,tk_co,tien,tien_nt from #MELREMEX_VIEW_TH00 where" & _
-                " (ngay_ct between '" & Fromdate_.ToShortDateString & "' and '" & toDate_.ToShortDateString & "')"
+                " (ngay_ct between '" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & toDate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')"
         'sum so tien theo tung tai khoan
         mSql = "select sum(tien) as tien, sum(tien_nt) as tien_nt, tk_no, tk_co  from (" + mSql + ") as a group by tk_no,tk_co"
         'Dua no vao 1 col la pat sinh no, co cung ben
@@ -110,7 +110,7 @@ Public Class frmTH_To_khai_thue
     Shared Function Bang_tong_hop_so_du_tk(ByVal Fromdate_ As Date, ByVal toDate_ As Date, ByVal madvcs_ As String) As String
         Dim Q_no As String, Q_co As String, mSql As String
         'Tinh So du dau ky, lay tat ca cac chung tu phat sinh tu trong ngay nho hon ngay dau ky
-        mSql = "select tk_no,tk_co, ma_kh, sum(tien) as tien,sum(tien_nt) as tien_nt from #MELREMEX_VIEW_TH00 where (ngay_ct <'" & Fromdate_.ToShortDateString & "') group by tk_no,tk_co, ma_kh"
+        mSql = "select tk_no,tk_co, ma_kh, sum(tien) as tien,sum(tien_nt) as tien_nt from #MELREMEX_VIEW_TH00 where (ngay_ct <'" & Fromdate_.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "') group by tk_no,tk_co, ma_kh"
         'Loc ra so du no theo tung tai khoan, du no dua vao ps no 
         Q_no = "select tk_no as ma_tk, tien as ps_no,0.00 as ps_co, tien_nt as ps_no_nt,0.00 as ps_co_nt from (" + mSql + ") as a"
         'Loc ra so du co cua cac tai khoan, du co dua vao bang ps co
