@@ -16,7 +16,7 @@ Public Class frmX_BaoCaoTheoYeuCauXuatHang
 
             sQuery = _
             "select a.RecID,a.Release,b.ID,b.ma_vt,b.so_luong_yeu_cau,b.gia,b.gia1,b.tien from PH1500 a inner join PH1503 b on a.RecID=b.RecID " & _
-            "where a.ma_ct='" & ma_ct & "' and del=0 and ngay_hoa_don>='" & tu_ngay.Value & "' and ngay_hoa_don<='" & den_ngay.Value & "' " & _
+            "where a.ma_ct='" & ma_ct & "' and del=0 and ngay_hoa_don>='" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and ngay_hoa_don<='" & den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' " & _
                      madvcs.sQueryFilterMadvcs(False, " and ", "") & ma_kh.sQueryFilterMa_So("", "", " and ") & ma_vt.sQueryFilterMa_So("", "", " and ") & Release.Value
 
 
