@@ -16,7 +16,7 @@ Public Class frmXoaDuLieu_ChuyenThanhSoDuDau
                 Dim madvcs_sql As String = Replace(madvcs.NText, "'", "''")
                 Dim ma_tk_sql As String = Replace(ma_tk.NText, "'", "''")
                 Dim nguoi_tao_sql As String = Replace(GlobalParams.UN(True), "'", "''")
-                queries.Add("INSERT INTO [dbo].[PH1100]([Del],[madvcs],[RecID],[ma_ct],[ngay_ct],[ngay_ht],[so_ct],[dien_giai],[ma_nt],[ty_gia],[info],[is_local],[Release]) VALUES (0,'" & madvcs_sql & "'," & recid_phieu_ketchuyen_dudauky & ",'PKT','" & ngay_so_du.Value & "','" & ngay_so_du.Value & "','PKT_SODUDAUKY',N'Tạo số dư đầu kỳ tự động',N'" & nt_mac_dinh & "',1,N'Tạo tự động số dư đầu kỳ. Ngày tạo: ' + CAST(GETDATE() AS NVARCHAR) + N'. Bởi: " & nguoi_tao_sql & "', 1,1)")
+                queries.Add("INSERT INTO [dbo].[PH1100]([Del],[madvcs],[RecID],[ma_ct],[ngay_ct],[ngay_ht],[so_ct],[dien_giai],[ma_nt],[ty_gia],[info],[is_local],[Release]) VALUES (0,'" & madvcs_sql & "'," & recid_phieu_ketchuyen_dudauky & ",'PKT','" & ngay_so_du.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "','" & ngay_so_du.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "','PKT_SODUDAUKY',N'Tạo số dư đầu kỳ tự động',N'" & nt_mac_dinh & "',1,N'Tạo tự động số dư đầu kỳ. Ngày tạo: ' + CAST(GETDATE() AS NVARCHAR) + N'. Bởi: " & nguoi_tao_sql & "', 1,1)")
                 Dim format As String = "INSERT INTO [dbo].[PH1101]([RecID],[tk_no],[tk_co],[tien],[ma_kh]) VALUES (" & recid_phieu_ketchuyen_dudauky & ",N'{0}', N'{1}',{2},N'{3}')"
                 ' Only posting accounts with tk_cn = 0 are carried here; balances held per
                 ' customer or supplier come from the second table below. The chosen opening
@@ -48,12 +48,12 @@ Public Class frmXoaDuLieu_ChuyenThanhSoDuDau
                 ' The new opening voucher's RecID is excluded because ngay_so_du can fall inside
                 ' the deleted range. Setting Del = 1 moves vouchers to the recycle bin instead of
                 ' removing them.
-                queries.Add("UPDATE [dbo].[PH1100] SET [Del] = 1 WHERE  (del=0) and (recid<>" & recid_phieu_ketchuyen_dudauky & ") and (madvcs=N'" & madvcs_sql & "') and (ngay_ct between '" & tu_ngay.Value & "' and '" & den_ngay.Value & "')")
+                queries.Add("UPDATE [dbo].[PH1100] SET [Del] = 1 WHERE  (del=0) and (recid<>" & recid_phieu_ketchuyen_dudauky & ") and (madvcs=N'" & madvcs_sql & "') and (ngay_ct between '" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')")
 
                 Dim th15 As String = GenTH15(den_ngay.Value, madvcs.NText, "", "", "", "", "", "", "", "", Date.MinValue, "", "", "", "", "", "") & tonkho_nVT_nKHO(den_ngay.Value, madvcs.sQueryFilterMadvcs(False, " and ", ""), "", "", "", "", "", "", True, "", True) & " drop table #MELREMEX_VIEW_TH15 "
                 table = sqlClientQueryDttbl(th15, True)
                 Dim recid_phieu_ketchuyen_tonkho_dudauky As Long = RndID()
-                queries.Add("INSERT INTO [dbo].[PH1500] ([madvcs],[RecID],[ma_ct],[ngay_ct],[so_ct],[dien_giai],[ma_nt],[ty_gia],[info],[is_local],[Release]) VALUES (N'" & madvcs_sql & "'," & recid_phieu_ketchuyen_tonkho_dudauky & ",'PNKTP','" & ngay_so_du.Value & "','PNK_SODUDAUKY',N'Tạo số tồn kho đầu kỳ tự động',N'" & nt_mac_dinh & "',1,N'Tạo tự động số tồn kho đầu kỳ. Ngày tạo: ' + CAST(GETDATE() AS NVARCHAR) + N'. Bởi: " & nguoi_tao_sql & "', 1,1)")
+                queries.Add("INSERT INTO [dbo].[PH1500] ([madvcs],[RecID],[ma_ct],[ngay_ct],[so_ct],[dien_giai],[ma_nt],[ty_gia],[info],[is_local],[Release]) VALUES (N'" & madvcs_sql & "'," & recid_phieu_ketchuyen_tonkho_dudauky & ",'PNKTP','" & ngay_so_du.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "','PNK_SODUDAUKY',N'Tạo số tồn kho đầu kỳ tự động',N'" & nt_mac_dinh & "',1,N'Tạo tự động số tồn kho đầu kỳ. Ngày tạo: ' + CAST(GETDATE() AS NVARCHAR) + N'. Bởi: " & nguoi_tao_sql & "', 1,1)")
                 format = "INSERT INTO [dbo].[PH1501] ([RecID],[ma_vt],[ma_kho],[so_luong],[gia],[tien]) VALUES (" & recid_phieu_ketchuyen_tonkho_dudauky & ",N'{0}',N'{1}',{2},{3},{4})"
                 view = New DataView(table, "(ma_vt <> '') and (ton_dau<>0)", "", DataViewRowState.CurrentRows)
                 For Each drv As DataRowView In view
@@ -62,7 +62,7 @@ Public Class frmXoaDuLieu_ChuyenThanhSoDuDau
                     ' but a non-zero value are not carried.
                     queries.Add(String.Format(format, Replace(CString(drv("ma_vt"), True), "'", "''"), Replace(CString(drv("ma_kho"), True), "'", "''"), CDouble(drv("ton_dau"), 0), CDouble(drv("du_dau"), 0) / CDouble(drv("ton_dau"), 0), CDouble(drv("du_dau"), 0)))
                 Next
-                queries.Add("UPDATE [dbo].[PH1500] SET [Del] = 1 WHERE (del=0) and (recid<>" & recid_phieu_ketchuyen_tonkho_dudauky & ") and (madvcs=N'" & madvcs_sql & "') and (ngay_ct between '" & tu_ngay.Value & "' and '" & den_ngay.Value & "')")
+                queries.Add("UPDATE [dbo].[PH1500] SET [Del] = 1 WHERE (del=0) and (recid<>" & recid_phieu_ketchuyen_tonkho_dudauky & ") and (madvcs=N'" & madvcs_sql & "') and (ngay_ct between '" & tu_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and '" & den_ngay.Value.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "')")
 
                 ' All inserts and updates are sent as one batch. The completion message is shown
                 ' only when that call returns True.
