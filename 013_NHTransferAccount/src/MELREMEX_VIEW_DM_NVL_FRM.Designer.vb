@@ -95,7 +95,7 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 147)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
@@ -107,14 +107,6 @@ Partial Class MELREMEX_VIEW_DM_NVL_FRM
         Me.cmdPrint.Name = "cmdPrint"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&Print"
-        '
-        'cmdPrint
-        '
-        Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(200, 147)
-        Me.cmdPrint.Name = "cmdHelp"
-        Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
-        Me.cmdPrint.Text = "&Help"
         '
         'lblID
         '
