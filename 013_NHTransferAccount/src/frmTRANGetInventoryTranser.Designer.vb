@@ -68,7 +68,7 @@ Partial Class frmTRANGetInventoryTranser
         '
         'cmdNone
         '
-        Me.cmdNone.Location = New System.Drawing.Point(510, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 147)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.TabIndex = 11
