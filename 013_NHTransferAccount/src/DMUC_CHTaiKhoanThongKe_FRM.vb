@@ -212,10 +212,10 @@ Friend Class DMUC_CHTaiKhoanThongKe_FRM
                 .MaTK2 = txtMaTK2.Text.Trim()
                 .MaTK3 = txtMaTK3.Text.Trim()
                 .MaTk4 = txtMaTk4.Text.Trim()
-                .SoTK1 = IIf(txtSoTK1.Text.Trim() <> "", CInt(txtSoTK1.Text.Trim()), 0)
-                .SoTK2 = IIf(txtSoTK2.Text.Trim() <> "", CInt(txtSoTK2.Text.Trim()), 0)
-                .FlagType = IIf(txtFlagType.Text.Trim() <> "", CInt(txtFlagType.Text.Trim()), 0)
-                .Status = IIf(txtStatus.Text.Trim() <> "", CInt(txtStatus.Text.Trim()), 0)
+                .SoTK1 = If(txtSoTK1.Text.Trim() <> "", CInt(txtSoTK1.Text.Trim()), 0)
+                .SoTK2 = If(txtSoTK2.Text.Trim() <> "", CInt(txtSoTK2.Text.Trim()), 0)
+                .FlagType = If(txtFlagType.Text.Trim() <> "", CInt(txtFlagType.Text.Trim()), 0)
+                .Status = If(txtStatus.Text.Trim() <> "", CInt(txtStatus.Text.Trim()), 0)
                 .TinhChat = txtTinhChat.Text.Trim()
 
                 .MaTK5 = txtMaTK5.Text.Trim()
@@ -227,15 +227,15 @@ Friend Class DMUC_CHTaiKhoanThongKe_FRM
                 .MaTK11 = txtMaTK11.Text.Trim()
                 .MaTK12 = txtMaTK12.Text.Trim()
                 ' CInt rounds half to even, so "2.5" is stored as 2 and "3.5" as 4.
-                .SoTK3 = IIf(txtSoTK3.Text.Trim() <> "", CInt(txtSoTK3.Text.Trim()), 0)
-                .SoTK4 = IIf(txtSoTK4.Text.Trim() <> "", CInt(txtSoTK4.Text.Trim()), 0)
-                .SoTK5 = IIf(txtSoTK5.Text.Trim() <> "", CInt(txtSoTK5.Text.Trim()), 0)
-                .SoTK6 = IIf(txtSoTK6.Text.Trim() <> "", CInt(txtSoTK6.Text.Trim()), 0)
+                .SoTK3 = If(txtSoTK3.Text.Trim() <> "", CInt(txtSoTK3.Text.Trim()), 0)
+                .SoTK4 = If(txtSoTK4.Text.Trim() <> "", CInt(txtSoTK4.Text.Trim()), 0)
+                .SoTK5 = If(txtSoTK5.Text.Trim() <> "", CInt(txtSoTK5.Text.Trim()), 0)
+                .SoTK6 = If(txtSoTK6.Text.Trim() <> "", CInt(txtSoTK6.Text.Trim()), 0)
                 ' SoTK7 to SoTK10 use CDbl, so unlike SoTK1 to SoTK6 they keep fractional parts.
-                .SoTK7 = IIf(txtSoTK7.Text.Trim() <> "", CDbl(txtSoTK7.Text.Trim()), 0)
-                .SoTK8 = IIf(txtSoTK8.Text.Trim() <> "", CDbl(txtSoTK8.Text.Trim()), 0)
-                .SoTK9 = IIf(txtSoTK9.Text.Trim() <> "", CDbl(txtSoTK9.Text.Trim()), 0)
-                .SoTK10 = IIf(txtSoTK10.Text.Trim() <> "", CDbl(txtSoTK10.Text.Trim()), 0)
+                .SoTK7 = If(txtSoTK7.Text.Trim() <> "", CDbl(txtSoTK7.Text.Trim()), 0)
+                .SoTK8 = If(txtSoTK8.Text.Trim() <> "", CDbl(txtSoTK8.Text.Trim()), 0)
+                .SoTK9 = If(txtSoTK9.Text.Trim() <> "", CDbl(txtSoTK9.Text.Trim()), 0)
+                .SoTK10 = If(txtSoTK10.Text.Trim() <> "", CDbl(txtSoTK10.Text.Trim()), 0)
             End With
             Return True
         Catch ex As System.Exception
