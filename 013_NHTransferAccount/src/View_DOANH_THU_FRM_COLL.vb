@@ -399,7 +399,7 @@ Friend Class View_DOANH_THU_FRM_COLL
             ' An empty box saves as 0. CDbl reads the grouped text that ShowObject wrote, using
             ' the current culture. Text it cannot parse throws, and the function then returns
             ' False.
-            mvarObjCurrent.TongSo = IIf(txtTongSo.Text.Trim <> "", CDbl(txtTongSo.Text.Trim), 0)
+            mvarObjCurrent.TongSo = If(txtTongSo.Text.Trim <> "", CDbl(txtTongSo.Text.Trim), 0)
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, mvarObjCurrent.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
