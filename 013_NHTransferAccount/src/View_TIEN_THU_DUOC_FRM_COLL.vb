@@ -437,7 +437,7 @@ Friend Class View_TIEN_THU_DUOC_FRM_COLL
             mvarObjCurrent.GhiChu = txtGhiChu.Text.Trim
             ' A blank total becomes 0. Text that CDbl cannot parse throws, so TakeObject returns
             ' False and UpdateObject stops before saving.
-            mvarObjCurrent.TongSo = IIf(txtTongSo.Text.Trim <> "", CDbl(txtTongSo.Text.Trim), 0)
+            mvarObjCurrent.TongSo = If(txtTongSo.Text.Trim <> "", CDbl(txtTongSo.Text.Trim), 0)
             mvarObjCurrent.UserName = txtUserName.Text.Trim
 
             Return True
