@@ -581,6 +581,7 @@ Public Class DMUC_CHTaiKhoanThongKe_Cls
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
