@@ -72,6 +72,7 @@ Public Class MELREMEX_VIEW_DM_KHO_Cls
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -132,7 +133,7 @@ Public Class MELREMEX_VIEW_DM_KHO_Cls
             cmdLoad.CommandType = CommandType.StoredProcedure
             Dim myReader As System.Data.OleDb.OleDbDataReader
             myReader = cmdLoad.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             cmdLoad = Nothing
             Load = True
