@@ -331,7 +331,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
             myCommand.Parameters.AddWithValue("@mvarmadvcs", mvarmadvcs)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
@@ -353,7 +353,7 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
             myCommand.Parameters.AddWithValue("@mvarmadvcs", mvarmadvcs)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
