@@ -188,6 +188,7 @@ Public Class MELREMEX_VIEW_DM_NVL
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -223,14 +224,15 @@ Public Class MELREMEX_VIEW_DM_NVL
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
     ''' <summary>
     ''' Loads the row whose key is the current ID, so ID must be set first. It returns True even
-    ''' when no row matched or GetObject failed. Only an exception from the command itself shows a
-    ''' message and leaves the result False.
+    ''' when no row matched, and False when GetObject failed. An exception from the command itself
+    ''' shows a message and leaves the result False.
     ''' </summary>
     Public Overrides Function Load() As Boolean
         Dim SQLcm As New SqlClient.SqlCommand
@@ -244,7 +246,7 @@ Public Class MELREMEX_VIEW_DM_NVL
             SQLcm.CommandType = CommandType.StoredProcedure
 
             Dim myReader As SqlClient.SqlDataReader = SQLcm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             SQLcm = Nothing
 
@@ -265,7 +267,7 @@ Public Class MELREMEX_VIEW_DM_NVL
             SQLcm.CommandType = CommandType.StoredProcedure
 
             Dim myReader As SqlClient.SqlDataReader = SQLcm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             SQLcm = Nothing
 
@@ -286,7 +288,7 @@ Public Class MELREMEX_VIEW_DM_NVL
             SQLcm.CommandType = CommandType.StoredProcedure
 
             Dim myReader As OleDb.OleDbDataReader = SQLcm.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             SQLcm = Nothing
 
