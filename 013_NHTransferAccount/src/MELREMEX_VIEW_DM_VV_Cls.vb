@@ -119,6 +119,7 @@ Public Class MELREMEX_VIEW_DM_VV_Cls
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -136,6 +137,7 @@ Public Class MELREMEX_VIEW_DM_VV_Cls
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -154,7 +156,7 @@ Public Class MELREMEX_VIEW_DM_VV_Cls
             cnCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = cnCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             cnCommand = Nothing
             Load = True
@@ -174,7 +176,7 @@ Public Class MELREMEX_VIEW_DM_VV_Cls
             cnCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As OleDbDataReader
             myReader = cnCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             cnCommand = Nothing
             Load = True
