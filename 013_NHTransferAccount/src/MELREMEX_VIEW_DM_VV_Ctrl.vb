@@ -131,6 +131,7 @@ Public Class MELREMEX_VIEW_DM_VV_Ctrl
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        ShowToListView = True
     End Function
 
     Public Shared Function Show(ByRef mObj As MELREMEX_VIEW_DM_VV_Cls, Optional ByRef frmCaption As String = "", Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing) As Boolean
