@@ -211,6 +211,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -241,6 +242,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -416,15 +418,15 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
         TableName = Table
     End Sub
     ''' <summary>
-    ''' The returned object is this same instance, not a new one. Setting ID to 0 clears this
-    ''' object's ID, so a save here inserts a new row and this instance takes the new ID.
+    ''' The returned object is a shallow copy of this instance with ID 0, so a save here inserts a
+    ''' new row and the copy takes the new ID.
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As PRIRELOR_MELREMEX_TransferPayments_Cls
         Try
             ' This new instance is replaced on the next line and never used, though its
             ' constructor still advances the shared counter.
             Copy = New PRIRELOR_MELREMEX_TransferPayments_Cls
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), PRIRELOR_MELREMEX_TransferPayments_Cls)
             Copy.ID = 0
             If IsSave = True Then
                 If IsAccess = False Then
