@@ -362,7 +362,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
     Public Overloads Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Dim mObj As PRIRELOR_MELREMEX_TransferPayments_Cls
         Try
-            For Each mObj In Me
+            For Each mObj In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
                 Remove(mObj)
             Next
