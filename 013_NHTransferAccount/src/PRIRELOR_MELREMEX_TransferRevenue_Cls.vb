@@ -177,6 +177,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
 
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -208,6 +209,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
 
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -235,7 +237,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
             Dim myReader As SqlClient.SqlDataReader
 
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
 
             myCommand = Nothing
@@ -269,7 +271,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
             Dim myReader As OleDb.OleDbDataReader
 
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
 
@@ -317,7 +319,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
 
             Save = True
         Catch ex As Exception
-            myTransaction.Rollback()
+            If myTransaction IsNot Nothing Then myTransaction.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -405,7 +407,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
 
         Try
             Copy = New PRIRELOR_MELREMEX_TransferRevenue_Cls()
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), PRIRELOR_MELREMEX_TransferRevenue_Cls)
 
             ' Setting ID to 0 makes Save take the insert path, so a new key is created.
             Copy.ID = 0
