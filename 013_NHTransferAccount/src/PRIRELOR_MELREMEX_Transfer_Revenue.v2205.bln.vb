@@ -130,6 +130,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Ctrl
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        ShowToListView = True
     End Function
 
     Public Shared Function Show(ByRef mObj As PRIRELOR_MELREMEX_TransferRevenue_Cls, Optional ByRef frmCaption As String = "") As Boolean
