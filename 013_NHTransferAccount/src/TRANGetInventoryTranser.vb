@@ -220,6 +220,7 @@ Public Class TRANGetInventoryTranser
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -239,6 +240,7 @@ Public Class TRANGetInventoryTranser
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -255,9 +257,8 @@ Public Class TRANGetInventoryTranser
             cmdTmp.Parameters.AddWithValue("@mvarID", mvarID)
             cmdTmp.CommandType = CommandType.StoredProcedure
             myReader = cmdTmp.ExecuteReader()
-            ' The result of GetObject is not checked. A read error is reported inside GetObject,
-            ' and Load still returns True.
-            GetObject(myReader)
+            ' A read error is reported inside GetObject, and Load then returns False.
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing : cmdTmp = Nothing
             Return True
         Catch ex As Exception
@@ -280,7 +281,7 @@ Public Class TRANGetInventoryTranser
             cmdTmp.Parameters.AddWithValue("@mvarID", mvarID)
             cmdTmp.CommandType = CommandType.StoredProcedure
             myReader = cmdTmp.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing : cmdTmp = Nothing
             Return True
         Catch ex As Exception
@@ -406,15 +407,14 @@ Public Class TRANGetInventoryTranser
         TableName = Table
     End Sub
     ''' <summary>
-    ''' The returned reference is this same instance, not a separate object. Setting ID to 0
-    ''' therefore changes this object. With IsSave, the next save inserts a new row and ID takes the
-    ''' new key.
+    ''' The returned object is a shallow copy of this instance with ID 0. With IsSave, the next save
+    ''' inserts a new row and the copy's ID takes the new key.
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, _
                          Optional ByVal IsSave As Boolean = False) As TRANGetInventoryTranser
         Try
             Copy = New TRANGetInventoryTranser
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), TRANGetInventoryTranser)
             Copy.ID = 0
             If IsSave Then
                 If IsAccess = False Then
