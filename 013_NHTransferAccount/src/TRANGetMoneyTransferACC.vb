@@ -250,6 +250,7 @@ Partial Public Class TRANGetMoneyTransferACC
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -279,6 +280,7 @@ Partial Public Class TRANGetMoneyTransferACC
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -301,7 +303,7 @@ Partial Public Class TRANGetMoneyTransferACC
                 .CommandType = CommandType.StoredProcedure
                 Dim myReader As SqlDataReader
                 myReader = .ExecuteReader
-                GetObject(myReader)
+                If Not GetObject(myReader) Then Return False
                 myReader = Nothing
                 Comm = Nothing
                 Return True
@@ -323,7 +325,7 @@ Partial Public Class TRANGetMoneyTransferACC
                 .CommandType = CommandType.StoredProcedure
                 Dim myReader As OleDbDataReader
                 myReader = .ExecuteReader
-                GetObject(myReader, True)
+                If Not GetObject(myReader, True) Then Return False
                 myReader = Nothing
                 Comm = Nothing
                 Return True
@@ -438,7 +440,7 @@ Partial Public Class TRANGetMoneyTransferACC
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As TRANGetMoneyTransferACC
         Try
             Copy = New TRANGetMoneyTransferACC
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), TRANGetMoneyTransferACC)
             ' A zero ID makes the following Save take the insert path.
             Copy.ID = 0
             If IsSave Then
