@@ -91,6 +91,7 @@ Public Class TRANGetMoneyTransferACC_Ctrl
             ShowToListView(xObj, Lv)
             xObj = Nothing
         Next
+        ShowToListView = True
 
     End Function
 
