@@ -105,6 +105,7 @@ Public Class View_DOANH_THU_Cls
             myReader.Close()
             GetObject = True
         Catch ex As Exception
+            myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -122,9 +123,8 @@ Public Class View_DOANH_THU_Cls
 
             Dim myReader As SqlDataReader
             myReader = sp_com.ExecuteReader()
-            ' The result of GetObject is not checked, so Load returns True even when no row
-            ' matched.
-            GetObject(myReader)
+            ' Load returns True even when no row matched, and False when GetObject fails.
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             sp_com = Nothing
             Load = True
