@@ -103,6 +103,7 @@ Public Class View_DOANH_THU_CTRL
         For Each mObj In mCol
             ShowToListView(mObj, Lv)
         Next
+        ShowToListView = True
     End Function
     Public Shared Function Show(ByRef mObj As View_DOANH_THU_Cls, Optional ByRef frmCaption As String = "") As Boolean
     End Function
