@@ -275,7 +275,7 @@ Public Class View_TIEN_THU_DUOC_COLL
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim mObj As View_TIEN_THU_DUOC_Cls
-            For Each mObj In Me
+            For Each mObj In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
                 Me.Remove(mObj)
             Next
