@@ -120,6 +120,7 @@ Public Class View_TIEN_THU_DUOC_Cls
             myReader.Close()
             Return True
         Catch ex As Exception
+            myReader.Close()
             ' Errors are shown, not rethrown, so the function falls through and returns False.
             Windows.Forms.MessageBox.Show(ex.Message.ToString, Title,
                       Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
@@ -145,7 +146,7 @@ Public Class View_TIEN_THU_DUOC_Cls
             '***************************************************************************************
             Dim myReader As SqlDataReader
             myReader = mySQL.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             mySQL = Nothing
             Return True
