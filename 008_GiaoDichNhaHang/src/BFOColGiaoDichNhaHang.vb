@@ -174,7 +174,7 @@ Public Class BFOColGiaoDichNhaHang
             ' string or Guid.Empty, and TGTN2 becomes 1/1/1900.
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
             mObj.Parent = IIf(Not IsDBNull(mRow(1)), mRow(1), 0)
-            mObj.NgayThang = IIf(Not IsDBNull(mRow(2)), mRow(2), 0)
+            mObj.NgayThang = IIf(Not IsDBNull(mRow(2)), mRow(2), #1/1/1900#)
             mObj.NhaHang.ID = IIf(Not IsDBNull(mRow(3)), mRow(3), 0)
             mObj.ThanhTien = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
             mObj.TyLeGiamTru = IIf(Not IsDBNull(mRow(5)), mRow(5), 0)
@@ -183,7 +183,7 @@ Public Class BFOColGiaoDichNhaHang
             mObj.GhiChu = IIf(Not IsDBNull(mRow(8)), mRow(8), "")
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(9)), mRow(9), 0)
             mObj.CapDo = IIf(Not IsDBNull(mRow(10)), mRow(10), 0)
-            mObj.TGTN = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
+            mObj.TGTN = IIf(Not IsDBNull(mRow(11)), mRow(11), #1/1/1900#)
             mObj.BanSo = IIf(Not IsDBNull(mRow(12)), mRow(12), "")
             mObj.KhachHang = IIf(Not IsDBNull(mRow(13)), mRow(13), "")
             mObj.LyDoGiam.ID = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)

@@ -1382,7 +1382,7 @@ Public Class BFOGiaoDichNhaHang
                 ' instead of throwing.
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0)) ' ID 
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1)) ' Parent 
-                mvarNgayThang = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2)) 'Ngay thang du lieu 
+                mvarNgayThang = IIf(myReader.IsDBNull(2), #1/1/1900#, myReader.GetValue(2)) 'Ngay thang du lieu 
                 mvarNhaHang.ID = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3)) ' Id nha hang 
                 mvarThanhTien = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4)) ' So tien phai thanh toan 
                 mvarTyLeGiamTru = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5)) 'Ty le giam tru tren so tien 
@@ -1391,7 +1391,7 @@ Public Class BFOGiaoDichNhaHang
                 mvarGhiChu = IIf(myReader.IsDBNull(8), "", myReader.GetValue(8)) ' Ghi chu 
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9)) 'Id Nguoi Dung 
                 mvarCapDo = IIf(myReader.IsDBNull(10), 0, myReader.GetValue(10)) 'Tag to know this record enter or check out 
-                mvarTGTN = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11)) 'Dung de log lai thoi gian serve date de phuc vu cho phan lich su 
+                mvarTGTN = IIf(myReader.IsDBNull(11), #1/1/1900#, myReader.GetValue(11)) 'Dung de log lai thoi gian serve date de phuc vu cho phan lich su 
                 mvarBanSo = IIf(myReader.IsDBNull(12), "", myReader.GetValue(12)) 'So ban 
                 mvarKhachHang = IIf(myReader.IsDBNull(13), "", myReader.GetValue(13)) 'So khach hang 
                 mvarLyDoGiam.ID = IIf(myReader.IsDBNull(14), 0, myReader.GetValue(14)) 'Ly du giam 
