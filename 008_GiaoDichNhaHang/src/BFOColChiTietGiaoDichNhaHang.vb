@@ -290,7 +290,7 @@ Public Class BFOColChiTietGiaoDichNhaHang
             Loop
             mReader.Close()
             For Each mRow In al
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
