@@ -401,4 +401,11 @@ Public Class GiaoDichNhaHangTests
             Assert.Equal(50.0, again.GiaTriThucThu)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Tickets_VoidFindsNoUnknownTicket()
+        Using cn = TestDb.Hotel()
+            Assert.False(Obj(cn, New BFOTicketSales With {.ID = Integer.MaxValue}).Load())
+        End Using
+    End Sub
 End Class
