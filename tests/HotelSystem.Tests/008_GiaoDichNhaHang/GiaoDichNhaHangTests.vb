@@ -94,13 +94,14 @@ Public Class GiaoDichNhaHangTests
             Assert.True(one.LoadByMa())
             DorriVanTests.WhenShown("frmNhaHang", Sub(frm)
                                                       frm.Controls("txtTen").Text = "Lobby bar"
+                                                      frm.Controls("txtSoBan").Text = ""
                                                       CType(frm.Controls("cmdOk"), Button).PerformClick()
                                                   End Sub)
             Assert.True(one.Show("Nhà hàng"))
             Assert.True(one.Save())
             Dim again = Obj(cn, New BFONhaHang With {.ID = one.ID})
             Assert.True(again.Load())
-            Assert.Equal("Lobby bar", again.Ten)
+            Assert.Equal({"Lobby bar", "0"}, {again.Ten, again.SoBan.ToString})
         End Using
     End Sub
 
