@@ -1,7 +1,7 @@
 Public Class ZENLETECEnumData
 
-    Public Const FORMAT_DATE = "mm/dd/yyyy"
-    Public Const FORMAT_DATE_EN = "mm/dd/yyyy"
+    Public Const FORMAT_DATE = "MM/dd/yyyy"
+    Public Const FORMAT_DATE_EN = "MM/dd/yyyy"
     Public Const FORMAT_NUMBER = "###,###"
     Public Const ZENLETEC_MIN_DATE = "#1/1/1900#"
 
