@@ -67,7 +67,7 @@ Module mConts
 
     Public Const ADD_NEW_ITEM As String = "ZENLETEC_ADDNEW"
 
-    Public Const FORMAT_DATE As String = "mm/dd/yyyy"
+    Public Const FORMAT_DATE As String = "MM/dd/yyyy"
     Public Const FORMAT_DATE_TIME As String = "ddMMMyyyy hh:mm"
     ''' <summary>
     ''' Example: 1234567.5 gives "1,234,567.50". Because # drops leading zeros, 0.5 gives ".50".
