@@ -103,7 +103,7 @@ Module mLib
         End Try
     End Function
 
-    Public Const FORMAT_DATE As String = "mm/dd/yyyy"
+    Public Const FORMAT_DATE As String = "MM/dd/yyyy"
     Public Const FORMAT_DATE_TIME As String = "ddMMMyyyy hh:mm"
     Public Const FORMAT_NUMBER As String = "###,###,###,##0.00"
     Public Const FORMAT_CURRENTCY As String = "### ###.00"
