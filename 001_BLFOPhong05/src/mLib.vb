@@ -67,9 +67,8 @@ Module mLib
             Return dataSet
         End While
 
-        ' Reached only when the first Read finds no row, so an empty result gives Nothing rather
-        ' than an empty DataSet. Callers must check for it.
-        Return Nothing
+        ' Reached only when the first Read finds no row: an empty result gives the empty DataSet.
+        Return dataSet
     End Function
     
 End Module
