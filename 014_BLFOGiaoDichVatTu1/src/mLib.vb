@@ -41,8 +41,7 @@ Module mLib
         Next
 
         dataSet.Tables.Add(dataTable)
-        ' With no rows, this loop body never runs and the function returns Nothing instead of a
-        ' data set.
+        ' With no rows, this loop body never runs and the empty data set is returned.
         Do While reader.Read
             Dim firstRow As DataRow = dataTable.NewRow
             For i = 0 To reader.FieldCount - 1
@@ -59,6 +58,7 @@ Module mLib
             Loop
             Return dataSet
         Loop
+        Return dataSet
     End Function
 
     Public Function GetMaxID(ByVal sTable As String, ByRef SQLOpen As SqlConnection) As Integer
