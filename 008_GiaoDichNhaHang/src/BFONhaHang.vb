@@ -636,25 +636,13 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
     End Function
 
     ''' <summary>
-    ''' Copy returns a new instance holding this object's field values, with its ID set to 0. This
-    ''' object's ID is left as it was. With IsSave, Save then takes the insert branch and the copy
-    ''' is stored under a fresh ID.
+    ''' Copy returns a shallow copy of this object with its ID set to 0. This object's ID is left
+    ''' as it was. With IsSave, Save then takes the insert branch and the copy is stored under a
+    ''' fresh ID.
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFONhaHang
         Try
-            Copy = New BFONhaHang(TableName)
-            Copy.DBWork = DBWork
-            Copy.ACCWork = ACCWork
-            Copy.DataIOMethod = DataIOMethod
-            Copy.Title = Title
-            Copy.Parent = mvarParent
-            Copy.Ma = mvarMa
-            Copy.Ten = mvarTen
-            Copy.SoBan = mvarSoBan
-            Copy.SoNguoi = mvarSoNguoi
-            Copy.DacDiem = mvarDacDiem
-            Copy.GhiChu = mvarGhiChu
-            Copy.ReportFileName = mvarReportFileName
+            Copy = CType(Me.MemberwiseClone(), BFONhaHang)
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then

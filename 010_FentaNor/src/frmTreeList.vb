@@ -131,9 +131,6 @@ Friend Class frmTreeList
     Public Sub mnuDeleteObject_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuDeleteObject.Click
         Dim i As Integer
         Dim col As BLColMaTenParent
-        Dim colKeep As BLColMaTenParent
-        Dim oLoai As BLMaTenParent
-        Dim bKeep As Boolean
         Dim itm As ListViewItem
         Try
             If lvListview.SelectedItems.Count = 0 Then Exit Sub
@@ -144,19 +141,8 @@ Friend Class frmTreeList
                 i = i + 1
             Next
             col.Delete()
-            colKeep = New BLColMaTenParent
-            For Each oLoai In mvarColMaTenParent
-                bKeep = True
-                For Each itm In lvListview.SelectedItems
-                    If itm.Tag Is oLoai Then bKeep = False
-                Next
-                If bKeep Then colKeep.Add(oLoai)
-            Next
-            mvarColMaTenParent.RemoveAll()
-            For Each oLoai In colKeep
-                mvarColMaTenParent.Add(oLoai)
-            Next
             Do While lvListview.SelectedItems.Count > 0
+                mvarColMaTenParent.Remove(lvListview.SelectedItems(0).Tag)
                 lvListview.SelectedItems(0).Remove()
             Loop
             col = Nothing
