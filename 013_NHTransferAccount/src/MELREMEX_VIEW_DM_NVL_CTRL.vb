@@ -133,6 +133,7 @@ Public Class MELREMEX_VIEW_DM_NVL_CTRL
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        Return True
     End Function
 
     ''' <summary>
