@@ -41,7 +41,7 @@ Public Class TRANGetInventoryTranser_Ctrl
             End If
 
             itmTmp.Tag = mObj
-            I = Lvw.Columns.Count
+            If Not Lvw Is Nothing Then I = Lvw.Columns.Count
 
             itmTmp = Nothing
             Lvw = Nothing
