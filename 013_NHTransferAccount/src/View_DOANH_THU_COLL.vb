@@ -157,6 +157,7 @@ Public Class View_DOANH_THU_COLL
             Exit Function
 
         Catch ex As Exception
+            If aSQLReader IsNot Nothing AndAlso Not aSQLReader.IsClosed Then aSQLReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -221,7 +222,7 @@ Public Class View_DOANH_THU_COLL
 
     Public Sub Remove(ByRef mObj As View_DOANH_THU_Cls)
         Try
-            mCol.Remove(mObj.Count)
+            mCol.Remove(mObj.Key)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -325,7 +326,7 @@ Public Class View_DOANH_THU_COLL
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim aObj As View_DOANH_THU_Cls
-            For Each aObj In Me
+            For Each aObj In New ArrayList(mCol.Values)
                 aObj.Delete(IsAccess)
                 Me.Remove(aObj)
             Next

@@ -506,4 +506,15 @@ Public Class NHTransferAccountTests
             Assert.Equal(True, Scalar(cn, "SELECT bool_and(DaDinhLuong) FROM DATA_FOChiTietGiaoDichNhaHang WHERE Parent = @b", "@b", bill.ID))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub RevenueView_DeleteEmptiesAListOfTwoRows()
+        Using msgs As New MessageCloser
+            Dim col As New View_DOANH_THU_COLL
+            col.Add(New View_DOANH_THU_Cls With {.MaTK3 = "A" & Key})
+            col.Add(New View_DOANH_THU_Cls With {.MaTK3 = "B" & Key})
+            Assert.True(col.Delete(False))
+            Assert.Equal(0, col.Count)
+        End Using
+    End Sub
 End Class
