@@ -132,6 +132,7 @@ Public Class View_TIEN_THU_DUOC_COLL
             If Not prg Is Nothing Then prg.Value = 0
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -188,7 +189,7 @@ Public Class View_TIEN_THU_DUOC_COLL
     End Function
     Public Sub Remove(ByRef mObj As View_TIEN_THU_DUOC_Cls)
         Try
-            mCol.Remove(mObj.Count)
+            mCol.Remove(mObj.Key)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
