@@ -213,6 +213,7 @@ CheckFalse:
         Try
             If sender Is cboHangHoa Then
                 mvarObjCurrent.HangHoa = cboHangHoa.SelectedItem
+                mvarObjVatTuMELREMEX = cboHangHoa.SelectedItem
                 txtDonVi.Text = mvarObjCurrent.HangHoa.dvt
             End If
             cmdOk.Enabled = True
@@ -368,7 +369,7 @@ CheckFalse:
             If lvChiTiet.SelectedItems.Count = 0 Then Exit Sub
             If lvChiTiet.SelectedItems(0) Is Nothing Then Exit Sub
             Dim objKho As MELREMEX_VIEW_DM_NVL = lvChiTiet.SelectedItems(0).Tag
-            ' Only this handler sets mvarObjVatTuMELREMEX. TakeObject reads it for the code, ID and
+            ' This handler and the combo handler set mvarObjVatTuMELREMEX. TakeObject reads it for the code, ID and
             ' GUID.
             mvarObjVatTuMELREMEX = objKho
             cboHangHoa.SelectedItem = objKho
@@ -402,7 +403,7 @@ CheckFalse:
                 .SoLuong = If(txtSoLuong.Text.Trim <> "", CDbl(txtSoLuong.Text.Trim), 0)
                 .DonGia = If(txtDonGia.Text.Trim <> "", CDbl(txtDonGia.Text.Trim), 0)
                 .ThanhTien = If(txtThanhTien.Text.Trim <> "", CDbl(txtThanhTien.Text.Trim), 0)
-                .GhiChu = mvarObjVatTuMELREMEX.ten_vt.Trim
+                .GhiChu = txtGhiChu.Text.Trim
                 .MaVT = mvarObjVatTuMELREMEX.ma_vt.Trim
                 .HangHoa.ID = mvarObjVatTuMELREMEX.ID
                 .HangHoaGUID = mvarObjVatTuMELREMEX.GUID

@@ -517,4 +517,37 @@ Public Class NHTransferAccountTests
             Assert.Equal(0, col.Count)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DishNorms_AMaterialPickedInTheComboIsSavedWithTheNoteTyped()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp(), msgs As New MessageCloser
+            Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Butter', 'kg', '1521')", "@m", "B" & Key)
+            Dim grp = CInt(Scalar(cn, "INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES ('F', @t) RETURNING ID", "@t", "Bakery " & Key))
+            Dim dish = CInt(Scalar(cn, "INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, NhomHang) VALUES (@m, 'Croissant', @g) RETURNING ID", "@m", "C" & Key, "@g", grp))
+            Dim nhom As New FentaNor.BLColMaTenParent("DMUC_CHNhomHang") With {.DBWork = cn}
+            Dim monAn As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = cn}
+            nhom.LoadAll()
+            monAn.LoadAll()
+            Dim t = Transfer()
+            t.InitTransder(cn)
+            t.CreateInputDinhMucMELREMEX(cn, nhom, monAn, New BNH_SECURYTY05.BSNguoiDung With {.ID = 1, .UserName = "admin"})
+            Dim f = CType(Application.OpenForms.Cast(Of Form).First(Function(x) TypeOf x Is frmTreeDinhMucSanPhamMELREMEX), frmTreeDinhMucSanPhamMELREMEX)
+            Dim tv = Ctl(Of TreeView)(f, "tvTree")
+            tv.SelectedNode = tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("Bakery " & Key))
+            tv.SelectedNode = tv.SelectedNode.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("Croissant"))
+            WhenShown("frmChiTietDinhMucMELREMEX",
+                      Sub(d)
+                          Dim cbo = Ctl(Of ComboBox)(d, "cboHangHoa")
+                          cbo.SelectedItem = cbo.Items.Cast(Of MELREMEX_VIEW_DM_NVL).First(Function(x) x.ma_vt = "B" & Key)
+                          Ctl(Of TextBox)(d, "txtSoLuong").Text = "2"
+                          Ctl(Of TextBox)(d, "txtGhiChu").Text = "unsalted"
+                          Ctl(Of Button)(d, "cmdOk").PerformClick()
+                          Ctl(Of Button)(d, "cmdNone").PerformClick()
+                      End Sub)
+            f.mnuAddObject.PerformClick()
+            f.Close()
+            Assert.Equal("B" & Key & " unsalted", Scalar(cn, "SELECT string_agg(MaVT || ' ' || GhiChu, ';') FROM DMUC_CHDinhMucSanPham WHERE Parent = @d", "@d", dish))
+            Assert.Empty(msgs.Texts)
+        End Using
+    End Sub
 End Class
