@@ -68,6 +68,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
                 ' A group node that is not yet expanded gets its subgroups from mColAllNhom first,
                 ' and then its items.
                 If TypeOf nod.Tag Is FentaNor.BLMaTenParent Then
+                    nod.Nodes.Clear()
                     If nod.IsExpanded = False Then
                         Dim mObj As FentaNor.BLMaTenParent = nod.Tag
                         mConts.mColAllNhom.FindAndShowChildOfObject(mObj, nod, True)
@@ -140,7 +141,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
     End Function
     Public Sub mnuDeleteObject_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuDeleteObject.Click
         Try
-            If lvListview.SelectedItems(0) Is Nothing Then Exit Sub
+            If lvListview.SelectedItems.Count = 0 Then Exit Sub
             ' A row whose Tag is a String is not a norm entry. In the double-click handler, the
             ' same kind of row starts adding new entries.
             If TypeOf lvListview.SelectedItems(0).Tag Is String Then Exit Sub
@@ -172,11 +173,13 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
                 Exit Function
             End If
             ' A log entry with user, time, table ID and object ID is saved for every object in the
-            ' collection, whatever Delete returned.
+            ' collection that Delete removed.
             For Each mObj As BLDinhMucSanPhamMELREMEX In mColDel
-                If mObj.Delete Then
-                    If mColEffect IsNot Nothing Then mColEffect.Remove(mObj)
+                If Not mObj.Delete Then
+                    If lvShow IsNot Nothing Then lvShow.SelectedItems(0).Selected = False
+                    Continue For
                 End If
+                If mColEffect IsNot Nothing Then mColEffect.Remove(mObj)
                 Dim mTrack As New BSHotelSercurity.BSTheoDoiHanhDong
                 mTrack.DBWork = Me.SQLOpen
                 mTrack.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
@@ -206,7 +209,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
     Public Sub lvListview_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles lvListview.DoubleClick, mnuEditObject.Click
         Try
             If TypeOf tvTree.SelectedNode.Tag Is DorriVan.BLVatTu1 Then
-                If lvListview.SelectedItems(0) Is Nothing Then Exit Sub
+                If lvListview.SelectedItems.Count = 0 Then Exit Sub
                 If TypeOf lvListview.SelectedItems(0).Tag Is String Then
                     ' The Edit menu shares this handler. On a String row it does nothing, so new
                     ' entries are added only by double-click.
@@ -214,7 +217,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
                     Dim mObjParent As DorriVan.BLVatTu1 = tvTree.SelectedNode.Tag
                     'Nhap vao - them moi
                     Dim mColCreate As BLColDinhMucSanPhamMELREMEX = CreateInputDinhMuc(mObjParent)
-                    If mColCreate IsNot Nothing And mColCreate.Count > 0 Then
+                    If mColCreate IsNot Nothing AndAlso mColCreate.Count > 0 Then
                         For Each mObj As BLDinhMucSanPhamMELREMEX In mColCreate
                             mObj.ShowToListView(lvListview)
                         Next
@@ -290,7 +293,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
                 Dim mObjParent As DorriVan.BLVatTu1 = tvTree.SelectedNode.Tag
                 'Nhap vao - them moi
                 Dim mColCreate As BLColDinhMucSanPhamMELREMEX = CreateInputDinhMuc(mObjParent)
-                If mColCreate IsNot Nothing And mColCreate.Count > 0 Then
+                If mColCreate IsNot Nothing AndAlso mColCreate.Count > 0 Then
                     For Each mObj As BLDinhMucSanPhamMELREMEX In mColCreate
                         mObj.ShowToListView(lvListview)
                     Next
@@ -324,6 +327,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
                 Me.Cursor = Cursors.WaitCursor
                 If (xlApp Is Nothing) Then xlApp = New Microsoft.Office.Interop.Excel.Application
                 Dim xlWBFile As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Open(mFileName)
+                Try
                 Dim xlSheet1 As Microsoft.Office.Interop.Excel.Worksheet = xlWBFile.Worksheets(1)
                 xlSheet1.Activate()
                 Dim mMaVT As String = ""
@@ -374,7 +378,9 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
                     End If
 
                 Next
-                xlWBFile.Close()
+                Finally
+                    xlWBFile.Close()
+                End Try
                 If mCol IsNot Nothing And mCol.Count > 0 Then
                     For Each mObj As BLDinhMucSanPhamMELREMEX In mCol
                         mObj.ShowToListView(lvListview)
