@@ -87,6 +87,7 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
             Else
 
                 If TypeOf nodCurr.Tag Is FentaNor.BLMaTenParent Then
+                    nodCurr.Nodes.Clear()
                     '' Xu lý để lấy các con thuộc node hiện tại
                     If Not nodCurr.IsExpanded Then
                         Dim mObjTag As FentaNor.BLMaTenParent
@@ -218,8 +219,8 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
     End Sub
 
     ''' <summary>
-    ''' Asks once for confirmation, then deletes each object in mColDel. Every object gets a log
-    ''' entry after its Delete call. mColEffect only loses objects whose Delete returned True.
+    ''' Asks once for confirmation, then deletes each object in mColDel. Only objects whose Delete
+    ''' returned True get a log entry, leave mColEffect and lose their row.
     ''' Returns False on cancel or error.
     ''' </summary>
     Public Function DeleteDinhMucSanPham(ByRef mColDel As BLColDinhMucSanPhamMELREMEX, _
@@ -238,10 +239,12 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
             Dim mObj As BLDinhMucSanPhamMELREMEX
 
             For Each mObj In mColDel
-                If mObj.Delete() Then
-                    If Not mColEffect Is Nothing Then
-                        mColEffect.Remove(mObj)
-                    End If
+                If Not mObj.Delete() Then
+                    If Not lvShow Is Nothing Then lvShow.SelectedItems(0).Selected = False
+                    Continue For
+                End If
+                If Not mColEffect Is Nothing Then
+                    mColEffect.Remove(mObj)
                 End If
 
                 '' Ghi nhật ký
@@ -258,9 +261,9 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
                 End With
                 ''---------------------------------------------------------
                 If Not lvShow Is Nothing Then
-                    ' Removing a row also drops it from SelectedItems, so index 0 moves on to the
-                    ' next selected row on each pass. One row is removed per object, in the same
-                    ' order the set was built.
+                    ' Removing or deselecting a row also drops it from SelectedItems, so index 0
+                    ' moves on to the next selected row on each pass. One row is removed per
+                    ' deleted object, in the same order the set was built.
                     lvShow.Items.RemoveAt(lvShow.SelectedItems(0).Index)
                 End If
                 mObj = Nothing
@@ -293,7 +296,7 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
         Try
 
             If TypeOf tvTree.SelectedNode.Tag Is DorriVan.BLVatTu1 Then
-                If lvListview.SelectedItems(0) Is Nothing Then
+                If lvListview.SelectedItems.Count = 0 Then
                     Exit Sub
                 End If
 
@@ -310,7 +313,7 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
 
 
                         mColinputRegister = CreateInputDinhMuc(mObj)
-                        If Not mColinputRegister Is Nothing And mColinputRegister.Count > 0 Then
+                        If Not mColinputRegister Is Nothing AndAlso mColinputRegister.Count > 0 Then
                             Dim mObjTmp As BLDinhMucSanPhamMELREMEX
                             For Each mObjTmp In mColinputRegister
                                 mObjTmp.ShowToListView(lvListview)
@@ -410,7 +413,7 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
                 Dim mColinputRegister As BLColDinhMucSanPhamMELREMEX
 
                 mColinputRegister = CreateInputDinhMuc(mObj)
-                If Not mColinputRegister Is Nothing And mColinputRegister.Count > 0 Then
+                If Not mColinputRegister Is Nothing AndAlso mColinputRegister.Count > 0 Then
                     Dim mObjTmp As BLDinhMucSanPhamMELREMEX
                     For Each mObjTmp In mColinputRegister
                         mObjTmp.ShowToListView(lvListview)

@@ -550,4 +550,31 @@ Public Class NHTransferAccountTests
             Assert.Empty(msgs.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DishNormsDialog_AGroupPickedAgainListsItsDishesOnceAndEditWithNoRowDoesNothing()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            Dim grp = CInt(Scalar(cn, "INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES ('F', @t) RETURNING ID", "@t", "Soups " & Key))
+            Scalar(cn, "INSERT INTO DMUC_CHNhomHang (Ma, Ten) VALUES ('F', @t)", "@t", "Salads " & Key)
+            Scalar(cn, "INSERT INTO DMUC_CHHangHoaDichVu (Ma, Ten, NhomHang) VALUES (@m, 'Pho', @g)", "@m", "P" & Key, "@g", grp)
+            Dim monAn As New DorriVan.BLColVatTu1("DMUC_CHHangHoaDichVu") With {.DBWork = cn}
+            monAn.LoadAll()
+            Dim dishes As New List(Of String)
+            WhenShown("frmTreeDinhMucSanPhamMELREMEX_Dialog",
+                      Sub(f)
+                          Dim tv = Ctl(Of TreeView)(f, "tvTree")
+                          Dim g = tv.Nodes.Cast(Of TreeNode).First(Function(n) n.Text.Contains("Soups " & Key))
+                          For Each n In {g, tv.Nodes.Cast(Of TreeNode).First(Function(x) x.Text.Contains("Salads " & Key)), g}
+                              tv.SelectedNode = n
+                          Next
+                          dishes.AddRange(g.Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                          tv.SelectedNode = g.Nodes(0)
+                          CType(f, frmTreeDinhMucSanPhamMELREMEX_Dialog).mnuEditObject.PerformClick()
+                          f.Close()
+                      End Sub)
+            Transfer().CreateInputDinhMucMELREMEX_Dialog(cn, monAn, Nothing, 900, 600)
+            Assert.Equal({"Pho"}, dishes)
+            Assert.Empty(msgs.Texts)
+        End Using
+    End Sub
 End Class
