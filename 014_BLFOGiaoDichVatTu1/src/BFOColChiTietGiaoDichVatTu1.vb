@@ -203,12 +203,13 @@ Public Class BFOColChiTietGiaoDichVatTu1
             rResult.Close()
 
             For Each mRow In mArrList
-                Call GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next mRow
             LoadAll = True
         Catch ex As Exception
+            If Not (rResult Is Nothing) Then rResult.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Function
@@ -243,12 +244,13 @@ Public Class BFOColChiTietGiaoDichVatTu1
             rResult.Close()
 
             For Each mRow In mArrList
-                Call GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next mRow
             LoadAll = True
         Catch ex As Exception
+            If Not (rResult Is Nothing) Then rResult.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Function
@@ -306,12 +308,13 @@ Public Class BFOColChiTietGiaoDichVatTu1
             rResult.Close()
 
             For Each mRow In mArrList
-                Call GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next mRow
             LoadByParent = True
         Catch ex As Exception
+            If Not (rResult Is Nothing) Then rResult.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Function
@@ -348,12 +351,13 @@ Public Class BFOColChiTietGiaoDichVatTu1
             rResult.Close()
 
             For Each mRow In mArrList
-                Call GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next mRow
             LoadByParent = True
         Catch ex As Exception
+            If Not (rResult Is Nothing) Then rResult.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Function
@@ -626,9 +630,9 @@ Public Class BFOColChiTietGiaoDichVatTu1
             With Me
                 For Each mChiTiet In Me
                     mChiTiet.Delete(IsAccess)
-                    Remove(mChiTiet)
                 Next
             End With
+            RemoveAll()
             Delete = True
 
         Catch ex As Exception
