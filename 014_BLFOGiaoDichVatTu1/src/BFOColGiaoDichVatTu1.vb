@@ -266,17 +266,20 @@ Public Class BFOColGiaoDichVatTu1
             ' All rows are buffered and the reader is closed before any slip is built. GetObject
             ' runs further queries on the same connection, and those cannot start while this
             ' reader is still open.
-            Do While DR.Read
-                ' A new array is made for each row so that every list entry holds its own values.
-                ' Erase only drops the local reference and leaves the array in the list.
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ' A new array is made for each row so that every list entry holds its own values.
+                    ' Erase only drops the local reference and leaves the array in the list.
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -304,15 +307,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow, True)
+                If Not Me.GetObject(mObject, mRow, True) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -358,15 +364,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -393,15 +402,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -428,15 +440,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -465,15 +480,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow, True)
+                If Not Me.GetObject(mObject, mRow, True) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -502,15 +520,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -535,15 +556,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow, True)
+                If Not Me.GetObject(mObject, mRow, True) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -569,15 +593,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -602,15 +629,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow, True)
+                If Not Me.GetObject(mObject, mRow, True) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -640,15 +670,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -674,15 +707,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -709,15 +745,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow)
+                If Not Me.GetObject(mObject, mRow) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -743,15 +782,18 @@ Public Class BFOColGiaoDichVatTu1
             Comm.CommandType = Data.CommandType.StoredProcedure
             DR = Comm.ExecuteReader
             mArrList = New ArrayList
-            Do While DR.Read
-                ReDim Value(DR.FieldCount - 1)
-                DR.GetValues(Value)
-                mArrList.Add(Value)
-                Erase Value
-            Loop
-            DR.Close()
+            Try
+                Do While DR.Read
+                    ReDim Value(DR.FieldCount - 1)
+                    DR.GetValues(Value)
+                    mArrList.Add(Value)
+                    Erase Value
+                Loop
+            Finally
+                DR.Close()
+            End Try
             For Each mRow In mArrList
-                Me.GetObject(mObject, mRow, True)
+                If Not Me.GetObject(mObject, mRow, True) Then Return False
                 Me.Add(mObject)
                 mObject = Nothing
             Next
@@ -1089,9 +1131,9 @@ Public Class BFOColGiaoDichVatTu1
 
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
-            For Each mObject As BFOGiaoDichVatTu1 In Me
+            For Each mObject As BFOGiaoDichVatTu1 In New ArrayList(mCol.Values)
                 mObject.Delete(IsAccess)
-                Remove(mObject)
+                mCol.RemoveAt(mCol.IndexOfValue(mObject))
             Next
             Delete = True
         Catch ex As Exception
