@@ -267,6 +267,11 @@ exit_sub:
         If TakeObject() = False Then Exit Sub
         Dim exsit As Boolean
         If mvarInputData Then
+            If mvarObjectParent.ID = 0 Then
+                MessageBox.Show("Guest In House of Room " & txtRoomNo.Text.Trim & " not found!" & Chr(13) & "Please choise other room!", "Choise Room", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                txtRoomNo.Select()
+                Exit Sub
+            End If
             mvarObjCurrent.DBWork = mvarCol.DBWork
             mvarObjCurrent.DataIOMethod = mvarCol.DataIOMethod
             mvarObjCurrent.TableName = mvarCol.TableName
@@ -356,8 +361,12 @@ exit_sub:
                                     aFolio.MaTK = "202"
                                 Case BFOGiaoDichVatTu1.TypeFlagParent.OtherCharge
                                     ' OtherCharge takes its folio text from the first detail line,
-                                    ' so this path needs at least one detail item.
-                                    aFolio.DienGiai = mvarObjCurrent.ColChiTiet.Item(0).HangHoa.Ten.Trim & " -#" & mvarObjCurrent.So
+                                    ' or from the note when there is no detail item.
+                                    If mvarObjCurrent.ColChiTiet.Count > 0 Then
+                                        aFolio.DienGiai = mvarObjCurrent.ColChiTiet.Item(0).HangHoa.Ten.Trim & " -#" & mvarObjCurrent.So
+                                    Else
+                                        aFolio.DienGiai = mvarObjCurrent.GhiChu.Trim & " -#" & mvarObjCurrent.So
+                                    End If
                                     aFolio.MaTK = "205"
                             End Select
                             aFolio.SoLuong = 1

@@ -154,6 +154,45 @@ Public Class BLFOGiaoDichVatTu1Tests
         End Using
     End Sub
 
+    ''' <summary>Fills the entry form's boxes by name (the room box then loses focus), then OK and Close.</summary>
+    Private Sub WhenTyped(ByVal ParamArray Boxes As String())
+        DorriVanTests.WhenShown("frmGiaoDichVatTu1",
+            Sub(frm)
+                For i As Integer = 0 To Boxes.Length - 1 Step 2
+                    frm.Controls(Boxes(i)).Text = Boxes(i + 1)
+                    If Boxes(i) = "txtRoomNo" Then Handler(frm, "txtRoomNo_LostFocus", frm.Controls(Boxes(i)))
+                Next
+                CType(frm.Controls("cmdOk"), Button).PerformClick()
+                CType(frm.Controls("cmdNone"), Button).PerformClick()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OtherServiceEntry_AnAmountTypedWithoutLinesIsPostedUnderTheNote()
+        Using cn = TestDb.Hotel()
+            Dim nStay = Stay(cn, 1)
+            WhenTyped("txtRoomNo", "R" & Tag & "1", "txtThanhTien", "100", "txtGhiChu", "Laundry", "txtSo", "NL" & Tag)
+            Click(cn, "Nhập dịch vụ khác...")
+            Dim col = Slips(cn, TypeFlagParent.OtherCharge)
+            Assert.True(col.LoadByParent(nStay))
+            Assert.Equal("Laundry -#NL" & Tag, FolioLine(cn, col.Item(0).ID, TypeFlagParent.OtherCharge).DienGiai)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ChargeEntry_ARoomWithNoGuestInHouseIsRefusedAtOk()
+        Using cn = TestDb.Hotel()
+            WhenTyped("txtRoomNo", "X" & Tag, "txtThanhTien", "100", "txtSo", "NG" & Tag)
+            Click(cn, "Nhập minibar...")
+            Dim col = Slips(cn, TypeFlagParent.MiniBarCharge)
+            Assert.True(col.LoadBySo("NG" & Tag))
+            Assert.Equal(0, col.Count)
+            ' Each time the room box is left, and once more at OK.
+            Assert.All(Msg.Texts, Sub(t) Assert.StartsWith("Guest In House of Room X" & Tag & " not found!", t))
+            Msg.Texts.Clear()
+        End Using
+    End Sub
+
     <Fact>
     Public Sub FreeCharge_IsKeptAndAuditedButNotPostedAndListsSplitCharges()
         Using cn = TestDb.Hotel()
