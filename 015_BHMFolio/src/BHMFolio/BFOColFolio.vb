@@ -141,7 +141,7 @@ Public Class BFOColFolio
                 mObj.ReportFileNameDraft = ReportFileNameDraft
             End If
             If Not ReportFileNameFolio Is Nothing Then
-                mObj.ReportFileNameDraft = ReportFileNameFolio
+                mObj.ReportFileNameFolio = ReportFileNameFolio
             End If
 
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
@@ -206,7 +206,7 @@ Public Class BFOColFolio
             Catch ex As Exception
             End Try
             Try
-                mObj.HotelGUID = IIf(Not IsDBNull(mRow(51)), mRow(51), System.Guid.Empty)
+                mObj.HotelGUID = IIf(Not IsDBNull(mRow(50)), mRow(50), System.Guid.Empty)
             Catch ex As Exception
             End Try
             ' NguoiDung is always loaded, one query per line, on the same DBWork connection. That
@@ -245,7 +245,7 @@ Public Class BFOColFolio
                 mObj.ReportFileNameDraft = ReportFileNameDraft
             End If
             If Not ReportFileNameFolio Is Nothing Then
-                mObj.ReportFileNameDraft = ReportFileNameFolio
+                mObj.ReportFileNameFolio = ReportFileNameFolio
             End If
 
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
@@ -289,7 +289,7 @@ Public Class BFOColFolio
             ' failing column on keep their defaults.
             Try 'Bo sung cho phu hop voi phap toan
                 mObj.GUID = IIf(Not IsDBNull(mRow(37)), mRow(37), System.Guid.Empty)
-                mObj.ParentGUID = IIf(Not IsDBNull(mRow(38)), mRow(39), System.Guid.Empty)
+                mObj.ParentGUID = IIf(Not IsDBNull(mRow(38)), mRow(38), System.Guid.Empty)
                 mObj.InHouseOriginGUID = IIf(Not IsDBNull(mRow(40)), mRow(40), System.Guid.Empty)
                 mObj.InHouseGUID = IIf(Not IsDBNull(mRow(41)), mRow(41), System.Guid.Empty)
                 mObj.InHouseFromGUID = IIf(Not IsDBNull(mRow(42)), mRow(42), System.Guid.Empty)
@@ -347,7 +347,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj)
+                If Not GetObject(Data, obj) Then Return False
                 ' Added with key = Count, after anything already in the collection.
                 Me.Add(Data)
                 Data = Nothing
@@ -382,7 +382,7 @@ Public Class BFOColFolio
             For Each obj In mvarList
                 Dim Data As BFOFolio
                 ' Access rows use the shorter layout, and -1 replaces InHouseFrom on every line.
-                GetObject(Data, obj, -1)
+                If Not GetObject(Data, obj, -1) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -432,7 +432,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj)
+                If Not GetObject(Data, obj) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -463,7 +463,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj, -1)
+                If Not GetObject(Data, obj, -1) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -494,7 +494,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj)
+                If Not GetObject(Data, obj) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -525,7 +525,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj, -1)
+                If Not GetObject(Data, obj, -1) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -556,7 +556,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj)
+                If Not GetObject(Data, obj) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -587,7 +587,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj, -1)
+                If Not GetObject(Data, obj, -1) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -619,7 +619,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj)
+                If Not GetObject(Data, obj) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -654,7 +654,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj)
+                If Not GetObject(Data, obj) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -688,7 +688,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj, -1)
+                If Not GetObject(Data, obj, -1) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -915,7 +915,7 @@ Public Class BFOColFolio
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim Data As BFOFolio
-            For Each Data In Me
+            For Each Data In New ArrayList(mCol.Values)
                 Data.Delete(IsAccess)
                 Remove(Data)
             Next
@@ -950,7 +950,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj)
+                If Not GetObject(Data, obj) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
@@ -1198,7 +1198,7 @@ Public Class BFOColFolio
             Dim obj As Object
             For Each obj In mvarList
                 Dim Data As BFOFolio
-                GetObject(Data, obj, mObjInHouse)
+                If Not GetObject(Data, obj, mObjInHouse) Then Return False
                 Me.Add(Data)
                 Data = Nothing
             Next
