@@ -339,9 +339,8 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                ' The result of GetObject is not checked; mObj is added whatever it returns.
-                Me.GetObject(mObj, Row)
-                Me.Add(mObj)
+                ' The object is added only when GetObject succeeds.
+                If Me.GetObject(mObj, Row) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -376,8 +375,7 @@ Public Class BFOColGroupFolio
             Reader.Close()
             For Each Row In mCollection
                 ' Access rows always get InHouse -1, whatever column 20 holds.
-                Me.GetObject(mObj, Row, -1)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row, -1) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -432,8 +430,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -469,8 +466,7 @@ Public Class BFOColGroupFolio
             For Each Row In mCollection
                 ' The InHouse value used to filter the query is also stamped on every object
                 ' loaded.
-                Me.GetObject(mObj, Row, mObjInHouse)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row, mObjInHouse) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -505,8 +501,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row, -1)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row, -1) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -540,8 +535,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -576,8 +570,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row, -1)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row, -1) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -611,8 +604,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -647,8 +639,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row, -1)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row, -1) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -685,8 +676,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -762,8 +752,7 @@ Public Class BFOColGroupFolio
             For Each Row In mCollection
                 ' Every row gets InHouse 3. The value of IsSmall is not read; its Integer type
                 ' only selects this overload over the Boolean one.
-                Me.GetObject(mObj, Row, 3)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row, 3) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -801,8 +790,7 @@ Public Class BFOColGroupFolio
             End While
             Reader.Close()
             For Each Row In mCollection
-                Me.GetObject(mObj, Row, -1)
-                Me.Add(mObj)
+                If Me.GetObject(mObj, Row, -1) Then Me.Add(mObj)
                 mObj = Nothing
             Next
             Return True
@@ -1041,7 +1029,7 @@ Public Class BFOColGroupFolio
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         'Return True if success, False if failt
         Try
-            For Each mObj As BFOGroupFolio In Me
+            For Each mObj As BFOGroupFolio In New ArrayList(Me.mCol.Values)
                 mObj.Delete(IsAccess)
                 Me.Remove(mObj)
             Next
