@@ -172,7 +172,7 @@ Public Class BFOColPayment
             drReader.Close()
 
             For Each mObject In mList
-                GetObject(mRow, mObject)
+                If Not GetObject(mRow, mObject) Then Return False
                 Add(mRow)
                 mRow = Nothing
             Next
@@ -214,7 +214,7 @@ Public Class BFOColPayment
             drReader.Close()
 
             For Each mObject In mList
-                GetObject(mRow, mObject, True)
+                If Not GetObject(mRow, mObject, True) Then Return False
                 Add(mRow)
                 mRow = Nothing
             Next
@@ -275,7 +275,7 @@ Public Class BFOColPayment
             drReader.Close()
 
             For Each mObject In mList
-                GetObject(mRow, mObject)
+                If Not GetObject(mRow, mObject) Then Return False
                 Add(mRow)
                 mRow = Nothing
             Next
@@ -316,7 +316,7 @@ Public Class BFOColPayment
             drReader.Close()
 
             For Each mObject In mList
-                GetObject(mRow, mObject, True)
+                If Not GetObject(mRow, mObject, True) Then Return False
                 Add(mRow)
                 mRow = Nothing
             Next
@@ -630,7 +630,7 @@ Public Class BFOColPayment
             drReader.Close()
 
             For Each mObject In mList
-                GetObject(mRow, mObject)
+                If Not GetObject(mRow, mObject) Then Return False
                 Add(mRow)
                 mRow = Nothing
             Next
@@ -676,7 +676,7 @@ Public Class BFOColPayment
             drReader.Close()
 
             For Each mObject In mList
-                GetObject(mRow, mObject)
+                If Not GetObject(mRow, mObject) Then Return False
                 Add(mRow)
                 mRow = Nothing
             Next
@@ -722,7 +722,7 @@ Public Class BFOColPayment
             drReader.Close()
 
             For Each mObject In mList
-                GetObject(mRow, mObject)
+                If Not GetObject(mRow, mObject) Then Return False
                 Add(mRow)
                 mRow = Nothing
             Next
