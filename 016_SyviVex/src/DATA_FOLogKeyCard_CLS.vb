@@ -227,15 +227,15 @@ Public Class DATA_FOLogKeyCard_CLS
             ' still reloaded with the current ID.
             If myReader.Read Then
                 ' IIf evaluates both branches, so GetValue runs even for a null column. A null
-                ' ends up as 0 or "".
+                ' ends up as 0, "" or 1/1/1900.
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
                 mvarInHouse = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
                 mvarCardNo = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
                 mvarSoPhong = IIf(myReader.IsDBNull(4), "", myReader.GetValue(4))
-                mvarDateIn = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
-                mvarDateOut = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
-                mvarTGTN = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
+                mvarDateIn = IIf(myReader.IsDBNull(5), #1/1/1900#, myReader.GetValue(5))
+                mvarDateOut = IIf(myReader.IsDBNull(6), #1/1/1900#, myReader.GetValue(6))
+                mvarTGTN = IIf(myReader.IsDBNull(7), #1/1/1900#, myReader.GetValue(7))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
                 mvarCapDo = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarGhiChu = IIf(myReader.IsDBNull(10), "", myReader.GetValue(10))
@@ -264,9 +264,9 @@ Public Class DATA_FOLogKeyCard_CLS
                 mvarInHouse = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
                 mvarCardNo = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
                 mvarSoPhong = IIf(myReader.IsDBNull(4), "", myReader.GetValue(4))
-                mvarDateIn = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
-                mvarDateOut = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
-                mvarTGTN = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
+                mvarDateIn = IIf(myReader.IsDBNull(5), #1/1/1900#, myReader.GetValue(5))
+                mvarDateOut = IIf(myReader.IsDBNull(6), #1/1/1900#, myReader.GetValue(6))
+                mvarTGTN = IIf(myReader.IsDBNull(7), #1/1/1900#, myReader.GetValue(7))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
                 mvarCapDo = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarGhiChu = IIf(myReader.IsDBNull(10), "", myReader.GetValue(10))
@@ -282,6 +282,7 @@ Public Class DATA_FOLogKeyCard_CLS
             mvarNguoiDung.Load()
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -372,7 +373,7 @@ Public Class DATA_FOLogKeyCard_CLS
 
             Return True
         Catch ex As Exception
-            myTrans.Rollback()
+            If myTrans IsNot Nothing Then myTrans.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -470,7 +471,7 @@ Public Class DATA_FOLogKeyCard_CLS
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As DATA_FOLogKeyCard_CLS
         Try
             Copy = New DATA_FOLogKeyCard_CLS
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), DATA_FOLogKeyCard_CLS)
             ' With ID at 0, the Save below takes the insert path and records the new ID.
             Copy.ID = 0
             If IsSave Then
