@@ -89,10 +89,10 @@ Public Class DATA_FOMember_Coll
             mObj.FullName = IIf(Not IsDBNull(mRow(10)), mRow(10), "")
             mObj.MemberType.ID = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
             mObj.MemberTypeGuid = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
-            mObj.JointDate = IIf(Not IsDBNull(mRow(13)), mRow(13), 0)
-            mObj.ValidDate = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)
+            mObj.JointDate = IIf(Not IsDBNull(mRow(13)), mRow(13), "#1/1/1900#")
+            mObj.ValidDate = IIf(Not IsDBNull(mRow(14)), mRow(14), "#1/1/1900#")
             mObj.Passport = IIf(Not IsDBNull(mRow(15)), mRow(15), "")
-            mObj.PassportDate = IIf(Not IsDBNull(mRow(16)), mRow(16), 0)
+            mObj.PassportDate = IIf(Not IsDBNull(mRow(16)), mRow(16), "#1/1/1900#")
             mObj.Address = IIf(Not IsDBNull(mRow(17)), mRow(17), "")
             mObj.Address2 = IIf(Not IsDBNull(mRow(18)), mRow(18), "")
             mObj.GeoAddress = IIf(Not IsDBNull(mRow(19)), mRow(19), 0)
@@ -100,11 +100,11 @@ Public Class DATA_FOMember_Coll
             mObj.Mobile2 = IIf(Not IsDBNull(mRow(21)), mRow(21), "")
             mObj.Phone = IIf(Not IsDBNull(mRow(22)), mRow(22), "")
             mObj.Language = IIf(Not IsDBNull(mRow(23)), mRow(23), 0)
-            mObj.Birthday = IIf(Not IsDBNull(mRow(24)), mRow(24), 0)
+            mObj.Birthday = IIf(Not IsDBNull(mRow(24)), mRow(24), "#1/1/1900#")
             mObj.TotalPoint = IIf(Not IsDBNull(mRow(25)), mRow(25), 0)
             mObj.TotalRevenue = IIf(Not IsDBNull(mRow(26)), mRow(26), 0)
             mObj.WifeName = IIf(Not IsDBNull(mRow(27)), mRow(27), "")
-            mObj.BirthdayWife = IIf(Not IsDBNull(mRow(28)), mRow(28), 0)
+            mObj.BirthdayWife = IIf(Not IsDBNull(mRow(28)), mRow(28), "#1/1/1900#")
             mObj.Notes = IIf(Not IsDBNull(mRow(29)), mRow(29), "")
             mObj.Flag = IIf(Not IsDBNull(mRow(30)), mRow(30), 0)
             mObj.Flag2 = IIf(Not IsDBNull(mRow(31)), mRow(31), 0)
@@ -120,9 +120,9 @@ Public Class DATA_FOMember_Coll
             mObj.Avatar = IIf(Not IsDBNull(mRow(41)), mRow(41), 0)
             mObj.TotalPoint2 = IIf(Not IsDBNull(mRow(42)), mRow(42), 0)
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(43)), mRow(43), 0)
-            mObj.TGTN = IIf(Not IsDBNull(mRow(44)), mRow(44), 0)
+            mObj.TGTN = IIf(Not IsDBNull(mRow(44)), mRow(44), "#1/1/1900#")
             mObj.NguoiDung2.ID = IIf(Not IsDBNull(mRow(45)), mRow(45), 0)
-            mObj.TGTN2 = IIf(Not IsDBNull(mRow(46)), mRow(46), 0)
+            mObj.TGTN2 = IIf(Not IsDBNull(mRow(46)), mRow(46), "#1/1/1900#")
 
             mObj.MemberType.ACCWork = ACCWork
             mObj.MemberType.DataIOMethod = DataIOMethod
@@ -168,10 +168,10 @@ Public Class DATA_FOMember_Coll
             mObj.FullName = IIf(Not IsDBNull(mRow(10)), mRow(10), "")
             mObj.MemberType.ID = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
             mObj.MemberTypeGuid = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
-            mObj.JointDate = IIf(Not IsDBNull(mRow(13)), mRow(13), 0)
-            mObj.ValidDate = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)
+            mObj.JointDate = IIf(Not IsDBNull(mRow(13)), mRow(13), "#1/1/1900#")
+            mObj.ValidDate = IIf(Not IsDBNull(mRow(14)), mRow(14), "#1/1/1900#")
             mObj.Passport = IIf(Not IsDBNull(mRow(15)), mRow(15), "")
-            mObj.PassportDate = IIf(Not IsDBNull(mRow(16)), mRow(16), 0)
+            mObj.PassportDate = IIf(Not IsDBNull(mRow(16)), mRow(16), "#1/1/1900#")
             mObj.Address = IIf(Not IsDBNull(mRow(17)), mRow(17), "")
             mObj.Address2 = IIf(Not IsDBNull(mRow(18)), mRow(18), "")
             mObj.GeoAddress = IIf(Not IsDBNull(mRow(19)), mRow(19), 0)
@@ -179,11 +179,11 @@ Public Class DATA_FOMember_Coll
             mObj.Mobile2 = IIf(Not IsDBNull(mRow(21)), mRow(21), "")
             mObj.Phone = IIf(Not IsDBNull(mRow(22)), mRow(22), "")
             mObj.Language = IIf(Not IsDBNull(mRow(23)), mRow(23), 0)
-            mObj.Birthday = IIf(Not IsDBNull(mRow(24)), mRow(24), 0)
+            mObj.Birthday = IIf(Not IsDBNull(mRow(24)), mRow(24), "#1/1/1900#")
             mObj.TotalPoint = IIf(Not IsDBNull(mRow(25)), mRow(25), 0)
             mObj.TotalRevenue = IIf(Not IsDBNull(mRow(26)), mRow(26), 0)
             mObj.WifeName = IIf(Not IsDBNull(mRow(27)), mRow(27), "")
-            mObj.BirthdayWife = IIf(Not IsDBNull(mRow(28)), mRow(28), 0)
+            mObj.BirthdayWife = IIf(Not IsDBNull(mRow(28)), mRow(28), "#1/1/1900#")
             mObj.Notes = IIf(Not IsDBNull(mRow(29)), mRow(29), "")
             mObj.Flag = IIf(Not IsDBNull(mRow(30)), mRow(30), 0)
             mObj.Flag2 = IIf(Not IsDBNull(mRow(31)), mRow(31), 0)
@@ -199,9 +199,9 @@ Public Class DATA_FOMember_Coll
             If Not IsDBNull(mRow(41)) Then mObj.Avatar = Image.FromStream(New IO.MemoryStream(CType(mRow(41), Byte())))
             mObj.TotalPoint2 = IIf(Not IsDBNull(mRow(42)), mRow(42), 0)
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(43)), mRow(43), 0)
-            mObj.TGTN = IIf(Not IsDBNull(mRow(44)), mRow(44), 0)
+            mObj.TGTN = IIf(Not IsDBNull(mRow(44)), mRow(44), "#1/1/1900#")
             mObj.NguoiDung2.ID = IIf(Not IsDBNull(mRow(45)), mRow(45), 0)
-            mObj.TGTN2 = IIf(Not IsDBNull(mRow(46)), mRow(46), 0)
+            mObj.TGTN2 = IIf(Not IsDBNull(mRow(46)), mRow(46), "#1/1/1900#")
 
             mObj.MemberType.DBWork = DBWork
             mObj.MemberType.DataIOMethod = DataIOMethod
@@ -266,8 +266,7 @@ Public Class DATA_FOMember_Coll
                 prg.Value = 0
             End If
             For Each mRow In ArrKQ
-                Call GetObject(mObj, mRow)
-                Call Add(mObj)
+                If GetObject(mObj, mRow) Then Call Add(mObj)
                 If Not prg Is Nothing Then prg.Value += 1
                 mObj = Nothing
             Next
@@ -277,6 +276,8 @@ Public Class DATA_FOMember_Coll
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
         End Try
     End Function
 
@@ -307,13 +308,14 @@ Public Class DATA_FOMember_Coll
             Loop
             Reader.Close()
             For Each mRow In ArrKQ
-                Call GetObject(mObj, mRow, True)
-                Call Add(mObj)
+                If GetObject(mObj, mRow, True) Then Call Add(mObj)
                 mObj = Nothing
             Next
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
         End Try
     End Function
 
@@ -509,7 +511,7 @@ Public Class DATA_FOMember_Coll
 
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
-            For Each ColClass As DATA_FOMember_Cls In Me
+            For Each ColClass As DATA_FOMember_Cls In New ArrayList(mCol.Values)
                 ColClass.Delete(IsAccess)
                 Remove(ColClass)
             Next

@@ -60,6 +60,10 @@ Public Class PRIRELORMembersTests
             m.TotalPoint2 = 12
             Assert.True(m.Save())
             Assert.Equal({1, 4}, Audits(cn, m.ID))
+            Using cmd As New SqlCommand("UPDATE DATA_FOMember SET Birthday = NULL WHERE ID = @id", cn)
+                cmd.Parameters.AddWithValue("@id", m.ID)
+                cmd.ExecuteNonQuery()
+            End Using
 
             Dim col As New DATA_FOMember_Coll With {.DBWork = cn}
             Assert.True(col.LoadAll())
@@ -68,6 +72,7 @@ Public Class PRIRELORMembersTests
             Assert.Null(mine(0).Avatar)
             Assert.Equal(New Size(4, 4), CType(mine(1).Avatar, Image).Size)
             Assert.Equal({12.0, 0.0}, mine.Select(Function(x) x.TotalPoint2))
+            Assert.Equal(#1/1/1900#, mine(0).Birthday)
             Assert.All(mine, Sub(x) Assert.Equal("Gold", x.MemberType.Ten))
 
             Assert.True(m.Delete())
