@@ -89,7 +89,7 @@ Public Class DATA_FOLogKeyCard_COLL
     End Sub
     ''' <summary>
     ''' Maps one Access row by position, so columns 0 to 12 must come in the order the procedure
-    ''' returns them. DBNull becomes 0 or "". Unlike the SQL mapping, it reads no IsCopyKey or
+    ''' returns them. DBNull becomes 0, "" or 1/1/1900. Unlike the SQL mapping, it reads no IsCopyKey or
     ''' RoomPass and loads the user even when the user ID is 0.
     ''' </summary>
     Private Function GetObject(ByRef mObj As DATA_FOLogKeyCard_CLS, ByRef mRow As Object, ByRef IsAccess As Boolean) As Boolean
@@ -108,9 +108,9 @@ Public Class DATA_FOLogKeyCard_COLL
             mObj.InHouse = IIf(IsDBNull(mRow(2)) = False, mRow(2), 0)
             mObj.CardNo = IIf(IsDBNull(mRow(3)) = False, mRow(3), 0)
             mObj.SoPhong = IIf(IsDBNull(mRow(4)) = False, mRow(4), "")
-            mObj.DateIn = IIf(IsDBNull(mRow(5)) = False, mRow(5), 0)
-            mObj.DateOut = IIf(IsDBNull(mRow(6)) = False, mRow(6), 0)
-            mObj.TGTN = IIf(IsDBNull(mRow(7)) = False, mRow(7), 0)
+            mObj.DateIn = IIf(IsDBNull(mRow(5)) = False, mRow(5), #1/1/1900#)
+            mObj.DateOut = IIf(IsDBNull(mRow(6)) = False, mRow(6), #1/1/1900#)
+            mObj.TGTN = IIf(IsDBNull(mRow(7)) = False, mRow(7), #1/1/1900#)
             mObj.NguoiDung.ID = IIf(IsDBNull(mRow(8)) = False, mRow(8), 0)
             mObj.CapDo = IIf(IsDBNull(mRow(9)) = False, mRow(9), 0)
             mObj.GhiChu = IIf(IsDBNull(mRow(10)) = False, mRow(10), "")
@@ -148,9 +148,9 @@ Public Class DATA_FOLogKeyCard_COLL
             mObj.InHouse = IIf(IsDBNull(mRow(2)) = False, mRow(2), 0)
             mObj.CardNo = IIf(IsDBNull(mRow(3)) = False, mRow(3), 0)
             mObj.SoPhong = IIf(IsDBNull(mRow(4)) = False, mRow(4), "")
-            mObj.DateIn = IIf(IsDBNull(mRow(5)) = False, mRow(5), 0)
-            mObj.DateOut = IIf(IsDBNull(mRow(6)) = False, mRow(6), 0)
-            mObj.TGTN = IIf(IsDBNull(mRow(7)) = False, mRow(7), 0)
+            mObj.DateIn = IIf(IsDBNull(mRow(5)) = False, mRow(5), #1/1/1900#)
+            mObj.DateOut = IIf(IsDBNull(mRow(6)) = False, mRow(6), #1/1/1900#)
+            mObj.TGTN = IIf(IsDBNull(mRow(7)) = False, mRow(7), #1/1/1900#)
             mObj.NguoiDung.ID = IIf(IsDBNull(mRow(8)) = False, mRow(8), 0)
             mObj.CapDo = IIf(IsDBNull(mRow(9)) = False, mRow(9), 0)
             mObj.GhiChu = IIf(IsDBNull(mRow(10)) = False, mRow(10), "")
@@ -176,6 +176,7 @@ Public Class DATA_FOLogKeyCard_COLL
 
     Public Function LoadAll(Optional ByRef prg As Object = Nothing) As Boolean
         Dim cm As New SqlClient.SqlCommand
+        Dim dr As SqlClient.SqlDataReader = Nothing
         Try
             ' Procedure names are the table name plus a suffix, e.g. "DATA_FOLogKeyCard_Load_All"
             ' for the default table. This local hides Me.TableName inside the method.
@@ -187,7 +188,7 @@ Public Class DATA_FOLogKeyCard_COLL
             ' GetObject hands this same DBWork connection to each NguoiDung before loading it, and
             ' a SqlConnection cannot run another command while a reader is open on it unless MARS
             ' is enabled.
-            Dim dr As SqlClient.SqlDataReader = cm.ExecuteReader
+            dr = cm.ExecuteReader
             Dim arrAllData As New ArrayList
             Dim AllData() As Object
             ' Get All Data into an Array
@@ -213,7 +214,9 @@ Public Class DATA_FOLogKeyCard_COLL
             ' reload instead of add.
             For Each Data In arrAllData
                 ' Load Object from Data
-                GetObject(KetQua, Data)
+                If GetObject(KetQua, Data) = False Then
+                    Exit Function
+                End If
                 ' Add to current Collection
                 Add(KetQua)
                 If prg Is Nothing = False Then
@@ -226,17 +229,21 @@ Public Class DATA_FOLogKeyCard_COLL
             End If
             LoadAll = True
         Catch ex As Exception
+            If dr Is Nothing = False AndAlso dr.IsClosed = False Then
+                dr.Close()
+            End If
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadAll(ByRef IsAccess As Boolean) As Boolean
         Dim cm As New OleDb.OleDbCommand
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             Dim TableName As String = Me.TableName & "_Load_All"
             cm.CommandText = TableName
             cm.Connection = ACCWork
             cm.CommandType = CommandType.StoredProcedure
-            Dim dr As OleDb.OleDbDataReader = cm.ExecuteReader
+            dr = cm.ExecuteReader
             Dim arrAllData As New ArrayList
             Dim AllData() As Object
             ' Get All Data into an Array
@@ -253,12 +260,13 @@ Public Class DATA_FOLogKeyCard_COLL
             Dim Data As Object
             For Each Data In arrAllData
                 ' Load Object from Data
-                GetObject(KetQua, Data, True)
+                If GetObject(KetQua, Data, True) = False Then Exit Function
                 Add(KetQua)
                 KetQua = Nothing
             Next
             LoadAll = True
         Catch ex As Exception
+            If dr Is Nothing = False AndAlso dr.IsClosed = False Then dr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -281,6 +289,7 @@ Public Class DATA_FOLogKeyCard_COLL
     End Function
     Public Function LoadByParent(ByRef Parent As DATA_FOLogKeyCard_CLS.LockStatus, Optional ByRef prg As Object = Nothing) As Boolean
         Dim cm As New SqlClient.SqlCommand
+        Dim dr As SqlClient.SqlDataReader = Nothing
         Try
             Dim TableName As String = Me.TableName & "_Load_ByParent"
             cm.CommandText = TableName
@@ -288,7 +297,7 @@ Public Class DATA_FOLogKeyCard_COLL
             ' The enum value is sent as its underlying integer.
             cm.Parameters.AddWithValue("@mvarParent", Parent)
             cm.CommandType = CommandType.StoredProcedure
-            Dim dr As SqlClient.SqlDataReader = cm.ExecuteReader
+            dr = cm.ExecuteReader
             Dim arrAllData As New ArrayList
             Dim AllData() As Object
             ' Get All Data into an Array
@@ -307,7 +316,9 @@ Public Class DATA_FOLogKeyCard_COLL
             Dim Data As Object
             For Each Data In arrAllData
                 ' Load Object from Data
-                GetObject(KetQua, Data)
+                If GetObject(KetQua, Data) = False Then
+                    Exit Function
+                End If
                 ' Add to current Collection
                 Add(KetQua)
                 If prg Is Nothing = False Then
@@ -320,11 +331,15 @@ Public Class DATA_FOLogKeyCard_COLL
             End If
             LoadByParent = True
         Catch ex As Exception
+            If dr Is Nothing = False AndAlso dr.IsClosed = False Then
+                dr.Close()
+            End If
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByParent(ByRef Parent As Integer, ByRef IsAccess As Boolean) As Boolean
         Dim cm As New OleDb.OleDbCommand
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Try
             Dim TableName As String = Me.TableName & "_Load_ByParent"
             cm.CommandText = TableName
@@ -333,7 +348,7 @@ Public Class DATA_FOLogKeyCard_COLL
             ' procedure's first parameter.
             cm.Parameters.AddWithValue("@mvarParent", Parent)
             cm.CommandType = CommandType.StoredProcedure
-            Dim dr As OleDb.OleDbDataReader = cm.ExecuteReader
+            dr = cm.ExecuteReader
             Dim arrAllData As New ArrayList
             Dim AllData() As Object
             ' Get All Data into an Array
@@ -350,12 +365,13 @@ Public Class DATA_FOLogKeyCard_COLL
             Dim Data As Object
             For Each Data In arrAllData
                 ' Load Object from Data
-                GetObject(KetQua, Data, True)
+                If GetObject(KetQua, Data, True) = False Then Exit Function
                 Add(KetQua)
                 KetQua = Nothing
             Next
             LoadByParent = True
         Catch ex As Exception
+            If dr Is Nothing = False AndAlso dr.IsClosed = False Then dr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -534,7 +550,7 @@ JLast:
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Dim kq As DATA_FOLogKeyCard_CLS
         Try
-            For Each kq In Me
+            For Each kq In New ArrayList(mCol.Values)
                 kq.Delete(IsAccess)
                 Remove(kq)
             Next

@@ -116,4 +116,17 @@ Public Class AlviLioTests
         Dim row = lv.Items.Cast(Of ListViewItem).Single(Function(it) it.Text = Room)
         Assert.Equal("admin", row.SubItems(4).Text)
     End Sub
+
+    <Fact>
+    Public Sub KeyLog_ListsACardWithNoCheckoutDate()
+        Using cmd As New SqlCommand("INSERT INTO DATA_FOLogKeyCard (SoPhong, DateIn, GuestName) VALUES (@so, @a, 'Mr B')", cn)
+            cmd.Parameters.AddWithValue("@so", Room)
+            cmd.Parameters.AddWithValue("@a", New Date(2031, 5, 1))
+            cmd.ExecuteNonQuery()
+        End Using
+        Dim log = Logged().Single()
+        Assert.Equal("Mr B", log.GuestName)
+        Assert.Equal(#1/1/1900#, log.DateOut)
+        Assert.Empty(Msg.Texts)
+    End Sub
 End Class
