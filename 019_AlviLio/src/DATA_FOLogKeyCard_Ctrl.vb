@@ -42,6 +42,7 @@ Public Class DATA_FOLogKeyCard_Ctrl : Inherits ZENLETECBaseDataClass
                 Next
             Else
                 Item = Lv
+                Lv_i = Item.ListView
             End If
 
             With Item
@@ -85,6 +86,7 @@ Public Class DATA_FOLogKeyCard_Ctrl : Inherits ZENLETECBaseDataClass
                 Item = Lv_i.Items(nPos)
             Else
                 Item = Lv
+                Lv_i = Item.ListView
             End If
 
             With Item
@@ -138,6 +140,7 @@ Public Class DATA_FOLogKeyCard_Ctrl : Inherits ZENLETECBaseDataClass
             ShowToListView(mObj, Lv)
             mObj = Nothing
         Next
+        Return True
     End Function
     Public Shared Function Show(ByRef mObj As DATA_FOLogKeyCard_CLS, Optional ByRef frmCaption As String = "", Optional ByRef mObjLogin As BNH_SECURYTY05.BSNguoiDung = Nothing) As Boolean
     End Function
