@@ -263,7 +263,7 @@ Public Class MELREMEX_VIEW_DM_NVL
             SQLcm.CommandText = mySQL
             SQLcm.Connection = Me.DBWork
 
-            SQLcm.Parameters.AddWithValue("@mvarID", mvarID)
+            SQLcm.Parameters.AddWithValue("@mvarID", sMa)
             SQLcm.CommandType = CommandType.StoredProcedure
 
             Dim myReader As SqlClient.SqlDataReader = SQLcm.ExecuteReader

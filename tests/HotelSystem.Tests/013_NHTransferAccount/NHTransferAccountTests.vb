@@ -508,6 +508,16 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub Material_LoadedByItsCode()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp(), msgs As New MessageCloser
+            Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Sugar', 'kg', '1521')", "@m", "C" & Key)
+            Dim m As New MELREMEX_VIEW_DM_NVL With {.DBWork = cn}
+            Assert.True(m.LoadByMa("C" & Key))
+            Assert.Equal("Sugar", m.ten_vt)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RevenueView_DeleteEmptiesAListOfTwoRows()
         Using msgs As New MessageCloser
             Dim col As New View_DOANH_THU_COLL
