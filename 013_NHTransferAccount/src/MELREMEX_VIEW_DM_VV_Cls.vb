@@ -222,7 +222,7 @@ Public Class MELREMEX_VIEW_DM_VV_Cls
             End If
             Save = True
         Catch ex As Exception
-            tr.Rollback()
+            If tr IsNot Nothing Then tr.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -295,7 +295,7 @@ Public Class MELREMEX_VIEW_DM_VV_Cls
         Dim mNewObj As MELREMEX_VIEW_DM_VV_Cls
         Try
             mNewObj = New MELREMEX_VIEW_DM_VV_Cls
-            mNewObj = Me
+            mNewObj = CType(Me.MemberwiseClone(), MELREMEX_VIEW_DM_VV_Cls)
             mNewObj.ID = 0
             If IsSave Then
                 If Not IsAccess Then

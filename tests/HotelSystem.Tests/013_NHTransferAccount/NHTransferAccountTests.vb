@@ -587,4 +587,12 @@ Public Class NHTransferAccountTests
             Assert.Empty(msgs.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CaseCatalogue_ACopyLeavesTheOriginalItsID()
+        Dim vv As New MELREMEX_VIEW_DM_VV_Cls With {.ID = 7, .ma_vv = "VV1"}
+        Dim c = vv.Copy()
+        Assert.Equal(7, vv.ID)
+        Assert.Equal("0 VV1", c.ID & " " & c.ma_vv)
+    End Sub
 End Class
