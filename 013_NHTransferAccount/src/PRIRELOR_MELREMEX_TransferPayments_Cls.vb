@@ -261,7 +261,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
             Command.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = Command.ExecuteReader
-            Call GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             Command = Nothing
             Return True
@@ -282,7 +282,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
             Command.CommandType = CommandType.StoredProcedure
             Dim myReader As OleDbDataReader
             myReader = Command.ExecuteReader
-            Call GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             Command = Nothing
             Return True
@@ -309,19 +309,17 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
         Command.Connection = DBWork
         Command.CommandType = CommandType.StoredProcedure
 
-        ' The same field list is sent for insert and update, and @mvarSoPhong and @mvarTongSo
-        ' appear twice; the procedures must accept exactly this list.
+        ' The same field list is sent for insert and update; the procedures must accept exactly
+        ' this list.
         Command.Parameters.AddWithValue("@mvarTen", mvarTen)
         Command.Parameters.AddWithValue("@mvarSoPhong", mvarSoPhong)
         Command.Parameters.AddWithValue("@mvarTongSo", mvarTongSo)
         Command.Parameters.AddWithValue("@mvarTongSongVND", mvarTongSongVND)
         Command.Parameters.AddWithValue("@mvarMELREMEX_TK_NO", mvarMELREMEX_TK_NO)
         Command.Parameters.AddWithValue("@mvarMELREMEX_TK_CO", mvarMELREMEX_TK_CO)
-        Command.Parameters.AddWithValue("@mvarSoPhong", mvarSoPhong)
         Command.Parameters.AddWithValue("@mvarFullName", mvarFullName)
         Command.Parameters.AddWithValue("@mvarMaTK3", mvarMaTK3)
         Command.Parameters.AddWithValue("@mvarDienGiai", mvarDienGiai)
-        Command.Parameters.AddWithValue("@mvarTongSo", mvarTongSo)
         Command.Parameters.AddWithValue("@mvarTongSoVND", mvarTongSoVND)
         Command.Parameters.AddWithValue("@mvarLocation", mvarLocation)
         Command.Parameters.AddWithValue("@mvarUserName", mvarUserName)
@@ -339,7 +337,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Cls
             SqlTran.Commit()
             Return True
         Catch ex As Exception
-            SqlTran.Rollback()
+            If SqlTran IsNot Nothing Then SqlTran.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
