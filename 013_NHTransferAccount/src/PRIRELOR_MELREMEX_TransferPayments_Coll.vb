@@ -34,8 +34,11 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
     End Sub
     Public Sub Add(ByRef mObj As PRIRELOR_MELREMEX_TransferPayments_Cls, ByRef ColCount As Integer)
         Try
-            ' The key is the current size, e.g. with 3 items held the new key is 3.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, e.g. with keys 0, 1, 2 held the new key is 3,
+            ' also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -123,7 +126,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             End If
             Dim mRow As Object = Nothing
             For Each mRow In mColl
-                Call GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Exit Function
                 Call Add(mObj)
                 If prg IsNot Nothing Then
                     prg.Value += 1
@@ -168,7 +171,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             End If
             Dim mRow As Object
             For Each mRow In mColl
-                Call GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Exit Function
                 Call Add(mObj)
                 If prg IsNot Nothing Then
                     prg.Value += 1
