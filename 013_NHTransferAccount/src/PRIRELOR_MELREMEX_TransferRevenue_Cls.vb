@@ -81,7 +81,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
     Public mOptTienVND As Integer = 1
     Public mOptTienUSD As Integer = 2
     Private mvarTienTeNgamDinh As Integer
-    Private mvarTyGia As Integer
+    Private mvarTyGia As Double
 
 
     Public Property ID() As Integer
@@ -217,7 +217,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
 
     ''' <summary>
     ''' The procedure name is built from TableName. For example, TableName "T" calls "T_Load".
-    ''' ID must be set before calling. The result of GetObject is not checked, so True does not
+    ''' ID must be set before calling. A False from GetObject is returned, but True does not
     ''' mean a row was found.
     ''' </summary>
     Public Overrides Function Load() As Boolean

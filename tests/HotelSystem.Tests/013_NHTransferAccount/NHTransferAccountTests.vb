@@ -518,6 +518,22 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub RevenueTransfer_TheLatestRateKeepsItsFraction()
+        Using cn = TestDb.Hotel()
+            Scalar(cn, "INSERT INTO DATA_CHTheoDoiTyGia (TienTe1, TienTe2, GiaTri) VALUES (@a, 1, 0.4)", "@a", CInt(Key))
+            Assert.Equal(0.4, New PRIRELOR_MELREMEX_TransferRevenue_Cls With {.DBWork = cn, .TienTeNgamDinh = CInt(Key)}.TyGia)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CaseCatalogue_ACopyLeavesTheOriginalItsID()
+        Dim vv As New MELREMEX_VIEW_DM_VV_Cls With {.ID = 7, .ma_vv = "VV1"}
+        Dim c = vv.Copy()
+        Assert.Equal(7, vv.ID)
+        Assert.Equal("0 VV1", c.ID & " " & c.ma_vv)
+    End Sub
+
+    <Fact>
     Public Sub RevenueView_DeleteEmptiesAListOfTwoRows()
         Using msgs As New MessageCloser
             Dim col As New View_DOANH_THU_COLL
@@ -586,13 +602,5 @@ Public Class NHTransferAccountTests
             Assert.Equal({"Pho"}, dishes)
             Assert.Empty(msgs.Texts)
         End Using
-    End Sub
-
-    <Fact>
-    Public Sub CaseCatalogue_ACopyLeavesTheOriginalItsID()
-        Dim vv As New MELREMEX_VIEW_DM_VV_Cls With {.ID = 7, .ma_vv = "VV1"}
-        Dim c = vv.Copy()
-        Assert.Equal(7, vv.ID)
-        Assert.Equal("0 VV1", c.ID & " " & c.ma_vv)
     End Sub
 End Class
