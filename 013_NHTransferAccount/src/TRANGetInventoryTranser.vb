@@ -332,8 +332,8 @@ Public Class TRANGetInventoryTranser
             Trans.Commit()
             Return True
         Catch ex As Exception
-            ' On any failure the transaction is rolled back and False is returned.
-            Trans.Rollback()
+            ' On any failure the transaction, if one was started, is rolled back and False is returned.
+            If Trans IsNot Nothing Then Trans.Rollback()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try

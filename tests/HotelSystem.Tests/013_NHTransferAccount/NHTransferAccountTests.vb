@@ -545,6 +545,14 @@ Public Class NHTransferAccountTests
     End Sub
 
     <Fact>
+    Public Sub InventoryTransferLine_SaveOnAClosedConnectionReturnsFalse()
+        Using cn As New SqlConnection(TestDb.HotelConnectionString), msgs As New MessageCloser
+            Dim l As New TRANGetInventoryTranser With {.DBWork = cn, .MaVT = "I" & Key}
+            Assert.False(l.Save())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DishNorms_AMaterialPickedInTheComboIsSavedWithTheNoteTyped()
         Using cn = TestDb.Hotel(), erp = TestDb.Erp(), msgs As New MessageCloser
             Scalar(erp, "INSERT INTO tblDM_VT (ma_vt, ten_vt, dvt, tk_vt) VALUES (@m, 'Butter', 'kg', '1521')", "@m", "B" & Key)
