@@ -381,7 +381,7 @@ Partial Public Class TRANGetMoneyTransferACC
 
 
             '/* Ket thuc cac tham so cua bang: DATA_FOGetMoneyTransferACC */
-            Dim objTrans As SqlTransaction
+            Dim objTrans As SqlTransaction = Nothing
             Try
                 '/* su dung Transaction de save du lieu */
                 objTrans = DBWork.BeginTransaction
@@ -403,7 +403,7 @@ Partial Public Class TRANGetMoneyTransferACC
                 objTrans.Commit()
                 Save = True
             Catch ex As Exception
-                objTrans.Rollback()
+                If objTrans IsNot Nothing Then objTrans.Rollback()
                 MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Save = False
             End Try
