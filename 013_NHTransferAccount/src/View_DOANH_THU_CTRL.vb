@@ -28,6 +28,7 @@ Public Class View_DOANH_THU_CTRL
                 Next
             Else
                 LvItem = CType(Lv, System.Windows.Forms.ListViewItem)
+                Lview = LvItem.ListView
             End If
             With LvItem
                 ' Tag holds the source object, linking the list row back to it.
@@ -63,6 +64,7 @@ Public Class View_DOANH_THU_CTRL
                 LvItem = Lview.Items(nPos)
             Else
                 LvItem = CType(Lv, System.Windows.Forms.ListViewItem)
+                Lview = LvItem.ListView
             End If
             With LvItem
                 .Tag = mObj
@@ -118,6 +120,7 @@ Public Class View_DOANH_THU_CTRL
                 ' The placeholder text goes into the first cell by index, not by column name.
                 mRow.Cells(0).Value = "<Add New...>"
                 mRow.Tag = "BNH_ADDNEW"
+                mRow.EndEdit()
             End If
             For Each mObj In mCol
                 ShowToXceedGrid(mObj, Grid)
@@ -216,7 +219,7 @@ Public Class View_DOANH_THU_CTRL
                 ' A form shown with ShowDialog is not disposed on close, so it is released here.
                 .Dispose()
             End With
-            Return True
+            Return ShowCollection
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, "View_DOANH_THU_Cls", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
             Return False
