@@ -147,6 +147,7 @@ Public Class View_TIEN_THU_DUOC_CTRL
                 lvwAddNew.Font = New Font(lvwAddNew.Font, lvwAddNew.Font.Style Or System.Drawing.FontStyle.Bold)
                 lvwAddNew.Cells(0).Value = "<Add New...>"
                 lvwAddNew.Tag = "BNH_ADDNEW"
+                lvwAddNew.EndEdit()
             End If
             For Each mObj As View_TIEN_THU_DUOC_Cls In mCol
                 ShowToXceedGrid(mObj, Grid)
@@ -230,7 +231,6 @@ Public Class View_TIEN_THU_DUOC_CTRL
                 .Dispose()
             End With
             ofrm = Nothing
-            ShowCollection = True
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, "View_TIEN_THU_DUOC_Cls", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ShowCollection = False
