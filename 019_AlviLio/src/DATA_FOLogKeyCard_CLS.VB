@@ -232,9 +232,9 @@ Public Class DATA_FOLogKeyCard_CLS
                 mvarInHouse = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
                 mvarCardNo = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
                 mvarSoPhong = IIf(myReader.IsDBNull(4), "", myReader.GetValue(4))
-                mvarDateIn = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
-                mvarDateOut = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
-                mvarTGTN = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
+                mvarDateIn = IIf(myReader.IsDBNull(5), #1/1/1900#, myReader.GetValue(5))
+                mvarDateOut = IIf(myReader.IsDBNull(6), #1/1/1900#, myReader.GetValue(6))
+                mvarTGTN = IIf(myReader.IsDBNull(7), #1/1/1900#, myReader.GetValue(7))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
                 mvarCapDo = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarGhiChu = IIf(myReader.IsDBNull(10), "", myReader.GetValue(10))
@@ -258,9 +258,9 @@ Public Class DATA_FOLogKeyCard_CLS
                 mvarInHouse = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
                 mvarCardNo = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
                 mvarSoPhong = IIf(myReader.IsDBNull(4), "", myReader.GetValue(4))
-                mvarDateIn = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
-                mvarDateOut = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
-                mvarTGTN = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
+                mvarDateIn = IIf(myReader.IsDBNull(5), #1/1/1900#, myReader.GetValue(5))
+                mvarDateOut = IIf(myReader.IsDBNull(6), #1/1/1900#, myReader.GetValue(6))
+                mvarTGTN = IIf(myReader.IsDBNull(7), #1/1/1900#, myReader.GetValue(7))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
                 mvarCapDo = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarGhiChu = IIf(myReader.IsDBNull(10), "", myReader.GetValue(10))
@@ -275,6 +275,7 @@ Public Class DATA_FOLogKeyCard_CLS
             mvarNguoiDung.Load()
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Function
@@ -359,7 +360,7 @@ Public Class DATA_FOLogKeyCard_CLS
             End If
             Save = True
         Catch ex As Exception
-            aTransact.Rollback()
+            If aTransact IsNot Nothing Then aTransact.Rollback()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             Save = False
         End Try
@@ -447,7 +448,7 @@ Public Class DATA_FOLogKeyCard_CLS
 
         Try
             fBSBKEY = New DATA_FOLogKeyCard_CLS()
-            fBSBKEY = Me
+            fBSBKEY = CType(Me.MemberwiseClone(), DATA_FOLogKeyCard_CLS)
             fBSBKEY.ID = 0
             If IsSave = True Then
                 If IsAccess = False Then
