@@ -554,10 +554,10 @@ Public Class DATA_FOMember_Cls
                 mvarFullName = IIf(myReader.IsDBNull(10), "", myReader.GetValue(10))
                 mvarMemberType.ID = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
                 mvarMemberTypeGuid = IIf(myReader.IsDBNull(12), CType(Guid.Empty, Guid), myReader.GetValue(12))
-                mvarJointDate = IIf(myReader.IsDBNull(13), 0, myReader.GetValue(13))
-                mvarValidDate = IIf(myReader.IsDBNull(14), 0, myReader.GetValue(14))
+                mvarJointDate = IIf(myReader.IsDBNull(13), "#1/1/1900#", myReader.GetValue(13))
+                mvarValidDate = IIf(myReader.IsDBNull(14), "#1/1/1900#", myReader.GetValue(14))
                 mvarPassport = IIf(myReader.IsDBNull(15), "", myReader.GetValue(15))
-                mvarPassportDate = IIf(myReader.IsDBNull(16), 0, myReader.GetValue(16))
+                mvarPassportDate = IIf(myReader.IsDBNull(16), "#1/1/1900#", myReader.GetValue(16))
                 mvarAddress = IIf(myReader.IsDBNull(17), "", myReader.GetValue(17))
                 mvarAddress2 = IIf(myReader.IsDBNull(18), "", myReader.GetValue(18))
                 mvarGeoAddress = IIf(myReader.IsDBNull(19), CType(Guid.Empty, Guid), myReader.GetValue(19))
@@ -565,11 +565,11 @@ Public Class DATA_FOMember_Cls
                 mvarMobile2 = IIf(myReader.IsDBNull(21), "", myReader.GetValue(21))
                 mvarPhone = IIf(myReader.IsDBNull(22), "", myReader.GetValue(22))
                 mvarLanguage = IIf(myReader.IsDBNull(23), 0, myReader.GetValue(23))
-                mvarBirthday = IIf(myReader.IsDBNull(24), 0, myReader.GetValue(24))
+                mvarBirthday = IIf(myReader.IsDBNull(24), "#1/1/1900#", myReader.GetValue(24))
                 mvarTotalPoint = IIf(myReader.IsDBNull(25), 0, myReader.GetValue(25))
                 mvarTotalRevenue = IIf(myReader.IsDBNull(26), 0, myReader.GetValue(26))
                 mvarWifeName = IIf(myReader.IsDBNull(27), "", myReader.GetValue(27))
-                mvarBirthdayWife = IIf(myReader.IsDBNull(28), 0, myReader.GetValue(28))
+                mvarBirthdayWife = IIf(myReader.IsDBNull(28), "#1/1/1900#", myReader.GetValue(28))
                 mvarNotes = IIf(myReader.IsDBNull(29), "", myReader.GetValue(29))
                 mvarFlag = IIf(myReader.IsDBNull(30), 0, myReader.GetValue(30))
                 mvarFlag2 = IIf(myReader.IsDBNull(31), 0, myReader.GetValue(31))
@@ -594,9 +594,9 @@ Public Class DATA_FOMember_Cls
                 End If
                 mvarTotalPoint2 = IIf(myReader.IsDBNull(42), 0, myReader.GetValue(42))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(43), 0, myReader.GetValue(43))
-                mvarTGTN = IIf(myReader.IsDBNull(44), 0, myReader.GetValue(44))
+                mvarTGTN = IIf(myReader.IsDBNull(44), "#1/1/1900#", myReader.GetValue(44))
                 mvarNguoiDung2.ID = IIf(myReader.IsDBNull(45), 0, myReader.GetValue(45))
-                mvarTGTN2 = IIf(myReader.IsDBNull(46), 0, myReader.GetValue(46))
+                mvarTGTN2 = IIf(myReader.IsDBNull(46), "#1/1/1900#", myReader.GetValue(46))
             End If
             ' The reader must be closed before the related Loads below, because they run on the
             ' same connection.
@@ -933,7 +933,7 @@ Public Class DATA_FOMember_Cls
             End If
             Save = True
         Catch ex As Exception
-            myTrans.Rollback()
+            If myTrans IsNot Nothing Then myTrans.Rollback()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Save = False
         End Try
@@ -1062,7 +1062,8 @@ Public Class DATA_FOMember_Cls
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As DATA_FOMember_Cls
         Try
             Copy = New DATA_FOMember_Cls
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), DATA_FOMember_Cls)
+            Copy.mvarCountMe = mvarCount
             Copy.ID = 0
             If IsSave Then
                 If IsAccess = False Then
