@@ -134,7 +134,7 @@ Partial Public Class frmTreeDinhMucAmenities
         Dim IsPrivate As Boolean
         Dim mObj As DMUC_CHDoTieuHaoPhong_Cls
         Try
-            If lvListview.SelectedItems(0) Is Nothing Then
+            If lvListview.SelectedItems.Count = 0 Then
                 Exit Sub
             End If
             ' A String-tagged row starts input of new lines for the room selected in the tree. A
@@ -183,7 +183,7 @@ Partial Public Class frmTreeDinhMucAmenities
         Dim mCol As DMUC_CHDoTieuHaoPhong_Col
         Dim i As Integer
         Try
-            If lvListview.SelectedItems(0) Is Nothing Then
+            If lvListview.SelectedItems.Count = 0 Then
                 Exit Sub
             End If
             ' Only the first selected row is checked. A String tag on that row cancels the whole
