@@ -957,7 +957,8 @@ Public Overrides Function Save() As Boolean
         Try
             Copy = New BFOInvoiceVAT
 
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BFOInvoiceVAT)
+            Copy.mvarCountMe = mvarCount
             ' An ID of 0 makes the following Save insert a new row instead of updating the old
             ' one.
             Copy.ID = 0
