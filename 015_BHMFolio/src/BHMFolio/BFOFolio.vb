@@ -1865,7 +1865,8 @@ Public Class BFOFolio
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFOFolio
         Try
             Dim kq As New BFOFolio
-            kq = Me
+            kq = CType(Me.MemberwiseClone(), BFOFolio)
+            kq.mvarCountMe = mvarCount
             kq.ID = 0
             ' Nothing is written unless IsSave is True, and IsAccess then picks the Access save.
             If IsSave Then
