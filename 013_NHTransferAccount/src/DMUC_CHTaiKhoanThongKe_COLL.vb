@@ -582,7 +582,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
     'Purpose: Remove item from the collection
     Public Sub Remove(ByRef mObj As DMUC_CHTaiKhoanThongKe_Cls)
         Try
-            mCol.Remove(mObj.Count)
+            mCol.Remove(mObj.Key)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -685,7 +685,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
 
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
-            For Each mObj As DMUC_CHTaiKhoanThongKe_Cls In Me
+            For Each mObj As DMUC_CHTaiKhoanThongKe_Cls In New ArrayList(mCol.Values)
                 mObj.Delete(IsAccess)
                 Remove(mObj)
             Next
