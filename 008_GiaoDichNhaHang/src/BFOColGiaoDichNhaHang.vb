@@ -1162,7 +1162,7 @@ Public Class BFOColGiaoDichNhaHang
     Public Overrides Function Delete(ByRef IsAccess As Boolean) As Boolean
         Try
             Dim myObj As BFOGiaoDichNhaHang
-            For Each myObj In Me
+            For Each myObj In New ArrayList(mCol.Values)
                 myObj.Delete(IsAccess)
                 Me.Remove(myObj)
             Next
