@@ -77,7 +77,7 @@ Public Class BFOColPhongMini
     Sub Add(ByRef mObj As BFOPhongMini, ByRef KeyID As Boolean)
         Try
             ' The key is always mObj.ID, whatever KeyID holds. The Boolean only selects this
-            ' overload. This is the key that Remove(mObj) looks for.
+            ' overload.
             mCol.Add(mObj.ID, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -162,7 +162,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -199,7 +199,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -236,7 +236,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -276,7 +276,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -314,7 +314,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -353,7 +353,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -410,7 +410,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -451,7 +451,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -493,7 +493,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -531,7 +531,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -642,11 +642,11 @@ Public Class BFOColPhongMini
         GetEnumerator = mCol.Values.GetEnumerator
     End Function
     ''' <summary>
-    ''' Removes by ID key. An entry added under another key does not match and stays in the
-    ''' collection.
+    ''' Removes by the Count key that Add(mObj) and the loaders use. An entry added under another
+    ''' key does not match and stays in the collection.
     ''' </summary>
     Sub Remove(ByRef mObj As BFOPhongMini)
-        mCol.Remove(mObj.ID)
+        mCol.Remove(mObj.Count)
     End Sub
     Sub Remove(ByRef Key As Object)
         Try
@@ -695,6 +695,7 @@ Public Class BFOColPhongMini
         For Each mObj In mCol.Values
             mObj.ShowToListView(Lv)
         Next
+        Return True
     End Function
 
     Function ShowToListView_AssignRoom(ByVal Lv As ListView, Optional ByVal AddItem As Boolean = False) As Boolean
@@ -715,6 +716,7 @@ Public Class BFOColPhongMini
             Next
             mItemAll.Font = New Font(mItemAll.Font, mItemAll.Font.Style Or FontStyle.Bold)
         End If
+        Return True
     End Function
     ''' <summary>
     ''' Items are the room objects themselves, so SelectedItem gives back the room.
@@ -835,7 +837,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -875,7 +877,7 @@ Public Class BFOColPhongMini
             Dim mRow As Object
             For Each mRow In ArrObj
                 Dim mObj As BFOPhongMini
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
