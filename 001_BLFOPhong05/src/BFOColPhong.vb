@@ -168,7 +168,7 @@ Public Class BFOColPhong
 
     ''' <summary>
     ''' The Boolean only selects this overload; its value is not read, and the key is always
-    ''' mObj.ID. This is the key Remove(mObj) looks for.
+    ''' mObj.ID.
     ''' </summary>
     Public Sub Add(ByRef mObj As BFOPhong, ByRef KeyID As Boolean)
         Try
@@ -192,9 +192,9 @@ Public Class BFOColPhong
             If Not ReportFileName Is Nothing Then mObj.ReportFileName = ReportFileName
 
             ' Columns are read by position, so the stored procedure must return them in exactly
-            ' this order, from 0 ID through 22 ConnectingSuite. A DBNull becomes 0 or an empty
-            ' string. IIf returns Object, and each value is converted on assignment to the
-            ' property's type.
+            ' this order, from 0 ID through 22 ConnectingSuite. A DBNull becomes 0, an empty
+            ' string or an empty date. IIf returns Object, and each value is converted on
+            ' assignment to the property's type.
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
             mObj.Parent = IIf(Not IsDBNull(mRow(1)), mRow(1), 0)
             mObj.So = IIf(Not IsDBNull(mRow(2)), mRow(2), "")
@@ -209,7 +209,7 @@ Public Class BFOColPhong
             mObj.MiniBar.ID = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
             mObj.CapDo = IIf(Not IsDBNull(mRow(13)), mRow(13), 0)
-            mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)
+            mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), New Date)
             mObj.BackView = IIf(Not IsDBNull(mRow(15)), mRow(15), 0)
             mObj.SizeView = IIf(Not IsDBNull(mRow(16)), mRow(16), 0)
             mObj.FrontView = IIf(Not IsDBNull(mRow(17)), mRow(17), 0)
@@ -286,7 +286,7 @@ Public Class BFOColPhong
             mObj.MiniBar.ID = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
             mObj.CapDo = IIf(Not IsDBNull(mRow(13)), mRow(13), 0)
-            mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)
+            mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), New Date)
             mObj.BackView = IIf(Not IsDBNull(mRow(15)), mRow(15), 0)
             mObj.SizeView = IIf(Not IsDBNull(mRow(16)), mRow(16), 0)
             mObj.FrontView = IIf(Not IsDBNull(mRow(17)), mRow(17), 0)
@@ -385,7 +385,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -439,7 +439,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -513,7 +513,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -565,7 +565,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -615,7 +615,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -665,7 +665,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -719,7 +719,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -769,7 +769,7 @@ Public Class BFOColPhong
             '    Load tat ca bang du lieu, nghia la khong dieu kien
             For Each mRow In mList
 
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
 
@@ -918,11 +918,11 @@ Public Class BFOColPhong
     End Function
 
     ''' <summary>
-    ''' Removes by mObj.ID, so it only finds rooms stored under their ID. SortedList ignores a key
-    ''' it does not hold. There is no Try here, so any exception reaches the caller.
+    ''' Removes by mObj.Count, the key Add(mObj) and the loaders use. SortedList ignores a key it
+    ''' does not hold. There is no Try here, so any exception reaches the caller.
     ''' </summary>
     Public Sub Remove(ByRef mObj As BFOPhong)
-        mCol.Remove(mObj.ID)
+        mCol.Remove(mObj.Count)
     End Sub
 
     Public Sub Remove(ByRef Key As Object)
@@ -1016,8 +1016,7 @@ Public Class BFOColPhong
 
     ''' <summary>
     ''' Appends rows to Lv without clearing it. The sorter is reset to Nothing first, so a comparer
-    ''' left over from earlier sorting is not applied to the new rows. No return value is assigned,
-    ''' so the function yields False.
+    ''' left over from earlier sorting is not applied to the new rows.
     ''' </summary>
     Public Function ShowToListView(ByVal Lv As ListView, Optional ByVal AddItem As Boolean = False, Optional ByVal sPreferredUICulture As String = "") As Boolean
         '==================================================
@@ -1060,12 +1059,12 @@ Public Class BFOColPhong
         For Each mFOPhong As BFOPhong In mCol.Values
             mFOPhong.ShowToListView(Lv, res_manFOPhong)
         Next
-
+        Return True
 
     End Function
 
     ''' <summary>
-    ''' Rows are appended in key order, and as no value is assigned the function yields False.
+    ''' Rows are appended in key order.
     ''' </summary>
     Public Function ShowToListViewSmall(ByVal Lv As ListView, Optional ByVal AddItem As Boolean = False) As Boolean
         '==================================================
@@ -1079,6 +1078,7 @@ Public Class BFOColPhong
         For Each mFOPhong As BFOPhong In mCol.Values
             mFOPhong.ShowToListView(Lv, True, Nothing)
         Next
+        Return True
 
     End Function
 
@@ -1266,7 +1266,7 @@ Public Class BFOColPhong
                 mObj.MiniBar.ID = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
                 mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
                 mObj.CapDo = IIf(Not IsDBNull(mRow(13)), mRow(13), 0)
-                mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)
+                mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), New Date)
                 mObj.BackView = IIf(Not IsDBNull(mRow(15)), mRow(15), 0)
                 mObj.SizeView = IIf(Not IsDBNull(mRow(16)), mRow(16), 0)
                 mObj.FrontView = IIf(Not IsDBNull(mRow(17)), mRow(17), 0)
@@ -1378,7 +1378,7 @@ Public Class BFOColPhong
                 mObj.MiniBar.ID = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
                 mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
                 mObj.CapDo = IIf(Not IsDBNull(mRow(13)), mRow(13), 0)
-                mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)
+                mObj.TGTN = IIf(Not IsDBNull(mRow(14)), mRow(14), New Date)
                 mObj.BackView = IIf(Not IsDBNull(mRow(15)), mRow(15), 0)
                 mObj.SizeView = IIf(Not IsDBNull(mRow(16)), mRow(16), 0)
                 mObj.FrontView = IIf(Not IsDBNull(mRow(17)), mRow(17), 0)
