@@ -738,6 +738,7 @@ Public Class BFOPhong
 
         Dim myCmd As New SqlClient.SqlCommand
         Dim strSql As String
+        Dim myReader As SqlClient.SqlDataReader = Nothing
 
         Try
             ' Prepare load command
@@ -751,7 +752,7 @@ Public Class BFOPhong
             ' the variable's name until it match)
             ' Usage : mvarField = myReader.GetXxxx(myReader.GetOrdinal("Alias_Name"))
             myCmd.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCmd.ExecuteReader()
+            myReader = myCmd.ExecuteReader()
             ' Columns are read by ordinal, so the procedure must return them in this order: 0 ID
             ' through 22 ConnectingSuite. When no row matches, every field keeps its current value, yet
             ' the related objects below still reload from the IDs they already hold.
@@ -773,7 +774,7 @@ Public Class BFOPhong
                 mvarMiniBar.ID = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 mvarCapDo = IIf(myReader.IsDBNull(13), 0, myReader.GetValue(13))
-                mvarTGTN = IIf(myReader.IsDBNull(14), 0, myReader.GetValue(14))
+                mvarTGTN = IIf(myReader.IsDBNull(14), New Date, myReader.GetValue(14))
                 mvarBackView = IIf(myReader.IsDBNull(15), False, myReader.GetValue(15))
                 mvarSizeView = IIf(myReader.IsDBNull(16), False, myReader.GetValue(16))
                 mvarFrontView = IIf(myReader.IsDBNull(17), False, myReader.GetValue(17))
@@ -813,6 +814,7 @@ Public Class BFOPhong
             Load = True
 
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -820,6 +822,7 @@ Public Class BFOPhong
     Public Overloads Overrides Function Load(ByRef IsAccess As Boolean) As Boolean
         Dim myCmd As New OleDb.OleDbCommand
         Dim strSql As String
+        Dim myReader As OleDb.OleDbDataReader = Nothing
 
         Try
             ' Prepare load command
@@ -833,7 +836,7 @@ Public Class BFOPhong
             ' the variable's name until it match)
             ' Usage : mvarField = myReader.GetXxxx(myReader.GetOrdinal("Alias_Name"))
             myCmd.CommandType = CommandType.StoredProcedure
-            Dim myReader As OleDb.OleDbDataReader = myCmd.ExecuteReader()
+            myReader = myCmd.ExecuteReader()
             If myReader.Read Then
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
@@ -849,7 +852,7 @@ Public Class BFOPhong
                 mvarMiniBar.ID = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 mvarCapDo = IIf(myReader.IsDBNull(13), 0, myReader.GetValue(13))
-                mvarTGTN = IIf(myReader.IsDBNull(14), 0, myReader.GetValue(14))
+                mvarTGTN = IIf(myReader.IsDBNull(14), New Date, myReader.GetValue(14))
                 mvarBackView = IIf(myReader.IsDBNull(15), False, myReader.GetValue(15))
                 mvarSizeView = IIf(myReader.IsDBNull(16), False, myReader.GetValue(16))
                 mvarFrontView = IIf(myReader.IsDBNull(17), False, myReader.GetValue(17))
@@ -883,6 +886,7 @@ Public Class BFOPhong
             Load = True
 
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -908,7 +912,7 @@ Public Class BFOPhong
                 mvarMiniBar.ID = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 mvarCapDo = IIf(myReader.IsDBNull(13), 0, myReader.GetValue(13))
-                mvarTGTN = IIf(myReader.IsDBNull(14), 0, myReader.GetValue(14))
+                mvarTGTN = IIf(myReader.IsDBNull(14), New Date, myReader.GetValue(14))
                 mvarBackView = IIf(myReader.IsDBNull(15), False, myReader.GetValue(15))
                 mvarSizeView = IIf(myReader.IsDBNull(16), False, myReader.GetValue(16))
                 mvarFrontView = IIf(myReader.IsDBNull(17), False, myReader.GetValue(17))
@@ -942,7 +946,9 @@ Public Class BFOPhong
             End If
             mvarDoDung.DBWork = DBWork
             mvarDoDung.LoadByParent(mvarID)
+            Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -963,7 +969,7 @@ Public Class BFOPhong
             Dim myReader As SqlClient.SqlDataReader = myCmd.ExecuteReader()
             ' GetObject reads the row, closes the reader and then loads the related objects on the
             ' same connection.
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myCmd = Nothing
             Return True
         Catch ex As Exception
@@ -974,6 +980,7 @@ Public Class BFOPhong
     Public Function LoadByMa(ByRef IsAccess As Boolean) As Boolean
         Dim myCmd As New OleDb.OleDbCommand
         Dim strSql As String
+        Dim myReader As OleDb.OleDbDataReader = Nothing
 
         Try
             ' Prepare load command
@@ -982,7 +989,7 @@ Public Class BFOPhong
             myCmd.Connection = ACCWork
             myCmd.Parameters.AddWithValue("@mvarSo", mvarSo)
             myCmd.CommandType = CommandType.StoredProcedure
-            Dim myReader As OleDb.OleDbDataReader = myCmd.ExecuteReader()
+            myReader = myCmd.ExecuteReader()
             ' This reader stops at ordinal 19, so Block, Sections and ConnectingSuite keep
             ' whatever values they had before the call.
             If myReader.Read Then
@@ -1000,7 +1007,7 @@ Public Class BFOPhong
                 mvarMiniBar.ID = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 mvarCapDo = IIf(myReader.IsDBNull(13), 0, myReader.GetValue(13))
-                mvarTGTN = IIf(myReader.IsDBNull(14), 0, myReader.GetValue(14))
+                mvarTGTN = IIf(myReader.IsDBNull(14), New Date, myReader.GetValue(14))
                 mvarBackView = IIf(myReader.IsDBNull(15), False, myReader.GetValue(15))
                 mvarSizeView = IIf(myReader.IsDBNull(16), False, myReader.GetValue(16))
                 mvarFrontView = IIf(myReader.IsDBNull(17), False, myReader.GetValue(17))
@@ -1021,6 +1028,7 @@ Public Class BFOPhong
             myCmd = Nothing
             Return True
         Catch
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             Return False
         End Try
     End Function
