@@ -230,6 +230,7 @@ Public Class BFOPhongMini
                 mvarLoai.DataIOMethod = Me.DataIOMethod
                 mvarTinhTrang.DBWork = Me.DBWork
                 mvarTinhTrang.DataIOMethod = Me.DataIOMethod
+                Return True
             Catch e As Exception
                 ' Đóng đối tượng reader nếu gặp lỗi xảy ra 
                 myReader.Close()
@@ -291,7 +292,7 @@ Public Class BFOPhongMini
                 ' Tạo đối tượng reader từ trigger lệnh sql 
                 myReader = objCom.ExecuteReader
                 ' Đọc dữ liệu từ ROM 
-                GetObject(myReader)
+                If Not GetObject(myReader) Then Return False
                 ' Trả kết quả load thành công 
                 Load = True
             Catch e As Exception
@@ -323,7 +324,7 @@ Public Class BFOPhongMini
                 ' Tạo đối tượng reader từ trigger lệnh sql 
                 Dim myReader As SqlDataReader = objCom.ExecuteReader
                 ' Đọc dữ liệu từ ROM 
-                GetObject(myReader)
+                If Not GetObject(myReader) Then Return False
                 ' Trả kết quả load thành công 
                 Return True
             Catch e As Exception
