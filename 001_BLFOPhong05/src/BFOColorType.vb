@@ -251,6 +251,7 @@ Public Class BFOColorType
             Me.mvarNguoiDung2.Load(True)
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -284,6 +285,7 @@ Public Class BFOColorType
             Me.mvarNguoiDung2.Load()
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -336,7 +338,7 @@ Public Class BFOColorType
             cmd.Parameters.AddWithValue("@mvarMa", mvarMa)
             cmd.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = cmd.ExecuteReader()
-            Me.GetObject(myReader)
+            If Not Me.GetObject(myReader) Then Return False
             cmd = Nothing
             Return True
         Catch ex As Exception
@@ -354,7 +356,7 @@ Public Class BFOColorType
             cmd.Parameters.AddWithValue("@mvar", mvarMa)
             cmd.CommandType = CommandType.StoredProcedure
             Dim myReader As System.Data.OleDb.OleDbDataReader = cmd.ExecuteReader()
-            Me.GetObject(myReader, True)
+            If Not Me.GetObject(myReader, True) Then Return False
             cmd = Nothing
             Return True
         Catch ex As Exception
