@@ -279,7 +279,7 @@ PROC_ERR:
         Dim mItem As ChiTietSoLuongVatTu1.BLChiTietSoLuongVatTu1
         Dim mColAdd As ChiTietSoLuongVatTu1.BLColChiTietSoLuongVatTu1
         Try
-            If lvDoDung.SelectedItems(0) Is Nothing Then Exit Sub
+            If lvDoDung.SelectedItems.Count = 0 Then Exit Sub
             ' A row whose Tag is a String starts entry of new items. Any other Tag must be a
             ' BLChiTietSoLuongVatTu1.
             If TypeOf lvDoDung.SelectedItems(0).Tag Is String Then
