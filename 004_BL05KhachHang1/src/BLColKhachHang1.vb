@@ -33,12 +33,15 @@ Public Class BLColKhachHang1
             cmd.CommandType = CommandType.StoredProcedure
             Dim dr As SqlDataReader = cmd.ExecuteReader()
             Dim Rows As New ArrayList
-            While dr.Read()
-                Dim Row(dr.FieldCount - 1) As Object
-                dr.GetValues(Row)
-                Rows.Add(Row)
-            End While
-            dr.Close()
+            Try
+                While dr.Read()
+                    Dim Row(dr.FieldCount - 1) As Object
+                    dr.GetValues(Row)
+                    Rows.Add(Row)
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each Row() As Object In Rows
                 Dim mObj As New BLKhachHang1(TableName)
                 mObj.DBWork = DBWork
