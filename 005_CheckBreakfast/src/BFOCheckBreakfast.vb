@@ -153,8 +153,8 @@ Public Class BFOCheckBreakfast
 
     ''' <summary>
     ''' Columns are read by ordinal 0 to 11, so the _Load procedures must return them in this order.
-    ''' A null number or string becomes 0 or "". If there is no row, the fields keep their previous
-    ''' values, but both users are still loaded.
+    ''' A null number, string or date becomes 0, "" or 1/1/1900. If there is no row, the fields keep
+    ''' their previous values, but both users are still loaded.
     ''' </summary>
     Private Function GetObject(ByRef myReader As OleDbDataReader, ByRef IsAccess As Boolean) As Boolean
         Try
@@ -162,15 +162,15 @@ Public Class BFOCheckBreakfast
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
                 mvarSo = IIf(myReader.IsDBNull(2), "", myReader.GetValue(2))
-                mvarNgayThang = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
+                mvarNgayThang = IIf(myReader.IsDBNull(3), "#1/1/1900#", myReader.GetValue(3))
                 mvarInHouse = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
                 mvarGhiChu = IIf(myReader.IsDBNull(5), "", myReader.GetValue(5))
                 mvarFlagType = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
-                mvarTGTN = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
+                mvarTGTN = IIf(myReader.IsDBNull(8), "#1/1/1900#", myReader.GetValue(8))
                 mvarCapDo = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarNguoiDung2.ID = IIf(myReader.IsDBNull(10), 0, myReader.GetValue(10))
-                mvarTGTN2 = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
+                mvarTGTN2 = IIf(myReader.IsDBNull(11), "#1/1/1900#", myReader.GetValue(11))
             End If
             ' The reader is closed before the users are loaded because their Load calls reuse the
             ' same connection, and that connection cannot run a second command while a reader is
@@ -198,15 +198,15 @@ Public Class BFOCheckBreakfast
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
                 mvarSo = IIf(myReader.IsDBNull(2), "", myReader.GetValue(2))
-                mvarNgayThang = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
+                mvarNgayThang = IIf(myReader.IsDBNull(3), "#1/1/1900#", myReader.GetValue(3))
                 mvarInHouse = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
                 mvarGhiChu = IIf(myReader.IsDBNull(5), "", myReader.GetValue(5))
                 mvarFlagType = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(7), 0, myReader.GetValue(7))
-                mvarTGTN = IIf(myReader.IsDBNull(8), 0, myReader.GetValue(8))
+                mvarTGTN = IIf(myReader.IsDBNull(8), "#1/1/1900#", myReader.GetValue(8))
                 mvarCapDo = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarNguoiDung2.ID = IIf(myReader.IsDBNull(10), 0, myReader.GetValue(10))
-                mvarTGTN2 = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
+                mvarTGTN2 = IIf(myReader.IsDBNull(11), "#1/1/1900#", myReader.GetValue(11))
             End If
             myReader.Close()
             mvarNguoiDung.DBWork = DBWork
@@ -446,13 +446,14 @@ Public Class BFOCheckBreakfast
 
     ''' <summary>
     ''' The object returned is a shallow copy of this instance, sharing its user objects, with its
-    ''' ID set to 0, so this object keeps its ID. With IsSave, the copy's Save takes the insert path
+    ''' own Count and its ID set to 0, so this object keeps its ID. With IsSave, the copy's Save takes the insert path
     ''' and the copy gets its own new ID.
     ''' </summary>
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFOCheckBreakfast
         Try
             Copy = New BFOCheckBreakfast
             Copy = CType(Me.MemberwiseClone(), BFOCheckBreakfast)
+            Copy.mvarCountMe = mvarCount
             Copy.ID = 0
             If IsSave Then
                 If Not IsAccess Then
