@@ -57,10 +57,11 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
     End Sub
     Public Sub Add(ByRef mObj As BFOCheckBreakfast, ByRef ColCount As Integer)
         Try
-            ' ColCount is ignored; the key is the current size. After a removal this can clash:
-            ' with keys 0, 1, 2, removing 0 leaves Count 2, and adding again fails because key 2
-            ' exists.
-            mCol.Add(mCol.Count, mObj)
+            ' ColCount is ignored; the key is one past the highest key, e.g. with keys 0, 1, 2
+            ' held the new key is 3, also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -92,7 +93,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 #Region "LoadObject"
     ''' <summary>
     ''' On any error the message is shown and False is returned, with mObj left holding the partly
-    ''' filled object; the loaders ignore this result and still add it.
+    ''' filled object; the loaders then stop without adding it.
     ''' </summary>
     Private Function GetObject(ByRef mObj As BFOCheckBreakfast, ByRef mRow As Object, ByRef IsAccess As Boolean) As Boolean
         Try
@@ -106,19 +107,20 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 
             mObj.Title = Title
             ' Columns are read by position 0 to 11, so the _Load_ procedures must return them in
-            ' exactly this order; a NULL becomes 0, or an empty string for So and GhiChu.
+            ' exactly this order; a NULL becomes 0, an empty string for So and GhiChu, or
+            ' 1/1/1900 for the dates.
             mObj.ID = IIf(IsDBNull(mRow(0)) = False, mRow(0), 0)
             mObj.Parent = IIf(IsDBNull(mRow(1)) = False, mRow(1), 0)
             mObj.So = IIf(IsDBNull(mRow(2)) = False, mRow(2), "")
-            mObj.NgayThang = IIf(IsDBNull(mRow(3)) = False, mRow(3), 0)
+            mObj.NgayThang = IIf(IsDBNull(mRow(3)) = False, mRow(3), "#1/1/1900#")
             mObj.InHouse = IIf(IsDBNull(mRow(4)) = False, mRow(4), 0)
             mObj.GhiChu = IIf(IsDBNull(mRow(5)) = False, mRow(5), "")
             mObj.FlagType = IIf(IsDBNull(mRow(6)) = False, mRow(6), 0)
             mObj.NguoiDung.ID = IIf(IsDBNull(mRow(7)) = False, mRow(7), 0)
-            mObj.TGTN = IIf(IsDBNull(mRow(8)) = False, mRow(8), 0)
+            mObj.TGTN = IIf(IsDBNull(mRow(8)) = False, mRow(8), "#1/1/1900#")
             mObj.CapDo = IIf(IsDBNull(mRow(9)) = False, mRow(9), 0)
             mObj.NguoiDung2.ID = IIf(IsDBNull(mRow(10)) = False, mRow(10), 0)
-            mObj.TGTN2 = IIf(IsDBNull(mRow(11)) = False, mRow(11), 0)
+            mObj.TGTN2 = IIf(IsDBNull(mRow(11)) = False, mRow(11), "#1/1/1900#")
 
 
             mObj.NguoiDung.ACCWork = ACCWork
@@ -157,15 +159,15 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             mObj.ID = IIf(IsDBNull(mRow(0)) = False, mRow(0), 0)
             mObj.Parent = IIf(IsDBNull(mRow(1)) = False, mRow(1), 0)
             mObj.So = IIf(IsDBNull(mRow(2)) = False, mRow(2), "")
-            mObj.NgayThang = IIf(IsDBNull(mRow(3)) = False, mRow(3), 0)
+            mObj.NgayThang = IIf(IsDBNull(mRow(3)) = False, mRow(3), "#1/1/1900#")
             mObj.InHouse = IIf(IsDBNull(mRow(4)) = False, mRow(4), 0)
             mObj.GhiChu = IIf(IsDBNull(mRow(5)) = False, mRow(5), "")
             mObj.FlagType = IIf(IsDBNull(mRow(6)) = False, mRow(6), 0)
             mObj.NguoiDung.ID = IIf(IsDBNull(mRow(7)) = False, mRow(7), 0)
-            mObj.TGTN = IIf(IsDBNull(mRow(8)) = False, mRow(8), 0)
+            mObj.TGTN = IIf(IsDBNull(mRow(8)) = False, mRow(8), "#1/1/1900#")
             mObj.CapDo = IIf(IsDBNull(mRow(9)) = False, mRow(9), 0)
             mObj.NguoiDung2.ID = IIf(IsDBNull(mRow(10)) = False, mRow(10), 0)
-            mObj.TGTN2 = IIf(IsDBNull(mRow(11)) = False, mRow(11), 0)
+            mObj.TGTN2 = IIf(IsDBNull(mRow(11)) = False, mRow(11), "#1/1/1900#")
 
 
             mObj.NguoiDung.DBWork = DBWork
@@ -242,7 +244,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 
                 '(4)
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, objData)
+                If Not GetObject(mObj, objData) Then Return False
                 Add(mObj)
 
                 If prg Is Nothing = False Then
@@ -261,6 +263,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -292,12 +295,13 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             myReader.Close()
             For Each Rowdata In ArrRowData
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, Rowdata, True)
+                If Not GetObject(mObj, Rowdata, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -356,7 +360,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             For Each objData In ArrRowData
                 '(4)
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, objData)
+                If Not GetObject(mObj, objData) Then Return False
                 Add(mObj)
 
                 If prg Is Nothing = False Then
@@ -372,6 +376,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -400,12 +405,13 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             myReader.Close()
             For Each Rowdata In ArrRowData
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, Rowdata, True)
+                If Not GetObject(mObj, Rowdata, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -444,7 +450,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             For Each objData In ArrRowData
                 '(4)
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, objData)
+                If Not GetObject(mObj, objData) Then Return False
                 Add(mObj)
 
                 If prg Is Nothing = False Then
@@ -460,6 +466,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -488,12 +495,13 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             myReader.Close()
             For Each Rowdata In ArrRowData
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, Rowdata, True)
+                If Not GetObject(mObj, Rowdata, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -532,7 +540,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             For Each objData In ArrRowData
                 '(4)
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, objData)
+                If Not GetObject(mObj, objData) Then Return False
                 Add(mObj)
 
                 If prg Is Nothing = False Then
@@ -548,6 +556,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -576,12 +585,13 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             myReader.Close()
             For Each Rowdata In ArrRowData
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, Rowdata, True)
+                If Not GetObject(mObj, Rowdata, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -621,7 +631,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             For Each objData In ArrRowData
                 '(4)
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, objData)
+                If Not GetObject(mObj, objData) Then Return False
                 Add(mObj)
 
                 If prg Is Nothing = False Then
@@ -637,6 +647,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
 
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -668,12 +679,13 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
             myReader.Close()
             For Each Rowdata In ArrRowData
                 Dim mObj As BFOCheckBreakfast
-                GetObject(mObj, Rowdata, True)
+                If Not GetObject(mObj, Rowdata, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString(), Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
