@@ -4,9 +4,10 @@ Public Class BLColDonGiaVatTu
     Private mCol As SortedList = New SortedList()
     Public Sub Add(ByRef mObj As BLDonGiaVatTu)
         Try
-            ' If this count key already exists, as it can after a Remove, SortedList.Add throws;
-            ' the message is shown and the item is not added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key held, so a key left free by Remove is not reused.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -27,13 +28,14 @@ Public Class BLColDonGiaVatTu
     End Sub
     Public Function LoadAll() As Boolean
         Dim lRet As Boolean = False
+        Dim myReader As SqlClient.SqlDataReader
         Try
             Dim mySQL As String = Me.TableName & "_Load_All"
             Dim mySqlCmd As SqlClient.SqlCommand = New SqlClient.SqlCommand()
             mySqlCmd.CommandText = mySQL
             mySqlCmd.Connection = Me.DBWork
             mySqlCmd.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = mySqlCmd.ExecuteReader()
+            myReader = mySqlCmd.ExecuteReader()
             Dim mArrList As ArrayList = New ArrayList()
             Dim mValues() As Object
             While myReader.Read()
@@ -69,6 +71,7 @@ Public Class BLColDonGiaVatTu
             Next
             lRet = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message)
         End Try
         Return lRet
