@@ -171,6 +171,7 @@ Public Class BLColVatTu
             Next
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
@@ -238,6 +239,7 @@ Public Class BLColVatTu
             Next
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
@@ -301,6 +303,7 @@ Public Class BLColVatTu
             Next
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
@@ -364,6 +367,7 @@ Public Class BLColVatTu
             sqlComm = Nothing
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
@@ -430,6 +434,7 @@ Public Class BLColVatTu
             sqlComm = Nothing
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
@@ -489,6 +494,7 @@ Public Class BLColVatTu
             Next
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
@@ -673,6 +679,7 @@ Public Class BLColVatTu
             Next
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
@@ -735,6 +742,7 @@ Public Class BLColVatTu
             sqlComm = Nothing
             ReturnValue = True
         Catch ex As Exception
+            If sqlReader IsNot Nothing AndAlso Not sqlReader.IsClosed Then sqlReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ReturnValue
