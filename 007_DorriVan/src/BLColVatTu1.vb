@@ -96,6 +96,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -167,6 +168,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -206,6 +208,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -269,6 +272,7 @@ Public Class BLColVatTu1
             mCommand = Nothing
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -310,6 +314,7 @@ Public Class BLColVatTu1
             mCommand = Nothing
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -372,6 +377,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -647,6 +653,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -688,6 +695,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -751,6 +759,7 @@ Public Class BLColVatTu1
             mCommand = Nothing
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -821,6 +830,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -860,6 +870,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -900,6 +911,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -993,6 +1005,7 @@ Public Class BLColVatTu1
             Next
             Return True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
