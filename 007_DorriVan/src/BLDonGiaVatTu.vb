@@ -156,6 +156,7 @@ Public Class BLDonGiaVatTu
         End Try
     End Function
     Public Function Load() As Boolean
+        Dim DR As SqlClient.SqlDataReader
         Try
             Dim mstrCommand As String = TableName & "_Load"
             Dim cmd As New SqlClient.SqlCommand()
@@ -163,7 +164,6 @@ Public Class BLDonGiaVatTu
             cmd.Connection = DBWork
             cmd.Parameters.AddWithValue("@mvarID", mvarID)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim DR As SqlClient.SqlDataReader
             DR = cmd.ExecuteReader
             ' When no row matches, the fields keep their values and Load returns False, but the
             ' material is still reloaded.
@@ -183,6 +183,7 @@ Public Class BLDonGiaVatTu
             DR.Close()
             mvarVatTu.Load()
         Catch ex As Exception
+            If DR IsNot Nothing AndAlso Not DR.IsClosed Then DR.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
