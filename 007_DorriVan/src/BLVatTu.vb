@@ -282,9 +282,9 @@ Public Class BLVatTu
     End Function
     Public Overrides Function Load() As Boolean
         Dim mSQL As String
+        Dim Reader As SqlClient.SqlDataReader
         Try
             mSQL = TableName & "_Load"
-            Dim Reader As SqlClient.SqlDataReader
             Dim SQLCmd_Load As New SqlClient.SqlCommand
 
             With SQLCmd_Load
@@ -323,6 +323,7 @@ Public Class BLVatTu
             mvarNhomHang.Load()
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -332,9 +333,9 @@ Public Class BLVatTu
     ''' </summary>
     Public Overrides Function Load(ByRef IsAccess As Boolean) As Boolean
         Dim mSQL As String
+        Dim Reader As OleDb.OleDbDataReader
         Try
             mSQL = TableName & "_Load"
-            Dim Reader As OleDb.OleDbDataReader
             Dim OLECmd_Load As New OleDb.OleDbCommand
 
             With OLECmd_Load
@@ -366,6 +367,7 @@ Public Class BLVatTu
             mvarNhomHang.Load(True)
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -377,9 +379,9 @@ Public Class BLVatTu
     ''' </summary>
     Public Function LoadByMa() As Boolean
         Dim mSQL As String
+        Dim Reader As SqlClient.SqlDataReader
         Try
             mSQL = TableName & "_Load_ByMa"
-            Dim Reader As SqlClient.SqlDataReader
             Dim SQLCmd_Load As New SqlClient.SqlCommand
 
             With SQLCmd_Load
@@ -418,6 +420,7 @@ Public Class BLVatTu
 
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -426,9 +429,9 @@ Public Class BLVatTu
     ''' </summary>
     Public Function LoadByMa(ByRef IsAccess As Boolean) As Boolean
         Dim mSQL As String
+        Dim Reader As OleDb.OleDbDataReader
         Try
             mSQL = TableName & "_Load_ByMa"
-            Dim Reader As OleDb.OleDbDataReader
             Dim OLECmd_Load As New OleDb.OleDbCommand
 
             With OLECmd_Load
@@ -461,6 +464,7 @@ Public Class BLVatTu
 
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -799,9 +803,9 @@ Public Class BLVatTu
     Public Function LoadAllCacVatTuCauThanh() As Boolean
         Dim mSQL As String
         Dim VatTuCauThanh As BLVatTu
+        Dim Reader As SqlClient.SqlDataReader
         Try
             mSQL = TableName & "_Load_AllChildrent"
-            Dim Reader As SqlClient.SqlDataReader
             Dim SQLCmd_Load As New SqlClient.SqlCommand
 
             With SQLCmd_Load
@@ -866,6 +870,7 @@ Public Class BLVatTu
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -877,9 +882,9 @@ Public Class BLVatTu
     Public Function LoadAllCacVatTuCauThanh(ByRef IsAccess As Boolean) As Boolean
         Dim mSQL As String
         Dim VatTuCauThanh As BLVatTu
+        Dim Reader As OleDb.OleDbDataReader
         Try
             mSQL = TableName & "_Load_AllChildrent"
-            Dim Reader As OleDb.OleDbDataReader
             Dim OLECmd_Load As New OleDb.OleDbCommand
 
             With OLECmd_Load
@@ -929,6 +934,7 @@ Public Class BLVatTu
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
