@@ -325,6 +325,7 @@ Public Class BLVatTu1
 
             Return bFound
         Catch ex As System.Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, _
                 Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -367,7 +368,7 @@ Public Class BLVatTu1
             myCMD.Parameters.AddWithValue("@mvarGuid", mvarGUID)
             myCMD.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = myCMD.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             Return True
         Catch ex As System.Exception
@@ -389,7 +390,7 @@ Public Class BLVatTu1
             myCMD.Parameters.AddWithValue("@mvarMa", mvarMa)
             myCMD.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = myCMD.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             Return True
         Catch ex As System.Exception
@@ -785,6 +786,7 @@ Public Class BLVatTu1
         myAccCommand = Nothing
     End Function
     Public Function LoadAllCacVatTuCauThanh() As Boolean
+        Dim myReader As SqlDataReader
         Try
 
             Dim mySQL As String
@@ -799,7 +801,7 @@ Public Class BLVatTu1
             ' All rows are copied out and the reader is closed before any child is built, because
             ' each child's NhomHang.Load runs on the same connection, which can have only one open
             ' reader.
-            Dim myReader As SqlDataReader = myCMD.ExecuteReader
+            myReader = myCMD.ExecuteReader
 
             Dim ArObj As ArrayList, myVal() As Object
             ArObj = New ArrayList
@@ -863,6 +865,7 @@ Public Class BLVatTu1
 
             Return True
         Catch ex As System.Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, _
                 Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
