@@ -157,7 +157,7 @@ Public Class DMUC_CHNhomHang_Coll
                 prg.Value = 0
             End If
             For Each mRow In arrTmp
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If Not prg Is Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -166,6 +166,7 @@ Public Class DMUC_CHNhomHang_Coll
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -193,13 +194,14 @@ Public Class DMUC_CHNhomHang_Coll
             Loop
             objReader.Close()
             For Each mRow In arrTmp
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -252,7 +254,7 @@ Public Class DMUC_CHNhomHang_Coll
                 prg.Value = 0
             End If
             For Each mRow In arrTmp
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If Not prg Is Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -261,6 +263,7 @@ Public Class DMUC_CHNhomHang_Coll
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -289,13 +292,14 @@ Public Class DMUC_CHNhomHang_Coll
             Loop
             objReader.Close()
             For Each mRow In arrTmp
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -327,7 +331,7 @@ Public Class DMUC_CHNhomHang_Coll
                 prg.Value = 0
             End If
             For Each mRow In arrTmp
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If Not prg Is Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -336,6 +340,7 @@ Public Class DMUC_CHNhomHang_Coll
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -363,13 +368,14 @@ Public Class DMUC_CHNhomHang_Coll
             Loop
             objReader.Close()
             For Each mRow In arrTmp
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -404,7 +410,7 @@ Public Class DMUC_CHNhomHang_Coll
                 prg.Value = 0
             End If
             For Each mRow In arrTmp
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If Not prg Is Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -413,6 +419,7 @@ Public Class DMUC_CHNhomHang_Coll
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -440,13 +447,14 @@ Public Class DMUC_CHNhomHang_Coll
             Loop
             objReader.Close()
             For Each mRow In arrTmp
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch objExce As Exception
+            If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
