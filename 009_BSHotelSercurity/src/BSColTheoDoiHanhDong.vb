@@ -20,11 +20,12 @@ Public Class BSColTheoDoiHanhDong
     End Function
 
     Public Function LoadAll() As Boolean
+        Dim dr As SqlClient.SqlDataReader
         Try
             mCol.Clear()
             Dim cmd As New SqlClient.SqlCommand(TableName & "_Load_All", DBWork)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As SqlClient.SqlDataReader = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader()
             While dr.Read()
                 Dim o As New BSTheoDoiHanhDong(TableName)
                 o.DBWork = DBWork
@@ -41,6 +42,7 @@ Public Class BSColTheoDoiHanhDong
             dr.Close()
             LoadAll = True
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
