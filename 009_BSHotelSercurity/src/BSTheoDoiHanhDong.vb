@@ -883,6 +883,7 @@ Public Class BSTheoDoiHanhDong
     Public Overrides Function Load() As Boolean
         Dim Command As New SqlClient.SqlCommand
         Dim sSQL As String
+        Dim reader As SqlClient.SqlDataReader
         Try
             sSQL = MyBase.TableName & "_Load"
             Command.CommandText = sSQL
@@ -891,7 +892,7 @@ Public Class BSTheoDoiHanhDong
             ' procedure name comes from TableName, e.g. "BS_DATA_TheoDoiHoatDong_Load".
             Command.Parameters.Add("@mvarID", mvarID)
             Command.CommandType = CommandType.StoredProcedure
-            Dim reader As SqlClient.SqlDataReader = Command.ExecuteReader()
+            reader = Command.ExecuteReader()
             ' Columns are read by position: 0 entry ID, 1 user ID, 2 table code, 3 action code, 4
             ' record ID, 5 date. The stored procedure must return them in this order. If no row
             ' comes back, the fields keep their previous values.
@@ -915,6 +916,7 @@ Public Class BSTheoDoiHanhDong
             Command = Nothing
             Load = True
         Catch e As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             Load = False
             MessageBox.Show(e.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -925,6 +927,7 @@ Public Class BSTheoDoiHanhDong
     Public Overrides Function Load(ByRef IsAccess As Boolean) As Boolean
         Dim Command As New OleDb.OleDbCommand
         Dim sSQL As String
+        Dim reader As OleDb.OleDbDataReader
         Try
             sSQL = MyBase.TableName & "_Load"
             Command.CommandText = sSQL
@@ -933,7 +936,7 @@ Public Class BSTheoDoiHanhDong
             ' the procedure must take the ID as its only parameter.
             Command.Parameters.Add("@mvarID", mvarID)
             Command.CommandType = CommandType.StoredProcedure
-            Dim reader As OleDb.OleDbDataReader = Command.ExecuteReader()
+            reader = Command.ExecuteReader()
             If reader.Read() Then
                 mvarID = IIf(reader.IsDBNull(0), 0, reader.GetValue(0))
                 mvarParent.ID = IIf(reader.IsDBNull(1), 0, reader.GetValue(1))
@@ -949,6 +952,7 @@ Public Class BSTheoDoiHanhDong
             Command = Nothing
             Load = True
         Catch e As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             Load = False
             MessageBox.Show(e.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
