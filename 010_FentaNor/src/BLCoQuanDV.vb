@@ -451,8 +451,9 @@ Partial Public Class BLCoQuan
         'Add Parameters
         cmd.Parameters.AddWithValue("@mvarID", mvarID)
         cmd.CommandType = CommandType.StoredProcedure
+        Dim DataReader As OleDb.OleDbDataReader
         Try
-            Dim DataReader As OleDb.OleDbDataReader = cmd.ExecuteReader()
+            DataReader = cmd.ExecuteReader()
             'Lay du lieu
             If DataReader.Read Then
 
@@ -484,6 +485,7 @@ Partial Public Class BLCoQuan
             mvarDiaChi.Load(True)
 
         Catch ex As Exception
+            If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
             ' A failure in the query or in the address load is reported here, and Load returns
             ' False.
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -496,6 +498,7 @@ Partial Public Class BLCoQuan
         Dim strSQL As String
         Dim cmd As SqlCommand
 
+        Dim DataReader As SqlDataReader
         Try
             strSQL = Me.TableName + "_Load_ByMa"
             cmd = New SqlCommand() With { _
@@ -507,7 +510,7 @@ Partial Public Class BLCoQuan
             cmd.CommandType = CommandType.StoredProcedure
             ' End add Parameters
 
-            Dim DataReader As SqlDataReader = cmd.ExecuteReader()
+            DataReader = cmd.ExecuteReader()
             'Lay du lieu
             If DataReader.Read Then
 
@@ -540,6 +543,7 @@ Partial Public Class BLCoQuan
             ' the fields as they were, so check ID to tell whether a record was found.
             LoadByMa = True
         Catch ex As Exception
+            If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -548,6 +552,7 @@ Partial Public Class BLCoQuan
         Dim strSQL As String
         Dim cmd As OleDb.OleDbCommand
 
+        Dim DataReader As OleDb.OleDbDataReader
         Try
             strSQL = Me.TableName + "_Load_ByMa"
             cmd = New OleDb.OleDbCommand()
@@ -557,7 +562,7 @@ Partial Public Class BLCoQuan
             cmd.Parameters.AddWithValue("@mvarMa", mvarMa)
             cmd.CommandType = CommandType.StoredProcedure
             ' End add Parameters
-            Dim DataReader As OleDb.OleDbDataReader = cmd.ExecuteReader()
+            DataReader = cmd.ExecuteReader()
             'Lay du lieu
             If DataReader.Read Then
 
@@ -589,6 +594,7 @@ Partial Public Class BLCoQuan
             mvarDiaChi.Load(True)
             LoadByMa = True
         Catch ex As Exception
+            If DataReader IsNot Nothing AndAlso Not DataReader.IsClosed Then DataReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
