@@ -120,6 +120,7 @@ Public Class BLColCoQuan
             LoadAll = True
             objCmd = Nothing
         Catch ex As Exception
+            If objData IsNot Nothing AndAlso Not objData.IsClosed Then objData.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -186,6 +187,7 @@ Public Class BLColCoQuan
             LoadAll = True
             objCmd = Nothing
         Catch ex As Exception
+            If objData IsNot Nothing AndAlso Not objData.IsClosed Then objData.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -248,6 +250,7 @@ Public Class BLColCoQuan
             Next
             LoadLikeMa = True
         Catch ex As Exception
+            If objData IsNot Nothing AndAlso Not objData.IsClosed Then objData.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -312,6 +315,7 @@ Public Class BLColCoQuan
             Next
             LoadLikeMa = True
         Catch ex As Exception
+            If objData IsNot Nothing AndAlso Not objData.IsClosed Then objData.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -424,6 +428,7 @@ Public Class BLColCoQuan
         For Each mValues In mCol.Values
             mValues.ShowToListView(Lv)
         Next
+        Return True
     End Function
     Public Overridable Function ChoiseItemInListview(Optional ByVal frmCaption As String = "") As BLCoQuan
         Dim frmLV As frmListview = New frmListview
