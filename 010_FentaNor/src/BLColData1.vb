@@ -36,10 +36,10 @@ Public Class BLColData1
 
 #Region "Methol SQL server mode"
     Public Function LoadAll() As Boolean
+        Dim rdat As SqlClient.SqlDataReader
         Try
             Dim mSql As String
             Dim cmd As New SqlClient.SqlCommand
-            Dim rdat As SqlClient.SqlDataReader
 
             ' The procedure name is derived from the table, e.g. TableName "Unit" calls
             ' "Unit_Load_All".
@@ -85,6 +85,7 @@ Public Class BLColData1
             LoadAll = True
             cmd = Nothing
         Catch ex As Exception
+            If rdat IsNot Nothing AndAlso Not rdat.IsClosed Then rdat.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -95,10 +96,10 @@ Public Class BLColData1
     ''' IsAccess only selects this overload; its value is never read.
     ''' </summary>
     Public Function LoadAll(ByRef IsAccess As Boolean) As Boolean
+        Dim rdat As OleDb.OleDbDataReader
         Try
             Dim mSql As String
             Dim cmd As New OleDb.OleDbCommand
-            Dim rdat As OleDb.OleDbDataReader
             mSql = TableName + "_Load_All"
             cmd.CommandText = mSql
             cmd.Connection = ACCWork
@@ -132,6 +133,7 @@ Public Class BLColData1
             LoadAll = True
             cmd = Nothing
         Catch ex As Exception
+            If rdat IsNot Nothing AndAlso Not rdat.IsClosed Then rdat.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -139,10 +141,10 @@ Public Class BLColData1
 
 #Region "Method SQL server mode"
     Public Function LoadByParent(ByRef Parent As Integer) As Boolean
+        Dim rdat As SqlClient.SqlDataReader
         Try
             Dim mSql As String
             Dim cmd As New SqlClient.SqlCommand
-            Dim rdat As SqlClient.SqlDataReader
 
             mSql = TableName + "_Load_ByParent"
             cmd.CommandText = mSql
@@ -179,6 +181,7 @@ Public Class BLColData1
             LoadByParent = True
             cmd = Nothing
         Catch ex As Exception
+            If rdat IsNot Nothing AndAlso Not rdat.IsClosed Then rdat.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -186,10 +189,10 @@ Public Class BLColData1
 
 #Region "Method Access mode"
     Public Function LoadByParent(ByRef Parent As Integer, ByRef IsAccess As Boolean) As Boolean
+        Dim rdat As OleDb.OleDbDataReader
         Try
             Dim mSql As String
             Dim cmd As New OleDb.OleDbCommand
-            Dim rdat As OleDb.OleDbDataReader
             mSql = TableName + "_Load_ByParent"
             cmd.CommandText = mSql
             cmd.Connection = ACCWork
@@ -225,6 +228,7 @@ Public Class BLColData1
             LoadByParent = True
             cmd = Nothing
         Catch ex As Exception
+            If rdat IsNot Nothing AndAlso Not rdat.IsClosed Then rdat.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -355,6 +359,7 @@ Public Class BLColData1
         For Each mData In mCol.Values
             mData.ShowToListView(Lv)
         Next
+        Return True
     End Function
 #End Region
 
