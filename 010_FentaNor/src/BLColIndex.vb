@@ -190,6 +190,7 @@ Public Class BLColIndex
         For Each mDat In mCol.Values
             mDat.ShowToListView(Lv)
         Next
+        Return True
     End Function
 
     Public Function ChoiseItemInListview(Optional ByVal frmCaption As String = "") As BLIndex
