@@ -518,6 +518,7 @@ Public Class BLColMaTenParent
         For Each obj In mCol.Values
             obj.ShowToListView(LV)
         Next
+        Return True
     End Function
     ''' <summary>
     ''' Returns the form's mObjSelected, or Nothing if an error occurs before it is read.
