@@ -43,13 +43,14 @@ Public Class BLColQuaTrinh1
     End Sub
     '-------------------------
     Public Function LoadAll() As Boolean
+        Dim dr As SqlDataReader
         Try
             Dim strSQL As String = TableName & "_Load_All"
             Dim Cmd As New SqlCommand
             Cmd.CommandText = strSQL
             Cmd.Connection = DBWork
             Cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As SqlDataReader = Cmd.ExecuteReader
+            dr = Cmd.ExecuteReader
             Dim Arr As New ArrayList
 
             While dr.Read
@@ -72,11 +73,11 @@ Public Class BLColQuaTrinh1
                 mObj.DataIOMethod = DataIOMethod
 
                 ' Columns are read by position and must come back as ID, Parent, TuNgay, DenNgay,
-                ' Name1, Name2, ChiChu. A DBNull becomes 0 or "".
+                ' Name1, Name2, ChiChu. A DBNull becomes 0, "" or 1/1/1900.
                 mObj.ID = IIf(Not IsDBNull(item(0)), item(0), 0)
                 mObj.Parent = IIf(Not IsDBNull(item(1)), item(1), 0)
-                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), 0)
-                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), 0)
+                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), #1/1/1900#)
+                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), #1/1/1900#)
                 mObj.Name1 = IIf(Not IsDBNull(item(4)), item(4), "")
                 mObj.Name2 = IIf(Not IsDBNull(item(5)), item(5), "")
                 mObj.ChiChu = IIf(Not IsDBNull(item(6)), item(6), "")
@@ -87,19 +88,21 @@ Public Class BLColQuaTrinh1
             LoadAll = True
             Cmd = Nothing
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             ' On failure the message is shown and the function returns False. Rows added before
             ' the error stay in the collection.
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadAll(ByRef IsAccess As Boolean) As Boolean
+        Dim dr As OleDbDataReader
         Try
             Dim strSQL As String = TableName & "_Load_All"
             Dim Cmd As New OleDbCommand
             Cmd.CommandText = strSQL
             Cmd.Connection = ACCWork
             Cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As OleDbDataReader = Cmd.ExecuteReader
+            dr = Cmd.ExecuteReader
             Dim Arr As New ArrayList
 
             While dr.Read
@@ -118,8 +121,8 @@ Public Class BLColQuaTrinh1
 
                 mObj.ID = IIf(Not IsDBNull(item(0)), item(0), 0)
                 mObj.Parent = IIf(Not IsDBNull(item(1)), item(1), 0)
-                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), 0)
-                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), 0)
+                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), #1/1/1900#)
+                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), #1/1/1900#)
                 mObj.Name1 = IIf(Not IsDBNull(item(4)), item(4), "")
                 mObj.Name2 = IIf(Not IsDBNull(item(5)), item(5), "")
                 mObj.ChiChu = IIf(Not IsDBNull(item(6)), item(6), "")
@@ -129,10 +132,12 @@ Public Class BLColQuaTrinh1
             LoadAll = True
             Cmd = Nothing
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByParent(ByRef Parent As Integer) As Boolean
+        Dim dr As SqlDataReader
         Try
             Dim strSQL As String = TableName & "_Load_ByParent"
             Dim Cmd As New SqlCommand
@@ -140,7 +145,7 @@ Public Class BLColQuaTrinh1
             Cmd.Connection = DBWork
             Cmd.Parameters.AddWithValue("@mvarParent", Parent)
             Cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As SqlDataReader = Cmd.ExecuteReader
+            dr = Cmd.ExecuteReader
             Dim Arr As New ArrayList
 
             While dr.Read
@@ -159,8 +164,8 @@ Public Class BLColQuaTrinh1
 
                 mObj.ID = IIf(Not IsDBNull(item(0)), item(0), 0)
                 mObj.Parent = IIf(Not IsDBNull(item(1)), item(1), 0)
-                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), 0)
-                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), 0)
+                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), #1/1/1900#)
+                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), #1/1/1900#)
                 mObj.Name1 = IIf(Not IsDBNull(item(4)), item(4), "")
                 mObj.Name2 = IIf(Not IsDBNull(item(5)), item(5), "")
                 mObj.ChiChu = IIf(Not IsDBNull(item(6)), item(6), "")
@@ -169,10 +174,12 @@ Public Class BLColQuaTrinh1
             Next
             LoadByParent = True
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByParent(ByRef Parent As Integer, ByRef IsAccess As Boolean) As Boolean
+        Dim dr As OleDbDataReader
         Try
             Dim strSQL As String = TableName & "_Load_ByParent"
             Dim Cmd As New OleDbCommand
@@ -182,7 +189,7 @@ Public Class BLColQuaTrinh1
             ' parameter receives Parent.
             Cmd.Parameters.AddWithValue("@mvarParent", Parent)
             Cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As OleDbDataReader = Cmd.ExecuteReader
+            dr = Cmd.ExecuteReader
             Dim Arr As New ArrayList
 
             While dr.Read
@@ -201,8 +208,8 @@ Public Class BLColQuaTrinh1
 
                 mObj.ID = IIf(Not IsDBNull(item(0)), item(0), 0)
                 mObj.Parent = IIf(Not IsDBNull(item(1)), item(1), 0)
-                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), 0)
-                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), 0)
+                mObj.TuNgay = IIf(Not IsDBNull(item(2)), item(2), #1/1/1900#)
+                mObj.DenNgay = IIf(Not IsDBNull(item(3)), item(3), #1/1/1900#)
                 mObj.Name1 = IIf(Not IsDBNull(item(4)), item(4), "")
                 mObj.Name2 = IIf(Not IsDBNull(item(5)), item(5), "")
                 mObj.ChiChu = IIf(Not IsDBNull(item(6)), item(6), "")
@@ -212,6 +219,7 @@ Public Class BLColQuaTrinh1
             LoadByParent = True
             Cmd = Nothing
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -360,6 +368,7 @@ Public Class BLColQuaTrinh1
         For Each MO As BLQuaTrinh1 In mCol.Values
             MO.ShowToListView(Lv)
         Next
+        Return True
     End Function
     Public Function ShowToComboBox(ByRef cbShow As ComboBox) As Boolean
         Dim mObj As BLQuaTrinh1
