@@ -136,6 +136,7 @@ Inherits ZENLETECBaseDataClass
     ''' </summary>
     Public Overrides Function Load(ByRef IsAccess As Boolean) As Boolean
         Dim blnOK As Boolean = False
+        Dim dr As OleDb.OleDbDataReader
         Try
             blnOK = False
             Dim strLoad As String = TableName & "_" & "Load"
@@ -145,7 +146,7 @@ Inherits ZENLETECBaseDataClass
 
             cmd.Parameters.AddWithValue("@mvarID", mvarID)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
+            dr = cmd.ExecuteReader
             If dr.Read Then
                 mvarID = IIf(dr.IsDBNull(0), 0, dr.GetValue(0))
                 mvarTen = IIf(dr.IsDBNull(1), "", dr.GetValue(1))
@@ -153,6 +154,7 @@ Inherits ZENLETECBaseDataClass
             End If
             dr.Close()
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return blnOK
