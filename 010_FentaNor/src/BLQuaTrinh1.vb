@@ -186,7 +186,7 @@ Public Class BLQuaTrinh1
     Protected Friend Function TakeObject() As Boolean
         Try
             ' An empty box stores 0, which means no parent.
-            mvarParent = IIf(txtParent.Text.Trim() <> "", CInt(txtParent.Text.Trim()), 0)
+            mvarParent = If(txtParent.Text.Trim() <> "", CInt(txtParent.Text.Trim()), 0)
             ' The text is converted to a date implicitly under the current culture. Empty or
             ' unreadable text throws, the message box shows, and TakeObject returns its default,
             ' False.
@@ -205,6 +205,7 @@ Public Class BLQuaTrinh1
     Public Overrides Function Load() As Boolean
         Dim Com As New SqlCommand
 
+        Dim mDataReader As SqlDataReader
         Try
             Dim LoadSP As String = TableName & "_Load"
             Com.CommandText = LoadSP
@@ -213,15 +214,15 @@ Public Class BLQuaTrinh1
             Com.CommandType = CommandType.StoredProcedure
 
 
-            Dim mDataReader As SqlDataReader = Com.ExecuteReader()
+            mDataReader = Com.ExecuteReader()
 
             ' The procedure must return its columns in this order: ID, Parent, TuNgay, DenNgay,
             ' Name1, Name2, ChiChu. If no row comes back, the fields keep their earlier values.
             If mDataReader.Read() Then
                 mvarID = CInt(IIf(mDataReader.IsDBNull(0), "", mDataReader.GetValue(0)))
                 mvarParent = CInt(IIf(mDataReader.IsDBNull(1), "", mDataReader.GetValue(1)))
-                mvarTuNgay = CDate(IIf(mDataReader.IsDBNull(2), 0, mDataReader.GetValue(2)))
-                mvarDenNgay = CDate(IIf(mDataReader.IsDBNull(3), 0, mDataReader.GetValue(3)))
+                mvarTuNgay = CDate(IIf(mDataReader.IsDBNull(2), #1/1/1900#, mDataReader.GetValue(2)))
+                mvarDenNgay = CDate(IIf(mDataReader.IsDBNull(3), #1/1/1900#, mDataReader.GetValue(3)))
                 mvarName1 = CStr(IIf(mDataReader.IsDBNull(4), "", mDataReader.GetValue(4)))
                 mvarName2 = CStr(IIf(mDataReader.IsDBNull(5), "", mDataReader.GetValue(5)))
                 mvarChiChu = CStr(IIf(mDataReader.IsDBNull(6), "", mDataReader.GetValue(6)))
@@ -231,6 +232,7 @@ Public Class BLQuaTrinh1
             Com = Nothing
             Load = True
         Catch ex As Exception
+            If mDataReader IsNot Nothing AndAlso Not mDataReader.IsClosed Then mDataReader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -238,6 +240,7 @@ Public Class BLQuaTrinh1
     Overloads Function Load(ByRef IsAccess As Boolean) As Boolean
         Dim Com As New OleDbCommand()
 
+        Dim mDataReader As OleDbDataReader
         Try
             Dim LoadSP As String = TableName & "_Load"
             Com.CommandText = LoadSP
@@ -246,13 +249,13 @@ Public Class BLQuaTrinh1
             Com.CommandType = CommandType.StoredProcedure
 
 
-            Dim mDataReader As OleDbDataReader = Com.ExecuteReader()
+            mDataReader = Com.ExecuteReader()
 
             If mDataReader.Read() Then
                 mvarID = CInt(IIf(mDataReader.IsDBNull(0), "", mDataReader.GetValue(0)))
                 mvarParent = CInt(IIf(mDataReader.IsDBNull(1), "", mDataReader.GetValue(1)))
-                mvarTuNgay = CDate(IIf(mDataReader.IsDBNull(2), 0, mDataReader.GetValue(2)))
-                mvarDenNgay = CDate(IIf(mDataReader.IsDBNull(3), 0, mDataReader.GetValue(3)))
+                mvarTuNgay = CDate(IIf(mDataReader.IsDBNull(2), #1/1/1900#, mDataReader.GetValue(2)))
+                mvarDenNgay = CDate(IIf(mDataReader.IsDBNull(3), #1/1/1900#, mDataReader.GetValue(3)))
                 mvarName1 = CStr(IIf(mDataReader.IsDBNull(4), "", mDataReader.GetValue(4)))
                 mvarName2 = CStr(IIf(mDataReader.IsDBNull(5), "", mDataReader.GetValue(5)))
                 mvarChiChu = CStr(IIf(mDataReader.IsDBNull(6), "", mDataReader.GetValue(6)))
@@ -262,6 +265,7 @@ Public Class BLQuaTrinh1
             Com = Nothing
             Load = True
         Catch ex As Exception
+            If mDataReader IsNot Nothing AndAlso Not mDataReader.IsClosed Then mDataReader.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
