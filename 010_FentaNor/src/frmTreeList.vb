@@ -118,6 +118,7 @@ Friend Class frmTreeList
             lvListview.Items.Clear()
             colLoai.ShowToListView(lvListview, True)
             'Xu ly tree
+            If Not nod.IsExpanded Then nod.Nodes.Clear()
             colLoai.ShowAllChildOfNode(nod, nod.IsExpanded)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, mLib.sTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
