@@ -17,11 +17,12 @@ Public Class BSColNguoiDung
     End Function
 
     Public Function LoadAll() As Boolean
+        Dim dr As SqlDataReader
         Try
             mCol.Clear()
             Dim cmd As New SqlCommand(TableName & "_Load_All", DBWork)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As SqlDataReader = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader()
             While dr.Read()
                 Dim o As New BSNguoiDung
                 o.DBWork = DBWork
@@ -38,6 +39,7 @@ Public Class BSColNguoiDung
             dr.Close()
             LoadAll = True
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
