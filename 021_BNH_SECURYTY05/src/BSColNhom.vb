@@ -10,11 +10,12 @@ Public Class BSColNhom
     End Sub
 
     Public Overrides Function LoadAll() As Boolean
+        Dim dr As SqlDataReader
         Try
             RemoveAll()
             Dim cmd As New SqlCommand(TableName & "_Load_All", DBWork)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As SqlDataReader = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader()
             While dr.Read()
                 Dim o As New BSNhom
                 o.DBWork = DBWork
@@ -27,6 +28,7 @@ Public Class BSColNhom
             dr.Close()
             LoadAll = True
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
