@@ -44,12 +44,13 @@ Public Class BSColPhanQuyenNguoiDung
     End Property
 
     Public Function LoadByParent(ByVal nParent As Integer) As Boolean
+        Dim dr As SqlDataReader
         Try
             mCol.Clear()
             Dim cmd As New SqlCommand(TableName & "_Load_ByParent", DBWork)
             cmd.CommandType = CommandType.StoredProcedure
             cmd.Parameters.AddWithValue("@mvarParent", nParent)
-            Dim dr As SqlDataReader = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader()
             While dr.Read()
                 Dim o As New BSPhanQuyenNguoiDung(TableName)
                 o.DBWork = DBWork
@@ -66,6 +67,7 @@ Public Class BSColPhanQuyenNguoiDung
             dr.Close()
             LoadByParent = True
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
