@@ -61,7 +61,7 @@ Friend Class frmChiTietSoLuongVatTu1
             mObject.VatTu = cboVatTu.SelectedItem.ID
             mObject.TenVatTu = cboVatTu.SelectedItem.ToString
             mObject.NgayThang = dtpNgayThang.Value.Date
-            mObject.SoLuong = IIf(txtSoLuong.Text.Trim <> "", CDbl(txtSoLuong.Text.Trim), 0)
+            mObject.SoLuong = If(txtSoLuong.Text.Trim <> "", CDbl(txtSoLuong.Text.Trim), 0)
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message, Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
