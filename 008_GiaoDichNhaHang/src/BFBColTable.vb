@@ -32,10 +32,11 @@ Public Class BFBColTable
     'Add a BFBTable object + ColumnCount Key to the collection.
     Public Sub Add(ByRef mObj As BFBTable, ByRef ColCount As Integer)
         Try
-            ' The key is the current size, so items added only through this overload get 0, 1, 2
-            ' in insertion order. After a Remove, the next count can equal a key already held; the
-            ' Add then fails with a message and the object is not stored.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, so items added only through this overload get
+            ' 0, 1, 2 in insertion order, also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -115,13 +116,14 @@ Public Class BFBColTable
     End Function
     'Function load all the records of the table and set values to collection object
     Public Function LoadAll(Optional ByRef prg As Object = Nothing) As Boolean
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_All"
             Dim mCmd As New SqlClient.SqlCommand
             mCmd.CommandText = mSQL
             mCmd.Connection = DBWork
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As SqlClient.SqlDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -152,7 +154,7 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -162,6 +164,7 @@ Public Class BFBColTable
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -169,13 +172,14 @@ Public Class BFBColTable
     ''' The Boolean only picks this OleDb overload over ACCWork; its value is not read.
     ''' </summary>
     Public Function LoadAll(ByRef IsAccess As Boolean) As Boolean
+        Dim reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_All"
             Dim mCmd As New OleDb.OleDbCommand
             mCmd.CommandText = mSQL
             mCmd.Connection = ACCWork
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As OleDb.OleDbDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -194,13 +198,14 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -229,6 +234,7 @@ Public Class BFBColTable
 #End Region
 #Region "LoadParent"
     Public Function LoadByNhaHang(ByRef nNhaHang As Integer, Optional ByRef prg As Object = Nothing) As Boolean
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_ByNhaHang"
             Dim mCmd As New SqlClient.SqlCommand
@@ -236,7 +242,7 @@ Public Class BFBColTable
             mCmd.Connection = DBWork
             mCmd.Parameters.AddWithValue("@mvarNhaHang", nNhaHang)
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As SqlClient.SqlDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -260,7 +266,7 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -270,11 +276,13 @@ Public Class BFBColTable
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     'Function load all parent of ParentID and add to collection object
     Public Function LoadByParent(ByRef Parent As Integer, Optional ByRef prg As Object = Nothing) As Boolean
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_ByParent"
             Dim mCmd As New SqlClient.SqlCommand
@@ -282,7 +290,7 @@ Public Class BFBColTable
             mCmd.Connection = DBWork
             mCmd.Parameters.AddWithValue("@mvarParent", Parent)
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As SqlClient.SqlDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -306,7 +314,7 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -316,10 +324,12 @@ Public Class BFBColTable
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByParent(ByRef Parent As Integer, ByRef IsAccess As Boolean) As Boolean
+        Dim reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_ByParent"
             Dim mCmd As New OleDb.OleDbCommand
@@ -329,7 +339,7 @@ Public Class BFBColTable
             ' order must match the procedure.
             mCmd.Parameters.AddWithValue("@mvarParent", Parent)
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As OleDb.OleDbDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -348,13 +358,14 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -362,6 +373,7 @@ Public Class BFBColTable
 #Region "LoadByMa"
 
     Public Function LoadByMa(ByRef Ma As String, Optional ByRef prg As Object = Nothing) As Boolean
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_ByMa"
             Dim mCmd As New SqlClient.SqlCommand
@@ -369,7 +381,7 @@ Public Class BFBColTable
             mCmd.Connection = DBWork
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As SqlClient.SqlDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -393,7 +405,7 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -403,10 +415,12 @@ Public Class BFBColTable
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
+        Dim reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_ByMa"
             Dim mCmd As New OleDb.OleDbCommand
@@ -414,7 +428,7 @@ Public Class BFBColTable
             mCmd.Connection = ACCWork
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As OleDb.OleDbDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -433,18 +447,20 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
 
     Public Function LoadLikeMa(ByRef Ma As String, Optional ByRef prg As Object = Nothing) As Boolean
+        Dim reader As SqlClient.SqlDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_LikeMa"
             Dim mCmd As New SqlClient.SqlCommand
@@ -452,7 +468,7 @@ Public Class BFBColTable
             mCmd.Connection = DBWork
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As SqlClient.SqlDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -476,7 +492,7 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -486,10 +502,12 @@ Public Class BFBColTable
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadLikeMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
+        Dim reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mSQL As String = TableName & "_Load_LikeMa"
             Dim mCmd As New OleDb.OleDbCommand
@@ -497,7 +515,7 @@ Public Class BFBColTable
             mCmd.Connection = ACCWork
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
-            Dim reader As OleDb.OleDbDataReader = mCmd.ExecuteReader
+            reader = mCmd.ExecuteReader
 
             Dim mColTmp As New ArrayList
             Dim mRow As Object
@@ -516,13 +534,14 @@ Public Class BFBColTable
 
             For Each mRow In mColTmp
                 mObj = New BFBTable
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
 
             Return True
         Catch ex As Exception
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -702,7 +721,7 @@ Public Class BFBColTable
                 ' ShowDialog blocks until the dialog closes. The result is the form's InputData
                 ' value, read before Dispose.
                 .ShowDialog()
-                If .DialogResult = Windows.Forms.DialogResult.OK Then .InputData = True
+                .InputData = (.DialogResult = Windows.Forms.DialogResult.OK)
             End With
             ' The form is disposed only on this path; an exception returns False.
             InputData = mfrm.InputData
@@ -737,7 +756,7 @@ Public Class BFBColTable
         For Each mObj As BFBTable In mCol.Values()
             mObj.ShowToListView(Lv)
         Next
-
+        Return True
     End Function
     ''' <summary>
     ''' The objects themselves are stored, so the displayed text comes from BFBTable.ToString and
