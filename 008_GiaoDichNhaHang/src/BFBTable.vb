@@ -293,6 +293,7 @@ Public Class BFBTable
             myReader.Close()
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -314,6 +315,7 @@ Public Class BFBTable
             myReader.Close()
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -340,7 +342,7 @@ Public Class BFBTable
             Dim myReader As SqlDataReader
             myReader = myCommand.ExecuteReader
             '4. Lay du lieu gan vao mvar rieng:
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             '5. Dong cac myReader va free myCommand:
             myReader = Nothing
             myCommand = Nothing
@@ -371,7 +373,7 @@ Public Class BFBTable
             Dim myReader As OleDbDataReader
             myReader = myCommand.ExecuteReader
             '4. Lay du lieu gan vao mvar rieng:
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             '5. Dong cac myReader va free myCommand:
             myReader = Nothing
             myCommand = Nothing
@@ -400,7 +402,7 @@ Public Class BFBTable
             Dim myReader As SqlDataReader
             myReader = myCommand.ExecuteReader
             '4. Lay du lieu gan vao mvar rieng:
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myCommand = Nothing
             Return True
         Catch ex As Exception
@@ -429,7 +431,7 @@ Public Class BFBTable
             Dim myReader As OleDbDataReader
             myReader = myCommand.ExecuteReader
             '4. Lay du lieu gan vao mvar rieng:
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myCommand = Nothing
             Return True
         Catch ex As Exception
