@@ -407,6 +407,7 @@ Public Class BFOChiTietGiaoDichNhaHang
             mvarHangHoa.Load(True)
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -473,6 +474,7 @@ Public Class BFOChiTietGiaoDichNhaHang
             End If
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -581,7 +583,7 @@ Public Class BFOChiTietGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As Data.OleDb.OleDbDataReader = myCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Return True
