@@ -180,7 +180,7 @@ Public Class BFOColChiTietGiaoDichNhaHang
     Public Function LoadAll() As Boolean
         Dim strCommand As String
         Dim cmd As New SqlCommand
-        Dim mReader As SqlDataReader
+        Dim mReader As SqlDataReader = Nothing
         Dim mObj As BFOChiTietGiaoDichNhaHang
         Dim al As ArrayList
         Dim mRow As Object
@@ -212,13 +212,14 @@ Public Class BFOColChiTietGiaoDichNhaHang
             Next
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadAll(ByRef IsAccess As Boolean) As Boolean
         Dim strCommand As String
         Dim cmd As New OleDbCommand
-        Dim mReader As OleDbDataReader
+        Dim mReader As OleDbDataReader = Nothing
         Dim mObj As BFOChiTietGiaoDichNhaHang
         Dim al As ArrayList
         Dim mRow As Object
@@ -239,12 +240,13 @@ Public Class BFOColChiTietGiaoDichNhaHang
             mReader.Close()
 
             For Each mRow In al
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -269,7 +271,7 @@ Public Class BFOColChiTietGiaoDichNhaHang
     Public Overloads Function LoadByParent(ByRef mvarParentGUID As Guid) As Boolean
         Dim strCommand As String
         Dim cmd As New SqlCommand
-        Dim mReader As SqlDataReader
+        Dim mReader As SqlDataReader = Nothing
         Dim mObj As BFOChiTietGiaoDichNhaHang
         Dim al As ArrayList
         Dim mRow As Object
@@ -296,13 +298,14 @@ Public Class BFOColChiTietGiaoDichNhaHang
             Next
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Overloads Function LoadByParent(ByRef Parent As Integer) As Boolean
         Dim strCommand As String
         Dim cmd As New SqlCommand
-        Dim mReader As SqlDataReader
+        Dim mReader As SqlDataReader = Nothing
         Dim mObj As BFOChiTietGiaoDichNhaHang
         Dim al As ArrayList
         Dim mRow As Object
@@ -329,6 +332,7 @@ Public Class BFOColChiTietGiaoDichNhaHang
             Next
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
