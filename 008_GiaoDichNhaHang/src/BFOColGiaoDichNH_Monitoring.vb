@@ -38,9 +38,11 @@ Public Class BFOColGiaoDichNH_Monitoring
     Public Sub Add(ByRef mObj As BFOGiaoDichNH_Monitoring, ByRef ColCount As Integer)
         'get the count to use as the next ID
         Try
-            ' The key is the current size: with 3 items the new key is 3. After a removal this can
-            ' equal an existing key, and that add is then reported in a message box and skipped.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key: with keys 0, 1, 2 held the new key is 3, also
+            ' after a removal.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
