@@ -328,6 +328,7 @@ Public Class BFOColGiaoDichNhaHang
     End Function
    
     Public Function LoadAll() As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -339,7 +340,7 @@ Public Class BFOColGiaoDichNhaHang
             ' GetObject runs more commands on the same connection to load related records, and a
             ' SqlConnection without multiple active result sets allows only one open reader at a
             ' time.
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -352,12 +353,13 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadAll = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -455,6 +457,7 @@ Public Class BFOColGiaoDichNhaHang
         End Try
     End Function
     Public Function LoadByParent(ByRef Parent As Integer) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -463,7 +466,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Connection = Me.DBWork
             myCommand.Parameters.AddWithValue("@mvarParent", Parent)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -476,16 +479,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByParent = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadBySo(ByRef So As String) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -494,7 +499,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Connection = Me.DBWork
             myCommand.Parameters.AddWithValue("@mvarSo", So)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -507,16 +512,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadBySo = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadBySoNgayThang(ByRef So As String, ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -529,7 +536,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -542,16 +549,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadBySoNgayThang = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByBanSoNgayThang(ByRef BanSo As String, ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -562,7 +571,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -575,16 +584,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByBanSoNgayThang = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByAmount(ByRef SoTien As Double, ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -595,7 +606,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -608,12 +619,13 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByAmount = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -621,6 +633,7 @@ Public Class BFOColGiaoDichNhaHang
     ''' Outlet and payment method default to 0 and are passed through unchanged.
     ''' </summary>
     Public Function LoadByNgayThangNhaHangPayment(ByRef NgayDau As Date, ByRef NgayCuoi As Date, Optional ByVal nIDNhaHang As Integer = 0, Optional ByVal nIDPayment As Integer = 0) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -632,7 +645,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.Parameters.AddWithValue("@mvarNhaHang", nIDNhaHang)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -645,12 +658,13 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThangNhaHangPayment = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -658,6 +672,7 @@ Public Class BFOColGiaoDichNhaHang
     ''' The payment method is sent as a Double.
     ''' </summary>
     Public Function LoadByPaymentNgayThang(ByVal Payment As Double, ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -668,7 +683,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -681,12 +696,13 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByPaymentNgayThang = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -694,6 +710,7 @@ Public Class BFOColGiaoDichNhaHang
     ''' This overload also filters by user and outlet and calls a different procedure.
     ''' </summary>
     Public Function LoadByPaymentNgayThang(ByVal Payment As Double, ByRef NgayDau As Date, ByRef NgayCuoi As Date, ByVal nIDUser As Integer, ByVal nIDNhaHang As Integer) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -706,7 +723,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNguoiDung", nIDUser)
             myCommand.Parameters.AddWithValue("@mvarNhaHang", nIDNhaHang)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -719,16 +736,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByPaymentNgayThang = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadLikeSo(ByRef So As String) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -737,7 +756,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Connection = Me.DBWork
             myCommand.Parameters.AddWithValue("@mvarSo", So)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -750,16 +769,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadLikeSo = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByNgayThangGuestLedger(ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -769,7 +790,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -782,16 +803,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThangGuestLedger = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByParentAndDate(ByRef Parent As Integer, ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -802,7 +825,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -815,16 +838,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByParentAndDate = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByNgayThang(ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -834,7 +859,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -847,12 +872,13 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThang = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -860,6 +886,7 @@ Public Class BFOColGiaoDichNhaHang
     ''' This overload is chosen by its third argument and uses a fixed procedure name.
     ''' </summary>
     Public Function LoadByNgayThang(ByRef NgayDau As Date, ByRef NgayCuoi As Date, ByVal nIDNhaHang As Integer) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -870,7 +897,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.Parameters.AddWithValue("@mvarIDNhaHang", nIDNhaHang)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -883,12 +910,13 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThang = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -897,6 +925,7 @@ Public Class BFOColGiaoDichNhaHang
     ''' The level is sent as the enum value.
     ''' </summary>
     Public Function LoadByNgayThangCapDo(ByRef NgayDau As Date, ByRef NgayCuoi As Date, ByRef CapDo As BFOChiTietGiaoDichNhaHang.TypeFlagTypeChiTietGGNH) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -907,7 +936,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.Parameters.AddWithValue("@mvarCapDo", CapDo)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -920,16 +949,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThangCapDo = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByNgayThangCapDoNhaHang(ByVal IDNhaHang As Integer, ByRef NgayDau As Date, ByRef NgayCuoi As Date, ByRef CapDo As BFOChiTietGiaoDichNhaHang.TypeFlagTypeChiTietGGNH) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -941,7 +972,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             myCommand.Parameters.AddWithValue("@mvarCapDo", CapDo)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -954,16 +985,18 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThangCapDoNhaHang = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByNgayThangCapDoNhaHangNguoiDung(ByVal IDNhaHang As Integer, ByRef NgayDau As Date, ByRef NgayCuoi As Date, ByRef CapDo As BFOChiTietGiaoDichNhaHang.TypeFlagTypeChiTietGGNH, ByVal IDNguoiDung As Integer) As Boolean
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim sSQL As String
             Dim myCommand As New SqlClient.SqlCommand
@@ -976,7 +1009,7 @@ Public Class BFOColGiaoDichNhaHang
             myCommand.Parameters.AddWithValue("@mvarCapDo", CapDo)
             myCommand.Parameters.AddWithValue("@mvarNguoiDung", IDNguoiDung)
             myCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader = myCommand.ExecuteReader
+            myReader = myCommand.ExecuteReader
             Dim mArr As ArrayList = New ArrayList()
 
             While myReader.Read()
@@ -989,12 +1022,13 @@ Public Class BFOColGiaoDichNhaHang
             Dim mRow As Object
             Dim mObj As BFOGiaoDichNhaHang
             For Each mRow In mArr
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Call Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThangCapDoNhaHangNguoiDung = True
         Catch ex As Exception
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
