@@ -42,9 +42,11 @@ Public Class BFOColNhaHang
     ''' </summary>
     Public Sub Add(ByRef mObj As BFONhaHang)
         Try
-            ' The key is the entry count at call time. For example, with keys 0, 1 and 2, removing
-            ' key 0 leaves Count at 2, so the next Add reuses key 2 and fails as a duplicate.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, e.g. with keys 0, 1 and 2 held the new key is 3,
+            ' also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             Dim nErr As New MsgBoxResult
             nErr = MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -282,13 +284,16 @@ Public Class BFOColNhaHang
             cmd.Parameters.AddWithValue("@mvarParent", Parent)
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            dr.Close()
+            Try
+                While dr.Read
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each resObj In ResultArrayList
                 mObj = New BFONhaHang
                 mObj.ACCWork = Me.ACCWork
@@ -382,13 +387,16 @@ Public Class BFOColNhaHang
             cmd.Parameters.AddWithValue("@mvarMa", Ma)
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            dr.Close()
+            Try
+                While dr.Read
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each resObj In ResultArrayList
                 mObj = New BFONhaHang
 
@@ -431,13 +439,16 @@ Public Class BFOColNhaHang
             cmd.Parameters.AddWithValue("@mvarMa", Ma)
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            dr.Close()
+            Try
+                While dr.Read
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each resObj In ResultArrayList
                 mObj = New BFONhaHang
                 mObj.DBWork = Me.DBWork
@@ -478,13 +489,16 @@ Public Class BFOColNhaHang
             cmd.Parameters.AddWithValue("@mvarMa", Ma)
             cmd.CommandType = CommandType.StoredProcedure
             dr = cmd.ExecuteReader
-            While dr.Read
-                ReDim vntData(dr.FieldCount - 1)
-                dr.GetValues(vntData)
-                ResultArrayList.Add(vntData)
-                vntData = Nothing
-            End While
-            dr.Close()
+            Try
+                While dr.Read
+                    ReDim vntData(dr.FieldCount - 1)
+                    dr.GetValues(vntData)
+                    ResultArrayList.Add(vntData)
+                    vntData = Nothing
+                End While
+            Finally
+                dr.Close()
+            End Try
             For Each resObj In ResultArrayList
                 mObj = New BFONhaHang
                 mObj.ACCWork = Me.ACCWork
