@@ -79,12 +79,14 @@ Public Class BFOColTicketSales
         End Try
     End Sub
     ''' <summary>
-    ''' The ColCount argument is ignored. The key is the item count before adding, so the first
-    ''' three adds get keys 0, 1 and 2.
+    ''' The ColCount argument is ignored. The key is one past the highest key, so the first
+    ''' three adds get keys 0, 1 and 2, and an add after a Remove gets a key not in use.
     ''' </summary>
     Public Sub Add(ByRef mObj As BFOTicketSales, ByRef ColCount As Integer)
         Try
-            mCol.Add(mCol.Count, mObj)
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -319,12 +321,12 @@ Public Class BFOColTicketSales
 
     Public Function LoadAll(ByRef IsAccess As Boolean) As Boolean
         Dim mCommand As New OleDb.OleDbCommand
+        Dim myReader As OleDb.OleDbDataReader = Nothing
         Try
             Dim strSQL As String = TableName & "_Load_All"
             mCommand.CommandText = strSQL
             mCommand.Connection = ACCWork
             mCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As OleDb.OleDbDataReader
             myReader = mCommand.ExecuteReader
             Dim MyArray As ArrayList
             MyArray = New ArrayList
@@ -346,6 +348,8 @@ Public Class BFOColTicketSales
             LoadAll = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
         End Try
     End Function
 
@@ -397,7 +401,7 @@ Public Class BFOColTicketSales
             Dim mObj As BFOTicketSales
             Dim objRow As Object
             For Each objRow In MyArray
-                GetObject(mObj, objRow)
+                If Not GetObject(mObj, objRow) Then Exit Function
                 Add(mObj)
                 If prg IsNot Nothing Then
                     prg.Value += 1
@@ -418,6 +422,7 @@ Public Class BFOColTicketSales
 
     Public Overloads Function LoadByParent(ByRef Parent As Integer, ByRef IsAccess As Boolean) As Boolean
         Dim mCommand As New OleDb.OleDbCommand
+        Dim myReader As OleDb.OleDbDataReader = Nothing
         Try
             Dim strSQL As String = TableName & "_Load_ByParent"
             mCommand.CommandText = strSQL
@@ -427,7 +432,6 @@ Public Class BFOColTicketSales
             ' remain the procedure's first parameter.
             mCommand.Parameters.AddWithValue("@mvarParent", Parent)
             mCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As OleDb.OleDbDataReader
             myReader = mCommand.ExecuteReader
             Dim MyArray As ArrayList
             MyArray = New ArrayList
@@ -442,17 +446,20 @@ Public Class BFOColTicketSales
             Dim mObj As BFOTicketSales
             Dim objRow As Object
             For Each objRow In MyArray
-                GetObject(mObj, objRow, True)
+                If Not GetObject(mObj, objRow, True) Then Exit Function
                 Add(mObj)
                 mObj = Nothing
             Next
             LoadByParent = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
         End Try
     End Function
     Public Overloads Function LoadByNgayThang(ByRef NgayDau As DateTime, ByRef NgayCuoi As DateTime, Optional ByRef prg As Object = Nothing) As Boolean
         Dim mCommand As New SqlClient.SqlCommand
+        Dim myReader As SqlClient.SqlDataReader = Nothing
         Try
             Dim strSQL As String = TableName & "_Load_ByNgayThang"
             mCommand.CommandText = strSQL
@@ -463,7 +470,6 @@ Public Class BFOColTicketSales
             mCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             mCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             mCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As SqlClient.SqlDataReader
             myReader = mCommand.ExecuteReader
             Dim MyArray As ArrayList
             MyArray = New ArrayList
@@ -482,7 +488,7 @@ Public Class BFOColTicketSales
             Dim mObj As BFOTicketSales
             Dim objRow As Object
             For Each objRow In MyArray
-                GetObject(mObj, objRow)
+                If Not GetObject(mObj, objRow) Then Exit Function
                 Add(mObj)
                 If prg IsNot Nothing Then
                     prg.Value += 1
@@ -495,11 +501,14 @@ Public Class BFOColTicketSales
             LoadByNgayThang = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
         End Try
     End Function
 
     Public Overloads Function LoadByNgayThang(ByRef NgayDau As DateTime, ByRef NgayCuoi As DateTime, ByRef IsAccess As Boolean) As Boolean
         Dim mCommand As New OleDb.OleDbCommand
+        Dim myReader As OleDb.OleDbDataReader = Nothing
         Try
             Dim strSQL As String = TableName & "_Load_ByNgayThang"
             mCommand.CommandText = strSQL
@@ -510,7 +519,6 @@ Public Class BFOColTicketSales
             mCommand.Parameters.AddWithValue("@mvarNgayDau", NgayDau)
             mCommand.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             mCommand.CommandType = CommandType.StoredProcedure
-            Dim myReader As OleDb.OleDbDataReader
             myReader = mCommand.ExecuteReader
             Dim MyArray As ArrayList
             MyArray = New ArrayList
@@ -526,13 +534,15 @@ Public Class BFOColTicketSales
             Dim mObj As BFOTicketSales
             Dim objRow As Object
             For Each objRow In MyArray
-                GetObject(mObj, objRow, True)
+                If Not GetObject(mObj, objRow, True) Then Exit Function
                 Add(mObj)
                 mObj = Nothing
             Next
             LoadByNgayThang = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
         End Try
     End Function
 #End Region
