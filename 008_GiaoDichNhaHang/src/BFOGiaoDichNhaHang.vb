@@ -1516,6 +1516,7 @@ Public Class BFOGiaoDichNhaHang
             mvarColOrder.LoadByParent(mvarID)
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title,
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -1537,9 +1538,9 @@ Public Class BFOGiaoDichNhaHang
             IsValid = GetObject(mysqlReader)
             mysqlReader = Nothing
             mySQLCommand = Nothing
-            ' This becomes True once the reader is obtained, whether or not a row was found.
-            ' The result of GetObject is left in IsValid.
-            nReturnValue = True
+            ' This is GetObject's result: True whether or not a row was found, False when an
+            ' error stopped the read.
+            nReturnValue = IsValid
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title,
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1564,7 +1565,7 @@ Public Class BFOGiaoDichNhaHang
             IsValid = GetObject(mysqlReader)
             mysqlReader = Nothing
             mySQLCommand = Nothing
-            nReturnValue = True
+            nReturnValue = IsValid
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title,
                 MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1588,7 +1589,7 @@ Public Class BFOGiaoDichNhaHang
             Dim mysqlReader As SqlDataReader = mySQLCommand.ExecuteReader
             IsValid = GetObject(mysqlReader)
             mySQLCommand = Nothing
-            LoadBySo = True
+            LoadBySo = IsValid
         Catch ex As Exception
             LoadBySo = False
         End Try
