@@ -236,6 +236,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
 
     Public Overloads Overrides Function Load() As Boolean
         Dim cmd As New SqlCommand
+        Dim drd As SqlDataReader = Nothing
         Try
 
             Dim strSP As String
@@ -248,7 +249,6 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
 
             cmd.CommandType = CommandType.StoredProcedure
 
-            Dim drd As SqlDataReader
             drd = cmd.ExecuteReader()
 
             ' Columns are read by ordinal: ID, Parent, Ma, Ten, SoBan, SoNguoi, DacDiem, GhiChu.
@@ -268,6 +268,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
             cmd = Nothing
             Load = True
         Catch ex As Exception
+            If drd IsNot Nothing AndAlso Not drd.IsClosed Then drd.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -275,6 +276,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
 
     Public Overloads Overrides Function Load(ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDb.OleDbCommand
+        Dim drd As OleDb.OleDbDataReader = Nothing
         Try
 
             Dim strSP As String
@@ -287,7 +289,6 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
 
             cmd.CommandType = CommandType.StoredProcedure
 
-            Dim drd As OleDb.OleDbDataReader
             drd = cmd.ExecuteReader()
 
             If drd.Read Then
@@ -304,6 +305,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
             cmd = Nothing
             Load = True
         Catch ex As Exception
+            If drd IsNot Nothing AndAlso Not drd.IsClosed Then drd.Close()
             Load = False
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -316,6 +318,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
     ''' </summary>
     Public Overloads Function LoadByMa() As Boolean
         Dim cmd As New SqlCommand
+        Dim drd As SqlDataReader = Nothing
         Try
 
             Dim strSP As String
@@ -328,7 +331,6 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
 
             cmd.CommandType = CommandType.StoredProcedure
 
-            Dim drd As SqlDataReader
             drd = cmd.ExecuteReader()
 
             If drd.Read Then
@@ -345,12 +347,14 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
             cmd = Nothing
             LoadByMa = True
         Catch ex As Exception
+            If drd IsNot Nothing AndAlso Not drd.IsClosed Then drd.Close()
             LoadByMa = False
         End Try
     End Function
 
     Public Overloads Function LoadByMa(ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDb.OleDbCommand
+        Dim drd As OleDb.OleDbDataReader = Nothing
         Try
 
             Dim strSP As String
@@ -365,7 +369,6 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
 
             cmd.CommandType = CommandType.StoredProcedure
 
-            Dim drd As OleDb.OleDbDataReader
             drd = cmd.ExecuteReader()
 
             If drd.Read Then
@@ -382,6 +385,7 @@ Public Class BFONhaHang : Inherits FentaNor.ZENLETECBaseDataClass
             cmd = Nothing
             LoadByMa = True
         Catch ex As Exception
+            If drd IsNot Nothing AndAlso Not drd.IsClosed Then drd.Close()
             LoadByMa = False
         End Try
     End Function
