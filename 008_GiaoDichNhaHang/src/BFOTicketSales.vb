@@ -476,6 +476,7 @@ Public Class BFOTicketSales
         Catch ex As Exception
             ' Any failure ends with a message box and the default return value of False. Callers
             ' only see the False.
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -589,7 +590,7 @@ Public Class BFOTicketSales
             Comm.Parameters.AddWithValue("@mvarID", mvarID)
             Comm.CommandType = CommandType.StoredProcedure
             Dim myReader As OleDb.OleDbDataReader = Comm.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
 
             Comm = Nothing
