@@ -212,9 +212,9 @@ Partial Friend Class frmTable
             ' Text that does not convert to Integer, such as a number beyond Integer range, ends
             ' in the Catch. Falling out of it returns False, and cmdOk_Click stops before anything
             ' is saved or added.
-            mvarObjCurrent.NhaHang = IIf(txtNhaHang.Text.Trim <> "", CType(txtNhaHang.Text.Trim, Integer), 0)
-            mvarObjCurrent.Tang = IIf(txtTang.Text.Trim <> "", CType(txtTang.Text.Trim, Integer), 0)
-            mvarObjCurrent.SoCho = IIf(txtSoCho.Text.Trim <> "", CType(txtSoCho.Text.Trim, Integer), 0)
+            mvarObjCurrent.NhaHang = If(txtNhaHang.Text.Trim <> "", CType(txtNhaHang.Text.Trim, Integer), 0)
+            mvarObjCurrent.Tang = If(txtTang.Text.Trim <> "", CType(txtTang.Text.Trim, Integer), 0)
+            mvarObjCurrent.SoCho = If(txtSoCho.Text.Trim <> "", CType(txtSoCho.Text.Trim, Integer), 0)
             mvarObjCurrent.Ten = txtTen.Text.Trim
             mvarObjCurrent.GhiChu = txtGhiChu.Text.Trim
             Return True

@@ -409,4 +409,23 @@ Public Class GiaoDichNhaHangTests
             Assert.False(Obj(cn, New BFOTicketSales With {.ID = Integer.MaxValue}).Load())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DiningTables_SeatCountClearedInTheEditDialogSavesZero()
+        Using cn = TestDb.Hotel()
+            Dim one = Table(cn, Tag & "T9")
+            one.SoCho = 4
+            DorriVanTests.WhenShown("frmTable", Sub(frm)
+                                                    frm.Controls("txtTen").Text = "Window"
+                                                    frm.Controls("txtSoCho").Text = ""
+                                                    CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                    Assert.Equal(DialogResult.OK, frm.DialogResult)
+                                                End Sub)
+            Assert.True(one.Show("Bàn", User))
+            Assert.True(one.Save())
+            Dim again = Obj(cn, New BFBTable With {.ID = one.ID})
+            Assert.True(again.Load())
+            Assert.Equal(0, again.SoCho)
+        End Using
+    End Sub
 End Class
