@@ -110,12 +110,14 @@ Public Class BFOColTaiKhoanThongKe
         End Try
     End Sub
     ''' <summary>
-    ''' Keyed by the list's current size: with three items the new key is 3. An Integer second
-    ''' argument selects this overload, not the Object-keyed one.
+    ''' Keyed one past the highest key: with keys 0, 1, 2 the new key is 3, also after a Remove.
+    ''' An Integer second argument selects this overload, not the Object-keyed one.
     ''' </summary>
     Public Sub Add(ByRef mObj As NHTransferAccount.BFOTaiKhoanThongKe, ByRef ColCount As Integer)
         Try
-            mCol.Add(mCol.Count, mObj)
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As System.Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
@@ -255,7 +257,7 @@ Public Class BFOColTaiKhoanThongKe
             End If
             For Each Row As Object In ArrList
                 Dim mObj As BFOTaiKhoanThongKe
-                GetObject(mObj, Row)
+                If Not GetObject(mObj, Row) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -316,7 +318,7 @@ Public Class BFOColTaiKhoanThongKe
             End If
             For Each Row As Object In ArrList
                 Dim mObj As BFOTaiKhoanThongKe
-                GetObject(mObj, Row)
+                If Not GetObject(mObj, Row) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -357,7 +359,7 @@ Public Class BFOColTaiKhoanThongKe
             End If
             For Each Row As Object In ArrList
                 Dim mObj As BFOTaiKhoanThongKe
-                GetObject(mObj, Row)
+                If Not GetObject(mObj, Row) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -398,7 +400,7 @@ Public Class BFOColTaiKhoanThongKe
             End If
             For Each Row As Object In ArrList
                 Dim mObj As BFOTaiKhoanThongKe
-                GetObject(mObj, Row)
+                If Not GetObject(mObj, Row) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -440,7 +442,7 @@ Public Class BFOColTaiKhoanThongKe
             End If
             For Each Row As Object In ArrList
                 Dim mObj As BFOTaiKhoanThongKe
-                GetObject(mObj, Row)
+                If Not GetObject(mObj, Row) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
