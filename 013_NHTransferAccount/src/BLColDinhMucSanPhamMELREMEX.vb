@@ -12,7 +12,7 @@ Public Class BLColDinhMucSanPhamMELREMEX
         For Each mRow In mRows
             Dim mObj = Prepare(New BLDinhMucSanPhamMELREMEX(TableName))
             mObj.ID = mRow(0)
-            mObj.Load()
+            If Not mObj.Load() Then Return False
             Add(mObj)
         Next
         Return True
