@@ -11,7 +11,7 @@ Public Class DMUC_CHDoTieuHaoPhong_Col
         For Each mRow In mRows
             Dim mObj = Prepare(New DMUC_CHDoTieuHaoPhong_Cls(TableName))
             mObj.ID = mRow(0)
-            mObj.Load()
+            If Not mObj.Load() Then Return False
             Add(mObj)
         Next
         Return True
