@@ -606,10 +606,9 @@ Public Class DMUC_CHTaiKhoanThongKe_Cls
             myCom.CommandType = CommandType.StoredProcedure
             Dim MyReader As SqlDataReader
             MyReader = myCom.ExecuteReader
-            ' The result of GetObject is not passed on. This returns True once the command has
-            ' run, even when no row matched or GetObject showed an error. In those cases the
-            ' fields keep their earlier values.
-            GetObject(MyReader)
+            ' This returns True once the command has run, even when no row matched; the fields
+            ' then keep their earlier values. An error in GetObject returns False.
+            If Not GetObject(MyReader) Then Return False
             MyReader = Nothing
             myCom = Nothing
             Return True
@@ -631,7 +630,7 @@ Public Class DMUC_CHTaiKhoanThongKe_Cls
             myCom.CommandType = CommandType.StoredProcedure
             Dim MyReader As SqlDataReader
             MyReader = myCom.ExecuteReader
-            GetObject(MyReader)
+            If Not GetObject(MyReader) Then Return False
             myCom = Nothing
             Return True
         Catch ex As Exception
