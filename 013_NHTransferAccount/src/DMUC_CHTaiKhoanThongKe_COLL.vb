@@ -218,15 +218,18 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mReader As SqlDataReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            While mReader.Read
-                ' A new array per row keeps each buffered row separate. Reusing one array
-                ' would leave every list entry pointing at the values of the last row.
-                ReDim mArr(mReader.FieldCount - 1)
-                mReader.GetValues(mArr)
-                vList.Add(mArr)
-                mArr = Nothing
-            End While
-            mReader.Close()
+            Try
+                While mReader.Read
+                    ' A new array per row keeps each buffered row separate. Reusing one array
+                    ' would leave every list entry pointing at the values of the last row.
+                    ReDim mArr(mReader.FieldCount - 1)
+                    mReader.GetValues(mArr)
+                    vList.Add(mArr)
+                    mArr = Nothing
+                End While
+            Finally
+                mReader.Close()
+            End Try
             ' prg is late bound and needs settable Maximum and Value members, as a ProgressBar
             ' has. Late binding requires Option Strict Off.
             If prg IsNot Nothing Then
@@ -236,7 +239,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mRow As Object
             For Each mRow In vList
                 Dim mObj As New DMUC_CHTaiKhoanThongKe_Cls
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Me.Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -279,13 +282,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mReader As SqlDataReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            While mReader.Read
-                ReDim mArr(mReader.FieldCount - 1)
-                mReader.GetValues(mArr)
-                vList.Add(mArr)
-                mArr = Nothing
-            End While
-            mReader.Close()
+            Try
+                While mReader.Read
+                    ReDim mArr(mReader.FieldCount - 1)
+                    mReader.GetValues(mArr)
+                    vList.Add(mArr)
+                    mArr = Nothing
+                End While
+            Finally
+                mReader.Close()
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = vList.Count
                 prg.Value = 0
@@ -295,7 +301,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             For Each mRow In vList
                 ' mObj starts as Nothing here, so GetObject creates a fresh instance and hands
                 ' it back through the ByRef parameter.
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 ' Setting this to Nothing is what makes the next GetObject create a new
@@ -325,17 +331,20 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mReader As OleDbDataReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            While mReader.Read
-                ReDim mArr(mReader.FieldCount - 1)
-                mReader.GetValues(mArr)
-                vList.Add(mArr)
-                mArr = Nothing
-            End While
-            mReader.Close()
+            Try
+                While mReader.Read
+                    ReDim mArr(mReader.FieldCount - 1)
+                    mReader.GetValues(mArr)
+                    vList.Add(mArr)
+                    mArr = Nothing
+                End While
+            Finally
+                mReader.Close()
+            End Try
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 ' This reset forces a new instance per row, as in the SQL Server LoadByParent.
                 mObj = Nothing
@@ -359,13 +368,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mReader As SqlDataReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            While mReader.Read
-                ReDim mArr(mReader.FieldCount - 1)
-                mReader.GetValues(mArr)
-                vList.Add(mArr)
-                mArr = Nothing
-            End While
-            mReader.Close()
+            Try
+                While mReader.Read
+                    ReDim mArr(mReader.FieldCount - 1)
+                    mReader.GetValues(mArr)
+                    vList.Add(mArr)
+                    mArr = Nothing
+                End While
+            Finally
+                mReader.Close()
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = vList.Count
                 prg.Value = 0
@@ -373,7 +385,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -399,17 +411,20 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mReader As OleDbDataReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            While mReader.Read
-                ReDim mArr(mReader.FieldCount - 1)
-                mReader.GetValues(mArr)
-                vList.Add(mArr)
-                mArr = Nothing
-            End While
-            mReader.Close()
+            Try
+                While mReader.Read
+                    ReDim mArr(mReader.FieldCount - 1)
+                    mReader.GetValues(mArr)
+                    vList.Add(mArr)
+                    mArr = Nothing
+                End While
+            Finally
+                mReader.Close()
+            End Try
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
@@ -432,13 +447,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mReader As SqlDataReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            While mReader.Read
-                ReDim mArr(mReader.FieldCount - 1)
-                mReader.GetValues(mArr)
-                vList.Add(mArr)
-                mArr = Nothing
-            End While
-            mReader.Close()
+            Try
+                While mReader.Read
+                    ReDim mArr(mReader.FieldCount - 1)
+                    mReader.GetValues(mArr)
+                    vList.Add(mArr)
+                    mArr = Nothing
+                End While
+            Finally
+                mReader.Close()
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = vList.Count
                 prg.Value = 0
@@ -446,7 +464,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 Add(mObj)
                 If prg IsNot Nothing Then prg.Value += 1
                 mObj = Nothing
@@ -473,17 +491,20 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Dim mReader As OleDbDataReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            While mReader.Read
-                ReDim mArr(mReader.FieldCount - 1)
-                mReader.GetValues(mArr)
-                vList.Add(mArr)
-                mArr = Nothing
-            End While
-            mReader.Close()
+            Try
+                While mReader.Read
+                    ReDim mArr(mReader.FieldCount - 1)
+                    mReader.GetValues(mArr)
+                    vList.Add(mArr)
+                    mArr = Nothing
+                End While
+            Finally
+                mReader.Close()
+            End Try
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
-                GetObject(mObj, mRow, True)
+                If Not GetObject(mObj, mRow, True) Then Return False
                 Add(mObj)
                 mObj = Nothing
             Next
