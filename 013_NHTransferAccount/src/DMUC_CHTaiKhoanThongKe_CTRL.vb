@@ -202,6 +202,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
                 drDetail.Cells(0).Value = "<Add New...>"
 
                 drDetail.Tag = "BNH_ADDNEW"
+                drDetail.EndEdit()
             End If
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             For Each mObj In mCol
@@ -369,9 +370,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
             End With
             mForm = Nothing
 
-            ' This returns True whenever the dialog ran without error, whichever button closed it.
-            ' Callers learn the outcome from mObjSelected.
-            Return True
+            Return ShowCollection
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString _
             , "DMUC_CHTaiKhoanThongKe_Cls", _
