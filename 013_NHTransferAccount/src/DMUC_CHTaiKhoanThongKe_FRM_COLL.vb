@@ -396,6 +396,7 @@ Xceed.Grid.Licenser.LicenseKey = "<XCEED_GRID_LICENSE_KEY>"
                 ' This row's Tag is a string marker, not a record, so it does not hold a
                 ' DMUC_CHTaiKhoanThongKe_Cls like the other rows do.
                 mRow.Tag = "BNH_ADDNEW"
+                mRow.EndEdit()
             End If
             'Show to Grid
             For Each mObj In mCol
