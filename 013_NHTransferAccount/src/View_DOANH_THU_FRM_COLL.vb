@@ -281,6 +281,7 @@ Friend Class View_DOANH_THU_FRM_COLL
                 mRow.Font = New Font(mRow.Font, mRow.Font.Style Or System.Drawing.FontStyle.Bold)
                 mRow.Cells(0).Value = "<Add New...>"
                 mRow.Tag = "BNH_ADDNEW"
+                mRow.EndEdit()
             End If
             For Each mObj As View_DOANH_THU_Cls In mCol
                 ShowToXceedGrid(mObj)
