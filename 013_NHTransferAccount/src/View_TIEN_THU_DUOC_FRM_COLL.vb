@@ -314,6 +314,7 @@ Friend Class View_TIEN_THU_DUOC_FRM_COLL
                 mRow.Font = New Font(mRow.Font, mRow.Font.Style Or FontStyle.Bold)
                 mRow.Cells(0).Value = "<Add New...>"
                 mRow.Tag = "BNH_ADDNEW"
+                mRow.EndEdit()
             End If
 
             'In dữ liệu lên lưới
