@@ -222,13 +222,14 @@ Partial Public Class frmTreeDinhMucAmenities
                 Exit Function
             End If
             For Each mCls As DMUC_CHDoTieuHaoPhong_Cls In mColDel
-                If mCls.Delete Then
-                    If Not mColEffect Is Nothing Then
-                        mColEffect.Remove(mCls)
-                    End If
+                If Not mCls.Delete Then
+                    If Not lvShow Is Nothing Then lvShow.SelectedItems(0).Selected = False
+                    Continue For
                 End If
-                ' A log entry is written for every line in mColDel, whether or not Delete returned
-                ' True.
+                If Not mColEffect Is Nothing Then
+                    mColEffect.Remove(mCls)
+                End If
+                ' A log entry is written for every line that Delete removed.
                 mBSTheoDoiHanhDong = New BSHotelSercurity.BSTheoDoiHanhDong
                 mBSTheoDoiHanhDong.DBWork = DBW
                 mBSTheoDoiHanhDong.DataIOMethod = FentaNor.ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
@@ -239,9 +240,10 @@ Partial Public Class frmTreeDinhMucAmenities
                 mBSTheoDoiHanhDong.ObjectID = mCls.ID
                 mBSTheoDoiHanhDong.Save()
                 If Not lvShow Is Nothing Then
-                    ' Each pass removes the first row that is still selected. Removing it makes
-                    ' the next selected row index 0. This keeps the rows in step with mColDel only
-                    ' while mColDel is filled in selection order, as mnuDeleteObject_Click does.
+                    ' Each pass removes the first row that is still selected. Removing or
+                    ' deselecting it makes the next selected row index 0. This keeps the rows in
+                    ' step with mColDel only while mColDel is filled in selection order, as
+                    ' mnuDeleteObject_Click does.
                     lvShow.Items.RemoveAt(lvShow.SelectedItems.Item(0).Index)
                 End If
 
