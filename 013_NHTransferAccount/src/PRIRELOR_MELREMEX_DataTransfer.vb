@@ -231,6 +231,7 @@ Public Class PRIRELOR_MELREMEX_DataTransfer
     ''' separate food and drink vouchers when MaTK7 is split by ";".
     ''' </summary>
     Public Function CreatePhieuXuatKho_POS_MELREMEX(ByRef DBW As SqlClient.SqlConnection, ByRef mOBjTKTK As BFOTaiKhoanThongKe, ByVal dNgayDau As Date, ByVal dNgayCuoi As Date, ByVal sMaDVCS As String, ByVal sMaBoPhan As String, ByVal sUserLogin As String, ByVal dNgayNight As Date, Optional ByVal nIDNightRun As Integer = 0) As Boolean
+        Dim readerLoadND As SqlClient.SqlDataReader = Nothing
         Try
             ' Every log row in TABLE_LOG_NIGHT carries the night run ID as Parent, the server time
             ' as text in Ma, and the message in Ten. nIDNightRun is 0 when the caller gives none.
@@ -243,7 +244,6 @@ Public Class PRIRELOR_MELREMEX_DataTransfer
             bLog.Ten = "Starting create " & mOBjTKTK.Ten & " inventory"
             bLog.Save()
             Dim cmd As New SqlClient.SqlCommand
-            Dim readerLoadND As SqlClient.SqlDataReader = Nothing
             Dim sQuery As String
             sQuery = "PRIRELOR_MELREMEX_GetMaterialsFromPOS"
             cmd.CommandText = sQuery
@@ -499,14 +499,15 @@ TIEP:
                 Return False
             End If
         Catch ex As Exception
+            If readerLoadND IsNot Nothing AndAlso Not readerLoadND.IsClosed Then readerLoadND.Close()
             MessageBox.Show(ex.Message.ToString, "MELREMEX: Tạo phiếu xuất kho", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     'Tao Phieu Kho Khong Tuy Theo Tai Khoan
     Public Function CreatePhieuXuatKho_POS_MELREMEX_CO_TK_CON(ByRef DBW As SqlClient.SqlConnection, ByRef mOBjTKTK As BFOTaiKhoanThongKe, ByVal dNgayDau As Date, ByVal dNgayCuoi As Date, ByVal sMaDVCS As String, ByVal sMaBoPhan As String, ByVal sUserLogin As String, ByVal dNgayNight As Date, ByVal mColAll_TKTT As BFOColTaiKhoanThongKe) As Boolean
+        Dim readerLoadND As SqlClient.SqlDataReader = Nothing
         Try
             Dim cmd As New SqlClient.SqlCommand
-            Dim readerLoadND As SqlClient.SqlDataReader = Nothing
             Dim sQuery As String
             sQuery = "PRIRELOR_MELREMEX_GetMaterialsFromPOS"
             cmd.CommandText = sQuery
@@ -612,14 +613,15 @@ TIEP:
                 Return False
             End If
         Catch ex As Exception
+            If readerLoadND IsNot Nothing AndAlso Not readerLoadND.IsClosed Then readerLoadND.Close()
             MessageBox.Show(ex.Message.ToString, "MELREMEX: Tạo phiếu xuất kho", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     'Tao phieu xuat kho theo tung hoa don - moi hoa don, 1 phieu. 
     Public Function CreatePhieuXuatKho_POS_MELREMEX_MoiHoaDonMotPhieu(ByRef DBW As SqlClient.SqlConnection, ByRef mOBjTKTK As BFOTaiKhoanThongKe, ByVal dNgayDau As Date, ByVal dNgayCuoi As Date, ByVal sMaDVCS As String, ByVal sMaBoPhan As String, ByVal sUserLogin As String, ByVal dNgayNight As Date) As Boolean
+        Dim readerLoadND As SqlClient.SqlDataReader = Nothing
         Try
             Dim cmd As New SqlClient.SqlCommand
-            Dim readerLoadND As SqlClient.SqlDataReader = Nothing
             Dim sQuery As String
             sQuery = "PRIRELOR_MELREMEX_GetMaterialsFromPOS_GetID"
             cmd.CommandText = sQuery
@@ -743,6 +745,7 @@ TIEP:
             ' A failed connection on any bill returns False before it is reached.
             UpdateDaDinhLuong(DBW, mOBjTKTK, dNgayDau, dNgayCuoi)
         Catch ex As Exception
+            If readerLoadND IsNot Nothing AndAlso Not readerLoadND.IsClosed Then readerLoadND.Close()
             MessageBox.Show(ex.Message.ToString, "MELREMEX: Tạo phiếu xuất kho", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
