@@ -145,7 +145,7 @@ Public Class View_DOANH_THU_COLL
 
             For Each aValues In aArList
                 aObject = New View_DOANH_THU_Cls
-                GetObject(aObject, aValues)
+                If Not GetObject(aObject, aValues) Then Return False
                 ' Rows are keyed by their Key; a duplicate key is reported in a message box and
                 ' that row is skipped while loading carries on.
                 Add(aObject)
