@@ -119,7 +119,7 @@ Public Class View_TIEN_THU_DUOC_COLL
             End If
             For Each mRow In mList
                 mObj = New View_TIEN_THU_DUOC_Cls
-                GetObject(mObj, mRow)
+                If Not GetObject(mObj, mRow) Then Return False
                 ' Uses the Key overload, so rows with duplicate keys each raise a message and are
                 ' skipped.
                 Add(mObj)
