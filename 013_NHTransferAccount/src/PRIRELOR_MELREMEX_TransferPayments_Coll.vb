@@ -109,15 +109,18 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             Dim mValue() As Object
             ' All rows are read into memory and the reader is closed before any item is built, so
             ' the connection is free again while the items are created.
-            Do While mdr.Read
-                ' A new array is needed for each row because the ArrayList keeps a reference to
-                ' it; reusing one array would leave every entry holding the last row.
-                ReDim mValue(mdr.FieldCount - 1)
-                mdr.GetValues(mValue)
-                mColl.Add(mValue)
-                mValue = Nothing
-            Loop
-            mdr.Close()
+            Try
+                Do While mdr.Read
+                    ' A new array is needed for each row because the ArrayList keeps a reference to
+                    ' it; reusing one array would leave every entry holding the last row.
+                    ReDim mValue(mdr.FieldCount - 1)
+                    mdr.GetValues(mValue)
+                    mColl.Add(mValue)
+                    mValue = Nothing
+                Loop
+            Finally
+                mdr.Close()
+            End Try
             ' prg is late-bound and only needs Maximum and Value, such as a ProgressBar. It counts
             ' one step per row and is reset to 0 at the end.
             If prg IsNot Nothing Then
@@ -158,13 +161,16 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             mdr = mSQLCmd.ExecuteReader
             Dim mColl As New ArrayList
             Dim mValue() As Object
-            Do While mdr.Read
-                ReDim mValue(mdr.FieldCount - 1)
-                mdr.GetValues(mValue)
-                mColl.Add(mValue)
-                mValue = Nothing
-            Loop
-            mdr.Close()
+            Try
+                Do While mdr.Read
+                    ReDim mValue(mdr.FieldCount - 1)
+                    mdr.GetValues(mValue)
+                    mColl.Add(mValue)
+                    mValue = Nothing
+                Loop
+            Finally
+                mdr.Close()
+            End Try
             If prg IsNot Nothing Then
                 prg.Maximum = mColl.Count
                 prg.Value = 0
