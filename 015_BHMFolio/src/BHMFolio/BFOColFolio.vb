@@ -84,16 +84,18 @@ Public Class BFOColFolio
     End Property
 
     ''' <summary>
-    ''' Keys the line by the current Count. A collection filled only through this overload holds
+    ''' Keys the line one past the highest key. A collection filled only through this overload holds
     ''' keys 0..n-1 and enumerates them in the order they were added. All keys in one collection
     ''' must be comparable with each other, because SortedList compares keys to keep its order.
     ''' Mixing this overload with the ID or custom-key overloads can throw.
     ''' </summary>
     Public Sub Add(ByRef mObj As BFOFolio)
         Try
-            ' A key that is already present makes SortedList.Add throw. The message is shown and
-            ' the line is not added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, e.g. with keys 0, 1, 2 held the new key is 3,
+            ' also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -322,6 +324,7 @@ Public Class BFOColFolio
     ''' </summary>
     Public Function LoadAll() As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             ' The procedure name comes from TableName, so a collection made with New(Table) reads
             ' through that table's own procedures.
@@ -332,7 +335,7 @@ Public Class BFOColFolio
             ' Rows are buffered in a list and the reader is closed before any line is built.
             ' GetObject runs NguoiDung.Load on this same connection, and a SqlConnection can't run
             ' another command while a reader is open unless MARS is on.
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -348,12 +351,13 @@ Public Class BFOColFolio
             For Each obj In mvarList
                 Dim Data As BFOFolio
                 If Not GetObject(Data, obj) Then Return False
-                ' Added with key = Count, after anything already in the collection.
+                ' Added with the next key, after anything already in the collection.
                 Me.Add(Data)
                 Data = Nothing
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -363,12 +367,13 @@ Public Class BFOColFolio
     ''' </summary>
     Public Function LoadAll(ByRef IsAccess As Boolean) As Boolean
         Dim Command As New OleDb.OleDbCommand
+        Dim Reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_All"
             Command.CommandText = mStore
             Command.Connection = ACCWork
             Command.CommandType = CommandType.StoredProcedure
-            Dim Reader As OleDb.OleDbDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -388,6 +393,7 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -412,6 +418,7 @@ Public Class BFOColFolio
     End Function
     Public Function LoadByParent(ByRef Parent As Integer) As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByParent"
             Command.CommandText = mStore
@@ -419,7 +426,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarParent", Parent)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -438,11 +445,13 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByParent(ByRef Parent As Integer, ByRef IsAccess As Boolean) As Boolean
         Dim Command As New OleDb.OleDbCommand
+        Dim Reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByParent"
             Command.CommandText = mStore
@@ -450,7 +459,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarParent", Parent)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As OleDb.OleDbDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -469,11 +478,13 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByMa(ByRef Ma As String) As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByMa"
             Command.CommandText = mStore
@@ -481,7 +492,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarMa", Ma)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -500,11 +511,13 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
         Dim Command As New OleDb.OleDbCommand
+        Dim Reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByMa"
             Command.CommandText = mStore
@@ -512,7 +525,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarMa", Ma)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As OleDb.OleDbDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -531,11 +544,13 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadLikeMa(ByRef Ma As String) As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_LikeMa"
             Command.CommandText = mStore
@@ -543,7 +558,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarMa", Ma)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -562,11 +577,13 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadLikeMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
         Dim Command As New OleDb.OleDbCommand
+        Dim Reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_LikeMa"
             Command.CommandText = mStore
@@ -574,7 +591,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarMa", Ma)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As OleDb.OleDbDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -593,11 +610,13 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByNgayThang(ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByNgayThang"
             Command.CommandText = mStore
@@ -606,7 +625,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -625,6 +644,7 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -633,6 +653,7 @@ Public Class BFOColFolio
     ''' </summary>
     Public Function LoadByNgayThangParentMe(ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByNgayThangParentMe"
             Command.CommandText = mStore
@@ -641,7 +662,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -660,11 +681,13 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
     Public Function LoadByNgayThang(ByRef NgayDau As Date, ByRef NgayCuoi As Date, ByRef IsAccess As Boolean) As Boolean
         Dim Command As New OleDb.OleDbCommand
+        Dim Reader As OleDb.OleDbDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByNgayThang"
             Command.CommandText = mStore
@@ -675,7 +698,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As OleDb.OleDbDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -694,6 +717,7 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -877,6 +901,7 @@ Public Class BFOColFolio
         For Each Data In mCol.Values
             Data.ShowToListView(Lv)
         Next
+        Return True
     End Function
     Public Function ShowToComboBox(ByRef cbShow As ComboBox) As Boolean
         Try
@@ -917,7 +942,7 @@ Public Class BFOColFolio
             Dim Data As BFOFolio
             For Each Data In New ArrayList(mCol.Values)
                 Data.Delete(IsAccess)
-                Remove(Data)
+                mCol.RemoveAt(mCol.IndexOfValue(Data))
             Next
             Return True
         Catch ex As Exception
@@ -929,6 +954,7 @@ Public Class BFOColFolio
     ''' </summary>
     Public Function LoadByDateCreate(ByRef NgayDau As Date, ByRef NgayCuoi As Date) As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByDateCreate"
             Command.CommandText = mStore
@@ -937,7 +963,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarNgayCuoi", NgayCuoi)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -956,6 +982,7 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -1083,8 +1110,8 @@ Public Class BFOColFolio
             Dim obj As BFOFolio
             For Each obj In Me
                 If obj.Status = BHMDefine05.BHMDefineTypeObject.TypeStatus.Rebate Then 'Phan rebate
-                    ' Added with key = target Count, so each target should hold only Count-keyed
-                    ' lines.
+                    ' Added with the target's next key, so each target should hold only keys from
+                    ' this overload.
                     mColRebate.Add(obj)
                 End If
                 If obj.FlagParent = BHMDefine05.BHMDefineTypeObject.TypeFlagParent.Payment Then ' Phan thu tien
@@ -1178,6 +1205,7 @@ Public Class BFOColFolio
     ''' </summary>
     Public Function LoadByInHouse(ByRef mObjInHouse As Integer) As Boolean
         Dim Command As New SqlClient.SqlCommand
+        Dim Reader As SqlDataReader = Nothing
         Try
             Dim mStore As String = TableName & "_Load_ByInHouse"
             Command.CommandText = mStore
@@ -1185,7 +1213,7 @@ Public Class BFOColFolio
             Command.Parameters.AddWithValue("@mvarInHouse", mObjInHouse)
             Command.CommandType = CommandType.StoredProcedure
 
-            Dim Reader As SqlDataReader = Command.ExecuteReader
+            Reader = Command.ExecuteReader
             Dim mvarList As New ArrayList
             Dim mRow() As Object
             Do While Reader.Read
@@ -1204,6 +1232,7 @@ Public Class BFOColFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
