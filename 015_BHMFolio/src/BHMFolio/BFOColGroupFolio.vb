@@ -23,11 +23,11 @@ Public Class BFOColGroupFolio
     End Enum
     Public Sub Add(ByRef mObj As BFOGroupFolio)
         Try
-            ' The key is the current count, so a collection filled only through this overload has
-            ' keys 0, 1, 2 and so on. After a Remove, the count can equal a key already in use;
-            ' the duplicate key then raises an error, a message box is shown and the object is not
-            ' added.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, so a collection filled only through this
+            ' overload has keys 0, 1, 2 and so on, also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
             Exit Sub
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -345,6 +345,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -380,6 +381,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -435,6 +437,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -471,6 +474,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -506,6 +510,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -540,6 +545,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -575,6 +581,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -609,6 +616,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -644,6 +652,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -681,6 +690,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -719,6 +729,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -757,6 +768,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -795,6 +807,7 @@ Public Class BFOColGroupFolio
             Next
             Return True
         Catch ex As Exception
+            If Reader IsNot Nothing AndAlso Not Reader.IsClosed Then Reader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
@@ -981,6 +994,7 @@ Public Class BFOColGroupFolio
         For Each mObj As BFOGroupFolio In Me.mCol.Values
             mObj.ShowToListView(Lv)
         Next mObj
+        Return True
     End Function
 
     Public Function ShowToComboBox(ByRef cbShow As ComboBox) As Boolean
@@ -1031,7 +1045,7 @@ Public Class BFOColGroupFolio
         Try
             For Each mObj As BFOGroupFolio In New ArrayList(Me.mCol.Values)
                 mObj.Delete(IsAccess)
-                Me.Remove(mObj)
+                Me.mCol.RemoveAt(Me.mCol.IndexOfValue(mObj))
             Next
 
             Return True
