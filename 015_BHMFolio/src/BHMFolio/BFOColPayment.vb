@@ -179,6 +179,7 @@ Public Class BFOColPayment
 
             Return True
         Catch EX As Exception
+            If drReader IsNot Nothing AndAlso Not drReader.IsClosed Then drReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -221,6 +222,7 @@ Public Class BFOColPayment
 
             Return True
         Catch EX As Exception
+            If drReader IsNot Nothing AndAlso Not drReader.IsClosed Then drReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -282,6 +284,7 @@ Public Class BFOColPayment
 
             Return True
         Catch EX As Exception
+            If drReader IsNot Nothing AndAlso Not drReader.IsClosed Then drReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -323,6 +326,7 @@ Public Class BFOColPayment
 
             Return True
         Catch EX As Exception
+            If drReader IsNot Nothing AndAlso Not drReader.IsClosed Then drReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -541,6 +545,7 @@ Public Class BFOColPayment
         For Each mObject As BFOPayment In mCol.Values
             mObject.ShowToListView(Lv)
         Next
+        Return True
     End Function
 
     ''' <summary>
@@ -637,6 +642,7 @@ Public Class BFOColPayment
 
             Return True
         Catch EX As Exception
+            If drReader IsNot Nothing AndAlso Not drReader.IsClosed Then drReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -683,6 +689,7 @@ Public Class BFOColPayment
 
             Return True
         Catch EX As Exception
+            If drReader IsNot Nothing AndAlso Not drReader.IsClosed Then drReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -729,6 +736,7 @@ Public Class BFOColPayment
 
             Return True
         Catch EX As Exception
+            If drReader IsNot Nothing AndAlso Not drReader.IsClosed Then drReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
