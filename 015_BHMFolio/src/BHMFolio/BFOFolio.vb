@@ -771,6 +771,7 @@ Public Class BFOFolio
             End If
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Function
@@ -789,7 +790,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myComm = Nothing
             Load = True
@@ -811,7 +812,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myComm = Nothing
             LoadByParentRootAndFlagParent = True
         Catch ex As Exception
@@ -833,7 +834,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myComm = Nothing
             LoadByParentRootAndFlagParentAndLocation = True
         Catch ex As Exception
@@ -1248,7 +1249,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myComm = Nothing
             LoadByMa = True
         Catch ex As Exception
@@ -1270,7 +1271,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myComm = Nothing
             LoadByMaVaMaTK = True
         Catch ex As Exception
@@ -1290,7 +1291,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myComm = Nothing
             LoadAdvancesRoomCharge = True
         Catch ex As Exception
@@ -1310,7 +1311,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myComm = Nothing
             LoadAdvancesRoomCharge = True
         Catch ex As Exception
@@ -1333,7 +1334,7 @@ Public Class BFOFolio
             myComm.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader
             myReader = myComm.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myComm = Nothing
             LoadAdvancesRoomCharge = True
         Catch ex As Exception
