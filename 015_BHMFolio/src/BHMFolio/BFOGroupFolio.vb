@@ -564,13 +564,13 @@ Public Class BFOGroupFolio
             ' An empty or non-date box throws here. The catch shows it, and the function returns
             ' False with later fields left unchanged.
             mvarNgayThang = CDate(txtNgayThang.Text.Trim)
-            mvarTongSoTien = CDbl(IIf(txtTongSoTien.Text.Trim <> "", CDbl(txtTongSoTien.Text.Trim), 0))
-            mvarStatus = CInt(IIf(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0))
-            mvarFlagType = CInt(IIf(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0))
-            mvarTongSoDaTT = CDbl(IIf(txtTongSoDaTT.Text.Trim <> "", CDbl(txtTongSoDaTT.Text.Trim), 0))
+            mvarTongSoTien = CDbl(If(txtTongSoTien.Text.Trim <> "", CDbl(txtTongSoTien.Text.Trim), 0))
+            mvarStatus = CInt(If(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0))
+            mvarFlagType = CInt(If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0))
+            mvarTongSoDaTT = CDbl(If(txtTongSoDaTT.Text.Trim <> "", CDbl(txtTongSoDaTT.Text.Trim), 0))
             ' The time field always takes the current client time, whatever the box holds.
             mvarTGTN = Date.Now
-            mvarCapDo = CInt(IIf(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0))
+            mvarCapDo = CInt(If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0))
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -627,6 +627,7 @@ Public Class BFOGroupFolio
 
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Function
@@ -685,6 +686,7 @@ Public Class BFOGroupFolio
 
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Function
@@ -739,6 +741,7 @@ Public Class BFOGroupFolio
 
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
         End Try
     End Function
@@ -756,9 +759,8 @@ Public Class BFOGroupFolio
             cmd.CommandType = CommandType.StoredProcedure
 
             Dim myReader As SqlDataReader = cmd.ExecuteReader
-            ' Returns True once the reader opens. GetObject reports its own errors in a message
-            ' box and its result is not checked.
-            Me.GetObject(myReader)
+            ' GetObject reports its own errors in a message box, and Load then returns False.
+            If Not Me.GetObject(myReader) Then Return False
 
             myReader = Nothing
             cmd = Nothing
@@ -779,7 +781,7 @@ Public Class BFOGroupFolio
             cmd.CommandType = CommandType.StoredProcedure
 
             Dim myReader As SqlDataReader = cmd.ExecuteReader
-            Me.GetObject(myReader, mObjInHouse)
+            If Not Me.GetObject(myReader, mObjInHouse) Then Return False
 
             myReader = Nothing
             cmd = Nothing
@@ -799,7 +801,7 @@ Public Class BFOGroupFolio
             cmd.CommandType = CommandType.StoredProcedure
 
             Dim myReader As OleDb.OleDbDataReader = cmd.ExecuteReader
-            Me.GetObject(myReader, True)
+            If Not Me.GetObject(myReader, True) Then Return False
 
             myReader = Nothing
             cmd = Nothing
@@ -823,7 +825,7 @@ Public Class BFOGroupFolio
             cmd.CommandType = CommandType.StoredProcedure
 
             Dim myReader As SqlDataReader = cmd.ExecuteReader
-            Me.GetObject(myReader)
+            If Not Me.GetObject(myReader) Then Return False
 
             cmd = Nothing
             Return True
@@ -844,7 +846,7 @@ Public Class BFOGroupFolio
             cmd.CommandType = CommandType.StoredProcedure
 
             Dim myReader As OleDb.OleDbDataReader = cmd.ExecuteReader
-            Me.GetObject(myReader, True)
+            If Not Me.GetObject(myReader, True) Then Return False
 
             cmd = Nothing
             Return True
