@@ -465,6 +465,7 @@ Public Class BFOInvoiceVAT
             mvarNguoiDung.Load(True)
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -515,6 +516,7 @@ Public Class BFOInvoiceVAT
             mvarNguoiDung.Load()
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -534,7 +536,7 @@ Public Class BFOInvoiceVAT
             mySelectCommand.Parameters.AddWithValue("@mvarID", mvarID)
             mySelectCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader = mySelectCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             mySelectCommand = Nothing
             Return True
@@ -555,7 +557,7 @@ Public Class BFOInvoiceVAT
             mySelectCommand.Parameters.AddWithValue("@mvarID", mvarID)
             mySelectCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As OleDbDataReader = mySelectCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             mySelectCommand = Nothing
             Return True
@@ -579,7 +581,7 @@ Public Class BFOInvoiceVAT
             mySelectCommand.Parameters.AddWithValue("@mvarSo", mvarSo)
             mySelectCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader = mySelectCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             mySelectCommand = Nothing
             Return True
         Catch ex As Exception
@@ -638,7 +640,7 @@ Public Class BFOInvoiceVAT
             mySelectCommand.Parameters.AddWithValue("@mvarFlagType", nFlagType)
             mySelectCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader = mySelectCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             mySelectCommand = Nothing
             Return True
         Catch ex As Exception
@@ -656,7 +658,7 @@ Public Class BFOInvoiceVAT
             mySelectCommand.Parameters.AddWithValue("@mvarFolio", nGroupFolioID)
             mySelectCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader = mySelectCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             mySelectCommand = Nothing
             Return True
         Catch ex As Exception
@@ -679,7 +681,7 @@ Public Class BFOInvoiceVAT
             mySelectCommand.Parameters.AddWithValue("@mvarSeri", mvarSeri)
             mySelectCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlClient.SqlDataReader = mySelectCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             mySelectCommand = Nothing
             Return True
         Catch ex As Exception
@@ -700,7 +702,7 @@ Public Class BFOInvoiceVAT
             mySelectCommand.Parameters.AddWithValue("@mvarSo", mvarSo)
             mySelectCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As OleDbDataReader = mySelectCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             mySelectCommand = Nothing
             Return True
         Catch ex As Exception
