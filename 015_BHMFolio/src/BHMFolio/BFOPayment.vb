@@ -265,6 +265,7 @@ Public Class BFOPayment
             mvarCCMadeBy.Load(True)
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -389,6 +390,7 @@ Public Class BFOPayment
             mvarNguoiDung.Load()
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -405,7 +407,7 @@ Public Class BFOPayment
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Return True
@@ -423,7 +425,7 @@ Public Class BFOPayment
             myCommand.Parameters.AddWithValue("@mvarLocation", mvarLocation)
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Return True
@@ -441,7 +443,7 @@ Public Class BFOPayment
             myCommand.Parameters.AddWithValue("@mvarLocation", mvarLocation)
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As SqlDataReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Return True
@@ -458,7 +460,7 @@ Public Class BFOPayment
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             Dim myReader As OleDb.OleDbDataReader = myCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Return True
