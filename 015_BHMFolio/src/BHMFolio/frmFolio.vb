@@ -73,7 +73,7 @@ Public Class frmFolio
     End Function
 
     Private Function Num(ByVal t As TextBox) As Double
-        Return IIf(t.Text.Trim = "", 0, CDbl(t.Text.Trim))
+        Return If(t.Text.Trim = "", 0, CDbl(t.Text.Trim))
     End Function
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOK.Click
