@@ -25,7 +25,7 @@ Public Class frmInvoiceVAT
     End Function
 
     Private Function Num(ByVal t As TextBox) As Double
-        Return IIf(t.Text.Trim = "", 0, CDbl(t.Text.Trim))
+        Return If(t.Text.Trim = "", 0, CDbl(t.Text.Trim))
     End Function
 
     Private Function TakeObject() As Boolean
