@@ -53,14 +53,15 @@ Public Class BFOColChiTietGiaoDichVatTu1
         End Set
     End Property
     ''' <summary>
-    ''' The key is the current count, so an empty list gets 0, 1, 2... If an earlier removal left a
-    ''' key equal to the count, SortedList.Add throws, the message is shown and the item is not
-    ''' added.
+    ''' The key is one past the highest key, so an empty list gets 0, 1, 2..., also after a
+    ''' removal.
     ''' </summary>
     Public Sub Add(ByRef mObj As BFOChiTietGiaoDichVatTu160.BFOChiTietGiaoDichVatTu1)
         Try
             'by default Add method will add object in the last position of the collection
-            mCol.Add(mCol.Count, mObj)
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
@@ -572,7 +573,7 @@ Public Class BFOColChiTietGiaoDichVatTu1
             Next
 
         End With
-
+        Return True
     End Function
 
     Public Function ShowToComboBox(ByRef cbShow As System.Windows.Forms.ComboBox) As Boolean

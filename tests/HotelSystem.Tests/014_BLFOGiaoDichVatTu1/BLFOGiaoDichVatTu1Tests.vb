@@ -303,4 +303,15 @@ Public Class BLFOGiaoDichVatTu1Tests
         col.Remove(a)
         Assert.Equal(12, col.TongSoTien())
     End Sub
+
+    <Fact>
+    Public Sub SlipLines_ALineAddedAfterARemovalIsKept()
+        Dim col As New BFOColChiTietGiaoDichVatTu1
+        Dim a As New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 30}
+        col.Add(a)
+        col.Add(New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 12})
+        col.Remove(a)
+        col.Add(New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 5})
+        Assert.Equal(17, col.TongSoTien())
+    End Sub
 End Class
