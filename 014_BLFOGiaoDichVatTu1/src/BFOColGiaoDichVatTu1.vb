@@ -87,13 +87,14 @@ Public Class BFOColGiaoDichVatTu1
     End Property
 
     ''' <summary>
-    ''' Keys the item by the current count, so repeated calls give 0, 1, 2… and enumeration follows
-    ''' the order of adding. After a Remove the count can equal a key already in use, and that Add
-    ''' then fails with a message and the item is not stored.
+    ''' Keys the item one past the highest key, so repeated calls give 0, 1, 2… and enumeration
+    ''' follows the order of adding, also after a Remove.
     ''' </summary>
     Public Sub Add(ByRef mObj As BFOGiaoDichVatTu1)
         Try
-            mCol.Add(mCol.Count, mObj)
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -1075,7 +1076,7 @@ Public Class BFOColGiaoDichVatTu1
         For Each mObj As BFOGiaoDichVatTu1 In mCol.Values
             mObj.ShowToListView(Lv)
         Next
-
+        Return True
     End Function
 
     ''' <summary>
