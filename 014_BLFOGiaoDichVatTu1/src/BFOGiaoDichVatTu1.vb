@@ -508,6 +508,7 @@ Public Class BFOGiaoDichVatTu1
             mvarColChiTiet.LoadByParent(mvarID, True)
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -551,6 +552,7 @@ Public Class BFOGiaoDichVatTu1
             mvarColChiTiet.LoadByParent(mvarID)
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -568,11 +570,10 @@ Public Class BFOGiaoDichVatTu1
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
-            ' True means the command ran. Errors inside GetObject are shown there and do not
-            ' change this result.
+            ' Errors inside GetObject are shown there and make this return False.
             Load = True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -593,7 +594,7 @@ Public Class BFOGiaoDichVatTu1
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
@@ -613,7 +614,7 @@ Public Class BFOGiaoDichVatTu1
             myCommand.Parameters.AddWithValue("@mvarSo", mvarSo)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myCommand = Nothing
             LoadBySo = True
         Catch ex As Exception
@@ -636,7 +637,7 @@ Public Class BFOGiaoDichVatTu1
             myCommand.Parameters.AddWithValue("@mvarSo", mvarSo)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myCommand = Nothing
             LoadByMa = True
         Catch
