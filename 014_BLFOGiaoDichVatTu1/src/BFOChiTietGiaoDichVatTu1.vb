@@ -158,9 +158,9 @@ Public Class BFOChiTietGiaoDichVatTu1
     Protected Friend Function TakeObject() As Boolean
         Try
             If cboHangHoa.SelectedItem IsNot Nothing Then mvarHangHoa = CType(cboHangHoa.SelectedItem, BLVatTu1)
-            mvarSoLuong = IIf(txtSoLuong.Text.Trim <> "", CDbl(txtSoLuong.Text.Trim), 0)
-            mvarDonGia = IIf(txtDonGia.Text.Trim <> "", CDbl(txtDonGia.Text.Trim), 0)
-            mvarThanhTien = IIf(txtThanhTien.Text.Trim <> "", CDbl(txtThanhTien.Text.Trim), 0)
+            mvarSoLuong = If(txtSoLuong.Text.Trim <> "", CDbl(txtSoLuong.Text.Trim), 0)
+            mvarDonGia = If(txtDonGia.Text.Trim <> "", CDbl(txtDonGia.Text.Trim), 0)
+            mvarThanhTien = If(txtThanhTien.Text.Trim <> "", CDbl(txtThanhTien.Text.Trim), 0)
             mvarStatus = Val(txtStatus.Text)
             TakeObject = True
         Catch ex As Exception
@@ -254,16 +254,19 @@ Public Class BFOChiTietGiaoDichVatTu1
     ''' is closed before the item loads on the same connection.
     ''' </summary>
     Private Function GetObject(ByVal myReader As IDataReader) As Boolean
-        If myReader.Read Then
-            mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
-            mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
-            mvarHangHoa.ID = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
-            mvarSoLuong = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
-            mvarDonGia = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
-            mvarThanhTien = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
-            mvarStatus = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
-        End If
-        myReader.Close()
+        Try
+            If myReader.Read Then
+                mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
+                mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
+                mvarHangHoa.ID = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
+                mvarSoLuong = IIf(myReader.IsDBNull(3), 0, myReader.GetValue(3))
+                mvarDonGia = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
+                mvarThanhTien = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
+                mvarStatus = IIf(myReader.IsDBNull(6), 0, myReader.GetValue(6))
+            End If
+        Finally
+            myReader.Close()
+        End Try
         Return True
     End Function
     Public Overrides Function Load() As Boolean
