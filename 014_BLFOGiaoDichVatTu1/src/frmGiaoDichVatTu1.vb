@@ -449,15 +449,15 @@ exit_sub:
                 ' A blank number takes its value from GetMaxID on the transaction table.
                 mvarObjCurrent.So = mLib.GetMaxID(mvarObjCurrent.TableName, mvarObjCurrent.DBWork)
             End If
-            mvarObjCurrent.ThanhTien = IIf(txtThanhTien.Text.Trim <> "", CDbl(txtThanhTien.Text.Trim), 0)
-            mvarObjCurrent.TyLeGiamTru = IIf(txtTyLeGiamTru.Text.Trim <> "", CDbl(txtTyLeGiamTru.Text.Trim), 0)
-            mvarObjCurrent.SoTienGiamTru = IIf(txtSoTienGiamTru.Text.Trim <> "", CDbl(txtSoTienGiamTru.Text.Trim), 0)
-            mvarObjCurrent.TongSoTien = IIf(txtTongSoTien.Text.Trim <> "", CDbl(txtTongSoTien.Text.Trim), 0)
+            mvarObjCurrent.ThanhTien = If(txtThanhTien.Text.Trim <> "", CDbl(txtThanhTien.Text.Trim), 0)
+            mvarObjCurrent.TyLeGiamTru = If(txtTyLeGiamTru.Text.Trim <> "", CDbl(txtTyLeGiamTru.Text.Trim), 0)
+            mvarObjCurrent.SoTienGiamTru = If(txtSoTienGiamTru.Text.Trim <> "", CDbl(txtSoTienGiamTru.Text.Trim), 0)
+            mvarObjCurrent.TongSoTien = If(txtTongSoTien.Text.Trim <> "", CDbl(txtTongSoTien.Text.Trim), 0)
             mvarObjCurrent.GhiChu = txtGhiChu.Text.Trim
-            mvarObjCurrent.CapDo = IIf(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
+            mvarObjCurrent.CapDo = If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
 
-            mvarObjCurrent.ServicesCharge = IIf(txtServicesCharge.Text.Trim <> "", CDbl(txtServicesCharge.Text.Trim), 0)
-            mvarObjCurrent.VATCharge = IIf(txtVATCharge.Text.Trim <> "", CDbl(txtVATCharge.Text.Trim), 0)
+            mvarObjCurrent.ServicesCharge = If(txtServicesCharge.Text.Trim <> "", CDbl(txtServicesCharge.Text.Trim), 0)
+            mvarObjCurrent.VATCharge = If(txtVATCharge.Text.Trim <> "", CDbl(txtVATCharge.Text.Trim), 0)
             mvarObjCurrent.FreeCharge = chkFreeCharge.Checked
             TakeObject = True
         Catch ex As Exception
@@ -661,12 +661,12 @@ exit_sub:
                     If lvColChiTiet.SelectedItems Is Nothing Then Exit Sub
                     If lvColChiTiet.SelectedItems.Count = 0 Then Exit Sub
                     ' String-tagged rows cannot be deleted. A real row is deleted from storage
-                    ' first, then removed from the collection and the list, and the amount is then
-                    ' refreshed.
+                    ' first, then, only when that succeeded, removed from the collection and the
+                    ' list, and the amount is then refreshed.
                     If TypeOf (lvColChiTiet.SelectedItems(0).Tag) Is String Then Exit Sub
                     If MessageBox.Show("Are you sure delete this item?", "Comfirmation", MessageBoxButtons.OKCancel, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.Cancel Then Exit Sub
                     Dim obj As BFOChiTietGiaoDichVatTu1 = CType(lvColChiTiet.SelectedItems(0).Tag, BFOChiTietGiaoDichVatTu1)
-                    obj.Delete()
+                    If Not obj.Delete() Then Exit Sub
                     mvarObjCurrent.ColChiTiet.Remove(obj)
                     lvColChiTiet.Items.Remove(lvColChiTiet.SelectedItems(0))
                     txtThanhTien.Text = mvarObjCurrent.ColChiTiet.TongSoTien
