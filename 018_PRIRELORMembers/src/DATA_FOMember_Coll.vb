@@ -33,10 +33,11 @@ Public Class DATA_FOMember_Coll
 
     Public Sub Add(ByRef mObj As DATA_FOMember_Cls, ByRef ColCount As Integer)
         Try
-            ' Keys follow the current size: 0, 1, 2 as members are added. If an entry was removed
-            ' first, for example leaving keys 0 and 2, the next key is 2 again and Add throws a
-            ' duplicate key error.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, e.g. with keys 0, 1, 2 held the new key is 3,
+            ' also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
