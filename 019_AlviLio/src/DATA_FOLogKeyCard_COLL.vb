@@ -60,10 +60,11 @@ Public Class DATA_FOLogKeyCard_COLL
     Public Sub Add(ByRef mObj As DATA_FOLogKeyCard_CLS, _
                 ByRef ColCount As Integer)
         Try
-            ' The key is the number of items before this add, e.g. 0, 1, 2 for three adds into an
-            ' empty list. After a removal this can repeat a key that is still held, and that add
-            ' then fails like any duplicate.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, e.g. with keys 0, 1, 2 held the new key is 3,
+            ' also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
