@@ -614,6 +614,7 @@ Public Class DATA_FOMember_Cls
             mvarNguoiDung2.Load(True)
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -692,6 +693,7 @@ Public Class DATA_FOMember_Cls
             mvarNguoiDung2.Load()
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -699,7 +701,7 @@ Public Class DATA_FOMember_Cls
     ''' <summary>
     ''' Returns True whenever the query ran, even if no row matched, and in that case the fields
     ''' keep their old values. Check ID afterwards, or load into a fresh object. A failure inside
-    ''' GetObject is shown to the user there and does not change this result.
+    ''' GetObject is shown to the user there and returns False.
     ''' </summary>
     Public Function LoadByCode(ByVal sCode As String) As Boolean
         Dim myReader As SqlClient.SqlDataReader
@@ -712,7 +714,7 @@ Public Class DATA_FOMember_Cls
             myCommand.Parameters.AddWithValue("@mvarCode", sCode)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             LoadByCode = True
@@ -735,7 +737,7 @@ Public Class DATA_FOMember_Cls
             myCommand.Parameters.AddWithValue("@mvarGuest", nGuestID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             LoadByGuest = True
@@ -758,7 +760,7 @@ Public Class DATA_FOMember_Cls
             myCommand.Parameters.AddWithValue("@mvarKhachHang", nKhachHangID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             LoadByKhachHang = True
@@ -781,7 +783,7 @@ Public Class DATA_FOMember_Cls
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
@@ -804,7 +806,7 @@ Public Class DATA_FOMember_Cls
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
