@@ -247,6 +247,7 @@ Public Class DATA_FOLogKeyCard_CLS
             mvarNguoiDung.Load(True)
             GetObject = True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Function
@@ -290,7 +291,7 @@ Public Class DATA_FOLogKeyCard_CLS
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
@@ -310,7 +311,7 @@ Public Class DATA_FOLogKeyCard_CLS
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader()
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Load = True
