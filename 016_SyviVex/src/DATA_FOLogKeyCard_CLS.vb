@@ -250,6 +250,7 @@ Public Class DATA_FOLogKeyCard_CLS
             mvarNguoiDung.Load(True)
             Return True
         Catch ex As Exception
+            If Not myReader.IsClosed Then myReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -287,7 +288,7 @@ Public Class DATA_FOLogKeyCard_CLS
         End Try
     End Function
     ''' <summary>
-    ''' ID must be set before calling. This returns True even when no row matched or GetObject
+    ''' ID must be set before calling. This returns True even when no row matched, False when GetObject
     ''' reported an error.
     ''' </summary>
     Public Overrides Function Load() As Boolean
@@ -301,7 +302,7 @@ Public Class DATA_FOLogKeyCard_CLS
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader)
+            If Not GetObject(myReader) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Return True
@@ -320,7 +321,7 @@ Public Class DATA_FOLogKeyCard_CLS
             myCommand.Parameters.AddWithValue("@mvarID", mvarID)
             myCommand.CommandType = CommandType.StoredProcedure
             myReader = myCommand.ExecuteReader
-            GetObject(myReader, True)
+            If Not GetObject(myReader, True) Then Return False
             myReader = Nothing
             myCommand = Nothing
             Return True
