@@ -317,8 +317,8 @@ Public Class MELREMEX_VIEW_DM_KH_Cls
 
 
     ''' <summary>
-    ''' The record is looked up by madvcs alone, which must be set first. The result of GetObject is
-    ''' not checked, so this returns True whether or not a row was found.
+    ''' The record is looked up by madvcs alone, which must be set first. GetObject is True also
+    ''' when no row is found, so this returns True whether or not a row was found.
     ''' </summary>
     Public Overrides Function Load() As Boolean
         Dim myCommand As New SqlClient.SqlCommand(), myReader As SqlDataReader
