@@ -28,20 +28,18 @@ Public Class BLColKhachHang1
     ''' Appends every customer of TableName_Load_All.
     ''' </summary>
     Public Shadows Function LoadAll() As Boolean
+        Dim dr As SqlDataReader = Nothing
         Try
             Dim cmd As New SqlCommand(TableName & "_Load_All", DBWork)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim dr As SqlDataReader = cmd.ExecuteReader()
+            dr = cmd.ExecuteReader()
             Dim Rows As New ArrayList
-            Try
-                While dr.Read()
-                    Dim Row(dr.FieldCount - 1) As Object
-                    dr.GetValues(Row)
-                    Rows.Add(Row)
-                End While
-            Finally
-                dr.Close()
-            End Try
+            While dr.Read()
+                Dim Row(dr.FieldCount - 1) As Object
+                dr.GetValues(Row)
+                Rows.Add(Row)
+            End While
+            dr.Close()
             For Each Row() As Object In Rows
                 Dim mObj As New BLKhachHang1(TableName)
                 mObj.DBWork = DBWork
@@ -55,6 +53,7 @@ Public Class BLColKhachHang1
             Next
             Return True
         Catch ex As Exception
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
             MessageBox.Show(ex.Message, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try

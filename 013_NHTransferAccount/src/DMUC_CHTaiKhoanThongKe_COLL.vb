@@ -205,6 +205,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
         ' Loaded rows are added to whatever the list already holds. A row whose key is already
         ' present is rejected by Add with a message. On any other error the message is shown
         ' and False is returned.
+        Dim mReader As SqlDataReader = Nothing
         Try
             ' The stored procedure name is the table name plus a suffix, for example
             ' "DMUC_CHTaiKhoanThongKe_Load_All" with the default table.
@@ -215,21 +216,18 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
 
             ' Rows are buffered before any object is built so the row count is known for the
             ' progress maximum. The reader is also closed before the items are added.
-            Dim mReader As SqlDataReader = mCmd.ExecuteReader
+            mReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            Try
-                While mReader.Read
-                    ' A new array per row keeps each buffered row separate. Reusing one array
-                    ' would leave every list entry pointing at the values of the last row.
-                    ReDim mArr(mReader.FieldCount - 1)
-                    mReader.GetValues(mArr)
-                    vList.Add(mArr)
-                    mArr = Nothing
-                End While
-            Finally
-                mReader.Close()
-            End Try
+            While mReader.Read
+                ' A new array per row keeps each buffered row separate. Reusing one array
+                ' would leave every list entry pointing at the values of the last row.
+                ReDim mArr(mReader.FieldCount - 1)
+                mReader.GetValues(mArr)
+                vList.Add(mArr)
+                mArr = Nothing
+            End While
+            mReader.Close()
             ' prg is late bound and needs settable Maximum and Value members, as a ProgressBar
             ' has. Late binding requires Option Strict Off.
             If prg IsNot Nothing Then
@@ -247,6 +245,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             If prg IsNot Nothing Then prg.Value = 0
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -270,6 +269,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
     Public Function LoadByParent(ByRef Parent As Integer, Optional ByRef prg As Object = Nothing) As Boolean
         Dim mSQLString As String
         Dim mCmd As New SqlCommand
+        Dim mReader As SqlDataReader = Nothing
         Try
             mSQLString = TableName & "_Load_ByParent"
             mCmd.CommandText = mSQLString
@@ -279,19 +279,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             mCmd.Parameters.AddWithValue("@mvarParent", Parent)
             mCmd.CommandType = CommandType.StoredProcedure
 
-            Dim mReader As SqlDataReader = mCmd.ExecuteReader
+            mReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            Try
-                While mReader.Read
-                    ReDim mArr(mReader.FieldCount - 1)
-                    mReader.GetValues(mArr)
-                    vList.Add(mArr)
-                    mArr = Nothing
-                End While
-            Finally
-                mReader.Close()
-            End Try
+            While mReader.Read
+                ReDim mArr(mReader.FieldCount - 1)
+                mReader.GetValues(mArr)
+                vList.Add(mArr)
+                mArr = Nothing
+            End While
+            mReader.Close()
             If prg IsNot Nothing Then
                 prg.Maximum = vList.Count
                 prg.Value = 0
@@ -312,6 +309,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             If prg IsNot Nothing Then prg.Value = 0
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -319,6 +317,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
     Public Function LoadByParent(ByRef Parent As Integer, ByRef IsAccess As Boolean) As Boolean
         Dim mSQLString As String
         Dim mCmd As New OleDbCommand
+        Dim mReader As OleDbDataReader = Nothing
         Try
             mSQLString = TableName & "_Load_ByParent"
             mCmd.CommandText = mSQLString
@@ -328,19 +327,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             mCmd.Parameters.AddWithValue("@mvarParent", Parent)
             mCmd.CommandType = CommandType.StoredProcedure
 
-            Dim mReader As OleDbDataReader = mCmd.ExecuteReader
+            mReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            Try
-                While mReader.Read
-                    ReDim mArr(mReader.FieldCount - 1)
-                    mReader.GetValues(mArr)
-                    vList.Add(mArr)
-                    mArr = Nothing
-                End While
-            Finally
-                mReader.Close()
-            End Try
+            While mReader.Read
+                ReDim mArr(mReader.FieldCount - 1)
+                mReader.GetValues(mArr)
+                vList.Add(mArr)
+                mArr = Nothing
+            End While
+            mReader.Close()
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
@@ -351,6 +347,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Next
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -358,6 +355,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
     Public Function LoadByMa(ByRef Ma As String, Optional ByRef prg As Object = Nothing) As Boolean
         Dim mSQLString As String
         Dim mCmd As New SqlCommand
+        Dim mReader As SqlDataReader = Nothing
         Try
             mSQLString = TableName & "_Load_ByMa"
             mCmd.CommandText = mSQLString
@@ -365,19 +363,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
 
-            Dim mReader As SqlDataReader = mCmd.ExecuteReader
+            mReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            Try
-                While mReader.Read
-                    ReDim mArr(mReader.FieldCount - 1)
-                    mReader.GetValues(mArr)
-                    vList.Add(mArr)
-                    mArr = Nothing
-                End While
-            Finally
-                mReader.Close()
-            End Try
+            While mReader.Read
+                ReDim mArr(mReader.FieldCount - 1)
+                mReader.GetValues(mArr)
+                vList.Add(mArr)
+                mArr = Nothing
+            End While
+            mReader.Close()
             If prg IsNot Nothing Then
                 prg.Maximum = vList.Count
                 prg.Value = 0
@@ -393,6 +388,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             If prg IsNot Nothing Then prg.Value = 0
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -400,6 +396,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
     Public Function LoadByMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
         Dim mSQLString As String
         Dim mCmd As New OleDbCommand
+        Dim mReader As OleDbDataReader = Nothing
         Try
             mSQLString = TableName & "_Load_ByMa"
             mCmd.CommandText = mSQLString
@@ -408,19 +405,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
 
-            Dim mReader As OleDbDataReader = mCmd.ExecuteReader
+            mReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            Try
-                While mReader.Read
-                    ReDim mArr(mReader.FieldCount - 1)
-                    mReader.GetValues(mArr)
-                    vList.Add(mArr)
-                    mArr = Nothing
-                End While
-            Finally
-                mReader.Close()
-            End Try
+            While mReader.Read
+                ReDim mArr(mReader.FieldCount - 1)
+                mReader.GetValues(mArr)
+                vList.Add(mArr)
+                mArr = Nothing
+            End While
+            mReader.Close()
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
@@ -430,6 +424,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Next
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -437,6 +432,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
     Public Function LoadLikeMa(ByRef Ma As String, Optional ByRef prg As Object = Nothing) As Boolean
         Dim mSQLString As String
         Dim mCmd As New SqlCommand
+        Dim mReader As SqlDataReader = Nothing
         Try
             mSQLString = TableName & "_Load_LikeMa"
             mCmd.CommandText = mSQLString
@@ -444,19 +440,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
 
-            Dim mReader As SqlDataReader = mCmd.ExecuteReader
+            mReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            Try
-                While mReader.Read
-                    ReDim mArr(mReader.FieldCount - 1)
-                    mReader.GetValues(mArr)
-                    vList.Add(mArr)
-                    mArr = Nothing
-                End While
-            Finally
-                mReader.Close()
-            End Try
+            While mReader.Read
+                ReDim mArr(mReader.FieldCount - 1)
+                mReader.GetValues(mArr)
+                vList.Add(mArr)
+                mArr = Nothing
+            End While
+            mReader.Close()
             If prg IsNot Nothing Then
                 prg.Maximum = vList.Count
                 prg.Value = 0
@@ -474,6 +467,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
 
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -481,6 +475,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
     Public Function LoadLikeMa(ByRef Ma As String, ByRef IsAccess As Boolean) As Boolean
         Dim mSQLString As String
         Dim mCmd As New OleDbCommand
+        Dim mReader As OleDbDataReader = Nothing
         Try
             mSQLString = TableName & "_Load_LikeMa"
             mCmd.CommandText = mSQLString
@@ -488,19 +483,16 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             mCmd.Parameters.AddWithValue("@mvarMa", Ma)
             mCmd.CommandType = CommandType.StoredProcedure
 
-            Dim mReader As OleDbDataReader = mCmd.ExecuteReader
+            mReader = mCmd.ExecuteReader
             Dim mArr As Object() 'Temp Array
             Dim vList As New ArrayList()
-            Try
-                While mReader.Read
-                    ReDim mArr(mReader.FieldCount - 1)
-                    mReader.GetValues(mArr)
-                    vList.Add(mArr)
-                    mArr = Nothing
-                End While
-            Finally
-                mReader.Close()
-            End Try
+            While mReader.Read
+                ReDim mArr(mReader.FieldCount - 1)
+                mReader.GetValues(mArr)
+                vList.Add(mArr)
+                mArr = Nothing
+            End While
+            mReader.Close()
             Dim mObj As DMUC_CHTaiKhoanThongKe_Cls
             Dim mRow As Object
             For Each mRow In vList
@@ -510,6 +502,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
             Next
             Return True
         Catch ex As Exception
+            If mReader IsNot Nothing AndAlso Not mReader.IsClosed Then mReader.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function

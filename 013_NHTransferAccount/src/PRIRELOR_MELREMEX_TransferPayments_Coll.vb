@@ -90,10 +90,10 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
     ''' what is already held. Returns True only if no step failed.
     ''' </summary>
     Public Function LoadAllBy_User(ByRef mObjTKTK As BFOTaiKhoanThongKe, ByVal dNgayDau As Date, ByVal dNgayCuoi As Date, Optional ByVal nLocation As Integer = 0, Optional ByVal sUser As String = "", Optional ByRef prg As Object = Nothing) As Boolean
+        Dim mdr As SqlDataReader = Nothing
         Try
             Dim mStoreProcName As String
             Dim mSQLCmd As New SqlCommand
-            Dim mdr As SqlDataReader
             Dim mObj As PRIRELOR_MELREMEX_TransferPayments_Cls
             mStoreProcName = "DATA_FOFolio_GetPayments"
             mSQLCmd.CommandText = mStoreProcName
@@ -109,18 +109,15 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             Dim mValue() As Object
             ' All rows are read into memory and the reader is closed before any item is built, so
             ' the connection is free again while the items are created.
-            Try
-                Do While mdr.Read
-                    ' A new array is needed for each row because the ArrayList keeps a reference to
-                    ' it; reusing one array would leave every entry holding the last row.
-                    ReDim mValue(mdr.FieldCount - 1)
-                    mdr.GetValues(mValue)
-                    mColl.Add(mValue)
-                    mValue = Nothing
-                Loop
-            Finally
-                mdr.Close()
-            End Try
+            Do While mdr.Read
+                ' A new array is needed for each row because the ArrayList keeps a reference to
+                ' it; reusing one array would leave every entry holding the last row.
+                ReDim mValue(mdr.FieldCount - 1)
+                mdr.GetValues(mValue)
+                mColl.Add(mValue)
+                mValue = Nothing
+            Loop
+            mdr.Close()
             ' prg is late-bound and only needs Maximum and Value, such as a ProgressBar. It counts
             ' one step per row and is reset to 0 at the end.
             If prg IsNot Nothing Then
@@ -141,6 +138,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             End If
             LoadAllBy_User = True
         Catch ex As Exception
+            If mdr IsNot Nothing AndAlso Not mdr.IsClosed Then mdr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
@@ -149,10 +147,10 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
     ''' be set first. Rows are appended, not replacing earlier ones.
     ''' </summary>
     Public Function LoadAll(Optional ByRef prg As Object = Nothing) As Boolean
+        Dim mdr As SqlDataReader = Nothing
         Try
             Dim mStoreProcName As String
             Dim mSQLCmd As New SqlCommand
-            Dim mdr As SqlDataReader
             Dim mObj As PRIRELOR_MELREMEX_TransferPayments_Cls
             mStoreProcName = TableName & "_Load_All"
             mSQLCmd.CommandText = mStoreProcName
@@ -161,16 +159,13 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             mdr = mSQLCmd.ExecuteReader
             Dim mColl As New ArrayList
             Dim mValue() As Object
-            Try
-                Do While mdr.Read
-                    ReDim mValue(mdr.FieldCount - 1)
-                    mdr.GetValues(mValue)
-                    mColl.Add(mValue)
-                    mValue = Nothing
-                Loop
-            Finally
-                mdr.Close()
-            End Try
+            Do While mdr.Read
+                ReDim mValue(mdr.FieldCount - 1)
+                mdr.GetValues(mValue)
+                mColl.Add(mValue)
+                mValue = Nothing
+            Loop
+            mdr.Close()
             If prg IsNot Nothing Then
                 prg.Maximum = mColl.Count
                 prg.Value = 0
@@ -189,6 +184,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
             End If
             LoadAll = True
         Catch ex As Exception
+            If mdr IsNot Nothing AndAlso Not mdr.IsClosed Then mdr.Close()
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
