@@ -4,9 +4,9 @@ set -eo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
 export PATH="$PWD/stubs/NetSend:$PATH"
-dotnet build 020_HotelSystem/src/HotelSystem.vbproj -nologo -v q -clp:ErrorsOnly
+dotnet build src/HotelSystem/HotelSystem.vbproj -nologo -v q -clp:ErrorsOnly
 bash scripts/db.sh start --keep
 dotnet build stubs/EInvoice/EInvoice.csproj -nologo -v q -clp:ErrorsOnly
 (exec 3<>/dev/tcp/127.0.0.1/14380) 2>/dev/null || nohup mono stubs/EInvoice/bin/Debug/net48/EInvoice.exe http://127.0.0.1:14380/ >.db/einvoice.log 2>&1 &
-cd 020_HotelSystem/src/bin/Debug/net48
+cd src/HotelSystem/bin/Debug/net48
 exec mono HotelSystem.exe "$@"
