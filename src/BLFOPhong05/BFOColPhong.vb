@@ -1627,8 +1627,8 @@ Public Class BFOColPhong
         Try
             For Each mPhong As BFOPhong In Me
                 If mPhong.Parent = 0 Then nNotDump += 1
-                If mPhong.TinhTrang.ID = 3 Then nOOO += 1
-                If mPhong.TinhTrang.ID = 4 Then nOOS += 1
+                If mPhong.TinhTrang.ID = BFOPhong.TypeTinhTrangPhong.OOO Then nOOO += 1
+                If mPhong.TinhTrang.ID = BFOPhong.TypeTinhTrangPhong.OOS Then nOOS += 1
             Next
 
         Catch ex As Exception
