@@ -1169,7 +1169,7 @@ Public Class BFOColPhong
 
             For Each mFOPhong As BFOPhong In Me
                 If bIsNotDump Then
-                    If mFOPhong.So.ToUpper = So.ToUpper And mFOPhong.Parent = 0 Then Return mFOPhong
+                    If mFOPhong.So.ToUpper = So.ToUpper And mFOPhong.Parent = BFOPhong.TypeRoom.Normal Then Return mFOPhong
                 Else    '   Tra lai tat ca
                     If mFOPhong.So.ToUpper = So.ToUpper Then Return mFOPhong
                 End If
@@ -1192,7 +1192,7 @@ Public Class BFOColPhong
 
             For Each mFOPhong As BFOPhong In Me
                 If bIsNotDump Then
-                    If mFOPhong.Parent = 0 And mFOPhong.So.ToUpper = So.ToUpper And mFOPhong.Loai.ID = LoaiPhong Then Return mFOPhong
+                    If mFOPhong.Parent = BFOPhong.TypeRoom.Normal And mFOPhong.So.ToUpper = So.ToUpper And mFOPhong.Loai.ID = LoaiPhong Then Return mFOPhong
                 Else    '   Tra lai tat ca
                     If mFOPhong.So.ToUpper = So.ToUpper And mFOPhong.Loai.ID = LoaiPhong Then Return mFOPhong
                 End If
@@ -1596,7 +1596,7 @@ Public Class BFOColPhong
     Public Function CountRoomReal() As Integer
         Try
             For Each mPhong As BFOPhong In Me
-                If mPhong.Parent = 0 Then CountRoomReal += 1
+                If mPhong.Parent = BFOPhong.TypeRoom.Normal Then CountRoomReal += 1
             Next
 
         Catch ex As Exception
@@ -1609,7 +1609,7 @@ Public Class BFOColPhong
     Public Function CountRoomReal(ByVal nIDRoomType As Integer) As Integer
         Try
             For Each mPhong As BFOPhong In Me
-                If mPhong.Parent = 0 And mPhong.Loai.ID = nIDRoomType Then CountRoomReal += 1
+                If mPhong.Parent = BFOPhong.TypeRoom.Normal And mPhong.Loai.ID = nIDRoomType Then CountRoomReal += 1
             Next
 
         Catch ex As Exception
@@ -1626,7 +1626,7 @@ Public Class BFOColPhong
     Public Function CountRoomManager(ByRef nNotDump As Integer, ByRef nOOO As Integer, ByRef nOOS As Integer) As Integer
         Try
             For Each mPhong As BFOPhong In Me
-                If mPhong.Parent = 0 Then nNotDump += 1
+                If mPhong.Parent = BFOPhong.TypeRoom.Normal Then nNotDump += 1
                 If mPhong.TinhTrang.ID = BFOPhong.TypeTinhTrangPhong.OOO Then nOOO += 1
                 If mPhong.TinhTrang.ID = BFOPhong.TypeTinhTrangPhong.OOS Then nOOS += 1
             Next
@@ -1643,7 +1643,7 @@ Public Class BFOColPhong
     Public Function CountRoomVirutal() As Integer
         Try
             For Each mPhong As BFOPhong In Me
-                If mPhong.Parent = 1 Then CountRoomVirutal += 1
+                If mPhong.Parent = BFOPhong.TypeRoom.Dump Then CountRoomVirutal += 1
             Next
 
         Catch ex As Exception
@@ -1726,7 +1726,7 @@ Public Class BFOColPhong
         Try
             '    Find All Field
             For Each mPhong As BFOPhong In Me
-                If mPhong.Loai.ID = nIDType And mPhong.Parent = 0 Then
+                If mPhong.Loai.ID = nIDType And mPhong.Parent = BFOPhong.TypeRoom.Normal Then
                     Return mPhong
                 End If
             Next
