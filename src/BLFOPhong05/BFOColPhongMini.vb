@@ -1041,7 +1041,7 @@ Public Class BFOColPhongMini
             GetRoomsReal = New BFOColPhongMini
             Dim Item As BFOPhongMini
             For Each Item In Me
-                If Item.Parent = 0 Then
+                If Item.Parent = BFOPhongMini.TypeRoom.Normal Then
                     GetRoomsReal.Add(Item)
                 End If
             Next
@@ -1071,7 +1071,7 @@ Public Class BFOColPhongMini
         Try
             Dim Item As BFOPhongMini
             For Each Item In Me
-                If Item.Parent = 0 Then
+                If Item.Parent = BFOPhongMini.TypeRoom.Normal Then
                     CountRoomReal += 1
                 End If
             Next
