@@ -781,8 +781,7 @@ Public Class BFOColCheckBreakfast : Inherits ZENLETECBaseDataClass
     ''' For Each over the collection yields the items in ascending key order.
     ''' </summary>
     Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-        Dim myenumerator As System.Collections.IEnumerator = mCol.Values.GetEnumerator
-        Return myenumerator
+        Return mCol.Values.GetEnumerator
     End Function
     Public Sub Remove(ByRef mObj As BFOCheckBreakfast)
         Try
