@@ -1914,12 +1914,10 @@ endProc:
     End Function
     Public Shared Function KiemTraPhongTheoSoVaNgayDaBiXepPhongChua(ByRef So As String, ByRef NgayDau As Date, ByRef NgayCuoi As Date, ByRef DBW As SqlClient.SqlConnection) As Integer
         Try
-            Dim tmpDate1 As Date = NgayDau.Date
-            Dim tmpDate2 As Date = NgayCuoi.Date
-            Dim NgayDauID As Date = tmpDate1
+            Dim NgayDauID As Date = NgayDau.Date
             ' The range runs from midnight of the first day to 23:59:59 of the last day, so two
             ' equal dates check one full day.
-            Dim NgayCuoiID As Date = tmpDate2.Add(New TimeSpan(23, 59, 59))
+            Dim NgayCuoiID As Date = NgayCuoi.Date.Add(New TimeSpan(23, 59, 59))
             Dim myCmd As New SqlClient.SqlCommand
             myCmd.CommandText = "DATA_FOTransactionsRooms_CheckSoPhongDaXepPhong"
             myCmd.Connection = DBW
