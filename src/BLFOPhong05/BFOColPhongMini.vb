@@ -556,7 +556,7 @@ Public Class BFOColPhongMini
 
             Do While mEnumerator.MoveNext()
                 Obj = CType(mEnumerator.Value, BFOPhongMini)
-                ' Store mode calls Delete(True) and text mode calls Delete(). Any method not
+                ' dbIOAccessQuery calls Delete(True) and dbIOSQLServer calls Delete(). Any method not
                 ' tested here is skipped.
                 If Obj.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
                     Obj.Delete(True)
