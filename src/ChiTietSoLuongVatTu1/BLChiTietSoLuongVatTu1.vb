@@ -122,8 +122,7 @@ Public Class BLChiTietSoLuongVatTu1
         Try
             myCmd.ExecuteNonQuery()
             If mvarID = 0 Then
-                Dim newCmd As New OleDb.OleDbCommand("SELECT @@IDENTITY", ACCWork)
-                mvarID = newCmd.ExecuteScalar()
+                mvarID = New OleDb.OleDbCommand("SELECT @@IDENTITY", ACCWork).ExecuteScalar()
             End If
             Return True
         Catch ex As Exception
