@@ -897,9 +897,7 @@ Public Class BFOPhongMini
             cmd.Parameters.AddWithValue("@SoPhong", If(So, ""))
             cmd.Connection = DBW
             cmd.CommandType = CommandType.Text
-            Dim nData As TypePhongSachBan = CType(cmd.ExecuteScalar, Integer)
-
-            Return nData
+            Return CType(cmd.ExecuteScalar, Integer)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "BFOPhongMini: Error Get Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -916,9 +914,7 @@ Public Class BFOPhongMini
             cmd.Connection = DBW
             cmd.Parameters.AddWithValue("@mvarSo", So)
             cmd.CommandType = CommandType.StoredProcedure
-            Dim nData As TypeTrangThaiCoKhongKhach = CType(cmd.ExecuteScalar, Integer)
-
-            Return nData
+            Return CType(cmd.ExecuteScalar, Integer)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "BFOPhongMini: Error Get Status", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
