@@ -317,7 +317,7 @@ Public Class BFOCheckBreakfast
         aCm.CommandType = CommandType.StoredProcedure
         aCm.Parameters.AddWithValue("@mvarParent", mvarParent)
         aCm.Parameters.AddWithValue("@mvarSo", mvarSo)
-        aCm.Parameters.AddWithValue("@mvarNgayThang", CObj(mvarNgayThang))
+        aCm.Parameters.AddWithValue("@mvarNgayThang", mvarNgayThang)
         aCm.Parameters.AddWithValue("@mvarInHouse", mvarInHouse)
         aCm.Parameters.AddWithValue("@mvarGhiChu", mvarGhiChu)
         aCm.Parameters.AddWithValue("@mvarFlagType", mvarFlagType)
@@ -367,7 +367,7 @@ Public Class BFOCheckBreakfast
         aCm.CommandType = CommandType.StoredProcedure
         aCm.Parameters.AddWithValue("@mvarParent", mvarParent)
         aCm.Parameters.AddWithValue("@mvarSo", mvarSo)
-        aCm.Parameters.AddWithValue("@mvarNgayThang", CObj(mvarNgayThang))
+        aCm.Parameters.AddWithValue("@mvarNgayThang", mvarNgayThang)
         aCm.Parameters.AddWithValue("@mvarInHouse", mvarInHouse)
         aCm.Parameters.AddWithValue("@mvarGhiChu", mvarGhiChu)
         aCm.Parameters.AddWithValue("@mvarFlagType", mvarFlagType)
