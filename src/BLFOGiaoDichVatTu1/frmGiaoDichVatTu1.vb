@@ -335,7 +335,7 @@ exit_sub:
                         If aFolioCol.ID = 0 Then
                             Dim aFolio As New BFOFolio
                             aFolio.DBWork = mvarObjCurrent.DBWork
-                            aFolio.DataIOMethod = CType(3, ZENLETECEnumData.ZENLETECDatabeseIOMethod)
+                            aFolio.DataIOMethod = ZENLETECEnumData.ZENLETECDatabeseIOMethod.dbIOSQLServer
                             aFolio.InHouse = mvarObjectParent.ID
                             ' The room's first group folio is fetched, or created when none
                             ' exists. It is then read again so that a newly created group becomes
