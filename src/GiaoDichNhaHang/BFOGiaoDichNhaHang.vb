@@ -2888,7 +2888,7 @@ Public Class BFOGiaoDichNhaHang
             mo.Guest = nGuestID
             mo.Tag = TypeTagDetailsObject.NGoaiHang ' 3
             ' FlagType is set again to 0, the same value given above.
-            mo.FlagType = 0
+            mo.FlagType = TypeFlagTypePost.FolioGuest
             mo.MaTK = sAccountCode
             mo.IDChild = mvarNhaHang.ID
             mo.Save()
@@ -2923,7 +2923,7 @@ Public Class BFOGiaoDichNhaHang
 
 
             mo.FlagType = BHMDefine05.BHMDefineTypeObject.TypeFlagTypePost.FolioGuest ' 0
-            mo.FlagParent = CType(1, BHMDefine05.BHMDefineTypeObject.TypeFlagParent)
+            mo.FlagParent = BHMDefine05.BHMDefineTypeObject.TypeFlagParent.Restaurant
             mo.ParentRoot = mvarID
             mo.NguoiDung = mvarNguoiDung
             mo.NgayThang = mvarNgayThang
@@ -2950,7 +2950,7 @@ Public Class BFOGiaoDichNhaHang
             'Phần thông tin này chuyển qua lập trình, khi tạo folio thì chuyển sẵn
             mo.Guest = nGuestID
             mo.Tag = TypeTagDetailsObject.NGoaiHang ' 3
-            mo.FlagType = 0
+            mo.FlagType = TypeFlagTypePost.FolioGuest
             mo.MaTK = sAccountCode
             mo.IDChild = mvarNhaHang.ID
             mo.Save()
@@ -3010,7 +3010,7 @@ Public Class BFOGiaoDichNhaHang
             mo.Location = sLocationCode
             'Bỏ phần thuế và phí dịch vụ vì không chi tiết nó đến hạng mục dịch vụ, chỉ quy ước đủ giá trị là Ok
             GetServeDate(mo.DateCreate, DBWork)
-            mo.Tag = CType(9, BHMDefine05.BHMDefineTypeObject.TypeTagDetailsObject)
+            mo.Tag = BHMDefine05.BHMDefineTypeObject.TypeTagDetailsObject._9_Thanh_Toan
             mo.Status = BHMDefine05.BHMDefineTypeObject.TypeStatus.Valid ' 0
             mo.FlagType = BHMDefine05.BHMDefineTypeObject.TypeFlagTypePost.FolioGuest ' 0
             'Phần loại này  dùng để lưu thông tin payMethod, vì vậy mà tạo report dạ7 chỉ nên truyền qua nó
