@@ -418,7 +418,7 @@ Public Class BFOColChiTietGiaoDichNhaHang
     Public Function CountItem() As Integer
         Dim mObj As BFOChiTietGiaoDichNhaHang
         For Each mObj In Me
-            If mObj.Status = 0 Then CountItem = CountItem + 1
+            If mObj.Status = BFOChiTietGiaoDichNhaHang.TypeStatusChiTietGGNH.Correct Then CountItem = CountItem + 1
         Next
     End Function
     Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
