@@ -1758,7 +1758,7 @@ Public Class BFOFolio
                 .Tag = Me
                 ' Lines with FlagParent 9 are drawn green. The colour is only set here, never
                 ' reset.
-                If mvarFlagParent = 9 Then
+                If mvarFlagParent = BHMDefineTypeObject.TypeFlagParent.Payment Then
                     IT.ForeColor = Drawing.Color.Green
                 End If
 
@@ -1823,7 +1823,7 @@ Public Class BFOFolio
             End If
             With IT
                 .Tag = Me
-                If mvarFlagParent = 9 Then
+                If mvarFlagParent = BHMDefineTypeObject.TypeFlagParent.Payment Then
                     IT.ForeColor = Drawing.Color.Green
                 End If
 
@@ -2582,7 +2582,7 @@ Public Class BFOFolio
                 .DonVi = mObj.DonVi
                 .FlagParent = mObj.FlagParent
                 ' FlagType is always 1 on a correction, whatever mObj had.
-                .FlagType = 1
+                .FlagType = BHMDefineTypeObject.TypeFlagTypePost._1_Cong_
                 .FlagType2 = mObj.FlagType2
                 .Guest = mObj.Guest
                 .InHouse = mObj.InHouse
