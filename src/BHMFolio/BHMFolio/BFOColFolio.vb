@@ -1073,7 +1073,7 @@ Public Class BFOColFolio
         Try
             Dim obj As BFOFolio
             For Each obj In Me
-                If obj.FlagParent = 0 Then
+                If obj.FlagParent = BHMDefine05.BHMDefineTypeObject.TypeFlagParent.Room Then
                     Select Case obj.Tag
                         Case BHMDefine05.BHMDefineTypeObject.TypeTagDetailsObject.SC
                             nSC += obj.ThanhTien
