@@ -564,13 +564,13 @@ Public Class BFOGroupFolio
             ' An empty or non-date box throws here. The catch shows it, and the function returns
             ' False with later fields left unchanged.
             mvarNgayThang = CDate(txtNgayThang.Text.Trim)
-            mvarTongSoTien = CDbl(If(txtTongSoTien.Text.Trim <> "", CDbl(txtTongSoTien.Text.Trim), 0))
-            mvarStatus = CInt(If(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0))
-            mvarFlagType = CInt(If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0))
-            mvarTongSoDaTT = CDbl(If(txtTongSoDaTT.Text.Trim <> "", CDbl(txtTongSoDaTT.Text.Trim), 0))
+            mvarTongSoTien = If(txtTongSoTien.Text.Trim <> "", CDbl(txtTongSoTien.Text.Trim), 0)
+            mvarStatus = If(txtStatus.Text.Trim <> "", CInt(txtStatus.Text.Trim), 0)
+            mvarFlagType = If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
+            mvarTongSoDaTT = If(txtTongSoDaTT.Text.Trim <> "", CDbl(txtTongSoDaTT.Text.Trim), 0)
             ' The time field always takes the current client time, whatever the box holds.
             mvarTGTN = Date.Now
-            mvarCapDo = CInt(If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0))
+            mvarCapDo = If(txtCapDo.Text.Trim <> "", CInt(txtCapDo.Text.Trim), 0)
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
