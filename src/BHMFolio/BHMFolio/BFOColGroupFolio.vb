@@ -120,12 +120,12 @@ Public Class BFOColGroupFolio
             'Get Objects Childrents
             'Get mObj.NguoiDung
             With mObj
-                CType(.NguoiDung, ZENLETECBaseDataClass).DBWork = Me.DBWork
-                CType(.NguoiDung, ZENLETECBaseDataClass).DataIOMethod = Me.DataIOMethod
+                .NguoiDung.DBWork = Me.DBWork
+                .NguoiDung.DataIOMethod = Me.DataIOMethod
                 ' The child's table name is replaced only when one is configured here. Otherwise
                 ' the child keeps its own default table.
                 If (Me.TableNameNguoiDung IsNot Nothing) Then
-                    CType(.NguoiDung, ZENLETECBaseDataClass).TableName = Me.TableNameNguoiDung
+                    .NguoiDung.TableName = Me.TableNameNguoiDung
                 End If
                 .NguoiDung.Load()
 
@@ -210,10 +210,10 @@ Public Class BFOColGroupFolio
             'Get Objects Childrents
             'Get mObj.NguoiDung
             With mObj
-                CType(.NguoiDung, ZENLETECBaseDataClass).DBWork = Me.DBWork
-                CType(.NguoiDung, ZENLETECBaseDataClass).DataIOMethod = Me.DataIOMethod
+                .NguoiDung.DBWork = Me.DBWork
+                .NguoiDung.DataIOMethod = Me.DataIOMethod
                 If (Me.TableNameNguoiDung IsNot Nothing) Then
-                    CType(.NguoiDung, ZENLETECBaseDataClass).TableName = Me.TableNameNguoiDung
+                    .NguoiDung.TableName = Me.TableNameNguoiDung
                 End If
                 .NguoiDung.Load()
 
@@ -286,10 +286,10 @@ Public Class BFOColGroupFolio
             'Get Objects Childrents
             'Get mObj.NguoiDung
             With mObj
-                CType(.NguoiDung, ZENLETECBaseDataClass).DBWork = Me.DBWork
-                CType(.NguoiDung, ZENLETECBaseDataClass).DataIOMethod = Me.DataIOMethod
+                .NguoiDung.DBWork = Me.DBWork
+                .NguoiDung.DataIOMethod = Me.DataIOMethod
                 If (Me.TableNameNguoiDung IsNot Nothing) Then
-                    CType(.NguoiDung, ZENLETECBaseDataClass).TableName = Me.TableNameNguoiDung
+                    .NguoiDung.TableName = Me.TableNameNguoiDung
                 End If
                 .NguoiDung.Load()
 
