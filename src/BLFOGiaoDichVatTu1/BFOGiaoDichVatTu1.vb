@@ -419,9 +419,9 @@ Public Class BFOGiaoDichVatTu1
     Public Overridable Function Show(ByVal nFlagType As TypeFlagParent, ByRef mColHangHoa As BLColVatTu1, _
     Optional ByRef mObjInHouse As Object = Nothing, _
     Optional ByRef frmCaption As String = "", Optional ByVal bIsIncludeServicesCharge As Boolean = True, Optional ByVal bIsIncludeVATTax As Boolean = True) As Boolean
-        Dim frmIsNoUnit As New frmGiaoDichVatTu1
+        Dim frmInput As New frmGiaoDichVatTu1
         Try
-            With frmIsNoUnit
+            With frmInput
                 If Trim(frmCaption) <> "" Then
                     .Text = frmCaption
                 End If
@@ -452,7 +452,7 @@ Public Class BFOGiaoDichVatTu1
                 End If
                 .Dispose()
             End With
-            frmIsNoUnit = Nothing
+            frmInput = Nothing
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Show = False
