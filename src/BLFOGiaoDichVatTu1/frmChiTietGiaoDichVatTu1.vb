@@ -52,8 +52,7 @@ Friend Class frmChiTietGiaoDichVatTu1
 #End Region
 
     Private Function CheckValid() As Boolean
-        Dim bCheck As Boolean = True
-        Return bCheck
+        Return True
     End Function
     'Collection 's Object
     Private mvarCol As BFOColChiTietGiaoDichVatTu1
