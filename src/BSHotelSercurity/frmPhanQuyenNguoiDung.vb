@@ -160,7 +160,7 @@ Public Class frmPhanQuyenNguoiDung
                 Next
             End If
 
-            ' ActionID 50 and TableID 43 identify this action in the log. They are fixed values,
+            ' The action and table codes identify this action in the log. They are fixed values,
             ' not derived from the data.
             Dim objAction As New BSTheoDoiHanhDong
             Dim objOwner As BSNguoiDung = mvarUserCurrent
@@ -168,8 +168,8 @@ Public Class frmPhanQuyenNguoiDung
             objAction.DBWork = objOwner.DBWork
             objAction.DataIOMethod = objOwner.DataIOMethod
             objAction.Parent = mvarUserLogin
-            objAction.ActionID = 50
-            objAction.TableID = 43
+            objAction.ActionID = BSTheoDoiHanhDong.TypePerformAction.Grant_SecurityUsers_For_User
+            objAction.TableID = BSTheoDoiHanhDong.TypeTableIDReference.PhanQuyenNguoiDung
             objAction.NgayThang = Now
             If mvarIsNhom Then
                 objAction.ObjectID = mvarGroupCurrent.ID
