@@ -371,7 +371,7 @@ Public Class frmPhanQuyenNguoiDung
     Private mvarGroupCurrent As BSNhom
     Private Sub cboNguoiDung_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboNguoiDung.SelectedIndexChanged
         Try
-            If CBool(sender Is cboNguoiDung) Then
+            If sender Is cboNguoiDung Then
                 If mvarIsNhom = False Then
                     mvarUserCurrent = cboNguoiDung.SelectedItem
                     mvarUserCurrent.LoadRight()
