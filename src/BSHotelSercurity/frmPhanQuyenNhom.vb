@@ -340,7 +340,7 @@ Public Class frmPhanQuyenNhom
                     If mvarGroupCurrent.Rights.Count > 0 Then
                         ' Only the first right is kept. When the new group has no rights, the
                         ' value left from the previously selected group stays.
-                        mvarOldRight = CType(mvarGroupCurrent.Rights(0), BSPhanQuyenNguoiDung)
+                        mvarOldRight = mvarGroupCurrent.Rights(0)
                     End If
                 End If
                 SetStatusControls()
