@@ -109,8 +109,7 @@ Public Class frmPhanQuyenNhom
 
     Private Function CheckValid() As Boolean
         ' Check if some controls is not valid
-        Dim bRet As Boolean = True
-        CheckValid = bRet
+        CheckValid = True
     End Function
 #End Region
 #Region " Properties "
