@@ -182,7 +182,7 @@ Public Class frmPhanQuyenNhom
         ' Defined when user is click cmdCancel
         DialogResult = DialogResult.Cancel
     End Sub
-    Private Sub frmPhanQuyenNguoiDung_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPhanQuyenNhom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.cmdOk.NotifyDefault(True)
         ' Ok stays disabled until something changes. NotifyDefault still draws it as the default
         ' button.
