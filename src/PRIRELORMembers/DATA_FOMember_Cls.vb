@@ -925,9 +925,9 @@ Public Class DATA_FOMember_Cls
                 cls.ObjectID = mvarID
                 ' The action code depends on IsEdit, because mvarID is no longer 0 at this point.
                 If IsEdit Then
-                    cls.ActionID = 4
+                    cls.ActionID = BSTheoDoiHanhDong.EnumActionID.Update
                 Else
-                    cls.ActionID = 1
+                    cls.ActionID = BSTheoDoiHanhDong.EnumActionID.Create
                 End If
                 cls.TableID = 120
                 Call GetServeDate(cls.NgayThang, DBWork)
