@@ -391,12 +391,12 @@ Public Class DATA_FOMember_Coll
     Default Public ReadOnly Property Item(ByVal nPos As Integer) As DATA_FOMember_Cls
         Get
             Try
-                Dim nCount As Integer
+                Dim nIndex As Integer
                 For Each pObj As DATA_FOMember_Cls In Me
-                    If (nCount = nPos) Then
+                    If (nIndex = nPos) Then
                         Return (pObj)
                     End If
-                    nCount += 1
+                    nIndex += 1
                 Next
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
