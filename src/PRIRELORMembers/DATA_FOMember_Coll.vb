@@ -352,15 +352,15 @@ Public Class DATA_FOMember_Coll
     ''' </summary>
     Public Overrides Function Save() As Boolean
         Try
-            Dim myColl As DATA_FOMember_Cls
-            Dim myDel As IDictionaryEnumerator
-            myDel = mCol.GetEnumerator
-            Do While myDel.MoveNext
-                myColl = myDel.Value
-                If myColl.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
-                    myColl.Save(True)
-                ElseIf myColl.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
-                    myColl.Save()
+            Dim myMember As DATA_FOMember_Cls
+            Dim myEnum As IDictionaryEnumerator
+            myEnum = mCol.GetEnumerator
+            Do While myEnum.MoveNext
+                myMember = myEnum.Value
+                If myMember.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOAccessQuery Then
+                    myMember.Save(True)
+                ElseIf myMember.DataIOMethod = ZENLETECDatabeseIOMethod.dbIOSQLServer Then
+                    myMember.Save()
                 End If
             Loop
             Return True
