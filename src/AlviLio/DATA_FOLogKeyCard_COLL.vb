@@ -180,9 +180,8 @@ Public Class DATA_FOLogKeyCard_COLL
         Dim dr As SqlClient.SqlDataReader = Nothing
         Try
             ' Procedure names are the table name plus a suffix, e.g. "DATA_FOLogKeyCard_Load_All"
-            ' for the default table. This local hides Me.TableName inside the method.
-            Dim TableName As String = Me.TableName & "_Load_All"
-            cm.CommandText = TableName
+            ' for the default table.
+            cm.CommandText = Me.TableName & "_Load_All"
             cm.Connection = DBWork
             cm.CommandType = CommandType.StoredProcedure
             ' The reader is drained into arrAllData and closed before any object is built.
@@ -240,8 +239,7 @@ Public Class DATA_FOLogKeyCard_COLL
         Dim cm As New OleDb.OleDbCommand
         Dim dr As OleDb.OleDbDataReader = Nothing
         Try
-            Dim TableName As String = Me.TableName & "_Load_All"
-            cm.CommandText = TableName
+            cm.CommandText = Me.TableName & "_Load_All"
             cm.Connection = ACCWork
             cm.CommandType = CommandType.StoredProcedure
             dr = cm.ExecuteReader
@@ -292,8 +290,7 @@ Public Class DATA_FOLogKeyCard_COLL
         Dim cm As New SqlClient.SqlCommand
         Dim dr As SqlClient.SqlDataReader = Nothing
         Try
-            Dim TableName As String = Me.TableName & "_Load_ByParent"
-            cm.CommandText = TableName
+            cm.CommandText = Me.TableName & "_Load_ByParent"
             cm.Connection = DBWork
             ' The enum value is sent as its underlying integer.
             cm.Parameters.AddWithValue("@mvarParent", Parent)
@@ -342,8 +339,7 @@ Public Class DATA_FOLogKeyCard_COLL
         Dim cm As New OleDb.OleDbCommand
         Dim dr As OleDb.OleDbDataReader = Nothing
         Try
-            Dim TableName As String = Me.TableName & "_Load_ByParent"
-            cm.CommandText = TableName
+            cm.CommandText = Me.TableName & "_Load_ByParent"
             cm.Connection = ACCWork
             ' OleDb binds parameters by position, not by name, so this value must match the
             ' procedure's first parameter.
