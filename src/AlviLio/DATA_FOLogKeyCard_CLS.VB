@@ -445,23 +445,23 @@ Public Class DATA_FOLogKeyCard_CLS
     End Enum
 
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As DATA_FOLogKeyCard_CLS
-        Dim fBSBKEY As DATA_FOLogKeyCard_CLS
+        Dim objCopy As DATA_FOLogKeyCard_CLS
 
         Try
-            fBSBKEY = New DATA_FOLogKeyCard_CLS()
-            fBSBKEY = CType(Me.MemberwiseClone(), DATA_FOLogKeyCard_CLS)
-            fBSBKEY.ID = 0
+            objCopy = New DATA_FOLogKeyCard_CLS()
+            objCopy = CType(Me.MemberwiseClone(), DATA_FOLogKeyCard_CLS)
+            objCopy.ID = 0
             If IsSave = True Then
                 If IsAccess = False Then
-                    fBSBKEY.Save()
+                    objCopy.Save()
                 Else
-                    fBSBKEY.Save(True)
+                    objCopy.Save(True)
                 End If
             End If
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.Message.ToString, Title, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
-        Return fBSBKEY
+        Return objCopy
     End Function
 #Region "Delete"
     Public Overrides Function Delete() As Boolean
