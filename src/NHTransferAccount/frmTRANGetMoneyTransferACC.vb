@@ -234,18 +234,18 @@ Friend Class frmTRANGetMoneyTransferACC
             mvarObjCurrent.TenTK = txtTenTK.Text.Trim
             ' Text shown with thousands separators, e.g. "1,234.50", is parsed back by CDbl under
             ' the current culture.
-            mvarObjCurrent.SoTien = CDbl(If(txtSoTien.Text.Trim <> "", CDbl(txtSoTien.Text.Trim), CDbl(0)))
-            mvarObjCurrent.SoTien1 = CDbl(If(txtSoTien1.Text.Trim <> "", CDbl(txtSoTien1.Text.Trim), CDbl(0)))
-            mvarObjCurrent.SoTienVND = CDbl(If(txtSoTienVND.Text.Trim <> "", CDbl(txtSoTienVND.Text.Trim), CDbl(0)))
-            mvarObjCurrent.SoTien1VND = CDbl(If(txtSoTien1VND.Text.Trim <> "", CDbl(txtSoTien1VND.Text.Trim), CDbl(0)))
+            mvarObjCurrent.SoTien = If(txtSoTien.Text.Trim <> "", CDbl(txtSoTien.Text.Trim), 0)
+            mvarObjCurrent.SoTien1 = If(txtSoTien1.Text.Trim <> "", CDbl(txtSoTien1.Text.Trim), 0)
+            mvarObjCurrent.SoTienVND = If(txtSoTienVND.Text.Trim <> "", CDbl(txtSoTienVND.Text.Trim), 0)
+            mvarObjCurrent.SoTien1VND = If(txtSoTien1VND.Text.Trim <> "", CDbl(txtSoTien1VND.Text.Trim), 0)
             ' CInt rounds half to even, so "2.5" stores 2 and "3.5" stores 4.
-            mvarObjCurrent.InHouse = CInt(If(txtInHouse.Text.Trim <> "", CInt(txtInHouse.Text.Trim), CInt(0)))
-            mvarObjCurrent.InHouseOrigin = CInt(If(txtInHouseOrigin.Text.Trim <> "", CInt(txtInHouseOrigin.Text.Trim), CInt(0)))
+            mvarObjCurrent.InHouse = If(txtInHouse.Text.Trim <> "", CInt(txtInHouse.Text.Trim), 0)
+            mvarObjCurrent.InHouseOrigin = If(txtInHouseOrigin.Text.Trim <> "", CInt(txtInHouseOrigin.Text.Trim), 0)
             mvarObjCurrent.SoPhong = txtSoPhong.Text.Trim
             mvarObjCurrent.UserName = txtUserName.Text.Trim
             mvarObjCurrent.GhiCHu = txtGhiCHu.Text.Trim
-            mvarObjCurrent.FlagType = CInt(If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), CInt(0)))
-            mvarObjCurrent.FlagType1 = CDbl(If(txtFlagType1.Text.Trim <> "", CDbl(txtFlagType1.Text.Trim), CDbl(0)))
+            mvarObjCurrent.FlagType = If(txtFlagType.Text.Trim <> "", CInt(txtFlagType.Text.Trim), 0)
+            mvarObjCurrent.FlagType1 = If(txtFlagType1.Text.Trim <> "", CDbl(txtFlagType1.Text.Trim), 0)
 
             Return True
         Catch ex As Exception
