@@ -20,7 +20,7 @@ Public Class TRANGetMoneyTransferACC_Ctrl
             Dim sItem As ListViewItem
             If TypeOf Lv Is ListView Then
                 With CType(Lv, ListView)
-                    sItem = CType(.Items.Add(""), ListViewItem)
+                    sItem = .Items.Add("")
                     Dim i As Integer
                     ' Adds one blank subitem per column on top of the item's own text. With 3
                     ' columns the row ends up with 4 subitems, so index by column number stays in
