@@ -250,7 +250,7 @@ NotValid:
             mvarObjCurrent.LoaiChungTu = txtLoaiChungTu.Text.Trim
             ' An empty box gives 0; text that does not convert throws and is reported by the
             ' handler below.
-            mvarObjCurrent.RecID = CLng(If(txtRecID.Text.Trim <> "", CLng(txtRecID.Text.Trim), 0))
+            mvarObjCurrent.RecID = If(txtRecID.Text.Trim <> "", CLng(txtRecID.Text.Trim), 0)
             ' The entry time is always stamped with the current time when the voucher is taken;
             ' text typed into txtTGTN is never read.
             mvarObjCurrent.TGTN = Now
