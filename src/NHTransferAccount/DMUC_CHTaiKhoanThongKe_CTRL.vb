@@ -340,7 +340,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
                 If Trim(frmCaption) <> "" Then .Text = frmCaption
                 ' Only the update mode allows input and saving. Select and MDI modes open the list
                 ' read-only.
-                If CType(nTypeShow, Integer) = 0 Then
+                If nTypeShow = COLL_FORM_SHOW_Type.COLL_FORM_SHOW_To_Update Then
                     .InputData = True
                     .IsSaveInput = True
                 Else
