@@ -227,9 +227,9 @@ Friend Class View_DOANH_THU_FRM_COLL
         Me.Grid.FixedHeaderRows.Add(GridHeader)
         Call AddColumnToGrid()
         ' This runs after AddColumnToGrid because the header row has one cell per column.
-        For I = 0 To CType(GridHeader, Xceed.Grid.CellRow).Cells.Count - 1
-            CType(GridHeader, Xceed.Grid.CellRow).Cells(I).HorizontalAlignment = Xceed.Grid.HorizontalAlignment.Center
-            CType(GridHeader, Xceed.Grid.CellRow).Cells(I).VerticalAlignment = Xceed.Grid.VerticalAlignment.Center
+        For I = 0 To GridHeader.Cells.Count - 1
+            GridHeader.Cells(I).HorizontalAlignment = Xceed.Grid.HorizontalAlignment.Center
+            GridHeader.Cells(I).VerticalAlignment = Xceed.Grid.VerticalAlignment.Center
         Next
         Me.Grid.InactiveSelectionBackColor = SystemColors.Highlight
         Me.Grid.InactiveSelectionForeColor = SystemColors.HighlightText
