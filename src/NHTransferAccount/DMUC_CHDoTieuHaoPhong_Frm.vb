@@ -272,10 +272,9 @@ Class DMUC_CHDoTieuHaoPhong_Frm
     End Function
     Public Sub Combo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboNguoiDung.SelectedIndexChanged, cboNguoiDung2.SelectedIndexChanged
         Try
-            Dim BooleanTestValue As Boolean = True
             ' Select Case True runs the first Case whose expression is True, which picks the combo
             ' that raised the event.
-            Select Case BooleanTestValue
+            Select Case True
                 Case sender Is cboNguoiDung
                     mvarObjCurrent.NguoiDung = _
                         CType(cboNguoiDung.SelectedItem, BSNguoiDung)
