@@ -22,8 +22,7 @@ Public Class PRIRELOR_MELREMEX_TransferRevenue_Cls
     ''' </summary>
     Public ReadOnly Property Count() As Integer
         Get
-            Dim CountMe As Integer = mvarCountMe
-            Count = CountMe
+            Count = mvarCountMe
         End Get
     End Property
 
