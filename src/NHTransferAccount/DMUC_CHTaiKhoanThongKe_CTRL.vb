@@ -28,20 +28,20 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
     Public Shared Function ShowToListView(ByRef mObj As DMUC_CHTaiKhoanThongKe_Cls, ByRef Lv As Object) As Boolean
         Try
             Dim mItem As ListViewItem
-            Dim mCol As ListView
+            Dim mListView As ListView
             Dim i, Count As Integer
             If TypeOf (Lv) Is ListView Then
-                mCol = CType(Lv, ListView)
+                mListView = CType(Lv, ListView)
                 ' A new item starts with one subitem, which is its own Text. Adding one blank per
                 ' column gives indices 0 to Columns.Count, so a 30-column view can be written up
                 ' to SubItems(29).
-                mItem = mCol.Items.Add("")
-                For i = 1 To mCol.Columns.Count
+                mItem = mListView.Items.Add("")
+                For i = 1 To mListView.Columns.Count
                     mItem.SubItems.Add("")
                 Next
             Else
                 mItem = CType(Lv, ListViewItem)
-                mCol = mItem.ListView
+                mListView = mItem.ListView
             End If
             With mItem
                 ' The entry object rides on the Tag, so selection handlers can recover it from the
@@ -49,7 +49,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
                 .Tag = mObj
                 ' Only a 30-column layout is filled in. Any other column count still gets the Tag,
                 ' but its cells stay blank.
-                Select Case mCol.Columns.Count
+                Select Case mListView.Columns.Count
                     Case 1
 
                     Case 2
@@ -90,7 +90,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
                 End Select
             End With
             mItem = Nothing
-            mCol = Nothing
+            mListView = Nothing
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "DMUC_CHTaiKhoanThongKe_Cls", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -103,17 +103,17 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
     Public Shared Function ShowToListView(ByRef mObj As DMUC_CHTaiKhoanThongKe_Cls, ByRef Lv As Object, ByVal nPos As Integer) As Boolean
         Try
             Dim mItem As ListViewItem
-            Dim mCol As ListView
+            Dim mListView As ListView
             If TypeOf (Lv) Is ListView Then
-                mCol = CType(Lv, ListView)
-                mItem = mCol.Items(nPos)
+                mListView = CType(Lv, ListView)
+                mItem = mListView.Items(nPos)
             Else
                 mItem = CType(Lv, ListViewItem)
-                mCol = mItem.ListView
+                mListView = mItem.ListView
             End If
             With mItem
                 .Tag = mObj
-                Select Case mCol.Columns.Count
+                Select Case mListView.Columns.Count
                     Case 1
 
                     Case 2
@@ -154,7 +154,7 @@ Public Class DMUC_CHTaiKhoanThongKe_CTRL
                 End Select
             End With
             mItem = Nothing
-            mCol = Nothing
+            mListView = Nothing
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString, "DMUC_CHTaiKhoanThongKe_Cls", MessageBoxButtons.OK, MessageBoxIcon.Error)
