@@ -170,7 +170,7 @@ Public Class PRIRELOR_MELREMEX_DataTransfer
             Return ""
         End Try
     End Function
-    Public Shared Function Get_TK_VT_FROM_MELREMEX(ByRef DBW As SqlClient.SqlConnection, ByVal sTen_VT As String) As String
+    Public Shared Function Get_TK_VT_FROM_MELREMEX(ByRef DBW As SqlClient.SqlConnection, ByVal sMa_VT As String) As String
         Try
             Dim aValue As Object
             Dim mCmd As New SqlClient.SqlCommand
@@ -179,7 +179,7 @@ Public Class PRIRELOR_MELREMEX_DataTransfer
             mCmd.CommandText = sQuery
             mCmd.Connection = DBW
             mCmd.CommandType = CommandType.Text
-            mCmd.Parameters.AddWithValue("@ma_vt", If(sTen_VT, ""))
+            mCmd.Parameters.AddWithValue("@ma_vt", If(sMa_VT, ""))
             ' ExecuteScalar returns Nothing when no row matches, and CType passes that on as a
             ' Nothing string. Callers therefore see Nothing for a missing material and "" for a
             ' NULL tk_vt. Any error also returns "", with no message.
