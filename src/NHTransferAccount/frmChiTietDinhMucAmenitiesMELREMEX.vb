@@ -205,7 +205,7 @@ Nhan_Thong_bao_loi:
     ''' <summary>
     ''' Ok starts disabled until an item is picked or a field changes.
     ''' </summary>
-    Private Sub frmChiTietGiaoDichNhaHang_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChiTietDinhMucAmenitiesMELREMEX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cmdOk.NotifyDefault(True)
         cmdOk.Enabled = False
         If mvarInputData Then
