@@ -177,7 +177,7 @@ CheckFalse:
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
-    Private Sub frmChiTietGiaoDichNhaHang_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmChiTietDinhMucMELREMEX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         cmdOk.NotifyDefault(True)
         cmdOk.Enabled = False
         If mvarInputData = True Then
