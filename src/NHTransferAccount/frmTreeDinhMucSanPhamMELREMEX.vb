@@ -113,7 +113,7 @@ Partial Public Class frmTreeDinhMucSanPhamMELREMEX
         End Try
     End Function
 
-    Private Sub frmTreeList_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTreeDinhMucSanPhamMELREMEX_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CreateHeaderListview()
     End Sub
     ''' <summary>
