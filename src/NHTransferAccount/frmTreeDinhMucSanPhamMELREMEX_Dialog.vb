@@ -145,7 +145,7 @@ Public Class frmTreeDinhMucSanPhamMELREMEX_Dialog
 #End Region
 
 
-    Private Sub frmTreeList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTreeDinhMucSanPhamMELREMEX_Dialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.CreateHeaderListview()
     End Sub
 
