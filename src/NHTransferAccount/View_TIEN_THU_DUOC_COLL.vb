@@ -86,7 +86,7 @@ Public Class View_TIEN_THU_DUOC_COLL
     ''' returns False.
     ''' </summary>
     Public Function LoadAll(Optional ByRef prg As Object = Nothing) As Boolean
-        Dim nSQL As String
+        Dim mSQL As String
         Dim mCommand As New SqlClient.SqlCommand
         Dim mReader As SqlClient.SqlDataReader
         Dim mObj As View_TIEN_THU_DUOC_Cls
@@ -94,8 +94,8 @@ Public Class View_TIEN_THU_DUOC_COLL
         Dim mRow As Object
         Dim mCols() As Object
         Try
-            nSQL = Me.TableName & "_Load"
-            mCommand.CommandText = nSQL
+            mSQL = Me.TableName & "_Load"
+            mCommand.CommandText = mSQL
             mCommand.Connection = Me.DBWork
             mCommand.CommandType = CommandType.StoredProcedure
             mReader = mCommand.ExecuteReader
