@@ -568,7 +568,7 @@ Public Class DMUC_CHTaiKhoanThongKe_COLL
                 ' start.
                 For Each ObjectClass As DMUC_CHTaiKhoanThongKe_Cls In Me
                     If i = nPos Then
-                        Item = CType(ObjectClass, DMUC_CHTaiKhoanThongKe_Cls)
+                        Item = ObjectClass
                         Exit Property
                     End If
                     i += 1
