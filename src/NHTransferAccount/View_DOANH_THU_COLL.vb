@@ -194,7 +194,7 @@ Public Class View_DOANH_THU_COLL
                 Dim nCount As Integer
                 For Each mObj As View_DOANH_THU_Cls In Me
                     If nCount = nPos Then
-                        Item = CType(mObj, View_DOANH_THU_Cls)
+                        Item = mObj
 
                         Exit For
                     End If
