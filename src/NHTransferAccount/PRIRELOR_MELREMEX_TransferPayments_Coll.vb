@@ -252,7 +252,7 @@ Public Class PRIRELOR_MELREMEX_TransferPayments_Coll
                 Dim mObj As PRIRELOR_MELREMEX_TransferPayments_Cls
                 For Each mObj In Me
                     If mCount = nPos Then
-                        Item = CType(mObj, PRIRELOR_MELREMEX_TransferPayments_Cls)
+                        Item = mObj
                         Exit For
                     End If
                     mCount += 1
