@@ -13,27 +13,23 @@ Public Class NHCalculateCRC
         ' fails on carr(0), shows the error dialog and returns Nothing.
         Try
             Dim i As Integer
-            Dim sCRC As String = "", sHex As String
+            Dim sCRC As String = ""
             Dim c As Char
             Dim carr(sParam.Length - 1) As String
             For i = 0 To sParam.Length - 1
                 c = sParam.Substring(i, 1)
-                Dim s3 As String
-                s3 = CharToBinary(c)
-                carr(i) = s3
+                carr(i) = CharToBinary(c)
             Next
             Dim j As Integer = 0
             ' Seeding with the first character lets the loop fold in characters 1 through Length-1
             ' exactly once.
-            Dim asd As String = carr(0)
+            Dim sXor As String = carr(0)
             While j < sParam.Length - 1
-                asd = XOR_CRC(asd, carr(j + 1))
+                sXor = XOR_CRC(sXor, carr(j + 1))
                 j = j + 1
             End While
-            Dim ok As Long = BinaryToLong(asd)
             ' Hex does not pad, so results below 16 come back as a single digit.
-            sHex = Hex(ok)
-            Return sHex
+            Return Hex(BinaryToLong(sXor))
         Catch ex As Exception
             ' Errors show a dialog instead of reaching the caller, and the function then returns
             ' Nothing.
@@ -46,7 +42,7 @@ Public Class NHCalculateCRC
     ''' </summary>
     Shared Function CharToBinary(ByVal CharStr As String) As String
         Dim Temp As Integer = Microsoft.VisualBasic.Asc(CharStr)
-        Dim C1 As Integer = 0, ResultStr As String
+        Dim C1 As Integer = 0
         Dim Temp_arr(C1) As String
         While Temp <> 0
             ReDim Preserve Temp_arr(C1)
@@ -65,8 +61,7 @@ Public Class NHCalculateCRC
                 Char_Binary = "0" & Char_Binary
             Next
         End If
-        ResultStr = Char_Binary
-        Return ResultStr
+        Return Char_Binary
     End Function
     ''' <summary>
     ''' Both inputs must hold at least 8 digits of 0 or 1. Only the first 8 are combined.
