@@ -292,12 +292,12 @@ Public Class BLQuaTrinh1
 
         ' SqlCommand matches these parameters by name, so the order here does not matter to SQL
         ' Server.
-        DBCom.Parameters.AddWithValue("@mvarParent", CInt(mvarParent))
-        DBCom.Parameters.AddWithValue("@mvarTuNgay", CDate(mvarTuNgay))
-        DBCom.Parameters.AddWithValue("@mvarDenNgay", CDate(mvarDenNgay))
-        DBCom.Parameters.AddWithValue("@mvarName1", CStr(mvarName1))
-        DBCom.Parameters.AddWithValue("@mvarName2", CStr(mvarName2))
-        DBCom.Parameters.AddWithValue("@mvarChiChu", CStr(mvarChiChu))
+        DBCom.Parameters.AddWithValue("@mvarParent", mvarParent)
+        DBCom.Parameters.AddWithValue("@mvarTuNgay", mvarTuNgay)
+        DBCom.Parameters.AddWithValue("@mvarDenNgay", mvarDenNgay)
+        DBCom.Parameters.AddWithValue("@mvarName1", mvarName1)
+        DBCom.Parameters.AddWithValue("@mvarName2", mvarName2)
+        DBCom.Parameters.AddWithValue("@mvarChiChu", mvarChiChu)
 
         Try
 
@@ -333,12 +333,12 @@ Public Class BLQuaTrinh1
         DBCom.Connection = Me.ACCWork
         DBCom.CommandType = CommandType.StoredProcedure
 
-        DBCom.Parameters.AddWithValue("@mvarParent", CInt(mvarParent))
-        DBCom.Parameters.AddWithValue("@mvarTuNgay", CDate(mvarTuNgay))
-        DBCom.Parameters.AddWithValue("@mvarDenNgay", CDate(mvarDenNgay))
-        DBCom.Parameters.AddWithValue("@mvarName1", CStr(mvarName1))
-        DBCom.Parameters.AddWithValue("@mvarName2", CStr(mvarName2))
-        DBCom.Parameters.AddWithValue("@mvarChiChu", CStr(mvarChiChu))
+        DBCom.Parameters.AddWithValue("@mvarParent", mvarParent)
+        DBCom.Parameters.AddWithValue("@mvarTuNgay", mvarTuNgay)
+        DBCom.Parameters.AddWithValue("@mvarDenNgay", mvarDenNgay)
+        DBCom.Parameters.AddWithValue("@mvarName1", mvarName1)
+        DBCom.Parameters.AddWithValue("@mvarName2", mvarName2)
+        DBCom.Parameters.AddWithValue("@mvarChiChu", mvarChiChu)
 
         Try
             DBCom.ExecuteNonQuery()
@@ -479,7 +479,7 @@ Public Class BLQuaTrinh1
             Com.Connection = DBWork
             Com.CommandType = CommandType.StoredProcedure
 
-            Com.Parameters.AddWithValue("@mvarID", CInt(mvarID))
+            Com.Parameters.AddWithValue("@mvarID", mvarID)
 
             Try
                 Com.ExecuteNonQuery()
@@ -504,7 +504,7 @@ Public Class BLQuaTrinh1
             Com.Connection = ACCWork
             Com.CommandType = CommandType.StoredProcedure
 
-            Com.Parameters.AddWithValue("@mvarID", CInt(mvarID))
+            Com.Parameters.AddWithValue("@mvarID", mvarID)
 
             Try
                 Com.ExecuteNonQuery()
@@ -534,7 +534,7 @@ Public Class BLQuaTrinh1
             Com.Connection = DBWork
             Com.CommandType = CommandType.StoredProcedure
 
-            Com.Parameters.AddWithValue("@mvarParent", CInt(mvarParent))
+            Com.Parameters.AddWithValue("@mvarParent", mvarParent)
 
             Try
                 Com.ExecuteNonQuery()
@@ -558,7 +558,7 @@ Public Class BLQuaTrinh1
             Com.Connection = ACCWork
             Com.CommandType = CommandType.StoredProcedure
 
-            Com.Parameters.AddWithValue("@mvarParent", CInt(mvarParent))
+            Com.Parameters.AddWithValue("@mvarParent", mvarParent)
 
             Try
                 Com.ExecuteNonQuery()
