@@ -129,8 +129,8 @@ Public Class BLDonGiaVatTu
             txtNgayThang.Text = IIf(mvarNgayThang > #1/1/1900#, Format(mvarNgayThang, "MM/dd/yyyy"), "")
             ' Positive prices get thousand separators, e.g. 1234.5 shows as "1,234.50". Zero or
             ' negative prices show as 0.
-            txtDonGiaNhap.Text = IIf(mvarDonGiaNhap > 0, Format(CDbl(mvarDonGiaNhap), "###,###.00"), 0)
-            txtDonGiaXuat.Text = IIf(mvarDonGiaXuat > 0, Format(CDbl(mvarDonGiaXuat), "###,###.00"), 0)
+            txtDonGiaNhap.Text = IIf(mvarDonGiaNhap > 0, Format(mvarDonGiaNhap, "###,###.00"), 0)
+            txtDonGiaXuat.Text = IIf(mvarDonGiaXuat > 0, Format(mvarDonGiaXuat, "###,###.00"), 0)
             txtGhiChu.Text = mvarGhiChu.Trim
             Return True
         Catch ex As Exception
