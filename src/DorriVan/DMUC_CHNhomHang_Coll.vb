@@ -525,16 +525,16 @@ Public Class DMUC_CHNhomHang_Coll
     ''' </summary>
     Default Public ReadOnly Property Item(ByVal nPos As Integer) As DMUC_CHNhomHang_Cls
         Get
-            Dim nCount As Integer
+            Dim nIndex As Integer
             Dim mObj As DMUC_CHNhomHang_Cls
             Try
 
                 For Each mObj In Me
-                    If nCount = nPos Then
+                    If nIndex = nPos Then
                         Item = mObj
                         Exit For
                     End If
-                    nCount += 1
+                    nIndex += 1
                 Next
             Catch objExce As Exception
                 MessageBox.Show(objExce.Message)
