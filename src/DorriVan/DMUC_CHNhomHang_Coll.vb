@@ -550,9 +550,7 @@ Public Class DMUC_CHNhomHang_Coll
     End Property
 
     Public Function GetEnumerator() As System.Collections.IEnumerator Implements System.Collections.IEnumerable.GetEnumerator
-        Dim xEnum As System.Collections.IEnumerator
-        xEnum = mCol.Values.GetEnumerator
-        Return xEnum
+        Return mCol.Values.GetEnumerator
     End Function
 
     ''' <summary>
