@@ -91,13 +91,11 @@ Public Class BLColDonGiaVatTu
     End Property
     Public ReadOnly Property Count() As Integer
         Get
-            Dim nRet As Integer = mCol.Count
-            Return nRet
+            Return mCol.Count
         End Get
     End Property
     Public Function GetEnumerator() As System.Collections.IEnumerator Implements IEnumerable.GetEnumerator
-        Dim mRet As System.Collections.IEnumerator = mCol.Values.GetEnumerator
-        Return mRet
+        Return mCol.Values.GetEnumerator
     End Function
 
     Public Sub Remove(ByRef vntIndexKey As Object)
