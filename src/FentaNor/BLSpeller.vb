@@ -6,50 +6,50 @@ Option Explicit On
 Public Class BLSpeller
 #Region "Declaration variables"
     Dim a_sTmp1(9) As String
-    Dim a_sTmp2(9) As String
-    Dim a_sTmp3(9) As String
-    Dim a_sTmp4(9) As String
-    Dim a_sTmp5(9) As String
+    Dim a_sDigitAfterTen(9) As String
+    Dim a_sDigitAfterTens(9) As String
+    Dim a_sDigit(9) As String
+    Dim a_sDigitAfterLinh(9) As String
     Dim a_sNumber() As String
 #End Region
 
     ''' <summary>
-    ''' Fills the digit word tables. a_sTmp4 holds the plain words, and the other tables are copies
+    ''' Fills the digit word tables. a_sDigit holds the plain words, and the other tables are copies
     ''' of it with the changes that depend on the word before the digit.
     ''' </summary>
     Private Function Auto_Open()
-        a_sTmp4(1) = "một"
-        a_sTmp4(2) = "hai"
-        a_sTmp4(3) = "ba"
-        a_sTmp4(4) = "bốn"
-        a_sTmp4(5) = "năm"
-        a_sTmp4(6) = "sáu"
-        a_sTmp4(7) = "bảy"
-        a_sTmp4(8) = "tám"
-        a_sTmp4(9) = "chín"
-        a_sTmp4(0) = "không"
+        a_sDigit(1) = "một"
+        a_sDigit(2) = "hai"
+        a_sDigit(3) = "ba"
+        a_sDigit(4) = "bốn"
+        a_sDigit(5) = "năm"
+        a_sDigit(6) = "sáu"
+        a_sDigit(7) = "bảy"
+        a_sDigit(8) = "tám"
+        a_sDigit(9) = "chín"
+        a_sDigit(0) = "không"
         Dim i As Integer
         For i = 0 To 9
-            a_sTmp2(i) = a_sTmp4(i)
+            a_sDigitAfterTen(i) = a_sDigit(i)
         Next
         ' Digit table used after "mười": 5 is spoken as "lăm" and 0 is silent, so 15 gives "mười
         ' lăm" and 10 gives "mười".
-        a_sTmp2(5) = "lăm"
-        a_sTmp2(0) = ""
+        a_sDigitAfterTen(5) = "lăm"
+        a_sDigitAfterTen(0) = ""
         For i = 0 To 9
-            a_sTmp3(i) = a_sTmp4(i)
+            a_sDigitAfterTens(i) = a_sDigit(i)
         Next
         ' Digit table used after "mươi": 4 becomes "tư", 5 becomes "lăm" and 0 is silent, so 24
         ' gives "hai mươi tư".
-        a_sTmp3(1) = "mốt"
-        a_sTmp3(4) = "tư"
-        a_sTmp3(5) = "lăm"
-        a_sTmp3(0) = ""
+        a_sDigitAfterTens(1) = "mốt"
+        a_sDigitAfterTens(4) = "tư"
+        a_sDigitAfterTens(5) = "lăm"
+        a_sDigitAfterTens(0) = ""
         For i = 0 To 9
-            a_sTmp5(i) = a_sTmp4(i)
+            a_sDigitAfterLinh(i) = a_sDigit(i)
         Next
         ' Digit table used after "linh": only 4 changes, so 104 gives "một trăm linh tư".
-        a_sTmp5(4) = "tư"
+        a_sDigitAfterLinh(4) = "tư"
 
     End Function
 #Region "Utilities"
@@ -238,34 +238,34 @@ Public Class BLSpeller
                     Case "0"	'Tram = 0, Chuc = 0
                         Select Case iDonVi
                             Case "0" To "9" 'Tram = 0, Chuc = 0, Donvi = 0 - 9
-                                sKQ = a_sTmp4(CInt(Val(iDonVi)))
+                                sKQ = a_sDigit(CInt(Val(iDonVi)))
                         End Select
                     Case "1"	'Tram = 0, Chuc = 1
                         sTemp = "mười "
                         Select Case iDonVi
                             Case "0" To "9"	 'Tram = 0, Chuc = 1, Donvi = 0 - 9
-                                sKQ = sTemp & a_sTmp2(CInt(Val(iDonVi)))
+                                sKQ = sTemp & a_sDigitAfterTen(CInt(Val(iDonVi)))
                         End Select
                     Case "2" To "9"	'Tram=0, Chuc = 2 - 9
-                        sTemp = a_sTmp4(CInt(Val(iChuc))) & " mươi "
+                        sTemp = a_sDigit(CInt(Val(iChuc))) & " mươi "
                         Select Case iDonVi
                             Case "0" To "9"	'Tram = 0, Chuc = 2 - 9, Donvi = 0 - 9
-                                sKQ = sTemp & a_sTmp3(CInt(Val(iDonVi)))
+                                sKQ = sTemp & a_sDigitAfterTens(CInt(Val(iDonVi)))
                         End Select
                 End Select
             Case "1" To "9" 'Tram = 1 - 9
-                sTemp = a_sTmp4(CInt(Val(iTram))) & " trăm "
+                sTemp = a_sDigit(CInt(Val(iTram))) & " trăm "
                 Select Case iChuc
                     Case "2" To "9"	'Tram= 1 - 9, Chuc = 2 - 9
-                        sTemp = sTemp & a_sTmp4(CInt(Val(iChuc))) & " mươi "
+                        sTemp = sTemp & a_sDigit(CInt(Val(iChuc))) & " mươi "
                         Select Case iDonVi
                             Case "0" To "9"	'Tram= 1 - 9, Chuc = 2 - 9, Donvi = 0 - 9
-                                sKQ = sTemp & a_sTmp3(CInt(Val(iDonVi)))
+                                sKQ = sTemp & a_sDigitAfterTens(CInt(Val(iDonVi)))
                         End Select
                     Case "0"	'Tram= 1 - 9, Chuc = 0
                         Select Case iDonVi
                             Case "1" To "9"	'Tram= 1 - 9, Chuc = 0, Donvi = 1 - 9
-                                sKQ = sTemp & "linh " & a_sTmp5(CInt(Val(iDonVi)))
+                                sKQ = sTemp & "linh " & a_sDigitAfterLinh(CInt(Val(iDonVi)))
                             Case "0"	'Tram= 1 - 9, Chuc = 0, Donvi = 0
                                 sKQ = sTemp
                         End Select
@@ -273,7 +273,7 @@ Public Class BLSpeller
                         sTemp = sTemp & "mười "
                         Select Case iDonVi
                             Case "0" To "9"	'Tram= 1 - 9, Chuc = 1, Donvi = 0 - 9
-                                sKQ = sTemp & a_sTmp2(CInt(Val(iDonVi)))
+                                sKQ = sTemp & a_sDigitAfterTen(CInt(Val(iDonVi)))
                         End Select
                 End Select
         End Select
