@@ -487,20 +487,20 @@ Public Property Mask() As String
     ''' <summary>
     ''' Delete the selected text and rebuild the value with separators
     ''' </summary>
-    ''' <param name="tmpset">Selection start</param>
+    ''' <param name="iStart">Selection start</param>
     ''' <param name="len">Selection length</param>
     ''' <remarks></remarks>
-    Private Sub DelString(ByVal tmpset As Integer, ByVal len As Integer)
+    Private Sub DelString(ByVal iStart As Integer, ByVal len As Integer)
         On Error Resume Next
         Dim iPos, iDec As Integer
         Dim iLenInt As Integer = Me.Text.Length - NumOfDec - 1
         Dim sRight As String
-        Dim sLeft As String = Mid(Me.Text, 1, tmpset)
+        Dim sLeft As String = Mid(Me.Text, 1, iStart)
         sLeft = sLeft.Replace(_Seperator, "")
-        sRight = Mid(Me.Text, tmpset + len + 1)
+        sRight = Mid(Me.Text, iStart + len + 1)
         ' When the selection spans the decimal symbol, the symbol is put back and the
         ' remaining decimals are right-padded with "0".
-        If tmpset <= iLenInt And tmpset + len > iLenInt Then
+        If iStart <= iLenInt And iStart + len > iLenInt Then
             sRight = sRight.PadRight(NumOfDec, "0"c)
             sLeft = sLeft & DecSymbol & sRight
         Else

@@ -417,15 +417,15 @@ Public Class PicTextBox
     End Sub
 #End Region
 
-    Private Sub DelString(ByVal tmpset As Integer, ByVal len As Integer)
+    Private Sub DelString(ByVal iStart As Integer, ByVal len As Integer)
         Dim jdx As Integer
         Dim sValue As String
 
         ' Removes the range, strips separators, pads to the mask length and puts separators
         ' back at their mask positions, so later entries move left and blanks fill the end.
         ' With 99/99 holding 12/34, deleting at 0 gives 23/4_.
-        sValue = Mid(Text, 1, tmpset)
-        sValue &= Mid(Text, tmpset + len + 1)
+        sValue = Mid(Text, 1, iStart)
+        sValue &= Mid(Text, iStart + len + 1)
 
         ReplaceKeyToNull(sValue)
 
@@ -442,10 +442,10 @@ Public Class PicTextBox
         Text = sValue.Replace(" ", "_")
 
         ' If the position now holds a separator, the caret goes after it.
-        If IsSeperatorKey(Mid(sValue, tmpset + 1, 1)) Then
-            SelectionStart = tmpset + 1
+        If IsSeperatorKey(Mid(sValue, iStart + 1, 1)) Then
+            SelectionStart = iStart + 1
         Else
-            SelectionStart = tmpset
+            SelectionStart = iStart
         End If
 
         TextToMask()
