@@ -33,7 +33,7 @@ Public Class frmTH_Bao_cao_ton_kho
             sRpt.InitParamsControl(Me)
             sRpt.addParam("ReleaseInt") = Release.ValueInt
             sRpt.addParam("ReleaseText") = Release.ValueText
-            sRpt.Show(Me.Name, CType(0, MELREMEX.erp.Reports.CaculateRpt.Report_ProcessStyle), False)
+            sRpt.Show(Me.Name, MELREMEX.erp.Reports.CaculateRpt.Report_ProcessStyle.None, False)
         Catch ex As Exception
 
             Subs.LogDefect(ex, "")

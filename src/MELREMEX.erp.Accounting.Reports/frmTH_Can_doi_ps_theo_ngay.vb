@@ -78,7 +78,7 @@ Public Class frmTH_Can_doi_ps_theo_ngay
 
             frm.AddTable(lst.DataSource, GlobalParams.DefaultFixedRowsOnEmptyReport)
             frm.AddTable(tblDuDau, -1)
-            frm.Show(Me.Name, CType(0, Report_ProcessStyle), False)
+            frm.Show(Me.Name, Report_ProcessStyle.None, False)
         ElseIf e.KeyCode = Keys.F2 Then
             tbc.SelectedIndex = 2
         End If
@@ -99,7 +99,7 @@ Public Class frmTH_Can_doi_ps_theo_ngay
             frmDE.addParam("tu_ngay") = CDate(lst.DatarowFocused(True)("ngay_ct"))
             frmDE.addParam("den_ngay") = CDate(lst.DatarowFocused(True)("ngay_ct"))
             frmDE.AddTable(lstDetail1.DataSource, -1)
-            frmDE.Show("frmTH_Can_doi_ps_cong_no", CType(0, Report_ProcessStyle), False)
+            frmDE.Show("frmTH_Can_doi_ps_cong_no", Report_ProcessStyle.None, False)
         ElseIf e.KeyCode = Keys.F2 Then
             tbc.SelectedIndex = 3
         End If
@@ -130,7 +130,7 @@ Public Class frmTH_Can_doi_ps_theo_ngay
             frmDE.addParam("ma_tk") = ma_tk.Text
             frmDE.addParam("ten_tk") = ma_tk.Ten.Trim
 
-            frmDE.Show("frmTH_So_chi_tiet_tk_Details", CType(0, Report_ProcessStyle), False)
+            frmDE.Show("frmTH_So_chi_tiet_tk_Details", Report_ProcessStyle.None, False)
         ElseIf e.KeyCode = Keys.F2 Then
             tbc.SelectedIndex = 3
         End If

@@ -67,7 +67,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
             rpt.addParam("ReleaseInt") = Release.ValueInt
             rpt.addParam("ReleaseText") = Release.ValueText
             rpt.addParam("ten_tk") = ma_tk.Ten
-            rpt.Show(Me.Name, CType(0, MELREMEX.erp.Reports.CaculateRpt.Report_ProcessStyle), False)
+            rpt.Show(Me.Name, MELREMEX.erp.Reports.CaculateRpt.Report_ProcessStyle.None, False)
         ElseIf e.KeyCode = Keys.F2 OrElse e.KeyCode = Keys.Enter Then
             ' The handler never reads the mouse arguments, so Nothing is passed.
             lst_MouseDoubleClick(sender, Nothing)
