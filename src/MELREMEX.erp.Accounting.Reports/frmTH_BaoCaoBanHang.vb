@@ -8,7 +8,7 @@ Public Class frmTH_BaoCaoBanHang
         Try
             ' Thong tin chung
             sQuery = " select a.* from MELREMEX_VIEW_TOTAL_BanHang a " & _
-                    "where ngay_ct>='" & CDate(tu_ngay.Value).ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and ngay_ct<='" & CDate(den_ngay.Value).ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' " & _
+                    "where ngay_ct>='" & tu_ngay.Value.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and ngay_ct<='" & den_ngay.Value.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' " & _
                             madvcs.sQueryFilterMadvcs(False, " and ", "") & _
                             (ma_kh.sQueryFilterMa_So("", "", " and ")) & _
                             (ma_vt.sQueryFilterMa_So("", "", " and ")) & _

@@ -22,7 +22,7 @@ Public Class frmTH_FilterTax
             mssql_filter = GenTH00(CTden_ngay.Value, madvcs.NText, CTma_km.NText, CTma_vv.NText, CTma_kh.NText, CTma_nhom_kh.NText, "", "", "", CTtu_ngay.Value, True, Release.Value, "", "")
         Else
             mssql_filter = GenTH00(funcs.DefaultDate.AddYears(100), madvcs.NText, CTma_km.NText, CTma_vv.NText, CTma_kh.NText, CTma_nhom_kh.NText, "", "", "", #12:00:00 AM#, True, Release.Value, "", "")
-            mssql = mssql & " and (ngay_hd between '" & CDate(HDTu_ngay.Value).ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & CDate(HDden_ngay.Value).ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "') "
+            mssql = mssql & " and (ngay_hd between '" & HDTu_ngay.Value.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "' and '" & HDden_ngay.Value.ToString("yyyyMMdd HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "') "
         End If
 
         mssql = "select c.*,tbldm_kh.ten_kh,tbldm_kh.ms_thue,tbldm_kh.dia_chi from (" & mssql & ") as c left outer join tbldm_kh on c.ma_kh=tbldm_kh.ma_kh"
