@@ -255,9 +255,7 @@ Public Class frmTH_Bang_can_doi_tk
 
             sqlAdapter.sqlClientQuery(strAr, False, False, True)
 
-            Dim dtb As DataTable = sqlAdapter.sqlClientQueryDttbl(strSql4, True)
-
-            Return dtb
+            Return sqlAdapter.sqlClientQueryDttbl(strSql4, True)
         Catch ex As Exception : LogDefect(ex, "") : Finally : sqlAdapter.sqlClientQuery(strSqlCleanUp, True, True) : End Try
         Return Nothing
     End Function
