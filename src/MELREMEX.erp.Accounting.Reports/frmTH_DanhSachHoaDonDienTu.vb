@@ -704,8 +704,8 @@ Public Class frmTH_DanhSachHoaDonDienTu
             If Not selectedPH1300Row Is Nothing Then
                 Dim eInvoice_reservationCode = CString(selectedPH1300Row("eInvoice_reservationCode"))
                 If String.IsNullOrWhiteSpace(eInvoice_reservationCode) Then
-                    Dim dtrPH1301 As DataTable = sqlAdapter.sqlClientQueryDttbl($"SELECT * FROM [dbo].[PH1301] where RecID={CInt64(selectedPH1300Row("RecID"))}", True)
-                    If dtrPH1301 Is Nothing OrElse dtrPH1301.Rows.Count = 0 Then
+                    Dim dtPH1301 As DataTable = sqlAdapter.sqlClientQueryDttbl($"SELECT * FROM [dbo].[PH1301] where RecID={CInt64(selectedPH1300Row("RecID"))}", True)
+                    If dtPH1301 Is Nothing OrElse dtPH1301.Rows.Count = 0 Then
                         MsgBox("Bạn chưa nhập chi tiết hàng hóa cho hóa đơn VAT.")
                         Return False
                     End If
@@ -725,8 +725,8 @@ Public Class frmTH_DanhSachHoaDonDienTu
                     inv.Arrival = C_Date(selectedPH1300Row("Arrival")) 'Arrival
                     inv.Departure = C_Date(selectedPH1300Row("Departure")) 'Departure
 
-                    If Not dtrPH1301 Is Nothing AndAlso dtrPH1301.Rows.Count > 0 Then
-                        For Each rows As DataRow In dtrPH1301.Rows
+                    If Not dtPH1301 Is Nothing AndAlso dtPH1301.Rows.Count > 0 Then
+                        For Each rows As DataRow In dtPH1301.Rows
                             Dim Prod As New eInvoices.InvoicesInvInvoiceProduct
                             Prod.ProdName = CString(rows("ten_vt"))
                             Prod.ProdUnit = CString(rows("dvt"))
@@ -735,9 +735,9 @@ Public Class frmTH_DanhSachHoaDonDienTu
                             Prod.Amount = CDouble(rows("tien_dt"), 0)
                             inv.Products.Add(Prod)
                         Next
-                        inv.Total = funcs.GetSum(dtrPH1301, "tien_dt", "")
-                        inv.ServicechargeAmount = funcs.GetSum(dtrPH1301, "tien_phi_dich_vu", "")
-                        inv.VatAmount30 = funcs.GetSum(dtrPH1301, "tien_thue_TTDB", "")
+                        inv.Total = funcs.GetSum(dtPH1301, "tien_dt", "")
+                        inv.ServicechargeAmount = funcs.GetSum(dtPH1301, "tien_phi_dich_vu", "")
+                        inv.VatAmount30 = funcs.GetSum(dtPH1301, "tien_thue_TTDB", "")
                         inv.Amount = inv.Total + inv.ServicechargeAmount + inv.VatAmount30
                         inv.VATAmount = inv.Amount * CDouble(selectedPH1300Row("pt_thue"), 0) / 100
                         inv.Amount += inv.VATAmount
