@@ -61,7 +61,7 @@ Public Class EInvoicesTests
         Exec(cn, "INSERT INTO tblSys_CtlText (idf, caption) VALUES ('common%TVANProvider', @a)", CStr(CInt(p)))
     End Sub
 
-    ''' <summary>A posted sales voucher with its VAT invoice (10 %) and two lines; totalTax overrides the invoice's tax.</summary>
+    ''' <summary>A posted sales voucher with its VAT invoice (10 %) and two lines; invoiceTax overrides the invoice's tax.</summary>
     Private Function InvoiceVoucher(Optional ByVal invoiceTax As Double = 150000) As Long
         Dim id As Long = funcs.RndID()
         Exec(cn, "INSERT INTO PH1100 (madvcs, RecID, ma_ct, ngay_ct, so_ct, Release) VALUES (@a, CAST(@b AS bigint), 'PTT', CAST(@c AS timestamp), 'PT01', 1)", U, CStr(id), Day.ToString("yyyy-MM-dd"))
