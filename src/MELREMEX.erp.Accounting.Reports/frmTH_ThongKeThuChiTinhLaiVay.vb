@@ -76,8 +76,7 @@ Public Class frmTH_ThongKeThuChiTinhLaiVay
 
     Private Sub lst_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lst.MouseDoubleClick
         Dim customerCode As String = funcs.CString(lst.DatarowFocused(True).Item("ma_kh"), False)
-        Dim sQuery As String = sQueryDetail(customerCode)
-        LstDetail.refreshLst(sQuery, "", Nothing)
+        LstDetail.refreshLst(sQueryDetail(customerCode), "", Nothing)
         tbc1.SelectedIndex = 2
     End Sub
 
