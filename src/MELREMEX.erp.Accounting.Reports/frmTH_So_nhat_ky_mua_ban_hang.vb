@@ -4,7 +4,7 @@ Imports MELREMEX.Coms
 
 Public Class frmTH_So_nhat_ky_mua_ban_hang
 
-    Private Sub frmTH_So_nhat_ky_thu_chi_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmTH_So_nhat_ky_mua_ban_hang_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         ' ma_ct "1", the default, means the sales journal; any other value gives purchase
         ' accounts.
         nhat_ky_ban_hang = Get_Set_Param("ma_ct", "1") = "1"
