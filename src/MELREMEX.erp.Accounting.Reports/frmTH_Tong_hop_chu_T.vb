@@ -38,12 +38,12 @@ Public Class frmTH_Tong_hop_chu_T
         End If
     End Sub
 
-    Private Sub lstDrilldown_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst.DoubleClick
+    Private Sub lst_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst.DoubleClick
         Tbc1.SelectedIndex = 2
     End Sub
 
 
-    Private Sub tbc_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tbc1.SelectedIndexChanged
+    Private Sub Tbc1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Tbc1.SelectedIndexChanged
         Try
             ' Enter, F2 and double-click all load the detail through this tab change.
             If Me.Tbc1.SelectedIndex = 2 Then LoadDetail()
