@@ -67,7 +67,7 @@ Public Class frmX_BaoCaoTheoYeuCauXuatHang
         End If
     End Sub
 
-    Private Sub lstDetails_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstHangHoa.KeyDown
+    Private Sub lstHangHoa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstHangHoa.KeyDown
         If e.KeyCode = Keys.F7 Then
 
             Dim frm As New frmReport
@@ -95,7 +95,7 @@ Public Class frmX_BaoCaoTheoYeuCauXuatHang
         tbc.SelectedIndex = 3
     End Sub
    
-    Private Sub lstGroup_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstHangHoaDetail.KeyDown
+    Private Sub lstHangHoaDetail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lstHangHoaDetail.KeyDown
         If e.KeyCode = Keys.F7 Then
             Dim frm As New frmReport
             frm.AddTable(lstHangHoaDetail.DataSource, -1)
