@@ -15,8 +15,8 @@ Public Class frmTH_So_chi_tiet_vat_tu
 
             If Me.chkIncludeKhongPhatSinhTrongKy.Checked Then
                 For Each pRow As DataRow In pDtbl.Rows
-                    Dim pDxProg As New DataView(dtbl, "ma_vt='" & CString(pRow("ma_vt"), True) & "'", "", DataViewRowState.CurrentRows)
-                    If pDxProg.Count = 0 AndAlso (CDouble(pRow("du_dau"), 0) <> 0 OrElse CDouble(pRow("ton_dau"), 0) <> 0) Then
+                    Dim pDvVatTu As New DataView(dtbl, "ma_vt='" & CString(pRow("ma_vt"), True) & "'", "", DataViewRowState.CurrentRows)
+                    If pDvVatTu.Count = 0 AndAlso (CDouble(pRow("du_dau"), 0) <> 0 OrElse CDouble(pRow("ton_dau"), 0) <> 0) Then
                         Dim pNewRow As DataRow = dtbl.NewRow
                         MELREMEX.Coms.funcs.SetDefaultValueToDatarow(pNewRow, DefaultDate)
                         pNewRow("ma_vt") = pRow("ma_vt")
