@@ -66,7 +66,7 @@ Public Class frmTH_Tong_hop_chu_T
         ' GenTH00 returns SQL that fills #MELREMEX_VIEW_TH00 up to toDate_, and it runs in the
         ' same batch as the summary query below so that table exists when the query reads it.
         DetailQueryString = MELREMEX.Controls.mdlAccounting.GenTH00(toDate_, madvcs_, ma_km_, ma_vv_, ma_kh_, ma_nhom_kh_, ma_tk_, "", ma_nt_, Date.MinValue, False, ReleaseFilter, "", "")
-        Dim sqlQuery As New DataTable
+        Dim dtbResult As New DataTable
         Dim s As String
         ' Doubling single quotes keeps the account code inside the N'...' literals.
         Dim ma_tk_sql As String = Replace(ma_tk_, "'", "''")
@@ -90,33 +90,33 @@ Public Class frmTH_Tong_hop_chu_T
         s = "select j.*, tbldm_tk.bac_tk, tbldm_tk.tk_me, tbldm_tk.ten_tk,tbldm_tk.hach_toan from (" & s & ") as j, tbldm_tk where j.ma_tk=tbldm_tk.ma_tk"
         ' The code is indented four spaces per level, so bac_tk 3 gets 8 leading spaces.
         s = "select l.*, space((l.bac_tk-1)*4) + l.ma_tk as ma_tk0 from (" & s & ") as l order by ma_tk"
-        sqlQuery = New DataTable
-        SqlAdapter.sqlClientQuery(sqlQuery, DetailQueryString & s, True)
+        dtbResult = New DataTable
+        SqlAdapter.sqlClientQuery(dtbResult, DetailQueryString & s, True)
         Dim row As DataRowView
         ' Deepest levels are handled first, so a child already holds its own children's totals
         ' before it is added to its parent.
-        sqlQuery.DefaultView.Sort = "bac_tk DESC,ma_tk"
-        For Each row In sqlQuery.DefaultView
+        dtbResult.DefaultView.Sort = "bac_tk DESC,ma_tk"
+        For Each row In dtbResult.DefaultView
             ' FindRows searches on the sort key, so the sort is switched to ma_tk for the lookup
             ' and then restored.
-            sqlQuery.DefaultView.Sort = "ma_tk"
+            dtbResult.DefaultView.Sort = "ma_tk"
             Dim dr As DataRowView
-            For Each dr In sqlQuery.DefaultView.FindRows(row.Item("tk_me"))
+            For Each dr In dtbResult.DefaultView.FindRows(row.Item("tk_me"))
                 dr.Item("ps_no") = funcs.CDouble(dr.Item("ps_no"), 0) + funcs.CDouble((row.Item("ps_no")), 0)
                 dr.Item("ps_co") = funcs.CDouble(dr.Item("ps_co"), 0) + funcs.CDouble(row.Item("ps_co"), 0)
                 dr.Item("ps_no_nt") = funcs.CDouble(dr.Item("ps_no_nt"), 0) + funcs.CDouble(row.Item("ps_no_nt"), 0)
                 dr.Item("ps_co_nt") = funcs.CDouble(dr.Item("ps_co_nt"), 0) + funcs.CDouble(row.Item("ps_co_nt"), 0)
             Next
-            sqlQuery.DefaultView.Sort = "bac_tk DESC,ma_tk"
+            dtbResult.DefaultView.Sort = "bac_tk DESC,ma_tk"
         Next
         ' Only the base-currency columns are tested, so a row that has only foreign-currency
         ' amounts is removed as well.
-        Dim cng As New DataView(sqlQuery, "(ps_no=0) and (ps_co=0) ", "", DataViewRowState.CurrentRows)
+        Dim cng As New DataView(dtbResult, "(ps_no=0) and (ps_co=0) ", "", DataViewRowState.CurrentRows)
         While cng.Count <> 0
             cng.Delete(0)
         End While
         ' Deleted rows stay in the table until the changes are accepted.
-        sqlQuery.AcceptChanges()
-        Return sqlQuery
+        dtbResult.AcceptChanges()
+        Return dtbResult
     End Function
 End Class
