@@ -51,12 +51,12 @@ Namespace Controls
         End Function
 
         ''' <summary>Stock lines up to toDate (from fromDate when given) into #MELREMEX_VIEW_TH15.</summary>
-        Public Function GenTH15(ByVal toDate As Date, ByVal madvcs As String, ByVal ma_kh As String, ByVal ma_nhom_kh As String, ByVal ma_kho As String, ByVal ma_nhom_kho As String, ByVal ma_vt As String, ByVal ma_nhom_vt As String, ByVal tk_no As String, ByVal tk_co As String, ByVal fromDate As Date, ByVal ma_km As String, ByVal ma_vv As String, ByVal s14 As String, ByVal s15 As String, ByVal ReleaseFilter As String, ByVal LoHangCode As String) As String
+        Public Function GenTH15(ByVal toDate As Date, ByVal madvcs As String, ByVal ma_kh As String, ByVal ma_nhom_kh As String, ByVal ma_kho As String, ByVal ma_nhom_kho As String, ByVal ma_vt As String, ByVal ma_nhom_vt As String, ByVal tk_no As String, ByVal tk_co As String, ByVal fromDate As Date, ByVal ma_km As String, ByVal ma_vv As String, ByVal OtherFilter1 As String, ByVal OtherFilter2 As String, ByVal ReleaseFilter As String, ByVal LoHangCode As String) As String
             Return " select * into #MELREMEX_VIEW_TH15 from MELREMEX_VIEW_TH_1500 where " & DateRange(toDate, fromDate) &
                 Cond("madvcs", madvcs) & Cond("ma_kh", ma_kh) & GroupCond("ma_kh", ma_nhom_kh) &
                 Cond("ma_kho", ma_kho) & GroupCond("ma_kho", ma_nhom_kho) & Cond("ma_vt", ma_vt) & GroupCond("ma_vt", ma_nhom_vt) &
                 LikeCond("tk_no", tk_no) & LikeCond("tk_co", tk_co) & Cond("ma_km", ma_km) & Cond("ma_vv", ma_vv) &
-                Cond("LoHang_ID", LoHangCode) & s14 & s15 & ReleaseFilter
+                Cond("LoHang_ID", LoHangCode) & OtherFilter1 & OtherFilter2 & ReleaseFilter
         End Function
 
         ''' <summary>Signed movements on the accounts (ma_tk, or all) before d: debit +, credit -.</summary>
