@@ -3,7 +3,7 @@ Imports BHMFolio
 
 Partial Class frmMain
     ''' <summary>BHMFolio's jobs: folio lines and corrections, group folios, payments, VAT invoices.</summary>
-    Private Sub AddMenu015()
+    Private Sub AddBHMFolioMenu()
         AddMenu("Folio",
             "Sửa dòng folio...", Sub() EditFolio(False),
             "Điều chỉnh dòng folio...", Sub() EditFolio(True),
@@ -39,7 +39,7 @@ Partial Class frmMain
         Return c
     End Function
 
-    ''' <summary>The latest rate kept (Tùy chọn → Tỷ giá) from the default currency to VND (ID 1), as 008 and 013 take it.</summary>
+    ''' <summary>The latest rate kept (Tùy chọn → Tỷ giá) from the default currency to VND (ID 1), as GiaoDichNhaHang and NHTransferAccount take it.</summary>
     Private Function ExchangeRate() As Double
         Dim rate As SyviVex.BLTheoDoiTyGia = WithDB(New SyviVex.BLTheoDoiTyGia)
         rate.LoadLast(DefaultCurrency().ID, 1)

@@ -3,7 +3,7 @@ Imports DorriVan
 
 Partial Class frmMain
     ''' <summary>DorriVan's jobs: materials, legacy materials, material price history, goods groups.</summary>
-    Private Sub AddMenu007()
+    Private Sub AddDorriVanMenu()
         AddMenu("Vật tư",
             "Nhập vật tư...", Sub()
                                   Dim nhom As BLMaTenParent = NewColMaTenParent("DMUC_CHNhomHang").ChoiseItemInListview("Nhóm hàng")

@@ -2,7 +2,7 @@ Imports FentaNor
 
 Partial Class frmMain
     ''' <summary>FentaNor's catalogue jobs on the catalogue tables the parts name.</summary>
-    Private Sub AddMenu010()
+    Private Sub AddFentaNorMenu()
         AddMenu("Danh mục",
             "Đơn vị tiền tệ...", Sub() NewColIndex("DMUC_CHDonViTienTe", True).ChoiseItemInListview("Đơn vị tiền tệ"),
             "Nhập đơn vị tiền tệ...", Sub() NewColIndex("DMUC_CHDonViTienTe", False).InputData("Đơn vị tiền tệ", "Tên"),

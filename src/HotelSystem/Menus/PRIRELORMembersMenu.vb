@@ -1,15 +1,15 @@
 Imports PRIRELORMembers
 
 Partial Class frmMain
-    ''' <summary>018's jobs: member types, and loyalty members with their type and photo.</summary>
-    Private Sub AddMenu018()
+    ''' <summary>PRIRELORMembers's jobs: member types, and loyalty members with their type and photo.</summary>
+    Private Sub AddPRIRELORMembersMenu()
         AddMenu("Hội viên",
             "Loại hội viên...", Sub() NewColMaTenParent("DMUC_CHMemberType", False).InputData("Loại hội viên", "Mã", "Tên"),
-            "Hội viên...", Sub() ShowMembers018())
+            "Hội viên...", Sub() ShowMembers())
     End Sub
 
     ''' <summary>The member list (DATA_FOMember_Coll); the chosen member's fields, type and photo are edited, then saved or deleted.</summary>
-    Private Sub ShowMembers018()
+    Private Sub ShowMembers()
         Dim frm As New Form With {.Text = "Hội viên", .MdiParent = Me, .Size = New Drawing.Size(580, 400)}
         Dim cboMember As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(110, 10), .Width = 300}
         Dim cboType As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(110, 40), .Width = 300}

@@ -2,7 +2,7 @@ Imports BLFOPhong05
 
 Partial Class frmMain
     ''' <summary>BLFOPhong05's jobs: rooms, room lists and status, housekeeping views, room types, colour types, room plan.</summary>
-    Private Sub AddMenu001()
+    Private Sub AddBLFOPhong05Menu()
         AddMenu("Phòng",
             "Sửa phòng...", Sub() EditPhong(InputBox("Số phòng", "Sửa phòng")),
             "Nhập phòng...", Sub() NewColPhong(False).InputData(NewColVatTu1(True), NewColIndex("DMUC_CHTinhTrang", True), NewColRoomType(), NewColVatTu1(True),

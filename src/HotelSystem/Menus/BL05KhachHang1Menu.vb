@@ -2,7 +2,7 @@ Imports BL05KhachHang1
 
 Partial Class frmMain
     ''' <summary>BL05KhachHang1's job: customers and companies (frmKhachHang1).</summary>
-    Private Sub AddMenu004()
+    Private Sub AddBL05KhachHang1Menu()
         AddMenu("Khách hàng",
             "Loại khách hàng...", Sub() NewColIndex("DMUC_CHFlagType", True).ChoiseItemInListview("Loại khách hàng"),
             "Mã giá...", Sub() NewColIndex("DMUC_FORateCode", True).ChoiseItemInListview("Mã giá"),

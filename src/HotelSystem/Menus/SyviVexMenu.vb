@@ -1,15 +1,15 @@
 Imports SyviVex
 
 Partial Class frmMain
-    ''' <summary>016's jobs: the latest exchange rate between two currencies, and the hotel settings of BHM05.INI.</summary>
-    Private Sub AddMenu016()
+    ''' <summary>SyviVex's jobs: the latest exchange rate between two currencies, and the hotel settings of BHM05.INI.</summary>
+    Private Sub AddSyviVexMenu()
         AddMenu("Tùy chọn",
-            "Tỷ giá...", Sub() ShowTyGia016(),
-            "Cấu hình khách sạn (BHM05.INI)...", Sub() ShowHotelINI016())
+            "Tỷ giá...", Sub() ShowTyGia(),
+            "Cấu hình khách sạn (BHM05.INI)...", Sub() ShowHotelINI())
     End Sub
 
     ''' <summary>Two currency lists; the latest rate from the first to the second is shown as they change.</summary>
-    Private Sub ShowTyGia016()
+    Private Sub ShowTyGia()
         Dim frm As New Form With {.Text = "Tỷ giá", .MdiParent = Me, .Size = New Drawing.Size(420, 150)}
         Dim cboFrom As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(10, 10), .Width = 180}
         Dim cboTo As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Drawing.Point(210, 10), .Width = 180}
@@ -28,7 +28,7 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>The settings BLHotelINI reads from BHM05.INI in the program's folder; written back through Save when the window closes.</summary>
-    Private Sub ShowHotelINI016()
+    Private Sub ShowHotelINI()
         Dim ini As New BLHotelINI
         If Not ini.Load() Then
             MessageBox.Show("BHM05.INI", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -1,6 +1,6 @@
 Partial Class frmMain
     ''' <summary>RalmeTix's LAN messenger.</summary>
-    Private Sub AddMenu003()
+    Private Sub AddRalmeTixMenu()
         AddMenu("Tiện ích",
             "Gửi tin nhắn trong mạng...", Sub() Call New RalmeTix.BLLANMessage().ShowDialog(Me))
     End Sub

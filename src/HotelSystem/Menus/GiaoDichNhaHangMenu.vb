@@ -2,7 +2,7 @@ Imports GiaoDichNhaHang
 
 Partial Class frmMain
     ''' <summary>GiaoDichNhaHang's jobs: outlets, dining tables and their status, ticket sales.</summary>
-    Private Sub AddMenu008()
+    Private Sub AddGiaoDichNhaHangMenu()
         AddMenu("Nhà hàng",
             "Nhập nhà hàng...", Sub() WithDB(New BFOColNhaHang).InputData("Nhà hàng", True),
             "Sửa nhà hàng...", Sub() EditOutlet(),

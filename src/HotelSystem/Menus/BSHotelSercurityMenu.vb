@@ -3,18 +3,18 @@ Imports BNH_SECURYTY05
 Imports BSHotelSercurity
 
 Partial Class frmMain
-    ''' <summary>009's security jobs: rights of users and of groups, and the audit log.</summary>
-    Private Sub AddMenu009()
+    ''' <summary>BSHotelSercurity's security jobs: rights of users and of groups, and the audit log.</summary>
+    Private Sub AddBSHotelSercurityMenu()
         AddMenu("Bảo mật",
             "Danh mục quyền...", Sub() NewColMaTenParent("BS_DMUC_Quyen").ChoiseItemInListview("Quyền"),
-            "Phân quyền người dùng...", Sub() ShowPhanQuyen009(False),
-            "Phân quyền nhóm...", Sub() ShowPhanQuyen009(True),
-            "Ghi hoạt động...", Sub() ShowTheoDoiHanhDong009(),
-            "Nhật ký hoạt động...", Sub() ShowColTheoDoiHanhDong009())
+            "Phân quyền người dùng...", Sub() ShowPhanQuyen(False),
+            "Phân quyền nhóm...", Sub() ShowPhanQuyen(True),
+            "Ghi hoạt động...", Sub() ShowTheoDoiHanhDong(),
+            "Nhật ký hoạt động...", Sub() ShowColTheoDoiHanhDong())
     End Sub
 
     ''' <summary>Opens frmPhanQuyenNguoiDung (users) or frmPhanQuyenNhom (groups, IsNhom).</summary>
-    Private Sub ShowPhanQuyen009(ByVal IsNhom As Boolean)
+    Private Sub ShowPhanQuyen(ByVal IsNhom As Boolean)
         Dim colQuyen As BLColMaTenParent = NewColMaTenParent("BS_DMUC_Quyen")
         Dim colNhom As BSColNhom = WithDB(New BSColNhom)
         colNhom.LoadAll()
@@ -34,7 +34,7 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>A new audit entry of the current user at the server's time; saved on OK.</summary>
-    Private Sub ShowTheoDoiHanhDong009()
+    Private Sub ShowTheoDoiHanhDong()
         Dim o As BSTheoDoiHanhDong = WithDB(New BSTheoDoiHanhDong)
         o.Parent = NguoiDung
         GetServeDate(o.NgayThang, DBWork)
@@ -42,7 +42,7 @@ Partial Class frmMain
     End Sub
 
     ''' <summary>The audit log in frmListviewBS.</summary>
-    Private Sub ShowColTheoDoiHanhDong009()
+    Private Sub ShowColTheoDoiHanhDong()
         Dim col As BSColTheoDoiHanhDong = WithDB(New BSColTheoDoiHanhDong)
         col.LoadAll()
         Dim frm As New frmListviewBS
