@@ -1,6 +1,6 @@
 ''' <summary>
 ''' A guest profile (table DATA_FOGuest): the guest's ID and full name, as the charge slips of
-''' 014 load it by ID.
+''' BLFOGiaoDichVatTu1 load it by ID.
 ''' </summary>
 Public Class BFOGuest
     Inherits ZENLETECBaseDataClass

@@ -1,5 +1,5 @@
 ''' <summary>
-''' An in-house stay as the charge slips (014) and the lock interface (019) read it: a room
+''' An in-house stay as the charge slips (BLFOGiaoDichVatTu1) and the lock interface (AlviLio) read it: a room
 ''' assignment of DATA_FOTransactRooms (its ID is the in-house ID) with the stay's guest.
 ''' </summary>
 Public Class BFOInHouseMini

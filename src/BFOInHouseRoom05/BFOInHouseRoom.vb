@@ -1,5 +1,5 @@
 ''' <summary>
-''' An in-house stay with its room (BLFOPhong05.BFOPhong), as the lock interface (019) hands it
+''' An in-house stay with its room (BLFOPhong05.BFOPhong), as the lock interface (AlviLio) hands it
 ''' on; Cast gives the same stay as a BFOInHouseMini.
 ''' </summary>
 Public Class BFOInHouseRoom

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The kinds of folio line and group folio (BHMFolio and the outlets that post into it).
-''' Values follow the codes the outlets write: 014's TypeFlagParent mirror, 008's literals.
+''' Values follow the codes the outlets write: BLFOGiaoDichVatTu1's TypeFlagParent mirror, GiaoDichNhaHang's literals.
 ''' </summary>
 Public Class BHMDefineTypeObject
 

@@ -1,5 +1,5 @@
 ' Stand-in for the devices on the hotel's serial line: an Alcatel OmniPCX or Panasonic PABX and the
-' key-card encoder (002 BCommunication). It is not the equipment: it reads what the program writes
+' key-card encoder (BCommunication). It is not the equipment: it reads what the program writes
 ' on a pseudo-terminal, answers ACK (or NAK for a frame it cannot take) and keeps what it was told.
 Imports System.Text.RegularExpressions
 Imports System.Threading

@@ -4,7 +4,7 @@ Imports BFOInHouseRoom05
 Imports AlviLio
 
 ''' <summary>
-''' Key cards (019) as menu 019 drives them: a card encoded for an in-house stay through the
+''' Key cards (AlviLio) as its menu drives them: a card encoded for an in-house stay through the
 ''' encoder's library (stubs/hunerf, the card kept in HUNERF_DIR), read back and logged, and the
 ''' lock system told of check-in and check-out.
 ''' </summary>

@@ -5,7 +5,7 @@ Imports BNH_SECURYTY05
 Imports BLFOGiaoDichVatTu1
 Imports BLFOGiaoDichVatTu1.BFOGiaoDichVatTu1
 
-''' <summary>014's jobs: minibar and other-service charges entered for an in-house room and posted to its folio, edited, routed, listed.</summary>
+''' <summary>BLFOGiaoDichVatTu1's jobs: minibar and other-service charges entered for an in-house room and posted to its folio, edited, routed, listed.</summary>
 <Collection("Forms")>
 Public Class BLFOGiaoDichVatTu1Tests
     Implements IDisposable

@@ -15,7 +15,7 @@ Public Class BSHotelSercurityTests
         Return q
     End Function
 
-    ' Sets a rights form up as menu 009 does, shows it and picks the user or group and the right.
+    ' Sets a rights form up as the BSHotelSercurity menu does, shows it and picks the user or group and the right.
     Private Sub OpenAndPick(ByVal frm As Object, ByVal cn As SqlConnection, ByVal IsNhom As Boolean, ByVal Who As String, ByVal q As BLMaTenParent)
         Dim colQuyen As New BLColMaTenParent("BS_DMUC_Quyen")
         colQuyen.DBWork = cn

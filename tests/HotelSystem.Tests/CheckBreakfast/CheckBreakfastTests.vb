@@ -1,7 +1,7 @@
 Imports FentaNor
 Imports CheckBreakfast
 
-''' <summary>Breakfast checks (005): its public calls are its job.</summary>
+''' <summary>Breakfast checks (CheckBreakfast): its public calls are its job.</summary>
 Public Class CheckBreakfastTests
     <Fact>
     Public Sub BreakfastChecks_SavedLoadedByRoomAndDateAndDeleted()

@@ -8,7 +8,7 @@ Imports MELREMEX.erp.Accounting.Reports
 Imports HotelSystem.Tests.AccountingReportsTests
 
 ''' <summary>
-''' E-invoices (012's list and shared entry points through 017) against the e-invoice stand-in: a VAT
+''' E-invoices (MELREMEXerpAccountingReports's list and shared entry points through MELREMEX.eInvoices) against the e-invoice stand-in: a VAT
 ''' invoice voucher of the MELREMEX database is sent, numbered and written back, adjusted, cancelled and
 ''' downloaded. Each test writes its own unit (seller); the provider is the parameter common%TVANProvider.
 ''' </summary>

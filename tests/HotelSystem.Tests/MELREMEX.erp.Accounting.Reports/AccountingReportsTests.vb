@@ -3,7 +3,7 @@ Imports MELREMEX.Controls
 Imports MELREMEX.erp.Accounting.Reports
 
 ''' <summary>
-''' The accounting reports (012) on vouchers each test writes for its own unit (madvcs), opened
+''' The accounting reports (MELREMEXerpAccountingReports) on vouchers each test writes for its own unit (madvcs), opened
 ''' and run as the menu and the user do: fill the filters, press OK, read the list or report.
 ''' </summary>
 <Collection("MELREMEX")>
@@ -64,7 +64,7 @@ Public Class AccountingReportsTests
         StockVoucher("PXKTP", New Date(2025, 1, 12), 4, 400000, "632", "156", 600000)
     End Sub
 
-    ''' <summary>The control of that name on a form (also used by 013's and 017's tests).</summary>
+    ''' <summary>The control of that name on a form (also used by NHTransferAccount's and MELREMEX.eInvoices's tests).</summary>
     Friend Shared Function Ctl(Of T As Control)(ByVal f As Control, ByVal name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function

@@ -1,7 +1,7 @@
 Imports NHTransferAccount
 Imports HotelSystem.Tests.AccountingReportsTests
 
-''' <summary>The transfer to accounting (013) as menu 013 drives it, against both databases.</summary>
+''' <summary>The transfer to accounting (NHTransferAccount) as its menu drives it, against both databases.</summary>
 Public Class NHTransferAccountTests
     Private ReadOnly Key As String = New Random().Next(100000, 999999).ToString
 

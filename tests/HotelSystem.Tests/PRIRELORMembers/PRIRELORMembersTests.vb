@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports BNH_SECURYTY05
 Imports PRIRELORMembers
 
-''' <summary>Loyalty members (018) with their type and photo, as menu 018 drives them.</summary>
+''' <summary>Loyalty members (PRIRELORMembers) with their type and photo, as its menu drives them.</summary>
 Public Class PRIRELORMembersTests
     Implements IDisposable
 

@@ -1,6 +1,6 @@
 Imports SyviVex
 
-''' <summary>Exchange rates and hotel settings (016) as menu 016 drives them.</summary>
+''' <summary>Exchange rates and hotel settings (SyviVex) as its menu drives them.</summary>
 Public Class SyviVexTests
     ''' <summary>Rates from currency A to B, inserted out of date order; returns A.</summary>
     Private Function NewRates(ByVal cn As SqlConnection, ByVal B As Integer) As Integer
