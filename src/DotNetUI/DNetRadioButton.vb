@@ -16,7 +16,7 @@ Public Class DNetRadioButton
 
     End Property
 
-    Private Sub DNetCheckBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    Private Sub DNetRadioButton_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
         Try
             ' Errors such as no status bar or no panels are ignored. Option Strict Off lets the
             ' Tag object convert to text.

@@ -19,7 +19,7 @@ Public Class DnetToolbar
 
     End Property
 
-    Private Sub MultiColumnCombo_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    Private Sub DnetToolbar_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
         Try
             ' Failures such as no status bar or no panels are ignored, so focus still moves.
             stbName.Panels(0).Text = Me.Tag

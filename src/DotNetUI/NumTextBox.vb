@@ -566,7 +566,7 @@ Public Property Mask() As String
         End If
     End Sub
 
-    Private Sub Numeric_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
+    Private Sub NumTextBox_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.GotFocus
         On Error Resume Next
         ' A single leading "0" is dropped so typed integer digits do not follow it: "0.50"
         ' becomes ".50".
