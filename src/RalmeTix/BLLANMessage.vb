@@ -28,7 +28,7 @@ Public Class BLLANMessage
     End Sub
 
     Private sPreferredUICulture As String
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub BLLANMessage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim myEntry As DirectoryServices.DirectoryEntry
         Dim myDE As New DirectoryServices.DirectoryEntry
         Dim DomainNode, nd As TreeNode
