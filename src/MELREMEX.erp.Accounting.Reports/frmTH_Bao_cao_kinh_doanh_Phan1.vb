@@ -9,8 +9,9 @@ Public Class frmTH_Bao_cao_kinh_doanh_Phan1
         Try
             Dim frpt As New MELREMEX.erp.Reports.frmReport
             Dim d1 As Date = tu_ngay.Value
-            ' Pull d1 back to the earliest start date that any query below reads, including last
-            ' year's ranges.
+            ' Pull d1 back to the earliest start date of the ranges below, including last year's.
+            ' The work table is not cut at d1: the opening (Dau_Ky) queries read every entry before
+            ' their date.
             If d1 > funcs.To_Top_OfYear(tu_ngay.Value).AddYears(-1) Then d1 = funcs.To_Top_OfYear(tu_ngay.Value).AddYears(-1)
             If d1 > funcs.To_Top_OfYear(dau_ky_truoc.Value.AddYears(-1)) Then d1 = funcs.To_Top_OfYear(dau_ky_truoc.Value.AddYears(-1))
             If d1 > den_ngay.Value Then d1 = den_ngay.Value
@@ -23,8 +24,8 @@ Public Class frmTH_Bao_cao_kinh_doanh_Phan1
             If d2 < dau_ky_truoc.Value Then d2 = dau_ky_truoc.Value
             If d2 < cuoi_ky_truoc.Value Then d2 = cuoi_ky_truoc.Value
 
-            ' GenTH00 is built once over d1 to d2, so it must cover every range queried below.
-            Dim strTh00 As String = mdlAccounting.GenTH00(d2, madvcs.NText, , , , , , , , d1, False, Me.Release.Value, "")
+            ' GenTH00 is built once up to d2 with no start date, so it covers every range queried below.
+            Dim strTh00 As String = mdlAccounting.GenTH00(d2, madvcs.NText, , , , , , , , Date.MinValue, False, Me.Release.Value, "")
 
             frpt.SetSQLQuery(strTh00 & frmTH_Bao_cao_luu_chuyen_tien_TT.CreateQTrongKy(tu_ngay.Value, den_ngay.Value), "Ky_nay")
             frpt.SetSQLQuery(frmTH_Bao_cao_luu_chuyen_tien_TT.CreateQDauKy(tu_ngay.Value), "Dau_Ky_nay")

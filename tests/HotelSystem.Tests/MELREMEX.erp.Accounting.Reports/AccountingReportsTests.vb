@@ -291,11 +291,12 @@ Public Class AccountingReportsTests
     <Fact>
     Public Sub IncomeStatement_SumsThePeriodsTurnoverByAccountPair()
         JanuaryBook()
+        Voucher("PKT", New Date(2020, 12, 31), "111", "411", 500000)
         Run(Of frmTH_Bao_cao_kinh_doanh_Phan1)()
         Dim r = Report("frmTH_Bao_cao_kinh_doanh_Phan1")
         Assert.Equal(15000000, Sum(r("Ky_nay"), "tien", "tk_co = '511'"))
         Assert.Equal(15000000, Sum(r("LuyKeTuDauNam"), "tien", "tk_co = '511'"))
-        Assert.Equal(1000000, Sum(r("Dau_Ky_nay"), "tien", "tk_no = '111'"))
+        Assert.Equal(1500000, Sum(r("Dau_Ky_nay"), "tien", "tk_no = '111'"))
     End Sub
 
     <Fact>
