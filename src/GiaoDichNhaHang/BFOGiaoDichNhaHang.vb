@@ -2098,9 +2098,9 @@ Public Class BFOGiaoDichNhaHang
 
 
             If mvarTyLeGiamTru <> 0 Then
-                nFood = nFood - mvarTyLeGiamTru / 100
-                nBev = nBev - mvarTyLeGiamTru / 100
-                nMisc = nMisc - mvarTyLeGiamTru / 100
+                nFood = nFood - nFood * mvarTyLeGiamTru / 100
+                nBev = nBev - nBev * mvarTyLeGiamTru / 100
+                nMisc = nMisc - nMisc * mvarTyLeGiamTru / 100
             End If
 
             TimSoTienTheoLoai_1 = True
@@ -2140,9 +2140,9 @@ Public Class BFOGiaoDichNhaHang
 
 
             If mvarTyLeGiamTru <> 0 Then
-                nFood = nFood - mvarTyLeGiamTru / 100
-                nBev = nBev - mvarTyLeGiamTru / 100
-                nMisc = nMisc - mvarTyLeGiamTru / 100
+                nFood = nFood - nFood * mvarTyLeGiamTru / 100
+                nBev = nBev - nBev * mvarTyLeGiamTru / 100
+                nMisc = nMisc - nMisc * mvarTyLeGiamTru / 100
             End If
 
             TimSoTienTheoLoai_MKKKK = True
@@ -2163,7 +2163,7 @@ Public Class BFOGiaoDichNhaHang
             End If
 
             If mvarTyLeGiamTru <> 0 Then
-                nValue = nValue - mvarTyLeGiamTru / 100
+                nValue = nValue - nValue * mvarTyLeGiamTru / 100
             End If
 
             TimSoTienTheoLoai_SpecialAccount = True
@@ -2198,9 +2198,9 @@ Public Class BFOGiaoDichNhaHang
                 End If
             Next
             If mvarTyLeGiamTru <> 0 Then
-                nFood = nFood - mvarTyLeGiamTru / 100
-                nBev = nBev - mvarTyLeGiamTru / 100
-                nMisc = nMisc - mvarTyLeGiamTru / 100
+                nFood = nFood - nFood * mvarTyLeGiamTru / 100
+                nBev = nBev - nBev * mvarTyLeGiamTru / 100
+                nMisc = nMisc - nMisc * mvarTyLeGiamTru / 100
             End If
             TimSoTienTheoLoai_1_Correction = True
         Catch e As Exception

@@ -253,6 +253,11 @@ Public Class GiaoDichNhaHangTests
             Dim f, bev, m As Double
             Assert.True(b.TimSoTienTheoLoai(f, bev, m))
             Assert.Equal({85.0, 30.0, 7.0}, {f, bev, m})
+            ' A 10 percent discount takes a tenth off each group.
+            b.TyLeGiamTru = 10
+            Dim df, dbev, dm As Double
+            Assert.True(b.TimSoTienTheoLoai_1(df, dbev, dm))
+            Assert.Equal({76.5, 27.0, 6.3}, {df, dbev, dm})
         End Using
     End Sub
 
