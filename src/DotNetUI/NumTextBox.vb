@@ -198,8 +198,8 @@ Public Property Mask() As String
                     DelString(iSelectionStart, lenPressed)
                 End If
 
-                'if at the decimal symbol then skip over it
-                If IsDecSymbol(Mid(Me.Text, iSelectionStart + 1, 1)) Or lenPressed > 0 Then
+                'if at the decimal symbol or past the last character then skip over it
+                If IsDecSymbol(Mid(Me.Text, iSelectionStart + 1, 1)) Or lenPressed > 0 Or iSelectionStart >= Me.Text.Length Then
                     e.Handled = True
                     If lenPressed = 0 Then Me.SelectionStart += 1
                     Exit Sub
@@ -506,9 +506,10 @@ Public Property Mask() As String
         Else
             sLeft += sRight
         End If
-        iDec = sLeft.IndexOf(CChar(DecSymbol))
+        ' An integer mask has no decimal symbol: the whole text is the integer part.
+        iDec = IIf(DecSymbol = "", sLeft.Length, sLeft.IndexOf(CChar(DecSymbol)))
         sRight = Mid(sLeft, iDec + 1)
-        sRight = sRight.PadRight(NumOfDec + 1, "0"c)
+        sRight = sRight.PadRight(IIf(DecSymbol = "", 0, NumOfDec + 1), "0"c)
         sLeft = Mid(sLeft, 1, iDec)
         sLeft = sLeft.Replace(_Seperator, "")
         For iPos = sLeft.Length - 3 To 1 Step -3

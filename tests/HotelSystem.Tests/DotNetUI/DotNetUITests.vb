@@ -50,6 +50,21 @@ Public Class DotNetUITests
     End Sub
 
     <Fact>
+    Public Sub NumTextBox_DeleteKeyAtTheEndOrOnASelectionKeepsTheOtherDigits()
+        Dim onKeyDown As MethodInfo = GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Dim amount As New NumTextBox With {.Mask = "9,999.##"}
+        Type(amount, "1234.56")
+        amount.SelectionStart = amount.Text.Length
+        onKeyDown.Invoke(amount, New Object() {New KeyEventArgs(Keys.Delete)})
+        Assert.Equal("1,234.56", amount.Text)
+        Dim count As New NumTextBox With {.Mask = "9,999"}
+        Type(count, "12345")
+        count.Select(1, 3)
+        onKeyDown.Invoke(count, New Object() {New KeyEventArgs(Keys.Delete)})
+        Assert.Equal("145", count.Text)
+    End Sub
+
+    <Fact>
     Public Sub MaskEdit_ExpandsTwoDigitYears()
         Dim box As New MaskEdit With {.Mask = "99/99/9999"}
         Assert.True(box.IsEmpty())
