@@ -304,9 +304,9 @@ Public Class PRIRELOR_AlactelOmniPCX
                     Dim sendText As String
                     Dim sData As String = ""
 
-                    ' Only one leading space is added, so a four-character room becomes five.
+                    ' Leading spaces are added up to five characters, so "123" becomes "  123".
                     ' sRoom is ByRef, so the padded value is written back to the caller.
-                    If sRoom.Length < 5 Then sRoom = " " & sRoom
+                    If sRoom.Length < 5 Then sRoom = sRoom.PadLeft(5)
 
                     If mvarIsOwner = "H5ZacPxkC1Vs+4vlYyeY8A==" Then
                         Dim sGN As String = " "
@@ -355,7 +355,7 @@ Public Class PRIRELOR_AlactelOmniPCX
                     Dim sendText As String
                     Dim sData As String = ""
 
-                    If sRoom.Length < 5 Then sRoom = " " & sRoom
+                    If sRoom.Length < 5 Then sRoom = sRoom.PadLeft(5)
 
                     If mvarIsOwner = "H5ZacPxkC1Vs+4vlYyeY8A==" Then
                         Dim sGN As String = " "
@@ -398,7 +398,7 @@ Public Class PRIRELOR_AlactelOmniPCX
 
                 sData = ""
 
-                If sRoom.Length < 5 Then sRoom = " " & sRoom
+                If sRoom.Length < 5 Then sRoom = sRoom.PadLeft(5)
 
                 strData = "D" & sRoom
                 CRC = NHCalculateCRC.Calulation_CRC(strData)
@@ -425,7 +425,7 @@ Public Class PRIRELOR_AlactelOmniPCX
 
                 sData = ""
 
-                If sRoom.Length < 5 Then sRoom = " " & sRoom
+                If sRoom.Length < 5 Then sRoom = sRoom.PadLeft(5)
 
                 strData = "D" & sRoom
                 CRC = NHCalculateCRC.Calulation_CRC(strData)
@@ -449,10 +449,10 @@ Public Class PRIRELOR_AlactelOmniPCX
                 Dim ETX As String : ETX = Chr(&H3)
 
                 sData = ""
-                ' Both rooms are padded before the record is built, giving "H" followed by two
-                ' five-character rooms when each starts at four characters.
-                If sOldRoom.Length < 5 Then sOldRoom = " " & sOldRoom
-                If sNewRoom.Length < 5 Then sNewRoom = " " & sNewRoom
+                ' Both rooms get leading spaces up to five characters before the record is built,
+                ' giving "H" followed by two five-character rooms.
+                If sOldRoom.Length < 5 Then sOldRoom = sOldRoom.PadLeft(5)
+                If sNewRoom.Length < 5 Then sNewRoom = sNewRoom.PadLeft(5)
 
                 strData = "H" & sOldRoom & sNewRoom
                 CRC = NHCalculateCRC.Calulation_CRC(strData)
@@ -481,7 +481,7 @@ Public Class PRIRELOR_AlactelOmniPCX
 
             sData = ""
 
-            If sRoom.Length < 5 Then sRoom = " " & sRoom
+            If sRoom.Length < 5 Then sRoom = sRoom.PadLeft(5)
 
             If mvarIsOwner = "H5ZacPxkC1Vs+4vlYyeY8A==" Then
                 ' The lamp record is "F", the room, "P1" and five spaces. VoiceMailOff differs
@@ -513,7 +513,7 @@ Public Class PRIRELOR_AlactelOmniPCX
 
             sData = ""
 
-            If sRoom.Length < 5 Then sRoom = " " & sRoom
+            If sRoom.Length < 5 Then sRoom = sRoom.PadLeft(5)
 
             strData = "F" & sRoom & "P0     "
             If mvarIsOwner = "H5ZacPxkC1Vs+4vlYyeY8A==" Then

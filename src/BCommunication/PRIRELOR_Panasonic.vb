@@ -453,7 +453,7 @@ Public Class PRIRELOR_Panasonic
     ''' <summary>
     ''' This method uses a different framing from the other commands: STX, then "H" with the payload
     ''' and its checksum, then ETX. WriteLine also appends the port's NewLine. sOldRoom is ByRef and
-    ''' may come back with a leading space.
+    ''' may come back with leading spaces.
     ''' </summary>
     Function ChangeRoom(ByRef sOldRoom As String, ByVal sNewRoom As String) As Boolean
         Try
@@ -461,13 +461,12 @@ Public Class PRIRELOR_Panasonic
             If mvarPort.IsOpen Then
                 Dim s1, s2, s3 As String
                 Dim s5 As String = ""
-                ' Only a single leading space is added, so rooms shorter than 4 characters stay
-                ' shorter than 5.
+                ' Leading spaces are added up to five characters, so "123" becomes "  123".
                 If sOldRoom.Length < 5 Then
-                    sOldRoom = " " & sOldRoom
+                    sOldRoom = sOldRoom.PadLeft(5)
                 End If
                 If sNewRoom.Length < 5 Then
-                    sNewRoom = " " & sNewRoom
+                    sNewRoom = sNewRoom.PadLeft(5)
                 End If
                 s1 = "H" & sOldRoom & sNewRoom
                 s2 = NHCalculateCRC.Calulation_CRC(s1)

@@ -73,6 +73,27 @@ Public Class BCommunicationTests
         End Using
     End Sub
 
+    ''' <summary>The switch reads the room as five characters; the padded room comes back through ByRef before the owner token is checked.</summary>
+    <Fact>
+    Public Sub PabxRecords_ThreeCharacterRoom_IsPaddedToFiveCharacters()
+        Using dev As New SerialDevice("COM" & PortNumber)
+            Dim alc As New PRIRELOR_AlactelOmniPCX
+            alc.OpenPort(PortNumber, 9600)
+            Dim room As String = "123", oldRoom As String = "123"
+            alc.CheckOut(room)
+            alc.ChangeRoom(oldRoom, "124")
+            alc.ClosePort()
+            Assert.Equal("  123", room)
+            Assert.Equal("  123", oldRoom)
+            Dim pbx As New PRIRELOR_Panasonic
+            pbx.OpenPort(PortNumber, 9600)
+            Dim pbxOldRoom As String = "123"
+            pbx.ChangeRoom(pbxOldRoom, "124")
+            pbx.ClosePort()
+            Assert.Equal("  123", pbxOldRoom)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CalculateCRC_GivesXorOfTheFrameAsHex()
         Assert.Equal("66", NHCalculateCRC.Calulation_CRC("D 1201"))
