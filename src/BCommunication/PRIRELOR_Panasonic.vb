@@ -393,6 +393,8 @@ Public Class PRIRELOR_Panasonic
 
 
                 mvarPort.Write(s1)
+                ' Only the date request is sent. The test frames for fixed rooms below are not reached.
+                Return True
 
                 s1 = "FOSCHKIN " & "1222" & "  " & 1 & "   " & "Mr Test Guest"
                 s1 = s1 & vbCr

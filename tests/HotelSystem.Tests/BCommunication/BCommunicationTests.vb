@@ -22,20 +22,16 @@ Public Class BCommunicationTests
     End Sub
 
     <Fact>
-    Public Sub Panasonic_SystemDateTest_SendsItsTestFrames()
+    Public Sub Panasonic_GetSystemDate_SendsOnlyTheDateRequest()
         Using dev As New SerialDevice("COM" & PortNumber)
             Dim pbx As New PRIRELOR_Panasonic
             pbx.OpenPort(PortNumber, 9600)
             Assert.True(pbx.PABX_GetSystemDate())
             pbx.ClosePort()
-            Assert.True(dev.WaitFor(5))
-            Assert.Equal("FOSGSDT", dev.Received(0))
-            Assert.Equal("Mr Test Guest", dev.Rooms("1222").GuestName)
-            Assert.False(dev.Rooms("1222").CheckedIn)
-            Assert.Equal("11:03", dev.Rooms("1222").WakeUp)
-            Assert.True(dev.Rooms("1183").MessageLamp)
-            Assert.True(dev.WaitFor(6))
-            Assert.Equal("7", dev.Rooms("1222").ClassOfService)
+            Assert.True(dev.WaitFor(1))
+            Thread.Sleep(200)
+            Assert.Equal(New String() {"FOSGSDT"}, dev.Received.ToArray())
+            Assert.Empty(dev.Rooms)
         End Using
     End Sub
 
