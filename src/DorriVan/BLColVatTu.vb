@@ -450,7 +450,7 @@ Public Class BLColVatTu
         Dim objItem As Object
         Dim arrItem() As Object
         Try
-            stPROC = TableName & "_Load_ByParent"
+            stPROC = TableName & "_Load_AllChildrent"
             sqlComm.CommandText = stPROC
             sqlComm.Connection = ACCWork
             sqlComm.Parameters.AddWithValue("@mvarID", ParentID)
