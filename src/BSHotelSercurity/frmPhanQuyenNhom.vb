@@ -142,8 +142,8 @@ Public Class frmPhanQuyenNhom
             If mvarIsNhom = True Then
                 Dim o As BSPhanQuyenNguoiDung
                 ' Rights are saved only in group mode, but the history entry below is written in
-                ' either mode. A group must already be selected, because mvarGroupCurrent supplies
-                ' the connection and the object ID.
+                ' either mode. The selected group, or in user mode the selected user, supplies the
+                ' connection and the object ID.
                 For Each o In mvarGroupCurrent.Rights
                     o.Save()
                 Next
@@ -152,14 +152,16 @@ Public Class frmPhanQuyenNhom
             ' Defined when user is click cmdOK
             ' Save data
             Dim objWriteHisory As New BSTheoDoiHanhDong
-            objWriteHisory.DBWork = mvarGroupCurrent.DBWork
-            objWriteHisory.DataIOMethod = mvarGroupCurrent.DataIOMethod
+            Dim objCurrent As Object = mvarGroupCurrent
+            If mvarIsNhom = False Then objCurrent = cboNguoiDung.SelectedItem
+            objWriteHisory.DBWork = objCurrent.DBWork
+            objWriteHisory.DataIOMethod = objCurrent.DataIOMethod
             objWriteHisory.Parent = mvarUserLogin
             objWriteHisory.ActionID = BSTheoDoiHanhDong.TypePerformAction.Grant_SecurityUsers_For_User
             objWriteHisory.TableID = BSTheoDoiHanhDong.TypeTableIDReference.PhanQuyenNguoiDung
             objWriteHisory.NgayThang = Now
-            ' The history entry points at the group's ID, not at any single right.
-            objWriteHisory.ObjectID = mvarGroupCurrent.ID
+            ' The history entry points at the group's or user's ID, not at any single right.
+            objWriteHisory.ObjectID = objCurrent.ID
             objWriteHisory.Save()
 
             ' Ok stays disabled after a save until another add, remove or selection change

@@ -93,6 +93,25 @@ Public Class BSHotelSercurityTests
         End Using
     End Sub
 
+    ''' <summary>In user mode the combo lists users; Ok writes the history entry of the chosen user.</summary>
+    <Fact>
+    Public Sub GroupRightsForm_InUserMode_OkWritesHistoryOfTheUser()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            Dim u As New BSNguoiDung
+            u.DBWork = cn
+            u.UserName = "admin"
+            u.LoadByUserName()
+            Dim count As New SqlCommand("SELECT COUNT(*) FROM BS_DATA_TheoDoiHoatDong WHERE ObjectID = @a", cn)
+            count.Parameters.AddWithValue("@a", u.ID)
+            Dim before As Integer = CInt(count.ExecuteScalar())
+            Dim frm As New frmPhanQuyenNhom
+            OpenAndPick(frm, cn, False, "admin", NewRight(cn))
+            Assert.False(frm.cmdOk.Enabled)
+            frm.Close()
+            Assert.Equal(before + 1, CInt(count.ExecuteScalar()))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub AuditEntry_WrittenAndListed()
         Using cn = TestDb.Hotel()
