@@ -75,7 +75,7 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(452, 147)
+        Me.cmdCancel.Location = New System.Drawing.Point(452, 327)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 25)
         Me.cmdCancel.TabIndex = 5
@@ -83,7 +83,7 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         '
         'cmdOk
         '
-        Me.cmdOk.Location = New System.Drawing.Point(373, 147)
+        Me.cmdOk.Location = New System.Drawing.Point(373, 327)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
         Me.cmdOk.TabIndex = 4
@@ -92,7 +92,7 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(294, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 327)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
@@ -100,14 +100,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 16)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "Id"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 14)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -119,14 +119,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblParent
         '
         Me.lblParent.AutoSize = True
-        Me.lblParent.Location = New System.Drawing.Point(37, 42)
+        Me.lblParent.Location = New System.Drawing.Point(37, 46)
         Me.lblParent.Name = "lblParent"
         Me.lblParent.Size = New System.Drawing.Size(87, 19)
         Me.lblParent.Text = "Parent"
         '
         'txtParent
         '
-        Me.txtParent.Location = New System.Drawing.Point(147, 40)
+        Me.txtParent.Location = New System.Drawing.Point(147, 44)
         Me.txtParent.MaxLength = 30
         Me.txtParent.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtParent.Name = "txtParent"
@@ -138,14 +138,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMa
         '
         Me.lblMa.AutoSize = True
-        Me.lblMa.Location = New System.Drawing.Point(37, 42)
+        Me.lblMa.Location = New System.Drawing.Point(37, 76)
         Me.lblMa.Name = "lblMa"
         Me.lblMa.Size = New System.Drawing.Size(87, 19)
         Me.lblMa.Text = "Ma"
         '
         'txtMa
         '
-        Me.txtMa.Location = New System.Drawing.Point(147, 40)
+        Me.txtMa.Location = New System.Drawing.Point(147, 74)
         Me.txtMa.MaxLength = 10
         Me.txtMa.Name = "txtMa"
         Me.txtMa.Size = New System.Drawing.Size(116, 23)
@@ -156,14 +156,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblTen
         '
         Me.lblTen.AutoSize = True
-        Me.lblTen.Location = New System.Drawing.Point(37, 42)
+        Me.lblTen.Location = New System.Drawing.Point(37, 106)
         Me.lblTen.Name = "lblTen"
         Me.lblTen.Size = New System.Drawing.Size(87, 19)
         Me.lblTen.Text = "Ten"
         '
         'txtTen
         '
-        Me.txtTen.Location = New System.Drawing.Point(147, 40)
+        Me.txtTen.Location = New System.Drawing.Point(147, 104)
         Me.txtTen.MaxLength = 50
         Me.txtTen.Name = "txtTen"
         Me.txtTen.Size = New System.Drawing.Size(116, 23)
@@ -174,14 +174,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblGhiChu
         '
         Me.lblGhiChu.AutoSize = True
-        Me.lblGhiChu.Location = New System.Drawing.Point(37, 42)
+        Me.lblGhiChu.Location = New System.Drawing.Point(37, 136)
         Me.lblGhiChu.Name = "lblGhiChu"
         Me.lblGhiChu.Size = New System.Drawing.Size(87, 19)
         Me.lblGhiChu.Text = "Ghichu"
         '
         'txtGhiChu
         '
-        Me.txtGhiChu.Location = New System.Drawing.Point(147, 40)
+        Me.txtGhiChu.Location = New System.Drawing.Point(147, 134)
         Me.txtGhiChu.MaxLength = 100
         Me.txtGhiChu.Name = "txtGhiChu"
         Me.txtGhiChu.Size = New System.Drawing.Size(116, 23)
@@ -193,14 +193,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK1
         '
         Me.lblMaTK1.AutoSize = True
-        Me.lblMaTK1.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK1.Location = New System.Drawing.Point(37, 166)
         Me.lblMaTK1.Name = "lblMaTK1"
         Me.lblMaTK1.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK1.Text = "Matk1"
         '
         'txtMaTK1
         '
-        Me.txtMaTK1.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK1.Location = New System.Drawing.Point(147, 164)
         Me.txtMaTK1.MaxLength = 10
         Me.txtMaTK1.Name = "txtMaTK1"
         Me.txtMaTK1.Size = New System.Drawing.Size(116, 23)
@@ -211,14 +211,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK2
         '
         Me.lblMaTK2.AutoSize = True
-        Me.lblMaTK2.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK2.Location = New System.Drawing.Point(37, 196)
         Me.lblMaTK2.Name = "lblMaTK2"
         Me.lblMaTK2.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK2.Text = "Matk2"
         '
         'txtMaTK2
         '
-        Me.txtMaTK2.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK2.Location = New System.Drawing.Point(147, 194)
         Me.txtMaTK2.MaxLength = 10
         Me.txtMaTK2.Name = "txtMaTK2"
         Me.txtMaTK2.Size = New System.Drawing.Size(116, 23)
@@ -229,14 +229,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK3
         '
         Me.lblMaTK3.AutoSize = True
-        Me.lblMaTK3.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK3.Location = New System.Drawing.Point(37, 226)
         Me.lblMaTK3.Name = "lblMaTK3"
         Me.lblMaTK3.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK3.Text = "Matk3"
         '
         'txtMaTK3
         '
-        Me.txtMaTK3.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK3.Location = New System.Drawing.Point(147, 224)
         Me.txtMaTK3.MaxLength = 10
         Me.txtMaTK3.Name = "txtMaTK3"
         Me.txtMaTK3.Size = New System.Drawing.Size(116, 23)
@@ -247,14 +247,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTk4
         '
         Me.lblMaTk4.AutoSize = True
-        Me.lblMaTk4.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTk4.Location = New System.Drawing.Point(37, 256)
         Me.lblMaTk4.Name = "lblMaTk4"
         Me.lblMaTk4.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTk4.Text = "Matk4"
         '
         'txtMaTk4
         '
-        Me.txtMaTk4.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTk4.Location = New System.Drawing.Point(147, 254)
         Me.txtMaTk4.MaxLength = 30
         Me.txtMaTk4.Name = "txtMaTk4"
         Me.txtMaTk4.Size = New System.Drawing.Size(116, 23)
@@ -265,14 +265,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK1
         '
         Me.lblSoTK1.AutoSize = True
-        Me.lblSoTK1.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK1.Location = New System.Drawing.Point(37, 286)
         Me.lblSoTK1.Name = "lblSoTK1"
         Me.lblSoTK1.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK1.Text = "Sotk1"
         '
         'txtSoTK1
         '
-        Me.txtSoTK1.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK1.Location = New System.Drawing.Point(147, 284)
         Me.txtSoTK1.MaxLength = 30
         Me.txtSoTK1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK1.Name = "txtSoTK1"
@@ -284,14 +284,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK2
         '
         Me.lblSoTK2.AutoSize = True
-        Me.lblSoTK2.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK2.Location = New System.Drawing.Point(290, 16)
         Me.lblSoTK2.Name = "lblSoTK2"
         Me.lblSoTK2.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK2.Text = "Sotk2"
         '
         'txtSoTK2
         '
-        Me.txtSoTK2.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK2.Location = New System.Drawing.Point(400, 14)
         Me.txtSoTK2.MaxLength = 30
         Me.txtSoTK2.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK2.Name = "txtSoTK2"
@@ -303,14 +303,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblFlagType
         '
         Me.lblFlagType.AutoSize = True
-        Me.lblFlagType.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType.Location = New System.Drawing.Point(290, 46)
         Me.lblFlagType.Name = "lblFlagType"
         Me.lblFlagType.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType.Text = "Flagtype"
         '
         'txtFlagType
         '
-        Me.txtFlagType.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType.Location = New System.Drawing.Point(400, 44)
         Me.txtFlagType.MaxLength = 30
         Me.txtFlagType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType.Name = "txtFlagType"
@@ -322,14 +322,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblStatus
         '
         Me.lblStatus.AutoSize = True
-        Me.lblStatus.Location = New System.Drawing.Point(37, 42)
+        Me.lblStatus.Location = New System.Drawing.Point(290, 76)
         Me.lblStatus.Name = "lblStatus"
         Me.lblStatus.Size = New System.Drawing.Size(87, 19)
         Me.lblStatus.Text = "Status"
         '
         'txtStatus
         '
-        Me.txtStatus.Location = New System.Drawing.Point(147, 40)
+        Me.txtStatus.Location = New System.Drawing.Point(400, 74)
         Me.txtStatus.MaxLength = 30
         Me.txtStatus.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtStatus.Name = "txtStatus"
@@ -341,14 +341,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblTinhChat
         '
         Me.lblTinhChat.AutoSize = True
-        Me.lblTinhChat.Location = New System.Drawing.Point(37, 42)
+        Me.lblTinhChat.Location = New System.Drawing.Point(290, 106)
         Me.lblTinhChat.Name = "lblTinhChat"
         Me.lblTinhChat.Size = New System.Drawing.Size(87, 19)
         Me.lblTinhChat.Text = "Tinhchat"
         '
         'txtTinhChat
         '
-        Me.txtTinhChat.Location = New System.Drawing.Point(147, 40)
+        Me.txtTinhChat.Location = New System.Drawing.Point(400, 104)
         Me.txtTinhChat.MaxLength = 2
         Me.txtTinhChat.Name = "txtTinhChat"
         Me.txtTinhChat.Size = New System.Drawing.Size(116, 23)
@@ -359,14 +359,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK5
         '
         Me.lblMaTK5.AutoSize = True
-        Me.lblMaTK5.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK5.Location = New System.Drawing.Point(290, 136)
         Me.lblMaTK5.Name = "lblMaTK5"
         Me.lblMaTK5.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK5.Text = "Matk5"
         '
         'txtMaTK5
         '
-        Me.txtMaTK5.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK5.Location = New System.Drawing.Point(400, 134)
         Me.txtMaTK5.MaxLength = 30
         Me.txtMaTK5.Name = "txtMaTK5"
         Me.txtMaTK5.Size = New System.Drawing.Size(116, 23)
@@ -377,14 +377,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK6
         '
         Me.lblMaTK6.AutoSize = True
-        Me.lblMaTK6.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK6.Location = New System.Drawing.Point(290, 166)
         Me.lblMaTK6.Name = "lblMaTK6"
         Me.lblMaTK6.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK6.Text = "Matk6"
         '
         'txtMaTK6
         '
-        Me.txtMaTK6.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK6.Location = New System.Drawing.Point(400, 164)
         Me.txtMaTK6.MaxLength = 30
         Me.txtMaTK6.Name = "txtMaTK6"
         Me.txtMaTK6.Size = New System.Drawing.Size(116, 23)
@@ -395,14 +395,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK7
         '
         Me.lblMaTK7.AutoSize = True
-        Me.lblMaTK7.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK7.Location = New System.Drawing.Point(290, 196)
         Me.lblMaTK7.Name = "lblMaTK7"
         Me.lblMaTK7.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK7.Text = "Matk7"
         '
         'txtMaTK7
         '
-        Me.txtMaTK7.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK7.Location = New System.Drawing.Point(400, 194)
         Me.txtMaTK7.MaxLength = 30
         Me.txtMaTK7.Name = "txtMaTK7"
         Me.txtMaTK7.Size = New System.Drawing.Size(116, 23)
@@ -413,14 +413,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK8
         '
         Me.lblMaTK8.AutoSize = True
-        Me.lblMaTK8.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK8.Location = New System.Drawing.Point(290, 226)
         Me.lblMaTK8.Name = "lblMaTK8"
         Me.lblMaTK8.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK8.Text = "Matk8"
         '
         'txtMaTK8
         '
-        Me.txtMaTK8.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK8.Location = New System.Drawing.Point(400, 224)
         Me.txtMaTK8.MaxLength = 30
         Me.txtMaTK8.Name = "txtMaTK8"
         Me.txtMaTK8.Size = New System.Drawing.Size(116, 23)
@@ -431,14 +431,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK9
         '
         Me.lblMaTK9.AutoSize = True
-        Me.lblMaTK9.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK9.Location = New System.Drawing.Point(290, 256)
         Me.lblMaTK9.Name = "lblMaTK9"
         Me.lblMaTK9.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK9.Text = "Matk9"
         '
         'txtMaTK9
         '
-        Me.txtMaTK9.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK9.Location = New System.Drawing.Point(400, 254)
         Me.txtMaTK9.MaxLength = 30
         Me.txtMaTK9.Name = "txtMaTK9"
         Me.txtMaTK9.Size = New System.Drawing.Size(116, 23)
@@ -449,14 +449,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK10
         '
         Me.lblMaTK10.AutoSize = True
-        Me.lblMaTK10.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK10.Location = New System.Drawing.Point(290, 286)
         Me.lblMaTK10.Name = "lblMaTK10"
         Me.lblMaTK10.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK10.Text = "Matk10"
         '
         'txtMaTK10
         '
-        Me.txtMaTK10.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK10.Location = New System.Drawing.Point(400, 284)
         Me.txtMaTK10.MaxLength = 30
         Me.txtMaTK10.Name = "txtMaTK10"
         Me.txtMaTK10.Size = New System.Drawing.Size(116, 23)
@@ -467,14 +467,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK11
         '
         Me.lblMaTK11.AutoSize = True
-        Me.lblMaTK11.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK11.Location = New System.Drawing.Point(543, 16)
         Me.lblMaTK11.Name = "lblMaTK11"
         Me.lblMaTK11.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK11.Text = "Matk11"
         '
         'txtMaTK11
         '
-        Me.txtMaTK11.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK11.Location = New System.Drawing.Point(653, 14)
         Me.txtMaTK11.MaxLength = 30
         Me.txtMaTK11.Name = "txtMaTK11"
         Me.txtMaTK11.Size = New System.Drawing.Size(116, 23)
@@ -485,14 +485,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblMaTK12
         '
         Me.lblMaTK12.AutoSize = True
-        Me.lblMaTK12.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK12.Location = New System.Drawing.Point(543, 46)
         Me.lblMaTK12.Name = "lblMaTK12"
         Me.lblMaTK12.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK12.Text = "Matk12"
         '
         'txtMaTK12
         '
-        Me.txtMaTK12.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK12.Location = New System.Drawing.Point(653, 44)
         Me.txtMaTK12.MaxLength = 30
         Me.txtMaTK12.Name = "txtMaTK12"
         Me.txtMaTK12.Size = New System.Drawing.Size(116, 23)
@@ -503,14 +503,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK3
         '
         Me.lblSoTK3.AutoSize = True
-        Me.lblSoTK3.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK3.Location = New System.Drawing.Point(543, 76)
         Me.lblSoTK3.Name = "lblSoTK3"
         Me.lblSoTK3.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK3.Text = "Sotk3"
         '
         'txtSoTK3
         '
-        Me.txtSoTK3.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK3.Location = New System.Drawing.Point(653, 74)
         Me.txtSoTK3.MaxLength = 30
         Me.txtSoTK3.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK3.Name = "txtSoTK3"
@@ -522,14 +522,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK4
         '
         Me.lblSoTK4.AutoSize = True
-        Me.lblSoTK4.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK4.Location = New System.Drawing.Point(543, 106)
         Me.lblSoTK4.Name = "lblSoTK4"
         Me.lblSoTK4.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK4.Text = "Sotk4"
         '
         'txtSoTK4
         '
-        Me.txtSoTK4.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK4.Location = New System.Drawing.Point(653, 104)
         Me.txtSoTK4.MaxLength = 30
         Me.txtSoTK4.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK4.Name = "txtSoTK4"
@@ -541,14 +541,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK5
         '
         Me.lblSoTK5.AutoSize = True
-        Me.lblSoTK5.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK5.Location = New System.Drawing.Point(543, 136)
         Me.lblSoTK5.Name = "lblSoTK5"
         Me.lblSoTK5.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK5.Text = "Sotk5"
         '
         'txtSoTK5
         '
-        Me.txtSoTK5.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK5.Location = New System.Drawing.Point(653, 134)
         Me.txtSoTK5.MaxLength = 30
         Me.txtSoTK5.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK5.Name = "txtSoTK5"
@@ -560,14 +560,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK6
         '
         Me.lblSoTK6.AutoSize = True
-        Me.lblSoTK6.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK6.Location = New System.Drawing.Point(543, 166)
         Me.lblSoTK6.Name = "lblSoTK6"
         Me.lblSoTK6.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK6.Text = "Sotk6"
         '
         'txtSoTK6
         '
-        Me.txtSoTK6.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK6.Location = New System.Drawing.Point(653, 164)
         Me.txtSoTK6.MaxLength = 30
         Me.txtSoTK6.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK6.Name = "txtSoTK6"
@@ -579,14 +579,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK7
         '
         Me.lblSoTK7.AutoSize = True
-        Me.lblSoTK7.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK7.Location = New System.Drawing.Point(543, 196)
         Me.lblSoTK7.Name = "lblSoTK7"
         Me.lblSoTK7.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK7.Text = "Sotk7"
         '
         'txtSoTK7
         '
-        Me.txtSoTK7.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK7.Location = New System.Drawing.Point(653, 194)
         Me.txtSoTK7.MaxLength = 30
         Me.txtSoTK7.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK7.Name = "txtSoTK7"
@@ -598,14 +598,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK8
         '
         Me.lblSoTK8.AutoSize = True
-        Me.lblSoTK8.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK8.Location = New System.Drawing.Point(543, 226)
         Me.lblSoTK8.Name = "lblSoTK8"
         Me.lblSoTK8.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK8.Text = "Sotk8"
         '
         'txtSoTK8
         '
-        Me.txtSoTK8.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK8.Location = New System.Drawing.Point(653, 224)
         Me.txtSoTK8.MaxLength = 30
         Me.txtSoTK8.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK8.Name = "txtSoTK8"
@@ -617,14 +617,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK9
         '
         Me.lblSoTK9.AutoSize = True
-        Me.lblSoTK9.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK9.Location = New System.Drawing.Point(543, 256)
         Me.lblSoTK9.Name = "lblSoTK9"
         Me.lblSoTK9.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK9.Text = "Sotk9"
         '
         'txtSoTK9
         '
-        Me.txtSoTK9.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK9.Location = New System.Drawing.Point(653, 254)
         Me.txtSoTK9.MaxLength = 30
         Me.txtSoTK9.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK9.Name = "txtSoTK9"
@@ -636,14 +636,14 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         'lblSoTK10
         '
         Me.lblSoTK10.AutoSize = True
-        Me.lblSoTK10.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTK10.Location = New System.Drawing.Point(543, 286)
         Me.lblSoTK10.Name = "lblSoTK10"
         Me.lblSoTK10.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTK10.Text = "Sotk10"
         '
         'txtSoTK10
         '
-        Me.txtSoTK10.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTK10.Location = New System.Drawing.Point(653, 284)
         Me.txtSoTK10.MaxLength = 30
         Me.txtSoTK10.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTK10.Name = "txtSoTK10"
@@ -657,7 +657,7 @@ Partial Class DMUC_CHTaiKhoanThongKe_FRM
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(780, 374)
         Me.Controls.Add(Me.txtID)
         Me.Controls.Add(Me.lblID)
         Me.Controls.Add(Me.txtParent)
