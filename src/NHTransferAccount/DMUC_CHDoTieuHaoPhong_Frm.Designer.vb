@@ -113,14 +113,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 16)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 14)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -131,14 +131,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblParent
         '
         Me.lblParent.AutoSize = True
-        Me.lblParent.Location = New System.Drawing.Point(37, 42)
+        Me.lblParent.Location = New System.Drawing.Point(37, 46)
         Me.lblParent.Name = "lblParent"
         Me.lblParent.Size = New System.Drawing.Size(87, 19)
         Me.lblParent.Text = "Parent"
         '
         'txtParent
         '
-        Me.txtParent.Location = New System.Drawing.Point(147, 40)
+        Me.txtParent.Location = New System.Drawing.Point(147, 44)
         Me.txtParent.MaxLength = 30
         Me.txtParent.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtParent.Name = "txtParent"
@@ -149,14 +149,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblRoom
         '
         Me.lblRoom.AutoSize = True
-        Me.lblRoom.Location = New System.Drawing.Point(37, 42)
+        Me.lblRoom.Location = New System.Drawing.Point(37, 76)
         Me.lblRoom.Name = "lblRoom"
         Me.lblRoom.Size = New System.Drawing.Size(87, 19)
         Me.lblRoom.Text = "Room"
         '
         'txtRoom
         '
-        Me.txtRoom.Location = New System.Drawing.Point(147, 40)
+        Me.txtRoom.Location = New System.Drawing.Point(147, 74)
         Me.txtRoom.MaxLength = 30
         Me.txtRoom.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtRoom.Name = "txtRoom"
@@ -167,14 +167,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblRoomNo
         '
         Me.lblRoomNo.AutoSize = True
-        Me.lblRoomNo.Location = New System.Drawing.Point(37, 42)
+        Me.lblRoomNo.Location = New System.Drawing.Point(37, 106)
         Me.lblRoomNo.Name = "lblRoomNo"
         Me.lblRoomNo.Size = New System.Drawing.Size(87, 19)
         Me.lblRoomNo.Text = "RoomNo"
         '
         'txtRoomNo
         '
-        Me.txtRoomNo.Location = New System.Drawing.Point(147, 40)
+        Me.txtRoomNo.Location = New System.Drawing.Point(147, 104)
         Me.txtRoomNo.MaxLength = 10
         Me.txtRoomNo.Name = "txtRoomNo"
         Me.txtRoomNo.Size = New System.Drawing.Size(116, 23)
@@ -184,14 +184,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblMa_VT_MELREMEX
         '
         Me.lblMa_VT_MELREMEX.AutoSize = True
-        Me.lblMa_VT_MELREMEX.Location = New System.Drawing.Point(37, 42)
+        Me.lblMa_VT_MELREMEX.Location = New System.Drawing.Point(290, 16)
         Me.lblMa_VT_MELREMEX.Name = "lblMa_VT_MELREMEX"
         Me.lblMa_VT_MELREMEX.Size = New System.Drawing.Size(87, 19)
         Me.lblMa_VT_MELREMEX.Text = "Ma_VT_MELREMEX"
         '
         'txtMa_VT_MELREMEX
         '
-        Me.txtMa_VT_MELREMEX.Location = New System.Drawing.Point(147, 40)
+        Me.txtMa_VT_MELREMEX.Location = New System.Drawing.Point(400, 14)
         Me.txtMa_VT_MELREMEX.MaxLength = 50
         Me.txtMa_VT_MELREMEX.Name = "txtMa_VT_MELREMEX"
         Me.txtMa_VT_MELREMEX.Size = New System.Drawing.Size(116, 23)
@@ -201,14 +201,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblTen_VT_MELREMEX
         '
         Me.lblTen_VT_MELREMEX.AutoSize = True
-        Me.lblTen_VT_MELREMEX.Location = New System.Drawing.Point(37, 42)
+        Me.lblTen_VT_MELREMEX.Location = New System.Drawing.Point(290, 46)
         Me.lblTen_VT_MELREMEX.Name = "lblTen_VT_MELREMEX"
         Me.lblTen_VT_MELREMEX.Size = New System.Drawing.Size(87, 19)
         Me.lblTen_VT_MELREMEX.Text = "Ten_VT_MELREMEX"
         '
         'txtTen_VT_MELREMEX
         '
-        Me.txtTen_VT_MELREMEX.Location = New System.Drawing.Point(147, 40)
+        Me.txtTen_VT_MELREMEX.Location = New System.Drawing.Point(400, 44)
         Me.txtTen_VT_MELREMEX.MaxLength = 200
         Me.txtTen_VT_MELREMEX.Name = "txtTen_VT_MELREMEX"
         Me.txtTen_VT_MELREMEX.Size = New System.Drawing.Size(116, 23)
@@ -218,14 +218,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblSoLuong
         '
         Me.lblSoLuong.AutoSize = True
-        Me.lblSoLuong.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoLuong.Location = New System.Drawing.Point(290, 76)
         Me.lblSoLuong.Name = "lblSoLuong"
         Me.lblSoLuong.Size = New System.Drawing.Size(87, 19)
         Me.lblSoLuong.Text = "SoLuong"
         '
         'txtSoLuong
         '
-        Me.txtSoLuong.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoLuong.Location = New System.Drawing.Point(400, 74)
         Me.txtSoLuong.MaxLength = 30
         Me.txtSoLuong.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoLuong.Name = "txtSoLuong"
@@ -236,14 +236,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblTGTN
         '
         Me.lblTGTN.AutoSize = True
-        Me.lblTGTN.Location = New System.Drawing.Point(37, 42)
+        Me.lblTGTN.Location = New System.Drawing.Point(290, 106)
         Me.lblTGTN.Name = "lblTGTN"
         Me.lblTGTN.Size = New System.Drawing.Size(87, 19)
         Me.lblTGTN.Text = "TGTN"
         '
         'txtTGTN
         '
-        Me.txtTGTN.Location = New System.Drawing.Point(147, 40)
+        Me.txtTGTN.Location = New System.Drawing.Point(400, 104)
         Me.txtTGTN.MaxLength = 15
         Me.txtTGTN.Name = "txtTGTN"
         Me.txtTGTN.Size = New System.Drawing.Size(116, 23)
@@ -253,14 +253,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblNguoiDung
         '
         Me.lblNguoiDung.AutoSize = True
-        Me.lblNguoiDung.Location = New System.Drawing.Point(37, 42)
+        Me.lblNguoiDung.Location = New System.Drawing.Point(543, 16)
         Me.lblNguoiDung.Name = "lblNguoiDung"
         Me.lblNguoiDung.Size = New System.Drawing.Size(87, 19)
         Me.lblNguoiDung.Text = "NguoiDung"
         '
         'cboNguoiDung
         '
-        Me.cboNguoiDung.Location = New System.Drawing.Point(147, 40)
+        Me.cboNguoiDung.Location = New System.Drawing.Point(653, 14)
         Me.cboNguoiDung.Name = "cboNguoiDung"
         Me.cboNguoiDung.Size = New System.Drawing.Size(116, 23)
         Me.cboNguoiDung.TabIndex = 8
@@ -270,14 +270,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblTGTN2
         '
         Me.lblTGTN2.AutoSize = True
-        Me.lblTGTN2.Location = New System.Drawing.Point(37, 42)
+        Me.lblTGTN2.Location = New System.Drawing.Point(543, 46)
         Me.lblTGTN2.Name = "lblTGTN2"
         Me.lblTGTN2.Size = New System.Drawing.Size(87, 19)
         Me.lblTGTN2.Text = "TGTN2"
         '
         'txtTGTN2
         '
-        Me.txtTGTN2.Location = New System.Drawing.Point(147, 40)
+        Me.txtTGTN2.Location = New System.Drawing.Point(653, 44)
         Me.txtTGTN2.MaxLength = 15
         Me.txtTGTN2.Name = "txtTGTN2"
         Me.txtTGTN2.Size = New System.Drawing.Size(116, 23)
@@ -287,14 +287,14 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         'lblNguoiDung2
         '
         Me.lblNguoiDung2.AutoSize = True
-        Me.lblNguoiDung2.Location = New System.Drawing.Point(37, 42)
+        Me.lblNguoiDung2.Location = New System.Drawing.Point(543, 76)
         Me.lblNguoiDung2.Name = "lblNguoiDung2"
         Me.lblNguoiDung2.Size = New System.Drawing.Size(87, 19)
         Me.lblNguoiDung2.Text = "NguoiDung2"
         '
         'cboNguoiDung2
         '
-        Me.cboNguoiDung2.Location = New System.Drawing.Point(147, 40)
+        Me.cboNguoiDung2.Location = New System.Drawing.Point(653, 74)
         Me.cboNguoiDung2.Name = "cboNguoiDung2"
         Me.cboNguoiDung2.Size = New System.Drawing.Size(116, 23)
         Me.cboNguoiDung2.TabIndex = 10
@@ -306,7 +306,7 @@ Partial Class DMUC_CHDoTieuHaoPhong_Frm
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(780, 194)
         Me.Controls.Add(Me.txtID)
         Me.Controls.Add(Me.lblID)
         Me.Controls.Add(Me.txtParent)
