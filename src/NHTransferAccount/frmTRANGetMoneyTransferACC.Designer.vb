@@ -58,7 +58,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'cmdCancel
         '
         Me.cmdCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.cmdCancel.Location = New System.Drawing.Point(452, 147)
+        Me.cmdCancel.Location = New System.Drawing.Point(452, 177)
         Me.cmdCancel.Name = "cmdCancel"
         Me.cmdCancel.Size = New System.Drawing.Size(80, 25)
         Me.cmdCancel.TabIndex = 5
@@ -66,7 +66,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'cmdOk
         '
-        Me.cmdOk.Location = New System.Drawing.Point(373, 147)
+        Me.cmdOk.Location = New System.Drawing.Point(373, 177)
         Me.cmdOk.Name = "cmdOk"
         Me.cmdOk.Size = New System.Drawing.Size(80, 25)
         Me.cmdOk.TabIndex = 4
@@ -75,7 +75,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(294, 147)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 177)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
@@ -83,7 +83,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'cmdPrint
         '
         Me.cmdPrint.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdPrint.Location = New System.Drawing.Point(100, 147)
+        Me.cmdPrint.Location = New System.Drawing.Point(100, 177)
         Me.cmdPrint.Name = "cmdPrint"
         Me.cmdPrint.Size = New System.Drawing.Size(80, 25)
         Me.cmdPrint.Text = "&Print"
@@ -91,7 +91,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblID
         '
         Me.lblID.AutoSize = True
-        Me.lblID.Location = New System.Drawing.Point(37, 42)
+        Me.lblID.Location = New System.Drawing.Point(37, 16)
         Me.lblID.Name = "lblID"
         Me.lblID.Size = New System.Drawing.Size(87, 19)
         Me.lblID.Text = "ID"
@@ -99,7 +99,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtID
         '
-        Me.txtID.Location = New System.Drawing.Point(147, 40)
+        Me.txtID.Location = New System.Drawing.Point(147, 14)
         Me.txtID.MaxLength = 30
         Me.txtID.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtID.Name = "txtID"
@@ -110,7 +110,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblParent
         '
         Me.lblParent.AutoSize = True
-        Me.lblParent.Location = New System.Drawing.Point(37, 42)
+        Me.lblParent.Location = New System.Drawing.Point(37, 46)
         Me.lblParent.Name = "lblParent"
         Me.lblParent.Size = New System.Drawing.Size(87, 19)
         Me.lblParent.Text = "Parent"
@@ -118,7 +118,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtParent
         '
-        Me.txtParent.Location = New System.Drawing.Point(147, 40)
+        Me.txtParent.Location = New System.Drawing.Point(147, 44)
         Me.txtParent.MaxLength = 30
         Me.txtParent.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtParent.Name = "txtParent"
@@ -129,7 +129,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblMaTK
         '
         Me.lblMaTK.AutoSize = True
-        Me.lblMaTK.Location = New System.Drawing.Point(37, 42)
+        Me.lblMaTK.Location = New System.Drawing.Point(37, 76)
         Me.lblMaTK.Name = "lblMaTK"
         Me.lblMaTK.Size = New System.Drawing.Size(87, 19)
         Me.lblMaTK.Text = "MaTK"
@@ -137,7 +137,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtMaTK
         '
-        Me.txtMaTK.Location = New System.Drawing.Point(147, 40)
+        Me.txtMaTK.Location = New System.Drawing.Point(147, 74)
         Me.txtMaTK.MaxLength = 50
         Me.txtMaTK.Name = "txtMaTK"
         Me.txtMaTK.Size = New System.Drawing.Size(116, 23)
@@ -147,7 +147,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblTenTK
         '
         Me.lblTenTK.AutoSize = True
-        Me.lblTenTK.Location = New System.Drawing.Point(37, 42)
+        Me.lblTenTK.Location = New System.Drawing.Point(37, 106)
         Me.lblTenTK.Name = "lblTenTK"
         Me.lblTenTK.Size = New System.Drawing.Size(87, 19)
         Me.lblTenTK.Text = "TenTK"
@@ -155,7 +155,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtTenTK
         '
-        Me.txtTenTK.Location = New System.Drawing.Point(147, 40)
+        Me.txtTenTK.Location = New System.Drawing.Point(147, 104)
         Me.txtTenTK.MaxLength = 100
         Me.txtTenTK.Name = "txtTenTK"
         Me.txtTenTK.Size = New System.Drawing.Size(116, 23)
@@ -165,7 +165,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblSoTien
         '
         Me.lblSoTien.AutoSize = True
-        Me.lblSoTien.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTien.Location = New System.Drawing.Point(37, 136)
         Me.lblSoTien.Name = "lblSoTien"
         Me.lblSoTien.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTien.Text = "SoTien"
@@ -173,7 +173,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtSoTien
         '
-        Me.txtSoTien.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTien.Location = New System.Drawing.Point(147, 134)
         Me.txtSoTien.MaxLength = 30
         Me.txtSoTien.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTien.Name = "txtSoTien"
@@ -184,7 +184,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblSoTien1
         '
         Me.lblSoTien1.AutoSize = True
-        Me.lblSoTien1.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTien1.Location = New System.Drawing.Point(290, 16)
         Me.lblSoTien1.Name = "lblSoTien1"
         Me.lblSoTien1.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTien1.Text = "SoTien1"
@@ -192,7 +192,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtSoTien1
         '
-        Me.txtSoTien1.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTien1.Location = New System.Drawing.Point(400, 14)
         Me.txtSoTien1.MaxLength = 30
         Me.txtSoTien1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTien1.Name = "txtSoTien1"
@@ -203,7 +203,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblSoTienVND
         '
         Me.lblSoTienVND.AutoSize = True
-        Me.lblSoTienVND.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTienVND.Location = New System.Drawing.Point(290, 46)
         Me.lblSoTienVND.Name = "lblSoTienVND"
         Me.lblSoTienVND.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTienVND.Text = "SoTienVND"
@@ -211,7 +211,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtSoTienVND
         '
-        Me.txtSoTienVND.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTienVND.Location = New System.Drawing.Point(400, 44)
         Me.txtSoTienVND.MaxLength = 30
         Me.txtSoTienVND.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTienVND.Name = "txtSoTienVND"
@@ -222,7 +222,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblSoTien1VND
         '
         Me.lblSoTien1VND.AutoSize = True
-        Me.lblSoTien1VND.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoTien1VND.Location = New System.Drawing.Point(290, 76)
         Me.lblSoTien1VND.Name = "lblSoTien1VND"
         Me.lblSoTien1VND.Size = New System.Drawing.Size(87, 19)
         Me.lblSoTien1VND.Text = "SoTien1VND"
@@ -230,7 +230,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtSoTien1VND
         '
-        Me.txtSoTien1VND.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoTien1VND.Location = New System.Drawing.Point(400, 74)
         Me.txtSoTien1VND.MaxLength = 30
         Me.txtSoTien1VND.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtSoTien1VND.Name = "txtSoTien1VND"
@@ -241,7 +241,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblInHouse
         '
         Me.lblInHouse.AutoSize = True
-        Me.lblInHouse.Location = New System.Drawing.Point(37, 42)
+        Me.lblInHouse.Location = New System.Drawing.Point(290, 106)
         Me.lblInHouse.Name = "lblInHouse"
         Me.lblInHouse.Size = New System.Drawing.Size(87, 19)
         Me.lblInHouse.Text = "InHouse"
@@ -249,7 +249,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtInHouse
         '
-        Me.txtInHouse.Location = New System.Drawing.Point(147, 40)
+        Me.txtInHouse.Location = New System.Drawing.Point(400, 104)
         Me.txtInHouse.MaxLength = 30
         Me.txtInHouse.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtInHouse.Name = "txtInHouse"
@@ -260,7 +260,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblInHouseOrigin
         '
         Me.lblInHouseOrigin.AutoSize = True
-        Me.lblInHouseOrigin.Location = New System.Drawing.Point(37, 42)
+        Me.lblInHouseOrigin.Location = New System.Drawing.Point(290, 136)
         Me.lblInHouseOrigin.Name = "lblInHouseOrigin"
         Me.lblInHouseOrigin.Size = New System.Drawing.Size(87, 19)
         Me.lblInHouseOrigin.Text = "InHouseOrigin"
@@ -268,7 +268,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtInHouseOrigin
         '
-        Me.txtInHouseOrigin.Location = New System.Drawing.Point(147, 40)
+        Me.txtInHouseOrigin.Location = New System.Drawing.Point(400, 134)
         Me.txtInHouseOrigin.MaxLength = 30
         Me.txtInHouseOrigin.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtInHouseOrigin.Name = "txtInHouseOrigin"
@@ -279,7 +279,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblSoPhong
         '
         Me.lblSoPhong.AutoSize = True
-        Me.lblSoPhong.Location = New System.Drawing.Point(37, 42)
+        Me.lblSoPhong.Location = New System.Drawing.Point(543, 16)
         Me.lblSoPhong.Name = "lblSoPhong"
         Me.lblSoPhong.Size = New System.Drawing.Size(87, 19)
         Me.lblSoPhong.Text = "SoPhong"
@@ -287,7 +287,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtSoPhong
         '
-        Me.txtSoPhong.Location = New System.Drawing.Point(147, 40)
+        Me.txtSoPhong.Location = New System.Drawing.Point(653, 14)
         Me.txtSoPhong.MaxLength = 20
         Me.txtSoPhong.Name = "txtSoPhong"
         Me.txtSoPhong.Size = New System.Drawing.Size(116, 23)
@@ -297,7 +297,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblUserName
         '
         Me.lblUserName.AutoSize = True
-        Me.lblUserName.Location = New System.Drawing.Point(37, 42)
+        Me.lblUserName.Location = New System.Drawing.Point(543, 46)
         Me.lblUserName.Name = "lblUserName"
         Me.lblUserName.Size = New System.Drawing.Size(87, 19)
         Me.lblUserName.Text = "UserName"
@@ -305,7 +305,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtUserName
         '
-        Me.txtUserName.Location = New System.Drawing.Point(147, 40)
+        Me.txtUserName.Location = New System.Drawing.Point(653, 44)
         Me.txtUserName.MaxLength = 30
         Me.txtUserName.Name = "txtUserName"
         Me.txtUserName.Size = New System.Drawing.Size(116, 23)
@@ -315,7 +315,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblGhiCHu
         '
         Me.lblGhiCHu.AutoSize = True
-        Me.lblGhiCHu.Location = New System.Drawing.Point(37, 42)
+        Me.lblGhiCHu.Location = New System.Drawing.Point(543, 76)
         Me.lblGhiCHu.Name = "lblGhiCHu"
         Me.lblGhiCHu.Size = New System.Drawing.Size(87, 19)
         Me.lblGhiCHu.Text = "GhiCHu"
@@ -323,7 +323,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtGhiCHu
         '
-        Me.txtGhiCHu.Location = New System.Drawing.Point(147, 40)
+        Me.txtGhiCHu.Location = New System.Drawing.Point(653, 74)
         Me.txtGhiCHu.MaxLength = 100
         Me.txtGhiCHu.Name = "txtGhiCHu"
         Me.txtGhiCHu.Size = New System.Drawing.Size(116, 23)
@@ -334,7 +334,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblFlagType
         '
         Me.lblFlagType.AutoSize = True
-        Me.lblFlagType.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType.Location = New System.Drawing.Point(543, 106)
         Me.lblFlagType.Name = "lblFlagType"
         Me.lblFlagType.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType.Text = "FlagType"
@@ -342,7 +342,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtFlagType
         '
-        Me.txtFlagType.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType.Location = New System.Drawing.Point(653, 104)
         Me.txtFlagType.MaxLength = 30
         Me.txtFlagType.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType.Name = "txtFlagType"
@@ -353,7 +353,7 @@ Partial Class frmTRANGetMoneyTransferACC
         'lblFlagType1
         '
         Me.lblFlagType1.AutoSize = True
-        Me.lblFlagType1.Location = New System.Drawing.Point(37, 42)
+        Me.lblFlagType1.Location = New System.Drawing.Point(543, 136)
         Me.lblFlagType1.Name = "lblFlagType1"
         Me.lblFlagType1.Size = New System.Drawing.Size(87, 19)
         Me.lblFlagType1.Text = "FlagType1"
@@ -361,7 +361,7 @@ Partial Class frmTRANGetMoneyTransferACC
         '
         'txtFlagType1
         '
-        Me.txtFlagType1.Location = New System.Drawing.Point(147, 40)
+        Me.txtFlagType1.Location = New System.Drawing.Point(653, 134)
         Me.txtFlagType1.MaxLength = 30
         Me.txtFlagType1.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         Me.txtFlagType1.Name = "txtFlagType1"
@@ -374,7 +374,7 @@ Partial Class frmTRANGetMoneyTransferACC
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(557, 194)
+        Me.ClientSize = New System.Drawing.Size(780, 224)
         Me.Controls.Add(Me.txtID)
         Me.Controls.Add(Me.lblID)
         Me.Controls.Add(Me.txtParent)
