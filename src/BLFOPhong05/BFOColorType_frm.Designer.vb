@@ -108,7 +108,7 @@ Partial Class BFOColorType_frm
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 440)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 440)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"

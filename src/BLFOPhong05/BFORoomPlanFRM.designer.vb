@@ -121,7 +121,7 @@ Partial Class BFORoomPlanFRM
         'cmdNone
         '
         Me.cmdNone.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdNone.Location = New System.Drawing.Point(510, 524)
+        Me.cmdNone.Location = New System.Drawing.Point(294, 524)
         Me.cmdNone.Name = "cmdNone"
         Me.cmdNone.Size = New System.Drawing.Size(80, 25)
         Me.cmdNone.Text = "&Done"
