@@ -71,7 +71,7 @@ Partial Class View_DOANH_THU_FRM_COLL
         'cmdClose
         '
         Me.cmdClose.DialogResult = System.Windows.Forms.DialogResult.None
-        Me.cmdClose.Location = New System.Drawing.Point(510, 147)
+        Me.cmdClose.Location = New System.Drawing.Point(531, 147)
         Me.cmdClose.Name = "cmdClose"
         Me.cmdClose.Size = New System.Drawing.Size(80, 25)
         Me.cmdClose.Text = "&Close"
