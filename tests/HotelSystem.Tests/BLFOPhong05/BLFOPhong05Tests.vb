@@ -275,4 +275,9 @@ Public Class BLFOPhong05Tests
             Assert.Equal({Tag, "3", "40", "25"}, {saved.RoomNo, saved.Floor.ToString, saved.X.ToString, saved.Y.ToString})
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Forms_OpenWithEachFieldAndButtonClearOfTheOthersInsideTheWindow()
+        NHTransferAccountTests.AssertLaidOut(GetType(BFOPhong).Assembly.GetTypes())
+    End Sub
 End Class

@@ -611,4 +611,27 @@ Public Class NHTransferAccountTests
             Assert.Empty(msgs.Texts)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' Fails naming the visible controls of each form in Types, as it opens, that stick out of its client
+    ''' area or cover more than the edge of another (two 80-wide buttons 79 apart share one pixel).
+    ''' </summary>
+    Friend Shared Sub AssertLaidOut(ByVal Types() As Type)
+        Dim bad As New List(Of String)
+        For Each t In Types.Where(Function(x) GetType(Form).IsAssignableFrom(x))
+            Dim f = CType(Activator.CreateInstance(t, True), Form)
+            f.Show()
+            Dim c = f.Controls.Cast(Of Control).Where(Function(x) x.Visible).ToArray()
+            bad.AddRange(c.Where(Function(a) Not f.ClientRectangle.Contains(a.Bounds) OrElse
+                                     c.Any(Function(b) b IsNot a AndAlso Drawing.Rectangle.Inflate(a.Bounds, -2, -2).IntersectsWith(b.Bounds))).
+                           Select(Function(a) t.Name & "." & a.Name))
+            f.Close()
+        Next
+        Assert.True(bad.Count = 0, String.Join(" ", bad))
+    End Sub
+
+    <Fact>
+    Public Sub Forms_OpenWithEachFieldAndButtonClearOfTheOthersInsideTheWindow()
+        AssertLaidOut(GetType(PRIRELOR_MELREMEX_DataTransfer).Assembly.GetTypes())
+    End Sub
 End Class
