@@ -166,7 +166,7 @@ Friend Class BFORoomPlanFRM
             cmdNone.Enabled = False
             cmdNone.Visible = False
             ' The order matters: OK takes Cancel's place before Cancel moves into the hidden Done
-            ' button's place. For example, OK moves from 373 to 452 and Cancel from 452 to 510.
+            ' button's place. For example, OK moves from 373 to 452 and Cancel from 452 to 294.
             cmdOk.Location = cmdCancel.Location
             cmdCancel.Location = cmdNone.Location
         End If

@@ -167,7 +167,7 @@ Class DMUC_CHDoTieuHaoPhong_Frm
             cmdNone.Enabled = False
             cmdNone.Visible = False
             ' This order matters: OK takes Cancel's spot before Cancel takes the hidden Done spot,
-            ' so OK moves from 373 to 452 and Cancel from 452 to 510.
+            ' so OK moves from 373 to 452 and Cancel from 452 to 294.
             cmdOk.Location = cmdCancel.Location
             cmdCancel.Location = cmdNone.Location
         End If
