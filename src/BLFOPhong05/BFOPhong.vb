@@ -1524,17 +1524,22 @@ Public Class BFOPhong
 
         Try
             Copy = New BFOPhong
-            Copy = Me
-            Dim objDoDung As Object
-            ' With ID 0 the following Save takes the insert path. Zeroed item keys and parents
-            ' make the items save as new rows under the new room.
+            Copy = CType(Me.MemberwiseClone(), BFOPhong)
+            ' The clone takes the number New gave above, and a mini bar and item list of its own
+            ' whose lines are new (ID 0, Parent 0), so this room and its lines are left as they are.
+            Copy.mvarCountMe = mintCount
+            Copy.MiniBar = New MiniBar05.BFOMiniBar
+            Copy.MiniBar.DBWork = mvarMiniBar.DBWork
+            Copy.MiniBar.ACCWork = mvarMiniBar.ACCWork
+            Copy.MiniBar.DataIOMethod = mvarMiniBar.DataIOMethod
+            Copy.MiniBar.So = mvarMiniBar.So
+            Copy.DoDung = New ChiTietSoLuongVatTu1.BLColChiTietSoLuongVatTu1(mvarDoDung.TableName)
+            Copy.DoDung.TableNameHangHoa = mvarDoDung.TableNameHangHoa
+            CopyLines(mvarDoDung, Copy.DoDung)
+            CopyLines(mvarMiniBar.HangHoa, Copy.MiniBar.HangHoa)
+            ' With ID 0 the following Save takes the insert path, and the new lines save as new
+            ' rows under the new room and mini bar.
             Copy.ID = 0
-            Copy.MiniBar.ID = 0
-            For Each objDoDung In Copy.DoDung
-                objDoDung.ID = 0
-                objDoDung.Parent = 0
-
-            Next
             ' IsAccess selects the OLE DB save. Without IsSave nothing is written to the database.
             If IsSave Then
                 If Not IsAccess Then
@@ -1547,6 +1552,21 @@ Public Class BFOPhong
             MessageBox.Show(ex.Message.ToString, Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Function
+    ''' <summary>Adds to colTo a new line (ID 0, Parent 0) for each line of colFrom.</summary>
+    Private Shared Sub CopyLines(ByVal colFrom As ChiTietSoLuongVatTu1.BLColChiTietSoLuongVatTu1, ByVal colTo As ChiTietSoLuongVatTu1.BLColChiTietSoLuongVatTu1)
+        Dim objFrom As ChiTietSoLuongVatTu1.BLChiTietSoLuongVatTu1
+        For Each objFrom In colFrom
+            Dim objTo As New ChiTietSoLuongVatTu1.BLChiTietSoLuongVatTu1(objFrom.TableName)
+            objTo.DBWork = objFrom.DBWork
+            objTo.ACCWork = objFrom.ACCWork
+            objTo.Title = objFrom.Title
+            objTo.VatTu = objFrom.VatTu
+            objTo.TenVatTu = objFrom.TenVatTu
+            objTo.NgayThang = objFrom.NgayThang
+            objTo.SoLuong = objFrom.SoLuong
+            colTo.Add(objTo)
+        Next
+    End Sub
     '#End Region
 
 #End Region

@@ -127,6 +127,29 @@ Public Class BLFOPhong05Tests
     End Sub
 
     <Fact>
+    Public Sub RoomCopy_SavesANewRoomWithItsOwnItemsAndMiniBarAndLeavesTheOriginal()
+        Using cn = TestDb.Hotel()
+            Dim towel As New DorriVan.BLVatTu1("DMUC_CHVatTu") With {.DBWork = cn, .Ma = Tag, .Ten = "Towel " & Tag}
+            Assert.True(towel.Save())
+            Dim room = NewRoom(cn, "H", NewType(cn))
+            room.DoDung.Add(New BLChiTietSoLuongVatTu1("DATA_FOChiTietDoDungTrongPhong") With {.DBWork = cn, .VatTu = towel.ID, .SoLuong = 2})
+            room.MiniBar.HangHoa.Add(New BLChiTietSoLuongVatTu1 With {.VatTu = towel.ID, .SoLuong = 5})
+            Assert.True(room.Save())
+            Dim loaded As New BFOPhong With {.DBWork = cn, .DataIOMethod = SQL, .ID = room.ID}
+            Assert.True(loaded.Load())
+            Dim copy = loaded.Copy(False, True)
+            Assert.Equal({room.ID, room.MiniBar.ID}, {loaded.ID, loaded.MiniBar.ID})
+            For Each id In {room.ID, copy.ID}
+                Dim again As New BFOPhong With {.DBWork = cn, .ID = id}
+                Assert.True(again.Load())
+                Assert.Equal("2", again.DoDung.Cast(Of BLChiTietSoLuongVatTu1).Single().SoLuong.ToString)
+                Assert.Equal("5", again.MiniBar.HangHoa.Cast(Of BLChiTietSoLuongVatTu1).Single().SoLuong.ToString)
+            Next
+            Assert.NotEqual(room.MiniBar.ID, copy.MiniBar.ID)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RoomStatus_OccupancyConditionNoteAndAssignmentChecks()
         Using cn = TestDb.Hotel()
             Dim room = NewRoom(cn, "D", NewType(cn))
