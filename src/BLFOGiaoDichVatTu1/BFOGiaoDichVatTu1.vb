@@ -897,13 +897,24 @@ Public Class BFOGiaoDichVatTu1
     Public Function Copy(Optional ByVal IsAccess As Boolean = False, Optional ByVal IsSave As Boolean = False) As BFOGiaoDichVatTu1
         Try
             Copy = New BFOGiaoDichVatTu1
-            Copy = Me
+            Copy = CType(Me.MemberwiseClone(), BFOGiaoDichVatTu1)
             Copy.ID = 0
-            ' Zeroing ID and Parent on each line makes the next Save insert the lines and link
-            ' them to the new header ID.
-            For Each oBFOChiTiet As Object In Copy.ColChiTiet
-                oBFOChiTiet.ID = 0
-                oBFOChiTiet.Parent = 0
+            ' The copy gets its own list of new lines (ID 0, Parent 0), so the next Save inserts
+            ' them and links them to the new header ID, and this record keeps its own lines.
+            Copy.ColChiTiet = New BFOColChiTietGiaoDichVatTu1(mvarColChiTiet.TableName)
+            For Each oFrom As BFOChiTietGiaoDichVatTu1 In mvarColChiTiet
+                Dim oBFOChiTiet As New BFOChiTietGiaoDichVatTu1(oFrom.TableName)
+                oBFOChiTiet.DBWork = oFrom.DBWork
+                oBFOChiTiet.ACCWork = oFrom.ACCWork
+                oBFOChiTiet.DataIOMethod = oFrom.DataIOMethod
+                oBFOChiTiet.Title = oFrom.Title
+                oBFOChiTiet.HangHoa = oFrom.HangHoa
+                oBFOChiTiet.SoLuong = oFrom.SoLuong
+                oBFOChiTiet.DonGia = oFrom.DonGia
+                oBFOChiTiet.ThanhTien = oFrom.ThanhTien
+                oBFOChiTiet.Status = oFrom.Status
+                oBFOChiTiet.IsChangePrice = oFrom.IsChangePrice
+                Copy.ColChiTiet.Add(oBFOChiTiet)
             Next
             If IsSave Then
                 If Not IsAccess Then

@@ -295,6 +295,24 @@ Public Class BLFOGiaoDichVatTu1Tests
     End Sub
 
     <Fact>
+    Public Sub SlipCopy_SavesANewSlipWithItsOwnLinesAndLeavesTheOriginal()
+        Using cn = TestDb.Hotel()
+            Dim slip As New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .Parent = Stay(cn, 1), .So = "CP" & Tag, .TableNameColChiTiet = "DATA_FOChiTietGiaoDichMiniBar"}
+            slip.ColChiTiet.Add(New BFOChiTietGiaoDichVatTu1("DATA_FOChiTietGiaoDichMiniBar") With {.SoLuong = 2})
+            Assert.True(slip.Save())
+            Dim nSlip = slip.ID, nLine = slip.ColChiTiet.Item(0).ID
+            Dim dup = slip.Copy(False, True)
+            Assert.Equal({nSlip, nLine}, {slip.ID, slip.ColChiTiet.Item(0).ID})
+            Assert.NotEqual(nSlip, dup.ID)
+            For Each nID In {nSlip, dup.ID}
+                Dim again As New BFOGiaoDichVatTu1 With {.DBWork = cn, .DataIOMethod = SQL, .ID = nID, .TableNameColChiTiet = "DATA_FOChiTietGiaoDichMiniBar"}
+                Assert.True(again.Load())
+                Assert.Equal({"1", "2"}, {again.ColChiTiet.Count.ToString, again.ColChiTiet.Item(0).SoLuong.ToString})
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SlipLines_ARemovedLineNoLongerCountsInTheTotal()
         Dim col As New BFOColChiTietGiaoDichVatTu1
         Dim a As New BFOChiTietGiaoDichVatTu1 With {.ID = 7, .ThanhTien = 30}
