@@ -153,7 +153,7 @@ Friend Class frmTreeList
     End Sub
 
     ''' <summary>
-    ''' The selected entry object itself gets ID 0 and is saved. Only entries whose Save returns
+    ''' A copy of each selected entry (ID 0, same code) is saved. Only copies whose Save returns
     ''' True are appended to the list.
     ''' </summary>
     Private Sub mnuCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCopy.Click
@@ -166,8 +166,7 @@ Friend Class frmTreeList
             If TypeOf (lvListview.SelectedItems(0).Tag) Is String Then Exit Sub
             colLoai = New BLColMaTenParent
             For Each itm In lvListview.SelectedItems
-                ctrl = lvListview.SelectedItems(i).Tag
-                ctrl.ID = 0
+                ctrl = lvListview.SelectedItems(i).Tag.Copy(True)
                 If ctrl.Save() Then colLoai.Add(ctrl)
                 i = i + 1
             Next

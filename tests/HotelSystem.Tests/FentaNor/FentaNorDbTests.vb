@@ -55,6 +55,36 @@ Public Class FentaNorDbTests
     End Sub
 
     <Fact>
+    Public Sub TreeListCopy_AddsARowForTheCopyAndLeavesTheSelectedEntry()
+        Using cn As SqlConnection = TestDb.Hotel()
+            Dim code As String = Guid.NewGuid.ToString("N").Substring(0, 8)
+            Dim root As New BLMaTenParent("DMUC_CHNhomHang") With {.DBWork = cn, .Ma = code, .Ten = "Đồ uống"}
+            Assert.True(root.Save())
+            Dim child As New BLMaTenParent("DMUC_CHNhomHang") With {.DBWork = cn, .Parent = root.ID, .Ma = code & "1", .Ten = "Bia"}
+            Assert.True(child.Save())
+            Dim nChild As Integer = child.ID
+            Dim col As New BLColMaTenParent("DMUC_CHNhomHang") With {.DBWork = cn}
+            col.Add(root)
+            col.Add(child)
+            Dim rows As Object() = Nothing
+            DorriVanTests.WhenShown("frmTreeList", Sub(f)
+                                                       Dim tv = CType(f.Controls.Find("tvTree", True)(0), TreeView)
+                                                       tv.SelectedNode = tv.Nodes(0)
+                                                       Dim lv = CType(f.Controls.Find("lvListview", True)(0), ListView)
+                                                       lv.Items(1).Selected = True
+                                                       lv.ContextMenu.MenuItems.Cast(Of MenuItem).Single(Function(m) m.Text = "Sao &chép").PerformClick()
+                                                       rows = lv.Items.Cast(Of ListViewItem).Skip(1).Select(Function(it) it.Tag).ToArray()
+                                                       f.Close()
+                                                   End Sub)
+            col.ShowAndChoiseFromTreeList()
+            Assert.Equal(2, rows.Length)
+            Assert.Equal(nChild, rows(0).ID)
+            Assert.NotEqual(nChild, rows(1).ID)
+            Assert.Equal({code & "1", "Bia"}, {rows(1).Ma, rows(1).Ten})
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub IndexLoad_MissingProcedure_GivesSqlException()
         Using cn As SqlConnection = TestDb.Hotel()
             Dim item As New BLIndex("DMUC_KhongCo") With {.DBWork = cn, .ID = 1}
