@@ -451,6 +451,7 @@ Public Class BFOColorType
         BSHotelSercurity.BSHSubFunctions.GetServeDate(Me.mvarTGTN, Me.DBWork)
         cmd.Parameters.AddWithValue("@mvarTGTN", mvarTGTN)
         cmd.Parameters.AddWithValue("@mvarTGTN2", mvarTGTN2)
+        cmd.Parameters.AddWithValue("@mvarNguoiDung2", mvarNguoiDung2.ID)
         Try
             cmd.ExecuteNonQuery()
             If mvarID = 0 Then
