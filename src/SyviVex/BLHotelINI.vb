@@ -876,14 +876,13 @@ Public Class BLHotelINI
         Const DLIMITER As String = "="
         Dim Element() As String = Nothing
         'Cat chuoi Str thanh cac chuoi con dua tren ky tu raime
-        Element = Str.Trim.Split(DLIMITER)
+        Element = Split(Str.Trim, DLIMITER, 2)
         ' SortedList.Add throws on a key that is already present. The first occurrence of a key in
         ' the file therefore wins, and later ones are skipped here. Keys keep the case they have
         ' in the file.
         Try
-            ' Only lines with zero or one "=" are stored. "PA18_CODE=a=b" splits into three parts
-            ' and matches neither branch, so it is dropped here, and Save will not write it back.
-            ' A line without "=" is stored with an empty value.
+            ' The line is split at its first "=" only, so "PA18_CODE=a=b" stores "a=b" under
+            ' PA18_CODE. A line without "=" is stored with an empty value.
             If Element.GetUpperBound(0) = 0 Then
                 ' A blank line trims to "", so it is stored once under the empty key. Save writes
                 ' it back as a line holding only "=".

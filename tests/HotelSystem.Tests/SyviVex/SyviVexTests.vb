@@ -42,4 +42,19 @@ Public Class SyviVexTests
         Assert.Contains("CURRENCY_CODE=USD", IO.File.ReadAllLines(IO.Path.Combine(dir, "BHM05.INI")))
         IO.Directory.Delete(dir, True)
     End Sub
+
+    <Fact>
+    Public Sub HotelSettings_ValueHoldingEqualsSignIsReadWholeAndSavedBack()
+        Dim ini As New BLHotelINI
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "bhm05-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        ' Load reads BHM05.INI from the running program's folder, so the line goes in as Load passes each one.
+        Dim getKeyValue As Reflection.MethodInfo = GetType(BLHotelINI).GetMethod("GetKeyValue", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        getKeyValue.Invoke(ini, New Object() {"DEF_PASSWORD=pa=ss"})
+        Assert.Equal("pa=ss", ini.DEF_PassWord)
+        ini.PathApp = dir & IO.Path.DirectorySeparatorChar
+        Assert.True(ini.Save())
+        Assert.Contains("DEF_PASSWORD=pa=ss", IO.File.ReadAllLines(IO.Path.Combine(dir, "BHM05.INI")))
+        IO.Directory.Delete(dir, True)
+    End Sub
 End Class
