@@ -137,7 +137,7 @@ Public Property Mask() As String
 
             sDec = Mid(Me.Text, Pos + 2)
 
-            If sTemp = "" Then
+            If sTemp = "" Or sTemp = "-" Then
                 dInt = 0.0
             Else
                 dInt = CLng(sTemp)
@@ -148,8 +148,8 @@ Public Property Mask() As String
             ' 0.56.
             If dInt < 0 Then dDec = dDec * -1
             dInt = dInt + dDec
-            ' "-0.56" gives CLng("-0") = 0, so the sign is lost above; it is restored here
-            ' from the leading minus.
+            ' "-0.56" and "-.56" give an integer part of 0, so the sign is lost above; it is
+            ' restored here from the leading minus.
             If Mid(Me.Text, 1, 1) = "-" And dInt > 0 Then dInt *= -1
             ' Values are capped above at MaxNum; there is no lower cap.
             If dInt > MaxNum Then dInt = MaxNum

@@ -39,6 +39,21 @@ Public Class DotNetUITests
     End Sub
 
     <Fact>
+    Public Sub NumTextBox_TypedFractionBelowZeroKeepsItsSignOnLeave()
+        Dim culture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+        Try
+            Dim box As New NumTextBox With {.Mask = "9,999.##", .MinusSign = True}
+            Type(box, "-.5")
+            LeaveFocus(box)
+            Assert.Equal("-0.50", box.Text)
+            Assert.Equal(-0.5, box.GetValue())
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NumTextBox_GroupsTypedDigitsAndTakesMinusOnlyWhenAllowed()
         Dim box As New NumTextBox With {.Mask = "9,999", .MinusSign = True}
         Type(box, "-12345")
