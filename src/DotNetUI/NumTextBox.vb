@@ -593,6 +593,8 @@ Public Property Mask() As String
             Dim sTem As String = ""
             Dim ishort As Short
 
+            ' The value is first rounded to the mask's decimals, so no digit follows them.
+            num = Math.Round(num, NumOfDec)
             sTem = num.ToString
             ishort = sTem.IndexOf(DecSymbol)
             ' The integer part is cut at DecSymbol in the text of num. For 1234.5 this gives

@@ -54,6 +54,20 @@ Public Class DotNetUITests
     End Sub
 
     <Fact>
+    Public Sub NumTextBox_SetValueKeepsOnlyTheMasksDecimals()
+        Dim culture As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
+        Try
+            Dim box As New NumTextBox With {.Mask = "9,999.##"}
+            box.SetValue(1234.567)
+            Assert.Equal("1,234.57", box.Text)
+            Assert.Equal(1234.57, box.GetValue())
+        Finally
+            Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub NumTextBox_GroupsTypedDigitsAndTakesMinusOnlyWhenAllowed()
         Dim box As New NumTextBox With {.Mask = "9,999", .MinusSign = True}
         Type(box, "-12345")
