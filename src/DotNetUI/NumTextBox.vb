@@ -42,7 +42,7 @@ Public Property Mask() As String
             bFlag = Value
         End Set
     End Property
-    <Description("Xác định control có chứa dấu trừ '-' hay không, nếu false thì không thể nhập dấu trừ"), Category("Design"), DefaultValue(True)> Public Property MinusSign() As Boolean
+    <Description("Xác định control có chứa dấu trừ '-' hay không, nếu false thì không thể nhập dấu trừ"), Category("Design"), DefaultValue(False)> Public Property MinusSign() As Boolean
         Get
             Return bMinus
         End Get

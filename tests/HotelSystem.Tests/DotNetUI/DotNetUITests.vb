@@ -1,3 +1,4 @@
+Imports System.ComponentModel
 Imports System.Globalization
 Imports System.Reflection
 Imports System.Threading
@@ -65,6 +66,12 @@ Public Class DotNetUITests
         Finally
             Thread.CurrentThread.CurrentCulture = culture
         End Try
+    End Sub
+
+    <Fact>
+    Public Sub NumTextBox_MinusSignSetInTheDesignerIsWrittenOut()
+        Dim box As New NumTextBox With {.Mask = "9,999", .MinusSign = True}
+        Assert.True(TypeDescriptor.GetProperties(box)("MinusSign").ShouldSerializeValue(box))
     End Sub
 
     <Fact>
