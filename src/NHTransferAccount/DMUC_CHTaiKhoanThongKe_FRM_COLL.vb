@@ -129,7 +129,7 @@ Xceed.Grid.Licenser.LicenseKey = "<XCEED_GRID_LICENSE_KEY>"
                 Exit Function
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, mObject.Title, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            MessageBox.Show(ex.Message.ToString, "DMUC_CHTaiKhoanThongKe_Cls", MessageBoxButtons.OK, MessageBoxIcon.Stop)
             CheckValid = False
             Exit Function
         End Try

@@ -130,7 +130,7 @@ Friend Class View_DOANH_THU_FRM_COLL
                 Exit Function
             End If
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString, mObject.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(ex.Message.ToString, "View_DOANH_THU_Cls", MessageBoxButtons.OK, MessageBoxIcon.Error)
             CheckValid = False
             Exit Function
         End Try

@@ -124,7 +124,7 @@ Friend Class View_TIEN_THU_DUOC_FRM_COLL
                 Return False
             End If
         Catch Excep As Exception
-            MessageBox.Show(Excep.Message.ToString, mObject.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(Excep.Message.ToString, "View_TIEN_THU_DUOC_Cls", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
         'Kiem tra danh cho cac truong bat buoc nhap du lieu... 

@@ -634,4 +634,22 @@ Public Class NHTransferAccountTests
     Public Sub Forms_OpenWithEachFieldAndButtonClearOfTheOthersInsideTheWindow()
         AssertLaidOut(GetType(PRIRELOR_MELREMEX_DataTransfer).Assembly.GetTypes())
     End Sub
+
+    <Fact>
+    Public Sub ListForms_OkPressedBeforeAnyRowIsCurrentShowsAnErrorAndKeepsTheFormOpen()
+        Using msgs As New MessageCloser
+            For Each n In {"View_TIEN_THU_DUOC_FRM_COLL", "View_DOANH_THU_FRM_COLL", "DMUC_CHTaiKhoanThongKe_FRM_COLL"}
+                Dim f = CType(Activator.CreateInstance(GetType(PRIRELOR_MELREMEX_DataTransfer).Assembly.GetType("NHTransferAccount." & n), True), Form)
+                CallByName(f, "InputData", CallType.Let, True)
+                f.Show()
+                Try
+                    Ctl(Of Button)(f, "cmdOk").PerformClick()
+                    Assert.True(f.Visible, n)
+                Finally
+                    f.Close()
+                End Try
+            Next
+            Assert.Equal(3, msgs.Texts.Count)
+        End Using
+    End Sub
 End Class
