@@ -367,7 +367,7 @@ Partial Class View_DOANH_THU_FRM_COLL
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(640, 590)
+        Me.ClientSize = New System.Drawing.Size(640, 601)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.txtMaTK3)

@@ -453,7 +453,7 @@ Partial Class View_TIEN_THU_DUOC_FRM_COLL
         Me.AutoScaleBaseSize = New System.Drawing.Size(6, 16)
         Me.CancelButton = Me.cmdCancel
         Me.AcceptButton = Me.cmdOk
-        Me.ClientSize = New System.Drawing.Size(640, 590)
+        Me.ClientSize = New System.Drawing.Size(640, 601)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.txtSoPhong)
