@@ -283,9 +283,15 @@ Partial Public Class frmTreeDinhMucAmenities
                     ' source room is excluded so its own lines are not saved onto it a second
                     ' time.
                     If mPhong.Parent = 0 And mPhong.ID <> mPhongHienTai.ID And mPhong.Loai.ID = mPhongHienTai.Loai.ID Then
+                        Dim mColDich As New DMUC_CHDoTieuHaoPhong_Col
+                        mColDich.DBWork = DBW
+                        mColDich.LoadByRoom(mPhong.ID)
                         For Each mCls As DMUC_CHDoTieuHaoPhong_Cls In mCol
                             With New DMUC_CHDoTieuHaoPhong_Cls
                                 .DBWork = DBW
+                                ' A room that already has a line for the material gets that line
+                                ' overwritten, so copying again adds no second line.
+                                .ID = mColDich.Where(Function(x) x.Ma_VT_MELREMEX = mCls.Ma_VT_MELREMEX).Select(Function(x) x.ID).FirstOrDefault()
                                 ' Both Parent and Room are set to the target room's ID.
                                 .Parent = mPhong.ID
                                 .Room = mPhong.ID

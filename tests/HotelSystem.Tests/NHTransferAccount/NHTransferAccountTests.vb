@@ -652,4 +652,31 @@ Public Class NHTransferAccountTests
             Assert.Equal(3, msgs.Texts.Count)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub RoomAmenities_CopyToAllTwiceGivesEachRoomOneLinePerMaterial()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            ' Two rooms of one type: the first has soap, the second soap of its own and towels.
+            Dim n = CInt(Key) * 10
+            Dim rooms As New BLFOPhong05.BFOColPhong
+            For i As Integer = 1 To 2
+                Dim r As New BLFOPhong05.BFOPhong With {.ID = n + i, .So = "A" & Key & i}
+                r.Loai.ID = n
+                rooms.Add(r, True)
+            Next
+            For Each l In {({n + 1, "SOAP", 2}), ({n + 2, "SOAP", 1}), ({n + 2, "TOWEL", 3})}
+                Scalar(cn, "INSERT INTO DMUC_CHDoTieuHaoPhong (Parent, Room, Ma_VT_MELREMEX, SoLuong) VALUES (@r, @r, @m, @s)", "@r", l(0), "@m", l(1), "@s", l(2))
+            Next
+            Transfer().CreateInputDinhMucAmenitiesMELREMEX(cn, rooms, New BNH_SECURYTY05.BSNguoiDung With {.ID = 1, .UserName = "admin"})
+            Dim f = Application.OpenForms.Cast(Of Form).First(Function(x) TypeOf x Is frmTreeDinhMucAmenities)
+            Dim tv = Ctl(Of TreeView)(f, "tvTree")
+            tv.SelectedNode = tv.Nodes(0).Nodes.Cast(Of TreeNode).First(Function(x) x.Text.StartsWith("A" & Key & "1"))
+            Dim copyAll = CType(f.GetType().GetProperty("mnuCopyAll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), MenuItem)
+            copyAll.PerformClick()
+            copyAll.PerformClick()
+            f.Close()
+            Assert.Equal("SOAP 2;TOWEL 3", Scalar(cn, "SELECT string_agg(Ma_VT_MELREMEX || ' ' || SoLuong, ';' ORDER BY Ma_VT_MELREMEX) FROM DMUC_CHDoTieuHaoPhong WHERE Room = @r", "@r", n + 2))
+            Assert.Empty(msgs.Texts)
+        End Using
+    End Sub
 End Class
