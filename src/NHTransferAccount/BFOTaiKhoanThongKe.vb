@@ -1033,12 +1033,12 @@ Public Class BFOTaiKhoanThongKe
 
     ''' <summary>
     ''' Deletes by Parent through TableName &amp; "_Delete_ByParent". The call is skipped, returning
-    ''' True, whenever this object's own ID is 0, whatever Parent holds.
+    ''' True, whenever Parent is 0.
     ''' </summary>
     Public Function DeleteByParent() As Boolean
         Dim aStr As String
         Dim myCommand As New SqlClient.SqlCommand
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             Return True
         Else
             myCommand = New SqlClient.SqlCommand
@@ -1059,12 +1059,12 @@ Public Class BFOTaiKhoanThongKe
     End Function
 
     ''' <summary>
-    ''' Access version of DeleteByParent with the same ID 0 skip.
+    ''' Access version of DeleteByParent with the same Parent 0 skip.
     ''' </summary>
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim aStr As String
         Dim myCommand As New OleDbCommand
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             Return True
         Else
             myCommand = New OleDbCommand

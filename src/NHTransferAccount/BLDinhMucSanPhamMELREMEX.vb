@@ -845,12 +845,12 @@ Public Class BLDinhMucSanPhamMELREMEX
     End Function
     ''' <summary>
     ''' Deletes every row that _Delete_ByParent matches on mvarParent, not just this line. It does
-    ''' nothing while this object's own ID is 0.
+    ''' nothing while Parent is 0.
     ''' </summary>
     Public Function DeleteByParent() As Boolean
         Dim cmd As New SqlClient.SqlCommand
         Dim strSQL As String
-        If mvarID = 0 Then Return True
+        If mvarParent = 0 Then Return True
         cmd = New SqlClient.SqlCommand
         strSQL = Me.TableName & "_Delete_ByParent"
         cmd.CommandText = strSQL
@@ -868,12 +868,12 @@ Public Class BLDinhMucSanPhamMELREMEX
     End Function
 
     ''' <summary>
-    ''' Access variant of DeleteByParent. It also does nothing while ID is 0.
+    ''' Access variant of DeleteByParent. It also does nothing while Parent is 0.
     ''' </summary>
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDb.OleDbCommand
         Dim strSQL As String
-        If mvarID = 0 Then Return True
+        If mvarParent = 0 Then Return True
         cmd = New OleDb.OleDbCommand
         strSQL = Me.TableName & "_Delete_ByParent"
         cmd.CommandText = strSQL

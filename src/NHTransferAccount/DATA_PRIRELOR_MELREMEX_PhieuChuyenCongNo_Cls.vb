@@ -449,9 +449,9 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
 
     Public Function DeleteByParent() As Boolean
         Dim cmd As New SqlClient.SqlCommand
-        ' Runs only when this object has an ID, yet removes every row whose Parent equals
-        ' mvarParent, this one included.
-        If mvarID = 0 Then
+        ' Runs only when Parent is set, and removes every row whose Parent equals mvarParent,
+        ' this one included.
+        If mvarParent = 0 Then
             Return True
         End If
 
@@ -477,7 +477,7 @@ Public Class DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim cmd As New OleDbCommand
 
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             Return True
         End If
 

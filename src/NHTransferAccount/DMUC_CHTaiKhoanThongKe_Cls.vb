@@ -825,7 +825,7 @@ Public Class DMUC_CHTaiKhoanThongKe_Cls
 
     Public Function DeleteByParent() As Boolean
         Dim myCom As New SqlClient.SqlCommand
-        If mvarID = 0 Then
+        If mvarParent = 0 Then
             Return True
         End If
         myCom = New SqlClient.SqlCommand

@@ -501,12 +501,12 @@ Partial Public Class TRANGetMoneyTransferACC
 
 
     ''' <summary>
-    ''' Removes the rows whose parent equals Parent. While this object's own ID is 0 it returns True
-    ''' without a call, whatever Parent holds.
+    ''' Removes the rows whose parent equals Parent. While Parent is 0 it returns True without a
+    ''' call.
     ''' </summary>
     Public Function DeleteByParent() As Boolean
         Dim Comm As New SqlCommand
-        If mvarID = 0 Then Return True
+        If mvarParent = 0 Then Return True
         Comm = New SqlCommand
         With Comm
             .CommandText = TableName & "_Delete_ByParent"

@@ -679,4 +679,19 @@ Public Class NHTransferAccountTests
             Assert.Empty(msgs.Texts)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DeleteByParent_ANewObjectWithTheParentSetRemovesThatParentsRows()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            Dim p = CInt(Key)
+            For Each o As FentaNor.ZENLETECBaseDataClass In {New TRANGetMoneyTransferACC With {.Parent = p}, New DMUC_CHTaiKhoanThongKe_Cls With {.Parent = p},
+                                                            New BFOTaiKhoanThongKe With {.Parent = p}, New BLDinhMucSanPhamMELREMEX With {.Parent = p},
+                                                            New DATA_PRIRELOR_MELREMEX_PhieuChuyenCongNo_Cls With {.Parent = p}}
+                o.DBWork = cn
+                Scalar(cn, "INSERT INTO " & o.TableName & " (Parent) VALUES (@p)", "@p", p)
+                Assert.True(CallByName(o, "DeleteByParent", CallType.Method))
+                Assert.Equal(o.TableName & " 0", o.TableName & " " & CStr(Scalar(cn, "SELECT count(*) FROM " & o.TableName & " WHERE Parent = @p", "@p", p)))
+            Next
+        End Using
+    End Sub
 End Class
