@@ -659,10 +659,9 @@ TIEP:
                 cmdItem.Parameters.AddWithValue("@mvarID", nIDFind)
                 cmdItem.CommandType = CommandType.StoredProcedure
                 readerLoadND = cmdItem.ExecuteReader()
-                ' bHasDataItem has no initializer, and a VB local declared inside a loop keeps its
-                ' value between passes. Once one bill has had rows, the flag stays True for every
-                ' later bill.
-                Dim bHasDataItem As Boolean
+                ' bHasDataItem starts False for each bill, as a VB local declared inside a loop
+                ' would otherwise keep its value from the bill before.
+                Dim bHasDataItem As Boolean = False
                 Dim arrMaterialItem As New ArrayList
                 Dim obj As Object
                 Dim sSoHoaDon As String = ""
@@ -677,10 +676,9 @@ TIEP:
                     objArr = Nothing
                 End While
                 readerLoadND.Close()
-                ' If the first bill has no rows, the whole method ends here, before any voucher is
-                ' built and before UpdateDaDinhLuong runs.
+                ' A bill with no rows gets no voucher, and the next bill is taken.
                 If Not bHasDataItem Then
-                    Exit Function
+                    Continue For
                 End If
 
                 'Insert Header
