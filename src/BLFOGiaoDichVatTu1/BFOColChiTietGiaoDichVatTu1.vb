@@ -429,9 +429,9 @@ Public Class BFOColChiTietGiaoDichVatTu1
         End Get
     End Property
 
-    Public ReadOnly Property FirstItem() As BFOColChiTietGiaoDichVatTu1
+    Public ReadOnly Property FirstItem() As BFOChiTietGiaoDichVatTu160.BFOChiTietGiaoDichVatTu1
         Get
-            Dim obj As BFOColChiTietGiaoDichVatTu1
+            Dim obj As BFOChiTietGiaoDichVatTu160.BFOChiTietGiaoDichVatTu1
             For Each obj In Me
                 Return obj
             Next

@@ -332,4 +332,13 @@ Public Class BLFOGiaoDichVatTu1Tests
         col.Add(New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 5})
         Assert.Equal(17, col.TongSoTien())
     End Sub
+
+    <Fact>
+    Public Sub SlipLines_FirstItemIsTheFirstLine()
+        Dim col As New BFOColChiTietGiaoDichVatTu1
+        Dim a As New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 30}
+        col.Add(a)
+        col.Add(New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 12})
+        Assert.Same(a, col.FirstItem)
+    End Sub
 End Class
