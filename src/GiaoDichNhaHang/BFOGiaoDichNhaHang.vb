@@ -2800,6 +2800,7 @@ Public Class BFOGiaoDichNhaHang
                 mto.Ma = mFrom.Ma
                 mto.Ten = mFrom.Ten
                 mto.GhiChu = mFrom.GhiChu
+                Copy.ColOrder.Add(mto)
             Next
             If IsSave = True Then
                 If Not IsAccess Then

@@ -433,4 +433,18 @@ Public Class GiaoDichNhaHangTests
             Assert.Equal(0, again.SoCho)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub BillCopy_SavesANewBillWithItsCaptainOrders()
+        Using cn = TestDb.Hotel()
+            Dim b = Bill(cn, Outlet(cn), 40, Line(Item(cn, "F"), 1, 40))
+            b.ColOrder.Add(New BLMaTenParent("DATA_FBCaptainOrder") With {.Ma = "CO" & Tag, .Ten = "Order " & Tag})
+            Assert.True(b.Save())
+            Dim dup = b.Copy(False, True)
+            Assert.NotEqual(b.ID, dup.ID)
+            Dim again = Obj(cn, New BFOGiaoDichNhaHang With {.ID = dup.ID})
+            Assert.True(again.Load())
+            Assert.Equal({"CO" & Tag}, again.ColOrder.Cast(Of BLMaTenParent).Select(Function(x) x.Ma).ToArray())
+        End Using
+    End Sub
 End Class
