@@ -375,7 +375,7 @@ Public Class BFOGiaoDichNhaHang
             PrepaidValue = mvarPrepaidValue
         End Get
         Set(ByVal Value As Double)
-            mvarPrepaidValue = (Value <> 0)
+            mvarPrepaidValue = Value
         End Set
     End Property
     ''' <summary>
@@ -2692,7 +2692,7 @@ Public Class BFOGiaoDichNhaHang
     Private mvarPaymentBy3 As String = ""
     Private mvarPaymentValue3 As Double
     Private mvarMemberGUID As Guid = Guid.Empty
-    Private mvarPrepaidValue As Boolean
+    Private mvarPrepaidValue As Double
     Private mvarSoLanIn2 As Integer
     Private mvarServicesChargeRate As Double
     Private mvarVATChargeRate As Double
