@@ -32,7 +32,7 @@ Public Class DMUC_CHNhomHang_Coll
     End Property
     Public Sub Add(ByRef mObj As DMUC_CHNhomHang_Cls)
         Try
-            ' Keyed by mObj.Count. The other overloads key by collection size, caller key or ID,
+            ' Keyed by mObj.Count. The other overloads key by next free position, caller key or ID,
             ' and a later Remove must use the same kind of key to find the item.
             mCol.Add(mObj.Count, mObj)
         Catch objExce As Exception
@@ -41,9 +41,11 @@ Public Class DMUC_CHNhomHang_Coll
     End Sub
     Public Sub Add(ByRef mObj As DMUC_CHNhomHang_Cls, ByRef ColCount As Integer)
         Try
-            ' The key is the collection size before the add. For example, three adds into an empty
-            ' list use keys 0, 1 and 2.
-            mCol.Add(mCol.Count, mObj)
+            ' The key is one past the highest key, so three adds into an empty list use keys 0, 1
+            ' and 2, also after a Remove.
+            Dim nNext As Integer = 0
+            If mCol.Count > 0 Then nNext = CInt(mCol.GetKey(mCol.Count - 1)) + 1
+            mCol.Add(nNext, mObj)
         Catch objExce As Exception
             MessageBox.Show(objExce.Message.ToString, Me.Title, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -575,7 +577,7 @@ Public Class DMUC_CHNhomHang_Coll
         End Try
     End Sub
     ''' <summary>
-    ''' ColCount is the key itself, matching the size-keyed Add.
+    ''' ColCount is the key itself, matching the position-keyed Add.
     ''' </summary>
     Public Sub Remove(ByRef mObj As DMUC_CHNhomHang_Cls, ByRef ColCount As Integer)
         Try

@@ -198,4 +198,18 @@ Public Class DorriVanTests
             Assert.Equal(0, saved.Count)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub GoodsGroups_AGroupAddedByCountAfterARemovalIsKept()
+        Using msg As New MessageCloser
+            Dim col As New DMUC_CHNhomHang_Coll
+            Dim a As New DMUC_CHNhomHang_Cls With {.ID = 1}
+            col.Add(a, 0)
+            col.Add(New DMUC_CHNhomHang_Cls With {.ID = 2}, 0)
+            col.Remove(a, 0)
+            col.Add(New DMUC_CHNhomHang_Cls With {.ID = 3}, 0)
+            Assert.Equal({2, 3}, col.Cast(Of DMUC_CHNhomHang_Cls).Select(Function(x) x.ID).ToArray())
+            Assert.Empty(msg.Texts)
+        End Using
+    End Sub
 End Class
