@@ -445,6 +445,7 @@ Public Class BFOColChiTietGiaoDichVatTu1
                     If i = nPos Then
                         Return mChung
                     End If
+                    i += 1
                 Next
                 Item = mCol.Item(nPos)
             Catch ex As Exception

@@ -334,11 +334,16 @@ Public Class BLFOGiaoDichVatTu1Tests
     End Sub
 
     <Fact>
-    Public Sub SlipLines_FirstItemIsTheFirstLine()
+    Public Sub SlipLines_FirstItemAndItemAtAPositionAreThoseLines()
         Dim col As New BFOColChiTietGiaoDichVatTu1
         Dim a As New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 30}
         col.Add(a)
         col.Add(New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 12})
         Assert.Same(a, col.FirstItem)
+        ' After the first line is removed, position 1 is the last of the three lines.
+        Dim c As New BFOChiTietGiaoDichVatTu1 With {.ThanhTien = 5}
+        col.Add(c)
+        col.Remove(a)
+        Assert.Same(c, col.Item(1))
     End Sub
 End Class
