@@ -418,9 +418,11 @@ Friend Class frmPayment
                     Else
 
                         txtLocalCurrency.Enabled = False
-                        ' Changing this text raises txtLocalCurrency_TextChanged, which also
-                        ' rewrites txtSoTien and txtSoTienVND.
+                        ' The local amount is cleared without txtLocalCurrency_TextChanged, so the
+                        ' amount in txtSoTien stays as entered or shown.
+                        RemoveHandler txtLocalCurrency.TextChanged, AddressOf txtLocalCurrency_TextChanged
                         txtLocalCurrency.Text = "0"
+                        AddHandler txtLocalCurrency.TextChanged, AddressOf txtLocalCurrency_TextChanged
                         txtCCNumber.Enabled = False
                         txtSoTienVND.Enabled = False
                         txtSoTienVND.Text = 0

@@ -397,4 +397,31 @@ Public Class BHMFolioTests
             Assert.Equal(0, BFOInvoiceVAT.GetIDByParentRoot(cn, Stay))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Payment_InUsdKeepsItsAmountWhenPickedAndWhenShownAgain()
+        Using cn = TestDb.Hotel()
+            User.DBWork = cn
+            Dim vnd = Obj(cn, New BLIndex("DMUC_CHDonViTienTe") With {.ID = 1})
+            vnd.Load()
+            Dim p = Obj(cn, New BFOPayment With {.NgayThang = Day, .NguoiDung = User, .ExchangeRate = 2})
+            DorriVanTests.WhenShown("frmPayment", Sub(frm)
+                                                      Dim Pick = Sub(cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
+                                                      Pick("cboPaymentBy", "Cash")
+                                                      frm.Controls("txtSoTien").Text = "80"
+                                                      Pick("cboDonViTienTe", "USD")
+                                                      CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                  End Sub)
+            Assert.True(p.Show(Lookup(cn, "DMUC_CHPaymentMethod"), Lookup(cn, "DMUC_CHCreditCardMadeBy"), Lookup(cn, "DMUC_CHDonViTienTe"), "Payment", User, vnd))
+            Assert.Equal({"80", "USD"}, {p.SoTien.ToString, p.DonViTienTe.Ten})
+            ' Shown again (with no default currency to pick for cash), the USD payment shows its amount.
+            Dim shown As String = Nothing
+            DorriVanTests.WhenShown("frmPayment", Sub(frm)
+                                                      shown = frm.Controls("txtSoTien").Text
+                                                      CType(frm.Controls("cmdCancel"), Button).PerformClick()
+                                                  End Sub)
+            Assert.False(p.Show(Lookup(cn, "DMUC_CHPaymentMethod"), Lookup(cn, "DMUC_CHCreditCardMadeBy"), Lookup(cn, "DMUC_CHDonViTienTe"), "Payment", User))
+            Assert.Equal("80", shown)
+        End Using
+    End Sub
 End Class
