@@ -408,9 +408,9 @@ Friend Class frmPayment
                         txtLocalCurrency.Enabled = True
                         txtCCNumber.Enabled = False
                         ' An amount in the default currency is divided by the rate, any other is
-                        ' multiplied: SoTien 100 at rate 20 shows 5.00 or 2,000.00. The format
-                        ' prints 0.5 as ".50".
-                        If mvarTienTeNgamDinh.ID = mvarObjCurrent.DonViTienTe.ID Then
+                        ' multiplied (also when no default is set): SoTien 100 at rate 20 shows
+                        ' 5.00 or 2,000.00. The format prints 0.5 as ".50".
+                        If mvarTienTeNgamDinh IsNot Nothing AndAlso mvarTienTeNgamDinh.ID = mvarObjCurrent.DonViTienTe.ID Then
                             txtSoTienVND.Text = (mvarObjCurrent.SoTien / mvarObjCurrent.ExchangeRate).ToString("###,###,###,###.00")
                         Else
                             txtSoTienVND.Text = (mvarObjCurrent.SoTien * mvarObjCurrent.ExchangeRate).ToString("###,###,###,###.00")

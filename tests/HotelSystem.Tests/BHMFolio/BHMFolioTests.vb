@@ -424,4 +424,22 @@ Public Class BHMFolioTests
             Assert.Equal("80", shown)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Payment_WithNoDefaultCurrencyAnotherCurrencyShowsTheConvertedAmount()
+        Using cn = TestDb.Hotel()
+            User.DBWork = cn
+            Dim p = Obj(cn, New BFOPayment With {.NgayThang = Day, .NguoiDung = User, .SoTien = 80, .ExchangeRate = 2})
+            Dim shown As String = Nothing
+            DorriVanTests.WhenShown("frmPayment", Sub(frm)
+                                                      Dim Pick = Sub(cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
+                                                      Pick("cboPaymentBy", "Cash")
+                                                      Pick("cboDonViTienTe", "VND")
+                                                      shown = frm.Controls("txtSoTienVND").Text
+                                                      CType(frm.Controls("cmdCancel"), Button).PerformClick()
+                                                  End Sub)
+            Assert.False(p.Show(Lookup(cn, "DMUC_CHPaymentMethod"), Lookup(cn, "DMUC_CHCreditCardMadeBy"), Lookup(cn, "DMUC_CHDonViTienTe"), "Payment", User))
+            Assert.Equal((160.0).ToString("###,###,###,###.00"), shown)
+        End Using
+    End Sub
 End Class
