@@ -809,7 +809,8 @@ Public Class BFOColFolio
     End Function
 
     Public Sub Remove(ByRef mObj As BFOFolio)
-        mCol.Remove(mObj.Count)
+        Dim nIndex As Integer = mCol.IndexOfValue(mObj)
+        If nIndex >= 0 Then mCol.RemoveAt(nIndex)
     End Sub
 
     ''' <summary>

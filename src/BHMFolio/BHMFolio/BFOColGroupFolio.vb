@@ -899,9 +899,10 @@ Public Class BFOColGroupFolio
     End Function
 
     Public Sub Remove(ByRef mObj As BFOGroupFolio)
-        ' This removes by mObj.ID, so it only finds objects that were added with their ID as key.
-        ' A key that is not present is ignored without an error.
-        mCol.Remove(mObj.ID)
+        ' This removes the object itself, whatever key it was added with. An object that is not
+        ' held is ignored without an error.
+        Dim nIndex As Integer = mCol.IndexOfValue(mObj)
+        If nIndex >= 0 Then mCol.RemoveAt(nIndex)
     End Sub
 
     Public Sub Remove(ByRef Key As Object)

@@ -442,4 +442,23 @@ Public Class BHMFolioTests
             Assert.Equal((160.0).ToString("###,###,###,###.00"), shown)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub GroupFolioAndFolioLists_RemovingALoadedObjectDropsThatObject()
+        Using cn = TestDb.Hotel()
+            For Each x In {"A", "B"}
+                Assert.True(Obj(cn, New BFOGroupFolio With {.So = Tag & x, .NgayThang = Day, .DateCreate = Day, .InHouse = Stay, .NguoiDung = User, .IsSpyAction = False}).Save())
+            Next
+            Dim groups = Obj(cn, New BFOColGroupFolio)
+            Assert.True(groups.LoadLikeSo(Tag))
+            groups.Remove(groups.Cast(Of BFOGroupFolio).Single(Function(x) x.So = Tag & "B"))
+            Assert.Equal({Tag & "A"}, groups.Cast(Of BFOGroupFolio).Select(Function(x) x.So))
+            Line(cn, TypeFlagParent.Room, 10)
+            Line(cn, TypeFlagParent.Room, 20)
+            Dim lines = Obj(cn, New BFOColFolio)
+            Assert.True(lines.LoadByMa(Tag))
+            lines.Remove(lines.Cast(Of BFOFolio).Single(Function(f) f.ThanhTien = 20))
+            Assert.Equal({10.0}, lines.Cast(Of BFOFolio).Select(Function(f) f.ThanhTien))
+        End Using
+    End Sub
 End Class
