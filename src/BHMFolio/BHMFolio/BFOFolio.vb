@@ -1752,6 +1752,7 @@ Public Class BFOFolio
                 Next
             Else
                 IT = Lv
+                Lvw = IT.ListView
             End If
             With IT
                 ' The item's Tag holds this object, so a selected item leads back to its line.

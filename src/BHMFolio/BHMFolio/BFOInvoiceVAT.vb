@@ -897,6 +897,7 @@ Public Overrides Function Save() As Boolean
                 Next
             Else
                 mySubItem = Lv
+                LV1 = mySubItem.ListView
             End If
             With mySubItem
                 ' The row's Tag holds this object, so selecting a row gives the invoice back.

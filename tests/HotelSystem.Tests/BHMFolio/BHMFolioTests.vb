@@ -461,4 +461,23 @@ Public Class BHMFolioTests
             Assert.Equal({10.0}, lines.Cast(Of BFOFolio).Select(Function(f) f.ThanhTien))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub VatInvoiceAndFolioLine_ARowPassedAsItsListItemIsRewritten()
+        Dim lv As New ListView, lvFolio As New ListView
+        For i As Integer = 1 To 7
+            lv.Columns.Add("")
+            If i < 7 Then lvFolio.Columns.Add("")
+        Next
+        Dim inv As New BFOInvoiceVAT With {.So = "1", .GuestName = "Guest A", .NgayThang = Day}
+        Dim f As New BFOFolio With {.Ma = "M1", .DienGiai = "Line A", .NgayThang = Day}
+        Assert.True(inv.ShowToListView(lv))
+        Assert.True(f.ShowToListView(lvFolio))
+        Dim row As Object = lv.Items(0), rowFolio As Object = lvFolio.Items(0)
+        inv.GuestName = "Guest B"
+        f.DienGiai = "Line B"
+        Assert.True(inv.ShowToListView(row))
+        Assert.True(f.ShowToListView(rowFolio))
+        Assert.Equal({"Guest B", "Line B"}, {lv.Items(0).SubItems(2).Text, lvFolio.Items(0).SubItems(2).Text})
+    End Sub
 End Class
