@@ -1821,6 +1821,7 @@ Public Class BFOFolio
             Else
                 'Phai bang with cai nay de tu dich no lay IT Khi dang Rerturn
                 IT = Lv
+                Lvw = IT.ListView
             End If
             With IT
                 .Tag = Me

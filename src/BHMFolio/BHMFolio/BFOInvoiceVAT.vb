@@ -932,6 +932,7 @@ Public Overrides Function Save() As Boolean
                 mySubItem = LV1.Items.Item(nPos)
             Else
                 mySubItem = Lv
+                LV1 = mySubItem.ListView
             End If
             With mySubItem
                 .Tag = Me

@@ -479,5 +479,10 @@ Public Class BHMFolioTests
         Assert.True(inv.ShowToListView(row))
         Assert.True(f.ShowToListView(rowFolio))
         Assert.Equal({"Guest B", "Line B"}, {lv.Items(0).SubItems(2).Text, lvFolio.Items(0).SubItems(2).Text})
+        inv.GuestName = "Guest C"
+        f.DienGiai = "Line C"
+        Assert.True(inv.ShowToListView(row, 0))
+        Assert.True(f.ShowToListView(rowFolio, 0))
+        Assert.Equal({"Guest C", "Line C"}, {lv.Items(0).SubItems(2).Text, lvFolio.Items(0).SubItems(2).Text})
     End Sub
 End Class
