@@ -399,47 +399,33 @@ Public Class BHMFolioTests
     End Sub
 
     <Fact>
-    Public Sub Payment_InUsdKeepsItsAmountWhenPickedAndWhenShownAgain()
+    Public Sub Payment_InUsdKeepsItsAmountAndAnotherCurrencyShowsTheConvertedAmount()
         Using cn = TestDb.Hotel()
             User.DBWork = cn
             Dim vnd = Obj(cn, New BLIndex("DMUC_CHDonViTienTe") With {.ID = 1})
             vnd.Load()
             Dim p = Obj(cn, New BFOPayment With {.NgayThang = Day, .NguoiDung = User, .ExchangeRate = 2})
+            Dim Pick = Sub(frm As Form, cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
             DorriVanTests.WhenShown("frmPayment", Sub(frm)
-                                                      Dim Pick = Sub(cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
-                                                      Pick("cboPaymentBy", "Cash")
+                                                      Pick(frm, "cboPaymentBy", "Cash")
                                                       frm.Controls("txtSoTien").Text = "80"
-                                                      Pick("cboDonViTienTe", "USD")
+                                                      Pick(frm, "cboDonViTienTe", "USD")
                                                       CType(frm.Controls("cmdOk"), Button).PerformClick()
                                                   End Sub)
             Assert.True(p.Show(Lookup(cn, "DMUC_CHPaymentMethod"), Lookup(cn, "DMUC_CHCreditCardMadeBy"), Lookup(cn, "DMUC_CHDonViTienTe"), "Payment", User, vnd))
             Assert.Equal({"80", "USD"}, {p.SoTien.ToString, p.DonViTienTe.Ten})
-            ' Shown again (with no default currency to pick for cash), the USD payment shows its amount.
-            Dim shown As String = Nothing
+            ' Shown again with no default currency, the USD payment shows its amount, and VND picked shows it converted.
+            Dim shown As String = Nothing, converted As String = Nothing
             DorriVanTests.WhenShown("frmPayment", Sub(frm)
                                                       shown = frm.Controls("txtSoTien").Text
+                                                      Pick(frm, "cboPaymentBy", "Cash")
+                                                      Pick(frm, "cboDonViTienTe", "VND")
+                                                      converted = frm.Controls("txtSoTienVND").Text
                                                       CType(frm.Controls("cmdCancel"), Button).PerformClick()
                                                   End Sub)
             Assert.False(p.Show(Lookup(cn, "DMUC_CHPaymentMethod"), Lookup(cn, "DMUC_CHCreditCardMadeBy"), Lookup(cn, "DMUC_CHDonViTienTe"), "Payment", User))
             Assert.Equal("80", shown)
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub Payment_WithNoDefaultCurrencyAnotherCurrencyShowsTheConvertedAmount()
-        Using cn = TestDb.Hotel()
-            User.DBWork = cn
-            Dim p = Obj(cn, New BFOPayment With {.NgayThang = Day, .NguoiDung = User, .SoTien = 80, .ExchangeRate = 2})
-            Dim shown As String = Nothing
-            DorriVanTests.WhenShown("frmPayment", Sub(frm)
-                                                      Dim Pick = Sub(cbo As String, s As String) CType(frm.Controls(cbo), ComboBox).SelectedIndex = CType(frm.Controls(cbo), ComboBox).FindStringExact(s)
-                                                      Pick("cboPaymentBy", "Cash")
-                                                      Pick("cboDonViTienTe", "VND")
-                                                      shown = frm.Controls("txtSoTienVND").Text
-                                                      CType(frm.Controls("cmdCancel"), Button).PerformClick()
-                                                  End Sub)
-            Assert.False(p.Show(Lookup(cn, "DMUC_CHPaymentMethod"), Lookup(cn, "DMUC_CHCreditCardMadeBy"), Lookup(cn, "DMUC_CHDonViTienTe"), "Payment", User))
-            Assert.Equal((160.0).ToString("###,###,###,###.00"), shown)
+            Assert.Equal((160.0).ToString("###,###,###,###.00"), converted)
         End Using
     End Sub
 

@@ -34,35 +34,16 @@ Public Class DotNetUITests
             box.SetValue(-0.5)
             Assert.Equal("-0.50", box.Text)
             Assert.Equal(-0.5, box.GetValue())
-        Finally
-            Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub NumTextBox_TypedFractionBelowZeroKeepsItsSignOnLeave()
-        Dim culture As CultureInfo = Thread.CurrentThread.CurrentCulture
-        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
-        Try
-            Dim box As New NumTextBox With {.Mask = "9,999.##", .MinusSign = True}
-            Type(box, "-.5")
-            LeaveFocus(box)
-            Assert.Equal("-0.50", box.Text)
-            Assert.Equal(-0.5, box.GetValue())
-        Finally
-            Thread.CurrentThread.CurrentCulture = culture
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub NumTextBox_SetValueKeepsOnlyTheMasksDecimals()
-        Dim culture As CultureInfo = Thread.CurrentThread.CurrentCulture
-        Thread.CurrentThread.CurrentCulture = CultureInfo.InvariantCulture
-        Try
-            Dim box As New NumTextBox With {.Mask = "9,999.##"}
+            ' Decimals past the mask's are rounded off.
             box.SetValue(1234.567)
             Assert.Equal("1,234.57", box.Text)
             Assert.Equal(1234.57, box.GetValue())
+            ' A typed fraction below zero keeps its sign on leave.
+            Dim typed As New NumTextBox With {.Mask = "9,999.##", .MinusSign = True}
+            Type(typed, "-.5")
+            LeaveFocus(typed)
+            Assert.Equal("-0.50", typed.Text)
+            Assert.Equal(-0.5, typed.GetValue())
         Finally
             Thread.CurrentThread.CurrentCulture = culture
         End Try
