@@ -478,9 +478,8 @@ TIEP:
                         End If
                         Dim sTK_VT_OnMELREMEX As String = ""
                         sTK_VT_OnMELREMEX = Get_TK_VT_FROM_MELREMEX(DBW, sMaVatTu)
-                        ' Here only a missing row (Nothing) falls back to MaTK8. A NULL tk_vt
-                        ' comes back from Get_TK_VT_FROM_MELREMEX as "" and is posted as "".
-                        If sTK_VT_OnMELREMEX Is Nothing Then sTK_VT_OnMELREMEX = sTK_ChuyenVT
+                        ' No row (Nothing), a NULL or a blank value falls back to MaTK8.
+                        If sTK_VT_OnMELREMEX Is Nothing OrElse sTK_VT_OnMELREMEX.Trim = "" Then sTK_VT_OnMELREMEX = sTK_ChuyenVT
                         PhieuNhap_XuatInsertDetail(arrPhieu_Input, nID_PXK_ItemID, sMaVatTu, sTK_VT, nSoLuong, sDienGiai, sTK_Kho, sTK_VT_OnMELREMEX, 0, 0, 0, 0, "", sVuViec, sMaKhoanMuc, sMamon_an)
                     Next
                     sqlAdapter.sqlClientQuery(arrPhieu_Input)

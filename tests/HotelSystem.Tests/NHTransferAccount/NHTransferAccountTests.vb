@@ -694,4 +694,15 @@ Public Class NHTransferAccountTests
             Next
         End Using
     End Sub
+
+    <Fact>
+    Public Sub NightlyStockIssue_AMaterialWithNoStockAccountIsCreditedToTheTransferAccount()
+        Using cn = TestDb.Hotel(), erp = TestDb.Erp()
+            Dim d As New Date(2031, 9, 1 + CInt(Key) Mod 27)
+            NewBill(cn, erp, d)
+            Scalar(erp, "UPDATE tblDM_VT SET tk_vt = NULL WHERE ma_vt = @m", "@m", "V" & Key)
+            Transfer().CreatePhieuXuatKho_POS_MELREMEX(cn, Account(), d, d.AddDays(1).AddSeconds(-1), "", "", "admin", d)
+            Assert.Equal("1522", Scalar(erp, "SELECT string_agg(tk_co, ' ') FROM PH1501 WHERE ma_vt = @m", "@m", "V" & Key))
+        End Using
+    End Sub
 End Class
