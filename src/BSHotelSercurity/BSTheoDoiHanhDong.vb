@@ -1250,9 +1250,9 @@ Public Class BSTheoDoiHanhDong
     End Function
     Public Function DeleteByParent() As Boolean
         Dim Command As New SqlClient.SqlCommand
-        ' With ID 0 the method returns True without calling the procedure. When it does run, it
-        ' deletes every entry whose user is Parent.ID, not only this one.
-        If mvarID = 0 Then
+        ' With Parent.ID 0 the method returns True without calling the procedure. When it does run,
+        ' it deletes every entry whose user is Parent.ID, not only this one.
+        If mvarParent.ID = 0 Then
             DeleteByParent = True
             Exit Function
         End If
@@ -1275,7 +1275,7 @@ Public Class BSTheoDoiHanhDong
 
     Public Function DeleteByParent(ByRef IsAccess As Boolean) As Boolean
         Dim Command As New OleDb.OleDbCommand
-        If mvarID = 0 Then
+        If mvarParent.ID = 0 Then
             DeleteByParent = True
             Exit Function
 

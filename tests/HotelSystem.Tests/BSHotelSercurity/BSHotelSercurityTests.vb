@@ -163,4 +163,19 @@ Public Class BSHotelSercurityTests
             Assert.Equal(#1/1/1900#, d2)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DeleteByParent_ANewEntryWithTheUserSetRemovesThatUsersEntries()
+        Using cn = TestDb.Hotel(), msgs As New MessageCloser
+            Dim a As New BSTheoDoiHanhDong
+            a.DBWork = cn
+            a.Parent.ID = New Random().Next(100000, 999999)
+            Dim cmd As New SqlCommand("INSERT INTO BS_DATA_TheoDoiHoatDong (Parent) VALUES (@p)", cn)
+            cmd.Parameters.AddWithValue("@p", a.Parent.ID)
+            cmd.ExecuteNonQuery()
+            Assert.True(a.DeleteByParent())
+            cmd.CommandText = "SELECT COUNT(*) FROM BS_DATA_TheoDoiHoatDong WHERE Parent = @p"
+            Assert.Equal(0, CInt(cmd.ExecuteScalar()))
+        End Using
+    End Sub
 End Class
