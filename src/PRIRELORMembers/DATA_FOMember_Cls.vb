@@ -1001,7 +1001,15 @@ Public Class DATA_FOMember_Cls
         myCommand.Parameters.AddWithValue("@mvarGooglePlus", mvarGooglePlus)
         myCommand.Parameters.AddWithValue("@mvarLinkedIn", mvarLinkedIn)
         myCommand.Parameters.AddWithValue("@mvarInstagram", mvarInstagram)
-        myCommand.Parameters.AddWithValue("@mvarAvatar", mvarAvatar)
+        Dim ms = New System.IO.MemoryStream
+        ' As in the SQL Server Save, the picture is sent as JPEG bytes, and a member without one
+        ' with NULL.
+        If mvarAvatar Is Nothing Then
+            myCommand.Parameters.AddWithValue("@mvarAvatar", DBNull.Value)
+        Else
+            mvarAvatar.Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+            myCommand.Parameters.AddWithValue("@mvarAvatar", ms.GetBuffer)
+        End If
         myCommand.Parameters.AddWithValue("@mvarTotalPoint2", mvarTotalPoint2)
         myCommand.Parameters.AddWithValue("@mvarNguoiDung", mvarNguoiDung.ID)
         ' The time is taken through DBWork, even though the command itself runs on ACCWork.
