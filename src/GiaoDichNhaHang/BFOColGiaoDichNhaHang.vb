@@ -440,7 +440,8 @@ Public Class BFOColGiaoDichNhaHang
         End Try
     End Function
     ''' <summary>
-    ''' Matches the table number as FindByBanSo does, and returns only a bill whose IsPaid is True.
+    ''' Matches the table number as FindByBanSo does, and returns only a bill not yet paid (IsPaid
+    ''' is False).
     ''' </summary>
     Public Function FindByBanSoChuaTT(ByRef So As String) As BFOGiaoDichNhaHang
         Try
@@ -448,7 +449,7 @@ Public Class BFOColGiaoDichNhaHang
             Dim myOB As Object
             For Each myOB In mCol.Values
                 obj = CType(myOB, BFOGiaoDichNhaHang)
-                If obj.BanSo.ToUpper.Trim = So.ToUpper.Trim And obj.IsPaid Then
+                If obj.BanSo.ToUpper.Trim = So.ToUpper.Trim And Not obj.IsPaid Then
                     Return obj
                 End If
             Next

@@ -447,4 +447,13 @@ Public Class GiaoDichNhaHangTests
             Assert.Equal({"CO" & Tag}, again.ColOrder.Cast(Of BLMaTenParent).Select(Function(x) x.Ma).ToArray())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub BillList_TheUnpaidBillOfATableIsFound()
+        Dim col As New BFOColGiaoDichNhaHang
+        col.Add(New BFOGiaoDichNhaHang With {.BanSo = "T" & Tag, .PaymentBy = "90001"})
+        Dim unpaid As New BFOGiaoDichNhaHang With {.BanSo = "T" & Tag}
+        col.Add(unpaid)
+        Assert.Same(unpaid, col.FindByBanSoChuaTT("T" & Tag))
+    End Sub
 End Class
