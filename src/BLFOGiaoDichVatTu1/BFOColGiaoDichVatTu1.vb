@@ -135,10 +135,10 @@ Public Class BFOColGiaoDichVatTu1
                 mObj.ReportFileName = ReportFileName
             End If
 
-            ' A DBNull column becomes 0, "" or False instead of failing the assignment.
+            ' A DBNull column becomes 0, "", False or 1/1/1900 instead of failing the assignment.
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
             mObj.Parent = IIf(Not IsDBNull(mRow(1)), mRow(1), 0)
-            mObj.NgayThang = IIf(Not IsDBNull(mRow(2)), mRow(2), 0)
+            mObj.NgayThang = IIf(Not IsDBNull(mRow(2)), mRow(2), #1/1/1900#)
             mObj.So = IIf(Not IsDBNull(mRow(3)), mRow(3), "")
             mObj.ThanhTien = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
             mObj.TyLeGiamTru = IIf(Not IsDBNull(mRow(5)), mRow(5), 0)
@@ -147,7 +147,7 @@ Public Class BFOColGiaoDichVatTu1
             mObj.GhiChu = IIf(Not IsDBNull(mRow(8)), mRow(8), "")
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(9)), mRow(9), 0)
             mObj.CapDo = IIf(Not IsDBNull(mRow(10)), mRow(10), 0)
-            mObj.TGTN = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
+            mObj.TGTN = IIf(Not IsDBNull(mRow(11)), mRow(11), #1/1/1900#)
             mObj.Guest.ID = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
             mObj.FreeCharge = IIf(Not IsDBNull(mRow(13)), mRow(13), False)
             mObj.Status = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)
@@ -200,7 +200,7 @@ Public Class BFOColGiaoDichVatTu1
 
             mObj.ID = IIf(Not IsDBNull(mRow(0)), mRow(0), 0)
             mObj.Parent = IIf(Not IsDBNull(mRow(1)), mRow(1), 0)
-            mObj.NgayThang = IIf(Not IsDBNull(mRow(2)), mRow(2), 0)
+            mObj.NgayThang = IIf(Not IsDBNull(mRow(2)), mRow(2), #1/1/1900#)
             mObj.So = IIf(Not IsDBNull(mRow(3)), mRow(3), "")
             mObj.ThanhTien = IIf(Not IsDBNull(mRow(4)), mRow(4), 0)
             mObj.TyLeGiamTru = IIf(Not IsDBNull(mRow(5)), mRow(5), 0)
@@ -209,7 +209,7 @@ Public Class BFOColGiaoDichVatTu1
             mObj.GhiChu = IIf(Not IsDBNull(mRow(8)), mRow(8), "")
             mObj.NguoiDung.ID = IIf(Not IsDBNull(mRow(9)), mRow(9), 0)
             mObj.CapDo = IIf(Not IsDBNull(mRow(10)), mRow(10), 0)
-            mObj.TGTN = IIf(Not IsDBNull(mRow(11)), mRow(11), 0)
+            mObj.TGTN = IIf(Not IsDBNull(mRow(11)), mRow(11), #1/1/1900#)
             mObj.Guest.ID = IIf(Not IsDBNull(mRow(12)), mRow(12), 0)
             mObj.FreeCharge = IIf(Not IsDBNull(mRow(13)), mRow(13), False)
             mObj.Status = IIf(Not IsDBNull(mRow(14)), mRow(14), 0)

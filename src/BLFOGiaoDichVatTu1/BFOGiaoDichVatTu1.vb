@@ -470,7 +470,7 @@ Public Class BFOGiaoDichVatTu1
                 ' and returns DBNull, which IIf then drops.
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
-                mvarNgayThang = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
+                mvarNgayThang = IIf(myReader.IsDBNull(2), #1/1/1900#, myReader.GetValue(2))
                 mvarSo = IIf(myReader.IsDBNull(3), "", myReader.GetValue(3))
                 mvarThanhTien = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
                 mvarTyLeGiamTru = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
@@ -479,7 +479,7 @@ Public Class BFOGiaoDichVatTu1
                 mvarGhiChu = IIf(myReader.IsDBNull(8), "", myReader.GetValue(8))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarCapDo = IIf(myReader.IsDBNull(10), 0, myReader.GetValue(10))
-                mvarTGTN = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
+                mvarTGTN = IIf(myReader.IsDBNull(11), #1/1/1900#, myReader.GetValue(11))
                 mvarGuest.ID = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 ' A NULL flag reads as charged, not free.
                 mvarFreeCharge = IIf(myReader.IsDBNull(13), False, myReader.GetValue(13))
@@ -521,7 +521,7 @@ Public Class BFOGiaoDichVatTu1
             If myReader.Read Then
                 mvarID = IIf(myReader.IsDBNull(0), 0, myReader.GetValue(0))
                 mvarParent = IIf(myReader.IsDBNull(1), 0, myReader.GetValue(1))
-                mvarNgayThang = IIf(myReader.IsDBNull(2), 0, myReader.GetValue(2))
+                mvarNgayThang = IIf(myReader.IsDBNull(2), #1/1/1900#, myReader.GetValue(2))
                 mvarSo = IIf(myReader.IsDBNull(3), "", myReader.GetValue(3))
                 mvarThanhTien = IIf(myReader.IsDBNull(4), 0, myReader.GetValue(4))
                 mvarTyLeGiamTru = IIf(myReader.IsDBNull(5), 0, myReader.GetValue(5))
@@ -530,7 +530,7 @@ Public Class BFOGiaoDichVatTu1
                 mvarGhiChu = IIf(myReader.IsDBNull(8), "", myReader.GetValue(8))
                 mvarNguoiDung.ID = IIf(myReader.IsDBNull(9), 0, myReader.GetValue(9))
                 mvarCapDo = IIf(myReader.IsDBNull(10), 0, myReader.GetValue(10))
-                mvarTGTN = IIf(myReader.IsDBNull(11), 0, myReader.GetValue(11))
+                mvarTGTN = IIf(myReader.IsDBNull(11), #1/1/1900#, myReader.GetValue(11))
                 mvarGuest.ID = IIf(myReader.IsDBNull(12), 0, myReader.GetValue(12))
                 mvarFreeCharge = IIf(myReader.IsDBNull(13), False, myReader.GetValue(13))
                 mvarStatus = IIf(myReader.IsDBNull(14), TypeStatusGiaoDich.StatusOK, myReader.GetValue(14))
