@@ -118,8 +118,8 @@ Friend Class frmPayment
     End Property
     ''' <summary>
     ''' Each method has its own required choice: a currency for cash, an issuer for a card, and a
-    ''' nonzero ID for anything else. A typed card number must pass the Luhn check whatever the
-    ''' method. After an exception the function returns False.
+    ''' nonzero ID other than the refused 4 and 7 or above for anything else. A typed card number
+    ''' must pass the Luhn check whatever the method. After an exception the function returns False.
     ''' </summary>
     Private Function CheckValid() As Boolean
         Try
@@ -137,7 +137,7 @@ Friend Class frmPayment
                         Return False
                     End If
                 Case Else
-                    If mvarObjCurrent.PaymentBy.ID = 0 Then
+                    If mvarObjCurrent.PaymentBy.ID = 0 Or mvarObjCurrent.PaymentBy.ID >= 7 Or mvarObjCurrent.PaymentBy.ID = 4 Then
                         MessageBox.Show("Invali payment method!", "Payment", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         cboPaymentBy.Focus()
                         Return False
@@ -498,7 +498,8 @@ Friend Class frmPayment
 
     End Function
     Private Sub txt_KeyChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtSoTien.TextChanged, txtFlagType.TextChanged, txtStatus.TextChanged
-        If sender.text.trim <> "" Then cmdOk.Enabled = True
+        ' A refused method (ID 4 or 7 and above) keeps OK disabled.
+        If sender.text.trim <> "" And Not (mvarObjCurrent.PaymentBy.ID >= 7 Or mvarObjCurrent.PaymentBy.ID = 4) Then cmdOk.Enabled = True
     End Sub
 
     Private Sub txt_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtStatus.KeyDown, txtFlagType.KeyDown, txtSoTien.KeyDown

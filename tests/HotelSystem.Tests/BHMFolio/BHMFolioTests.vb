@@ -471,4 +471,27 @@ Public Class BHMFolioTests
         Assert.True(f.ShowToListView(rowFolio, 0))
         Assert.Equal({"Guest C", "Line C"}, {lv.Items(0).SubItems(2).Text, lvFolio.Items(0).SubItems(2).Text})
     End Sub
+
+    <Fact>
+    Public Sub Payment_ARefusedMethodKeepsOkDisabledAfterAnAmountIsTyped()
+        Using cn = TestDb.Hotel()
+            User.DBWork = cn
+            Dim p = Obj(cn, New BFOPayment With {.NgayThang = Day, .NguoiDung = User})
+            Dim okEnabled As Boolean
+            DorriVanTests.WhenShown("frmPayment", Sub(frm)
+                                                      Dim cbo = CType(frm.Controls("cboPaymentBy"), ComboBox)
+                                                      cbo.SelectedIndex = cbo.FindStringExact("Guest Ledger")
+                                                      frm.Controls("txtSoTien").Text = "500"
+                                                      okEnabled = frm.Controls("cmdOk").Enabled
+                                                      CType(frm.Controls("cmdOk"), Button).PerformClick()
+                                                      If frm.DialogResult = DialogResult.None Then CType(frm.Controls("cmdCancel"), Button).PerformClick()
+                                                  End Sub)
+            Dim saved = p.Show(Lookup(cn, "DMUC_CHPaymentMethod"), Lookup(cn, "DMUC_CHCreditCardMadeBy"), Lookup(cn, "DMUC_CHDonViTienTe"), "Payment", User)
+            Assert.False(okEnabled)
+            Assert.False(saved)
+            Assert.Equal({"Invalid payment method!"}, Msg.Texts)
+            Msg.Texts.Clear()
+        End Using
+    End Sub
+
 End Class
