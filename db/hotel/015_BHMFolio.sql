@@ -233,9 +233,9 @@ CREATE OR REPLACE FUNCTION data_fofolio_update_recid15_by_matk3(mvarrecid_ph15 d
   $$ UPDATE data_fofolio f SET recid_ph15 = mvarrecid_ph15 WHERE fo_inrange(f, mvarngaydau, mvarngaycuoi) AND left(matk, 3) = mvarmatk3
        AND (mvarlocation = 0 OR location = mvarlocation) AND (coalesce(mvarsophong, '') = '' OR sophong = mvarsophong) $$;
 CREATE OR REPLACE FUNCTION data_fofolio_update_recid11_by_matk3(mvarrecid_ph11 double precision, mvarngaydau timestamp, mvarngaycuoi timestamp,
-  mvarmatk3 text, mvarsophong text) RETURNS void LANGUAGE sql AS
+  mvarmatk3 text, mvarlocation integer, mvarsophong text) RETURNS void LANGUAGE sql AS
   $$ UPDATE data_fofolio f SET recid_ph11 = mvarrecid_ph11 WHERE fo_inrange(f, mvarngaydau, mvarngaycuoi) AND left(matk, 3) = mvarmatk3
-       AND (coalesce(mvarsophong, '') = '' OR sophong = mvarsophong) $$;
+       AND (mvarlocation = 0 OR location = mvarlocation) AND (coalesce(mvarsophong, '') = '' OR sophong = mvarsophong) $$;
 CREATE OR REPLACE FUNCTION data_fofolio_update_recid11_by_matk3_user(mvarrecid_ph11 double precision, mvarngaydau timestamp, mvarngaycuoi timestamp,
   mvarmatk3 text, mvarnguoidung integer) RETURNS void LANGUAGE sql AS
   $$ UPDATE data_fofolio f SET recid_ph11 = mvarrecid_ph11 WHERE fo_inrange(f, mvarngaydau, mvarngaycuoi) AND left(matk, 3) = mvarmatk3
@@ -243,8 +243,9 @@ CREATE OR REPLACE FUNCTION data_fofolio_update_recid11_by_matk3_user(mvarrecid_p
 CREATE OR REPLACE FUNCTION data_fofolio_update_transferac(mvarngaydau timestamp, mvarngaycuoi timestamp, mvarmatk3 text, mvarlocation integer) RETURNS void LANGUAGE sql AS
   $$ UPDATE data_fofolio f SET transfertoac = true WHERE fo_inrange(f, mvarngaydau, mvarngaycuoi) AND left(matk, 3) = mvarmatk3
        AND (mvarlocation = 0 OR location = mvarlocation) $$;
-CREATE OR REPLACE FUNCTION data_fofolio_update_transferac_matk(mvarngaydau timestamp, mvarngaycuoi timestamp, mvarmatk text) RETURNS void LANGUAGE sql AS
-  $$ UPDATE data_fofolio f SET transfertoac = true WHERE fo_inrange(f, mvarngaydau, mvarngaycuoi) AND matk = mvarmatk $$;
+CREATE OR REPLACE FUNCTION data_fofolio_update_transferac_matk(mvarngaydau timestamp, mvarngaycuoi timestamp, mvarmatk text, mvarlocation integer) RETURNS void LANGUAGE sql AS
+  $$ UPDATE data_fofolio f SET transfertoac = true WHERE fo_inrange(f, mvarngaydau, mvarngaycuoi) AND matk = mvarmatk
+       AND (mvarlocation = 0 OR location = mvarlocation) $$;
 CREATE OR REPLACE FUNCTION data_fofolio_update_transferac_user(mvarngaydau timestamp, mvarngaycuoi timestamp, mvarmatk3 text, mvarnguoidung integer) RETURNS void LANGUAGE sql AS
   $$ UPDATE data_fofolio f SET transfertoac = true WHERE fo_inrange(f, mvarngaydau, mvarngaycuoi) AND left(matk, 3) = mvarmatk3
        AND nguoidung = mvarnguoidung $$;

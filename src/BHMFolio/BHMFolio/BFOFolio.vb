@@ -2749,6 +2749,7 @@ Public Class BFOFolio
         myComm.Parameters.AddWithValue("@mvarNgayDau", dNgayDau)
         myComm.Parameters.AddWithValue("@mvarNgayCuoi", dNgauCuoi)
         myComm.Parameters.AddWithValue("@mvarMaTK", sMaTK)
+        myComm.Parameters.AddWithValue("@mvarLocation", Location)
         myComm.CommandType = CommandType.StoredProcedure
         Try
             myComm.ExecuteNonQuery()
@@ -2810,6 +2811,7 @@ Public Class BFOFolio
         myComm.Parameters.AddWithValue("@mvarNgayDau", dNgayDau)
         myComm.Parameters.AddWithValue("@mvarNgayCuoi", dNgauCuoi)
         myComm.Parameters.AddWithValue("@mvarMaTK3", sMaTK3)
+        myComm.Parameters.AddWithValue("@mvarLocation", Location)
         myComm.Parameters.AddWithValue("@mvarSoPhong", sRoomNo)
         myComm.CommandType = CommandType.StoredProcedure
         Try

@@ -494,4 +494,18 @@ Public Class BHMFolioTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AccountCodeUpdates_AtALocationLeaveLinesOfOtherLocations()
+        Using cn = TestDb.Hotel()
+            Dim here = Obj(cn, New BFOFolio With {.InHouse = Stay, .MaTK = Tag, .NgayThang = Day, .Location = 1})
+            Dim there = Obj(cn, New BFOFolio With {.InHouse = Stay, .MaTK = Tag, .NgayThang = Day, .Location = 2})
+            Assert.True(here.Save())
+            Assert.True(there.Save())
+            Assert.True(BFOFolio.Update_RecID_PH11_By_MaTK3(cn, Tag.Substring(0, 3), 77, Day, Day, 1))
+            Assert.Equal({77.0, 0}, {Loaded(cn, here.ID).RecID_PH11, Loaded(cn, there.ID).RecID_PH11})
+            Assert.True(BFOFolio.Update_StatusTransferToAC_By_MaTK(cn, Tag, Day, Day, 1))
+            Assert.Equal({True, False}, {Loaded(cn, here.ID).TransferToAC, Loaded(cn, there.ID).TransferToAC})
+        End Using
+    End Sub
+
 End Class
