@@ -1723,13 +1723,12 @@ Public Class BFOFolio
     End Property
 
     ''' <summary>
-    ''' Starts at the third character and takes Length - 3 characters, which drops the first two and
-    ''' the last one. Example: "511301" gives Substring(2, 3) = "130". A three-character code gives
-    ''' ""; anything shorter throws.
+    ''' The part of MaTK after the main code. Example: "511301" gives "301". A three-character code
+    ''' gives ""; anything shorter throws.
     ''' </summary>
     Public ReadOnly Property GetChildCode() As String
         Get
-            GetChildCode = mvarMaTK.Substring(2, mvarMaTK.Length() - 3)
+            GetChildCode = mvarMaTK.Substring(3, mvarMaTK.Length() - 3)
         End Get
     End Property
     ''' <summary>

@@ -508,4 +508,9 @@ Public Class BHMFolioTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AccountCode_SplitsIntoMainCodeAndTheRest()
+        Dim f As New BFOFolio With {.MaTK = "511301"}
+        Assert.Equal({"511", "301"}, {f.GetMainCode, f.GetChildCode})
+    End Sub
 End Class
